@@ -1,0 +1,202 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmWordDocument
+    Inherits BCViews.BCBaseUC
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.txtSGroup = New BCViews.txtSelect()
+        Me.txtlName = New BCBaseViews.BCTextBoxWithLabel()
+        Me.mnuDocument = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.mnuTemplateLoad = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuPrintAllTags = New System.Windows.Forms.ToolStripMenuItem()
+        Me.btnSaveToLocalDrive = New System.Windows.Forms.Button()
+        Me.btnConvertToHTML = New System.Windows.Forms.Button()
+        Me.WinWordControl = New BCCommonUI.WinWordControl()
+        Me.mnuDocument.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btnClose
+        '
+        Me.btnClose.TabIndex = 6
+        '
+        'btnNew
+        '
+        Me.btnNew.TabIndex = 5
+        '
+        'btnSave
+        '
+        Me.btnSave.TabIndex = 2
+        '
+        'btnCancel
+        '
+        Me.btnCancel.TabIndex = 3
+        '
+        'txtSGroup
+        '
+        Me.txtSGroup.Adjusting = BCViews.BCSelect.enumBCSelectAdjusting.Width
+        Me.txtSGroup.AllowNull = True
+        Me.txtSGroup.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtSGroup.AutoComplete = False
+        Me.txtSGroup.AutoCompleteProcedure = ""
+        Me.txtSGroup.BCObjectUIO = Nothing
+        Me.txtSGroup.BindingObjectID = Nothing
+        Me.txtSGroup.BindingObjectIDDefault = Nothing
+        Me.txtSGroup.BindingObjectOID = ""
+        Me.txtSGroup.ColumnName = "ParentId"
+        Me.txtSGroup.ControlToAdjusting = Nothing
+        Me.txtSGroup.DialogCustomSize = New System.Drawing.Rectangle(0, 0, 0, 0)
+        Me.txtSGroup.HierarchyStartOIDR = Nothing
+        Me.txtSGroup.IsValid = True
+        Me.txtSGroup.LabelText = "Grupė"
+        Me.txtSGroup.Location = New System.Drawing.Point(2, 3)
+        Me.txtSGroup.MultiObject = False
+        Me.txtSGroup.Name = "txtSGroup"
+        Me.txtSGroup.NewObjectCloseAfterSave = True
+        Me.txtSGroup.NewObjectCreateEnable = False
+        Me.txtSGroup.Objects = Nothing
+        Me.txtSGroup.ParentControl = Nothing
+        Me.txtSGroup.SelectedObject = Nothing
+        Me.txtSGroup.SelectedRow = Nothing
+        Me.txtSGroup.SelectEnable = True
+        Me.txtSGroup.SelectType = BCViews.txtSelect.enumTxtSelectType.All
+        Me.txtSGroup.ShowButtonAdd = False
+        Me.txtSGroup.ShowButtonClear = True
+        Me.txtSGroup.ShowButtonSelect = True
+        Me.txtSGroup.ShowCheckBox = False
+        Me.txtSGroup.ShowFullPath = False
+        Me.txtSGroup.ShowLabel = True
+        Me.txtSGroup.Size = New System.Drawing.Size(440, 20)
+        Me.txtSGroup.SQLCommandParameters = Nothing
+        Me.txtSGroup.SQLCommandText = Nothing
+        Me.txtSGroup.TabIndex = 4
+        Me.txtSGroup.TextBoxLeftMargin = 70
+        '
+        'txtlName
+        '
+        Me.txtlName.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtlName.DefaultValue = ""
+        Me.txtlName.InputFormat = ""
+        Me.txtlName.InputType = BCBaseViews.BCTextBox.enumInputType.StringInput
+        Me.txtlName.IsCanBeEmpty = False
+        Me.txtlName.LabelText = "Pavadinimas"
+        Me.txtlName.LeftMarginTextBox = 70
+        Me.txtlName.Location = New System.Drawing.Point(2, 29)
+        Me.txtlName.Name = "txtlName"
+        Me.txtlName.NumericValue = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtlName.RangeMax = New Decimal(New Integer() {276447231, 23283, 0, 0})
+        Me.txtlName.RangeMin = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtlName.ReadOnlyTextBox = False
+        Me.txtlName.Size = New System.Drawing.Size(440, 20)
+        Me.txtlName.StringInputValidation = BCBaseViews.BCTextBox.enumStringInputValidation.UseField
+        Me.txtlName.StringInputValidationCustomPattern = ""
+        Me.txtlName.TabIndex = 0
+        Me.txtlName.TextMaxLength = 32767
+        Me.txtlName.WithDecimals = True
+        Me.txtlName.WithNegative = False
+        '
+        'mnuDocument
+        '
+        Me.mnuDocument.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuTemplateLoad, Me.ToolStripSeparator1, Me.mnuPrintAllTags})
+        Me.mnuDocument.Name = "mnuDocument"
+        Me.mnuDocument.Size = New System.Drawing.Size(162, 54)
+        '
+        'mnuTemplateLoad
+        '
+        Me.mnuTemplateLoad.Name = "mnuTemplateLoad"
+        Me.mnuTemplateLoad.Size = New System.Drawing.Size(161, 22)
+        Me.mnuTemplateLoad.Text = "Pakrauti šabloną"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(158, 6)
+        '
+        'mnuPrintAllTags
+        '
+        Me.mnuPrintAllTags.Name = "mnuPrintAllTags"
+        Me.mnuPrintAllTags.Size = New System.Drawing.Size(161, 22)
+        Me.mnuPrintAllTags.Text = "Visi teksto kodai"
+        '
+        'btnSaveToLocalDrive
+        '
+        Me.btnSaveToLocalDrive.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnSaveToLocalDrive.Location = New System.Drawing.Point(380, 332)
+        Me.btnSaveToLocalDrive.Name = "btnSaveToLocalDrive"
+        Me.btnSaveToLocalDrive.Size = New System.Drawing.Size(112, 23)
+        Me.btnSaveToLocalDrive.TabIndex = 7
+        Me.btnSaveToLocalDrive.Text = "Išsaugoti lokaliai"
+        Me.btnSaveToLocalDrive.UseVisualStyleBackColor = True
+        '
+        'btnConvertToHTML
+        '
+        Me.btnConvertToHTML.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnConvertToHTML.Location = New System.Drawing.Point(262, 332)
+        Me.btnConvertToHTML.Name = "btnConvertToHTML"
+        Me.btnConvertToHTML.Size = New System.Drawing.Size(112, 23)
+        Me.btnConvertToHTML.TabIndex = 8
+        Me.btnConvertToHTML.Text = "To HTML"
+        Me.btnConvertToHTML.UseVisualStyleBackColor = True
+        Me.btnConvertToHTML.Visible = False
+        '
+        'WinWordControl
+        '
+        Me.WinWordControl.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.WinWordControl.BackColor = System.Drawing.SystemColors.Control
+        Me.WinWordControl.Location = New System.Drawing.Point(8, 56)
+        Me.WinWordControl.Name = "WinWordControl"
+        Me.WinWordControl.Size = New System.Drawing.Size(476, 252)
+        Me.WinWordControl.TabIndex = 1
+        '
+        'frmWordDocument
+        '
+        Me.ContextMenuStrip = Me.mnuDocument
+        Me.Controls.Add(Me.btnConvertToHTML)
+        Me.Controls.Add(Me.btnSaveToLocalDrive)
+        Me.Controls.Add(Me.txtSGroup)
+        Me.Controls.Add(Me.txtlName)
+        Me.Controls.Add(Me.WinWordControl)
+        Me.Name = "frmWordDocument"
+        Me.Controls.SetChildIndex(Me.WinWordControl, 0)
+        Me.Controls.SetChildIndex(Me.txtlName, 0)
+        Me.Controls.SetChildIndex(Me.txtSGroup, 0)
+        Me.Controls.SetChildIndex(Me.btnSave, 0)
+        Me.Controls.SetChildIndex(Me.btnCancel, 0)
+        Me.Controls.SetChildIndex(Me.btnClose, 0)
+        Me.Controls.SetChildIndex(Me.btnNew, 0)
+        Me.Controls.SetChildIndex(Me.btnSaveToLocalDrive, 0)
+        Me.Controls.SetChildIndex(Me.btnConvertToHTML, 0)
+        Me.mnuDocument.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents txtSGroup As BCViews.txtSelect
+    Friend WithEvents txtlName As BCBaseViews.BCTextBoxWithLabel
+    Friend WithEvents WinWordControl As WinWordControl
+    Friend WithEvents mnuDocument As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuPrintAllTags As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSaveToLocalDrive As System.Windows.Forms.Button
+    Friend WithEvents mnuTemplateLoad As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnConvertToHTML As System.Windows.Forms.Button
+End Class

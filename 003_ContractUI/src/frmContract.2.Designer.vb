@@ -1,0 +1,70 @@
+Partial Class frmContract
+    Inherits BCViews.BCBaseUC
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents gbSides As System.Windows.Forms.GroupBox
+    Friend WithEvents txtNumber As BCBaseViews.BCTextBoxWithLabel
+    Friend WithEvents lvwSides As BCBaseViews.BCListView
+    Friend WithEvents dtpDateTo As BCViews.BCDate
+    Friend WithEvents dtpDateFrom As BCViews.BCDate
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage7 As System.Windows.Forms.TabPage
+    Friend WithEvents txtContractType As BCViews.txtSelect
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lvwStatus As BCBaseViews.BCListView
+    Friend WithEvents txtContractObject As BCBaseViews.BCTextBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtTotal As BCBaseViews.BCTextBox
+    Friend WithEvents txtContractSum As BCBaseViews.BCTextBox
+    Friend WithEvents txtOfferSum As BCBaseViews.BCTextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtVAT As BCBaseViews.BCTextBox
+    Friend WithEvents txtOfferVATSum As BCBaseViews.BCTextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtRate As BCBaseViews.BCTextBox
+    Friend WithEvents cmbCurrency As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtFine As BCBaseViews.BCTextBox
+    Friend WithEvents lvwActualInfo As BCBaseViews.BCListView
+    Friend WithEvents lvwExecPlan As BCBaseViews.BCListView
+    Friend WithEvents TabPage8 As System.Windows.Forms.TabPage
+    Friend WithEvents lvwDiscount As BCBaseViews.BCListView
+    Friend WithEvents lvwGoods As BCBaseViews.BCListView
+    Friend WithEvents lvwDocuments As BCBaseViews.BCListView
+    Friend WithEvents lvwContent As BCBaseViews.BCListView
+    Friend WithEvents lvwOtherDocuments As BCBaseViews.BCListView
+    Friend WithEvents tcPayments As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage9 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
+    Friend WithEvents lvwDocPayments As BCBaseViews.BCListView
+    Friend WithEvents TabPage11 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage12 As System.Windows.Forms.TabPage
+    Friend WithEvents lvwPaymentPlan As BCBaseViews.BCListView
+    Friend WithEvents lvwPaymentFact As BCBaseViews.BCListView
+    Friend WithEvents lvwPaymentTemplates As BCBaseViews.BCListView
+    Friend WithEvents mnuStatus As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuStatusAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuStatusEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuStatusDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSides As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuSideNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSideOwn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSideEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSideToDeskTop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSideDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+End Class

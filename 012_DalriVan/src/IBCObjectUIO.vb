@@ -1,0 +1,22 @@
+Imports System
+Imports System.Data
+
+Public Interface IBCObjectUIO
+
+  Property OIDR As String
+  
+  ReadOnly Property Table As DataTable
+  
+  ReadOnly Property BCSettings As IBCSettings
+
+  Function Validate() As BOResultCommon
+  
+  ''' <summary>
+  ''' The two overloads differ only in whether OType is given. boolWithoutDependedSources defaults
+  ''' to False here.
+  ''' </summary>
+  Function GetBCObjectUIOWithErrors(ByVal OIDR As String, ByVal OType As String, Optional ByVal boolWithoutDependedSources As Boolean = False) As BCObjectUIOResult
+  Function GetBCObjectUIOWithErrors(ByVal OIDR As String, ByVal boolWithoutDependedSources As Boolean) As BCObjectUIOResult
+
+  Property BCObjectErrorResult As BOResult
+End Interface

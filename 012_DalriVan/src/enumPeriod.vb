@@ -1,0 +1,19 @@
+''' <summary>
+''' Values are numbered implicitly from 0. Inserting or reordering members shifts every later value.
+''' </summary>
+Public Enum enumPeriod
+    Today
+    ThisWeek
+    ThisMonth
+    ThisYear
+    LastDay 'not Used
+    LastWeek 'not Used
+    LastMonth 'not Used
+    LastYear 'not Used
+    Days 'not Used
+    Weeks 'not Used
+    Months 'not Used
+    Custom
+    All
+
+  End Enum

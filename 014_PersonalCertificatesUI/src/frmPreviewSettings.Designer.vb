@@ -1,0 +1,169 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPreviewSettings
+    Inherits BCBaseViews.BCDialog
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.btnWrite = New System.Windows.Forms.Button
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.rdbByGroup = New System.Windows.Forms.RadioButton
+        Me.rdbByDepartment = New System.Windows.Forms.RadioButton
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.dtpTo = New BCViews.BCDate
+        Me.dtpFrom = New BCViews.BCDate
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btnSave
+        '
+        Me.btnSave.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.btnSave.Location = New System.Drawing.Point(3, 167)
+        Me.btnSave.Text = "Gerai"
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.btnCancel.Location = New System.Drawing.Point(93, 167)
+        '
+        'btnWrite
+        '
+        Me.btnWrite.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnWrite.Location = New System.Drawing.Point(215, 167)
+        Me.btnWrite.Name = "btnWrite"
+        Me.btnWrite.Size = New System.Drawing.Size(86, 25)
+        Me.btnWrite.TabIndex = 101
+        Me.btnWrite.Text = "Išsaugoti"
+        Me.btnWrite.UseVisualStyleBackColor = True
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox1.Controls.Add(Me.rdbByGroup)
+        Me.GroupBox1.Controls.Add(Me.rdbByDepartment)
+        Me.GroupBox1.Location = New System.Drawing.Point(3, 4)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(297, 76)
+        Me.GroupBox1.TabIndex = 102
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Personalo grupavimas"
+        '
+        'rdbByGroup
+        '
+        Me.rdbByGroup.AutoSize = True
+        Me.rdbByGroup.Location = New System.Drawing.Point(9, 44)
+        Me.rdbByGroup.Name = "rdbByGroup"
+        Me.rdbByGroup.Size = New System.Drawing.Size(136, 17)
+        Me.rdbByGroup.TabIndex = 1
+        Me.rdbByGroup.TabStop = True
+        Me.rdbByGroup.Text = "Pagal personalo grupes"
+        Me.rdbByGroup.UseVisualStyleBackColor = True
+        '
+        'rdbByDepartment
+        '
+        Me.rdbByDepartment.AutoSize = True
+        Me.rdbByDepartment.Location = New System.Drawing.Point(9, 20)
+        Me.rdbByDepartment.Name = "rdbByDepartment"
+        Me.rdbByDepartment.Size = New System.Drawing.Size(87, 17)
+        Me.rdbByDepartment.TabIndex = 0
+        Me.rdbByDepartment.TabStop = True
+        Me.rdbByDepartment.Text = "Pagal skyrius"
+        Me.rdbByDepartment.UseVisualStyleBackColor = True
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox2.Controls.Add(Me.dtpTo)
+        Me.GroupBox2.Controls.Add(Me.dtpFrom)
+        Me.GroupBox2.Controls.Add(Me.Label1)
+        Me.GroupBox2.Location = New System.Drawing.Point(3, 84)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(297, 73)
+        Me.GroupBox2.TabIndex = 103
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "Atleistų darbuotojų atranka"
+        '
+        'dtpTo
+        '
+        Me.dtpTo.ConnectedBCDateType = BCViews.enumConnectedBCDateType.none
+        Me.dtpTo.ConnectedDTP = Me.dtpFrom
+        Me.dtpTo.DateDayType = BCViews.enumDateDayType.none
+        Me.dtpTo.LabelText = "Iki"
+        Me.dtpTo.LabelTextType = BCViews.enumLabelTextType.NoOrganisations
+        Me.dtpTo.LeftMarginDTP = 25
+        Me.dtpTo.Location = New System.Drawing.Point(133, 41)
+        Me.dtpTo.Name = "dtpTo"
+        Me.dtpTo.Size = New System.Drawing.Size(114, 20)
+        Me.dtpTo.TabIndex = 2
+        '
+        'dtpFrom
+        '
+        Me.dtpFrom.ConnectedBCDateType = BCViews.enumConnectedBCDateType.none
+        Me.dtpFrom.ConnectedDTP = Me.dtpTo
+        Me.dtpFrom.DateDayType = BCViews.enumDateDayType.none
+        Me.dtpFrom.LabelText = "Nuo"
+        Me.dtpFrom.LabelTextType = BCViews.enumLabelTextType.Organisations
+        Me.dtpFrom.LeftMarginDTP = 30
+        Me.dtpFrom.Location = New System.Drawing.Point(6, 41)
+        Me.dtpFrom.Name = "dtpFrom"
+        Me.dtpFrom.Size = New System.Drawing.Size(121, 20)
+        Me.dtpFrom.TabIndex = 1
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(6, 20)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(141, 13)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Rodyti atleistus per laikotarpį"
+        '
+        'frmPreviewSettings
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.ClientSize = New System.Drawing.Size(303, 194)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.btnWrite)
+        Me.Name = "frmPreviewSettings"
+        Me.Text = "Peržiūros nustatymai"
+        Me.Controls.SetChildIndex(Me.btnWrite, 0)
+        Me.Controls.SetChildIndex(Me.GroupBox1, 0)
+        Me.Controls.SetChildIndex(Me.GroupBox2, 0)
+        Me.Controls.SetChildIndex(Me.btnCancel, 0)
+        Me.Controls.SetChildIndex(Me.btnSave, 0)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox2.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents btnWrite As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents rdbByGroup As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbByDepartment As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtpFrom As BCViews.BCDate
+    Friend WithEvents dtpTo As BCViews.BCDate
+
+End Class

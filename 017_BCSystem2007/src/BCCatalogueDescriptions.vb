@@ -1,0 +1,34 @@
+Imports System.Collections.ObjectModel
+
+''' <summary>
+''' Defines general structure type for FrameWork Catalogues
+''' </summary>
+Public Class BCCatalogueDescriptions
+
+
+#Region " Properties "
+
+    Private _BCCatalogues As Collection(Of BCCatalogueDescription) = Nothing
+    Public ReadOnly Property BCCatalogues() As Collection(Of BCCatalogueDescription)
+        Get
+            ' Created on first read, so this property never returns Nothing.
+            If _BCCatalogues Is Nothing Then
+                _BCCatalogues = New System.Collections.ObjectModel.Collection(Of BCCatalogueDescription)
+            End If
+            Return _BCCatalogues
+        End Get
+    End Property
+
+#End Region
+
+    ''' <summary>
+    ''' Returns the first entry with this GUID, or Nothing if none matches. It reads the field
+    ''' directly, so BCCatalogues must have been read at least once before this is called.
+    ''' </summary>
+    Public Function GetBCCatalogueDescriptionsByGUID(ByVal GUID As Guid) As BCCatalogueDescription
+        Return (From cat In _BCCatalogues _
+                Where cat.GUID = GUID _
+                Select cat).FirstOrDefault
+    End Function
+
+End Class

@@ -1,0 +1,70 @@
+#Region " Imports "
+
+Option Explicit On 
+
+#End Region
+
+Partial Public Class ViewMode
+
+#Region " Enumerations "
+
+
+    Public Structure typeViewMode
+        Public DateFrom As Date
+        Public DateTo As Date
+        Public ViewDays As Integer
+        Public boolByPeriod As Boolean
+        Public ViewMode As enumViewMode
+    End Structure
+
+    Public Enum enumViewMode
+        ByDate
+        ByFirm
+        ByUser
+    End Enum
+#End Region
+
+    Private Const conReg_MainUI As String = "MainUI"
+    Private Const conReg_Key_ViewDays As String = "Preview"
+    Private Const conDelimiter As String = "_"
+    Public Shared ReturnTypeViewMode As typeViewMode
+    Private Shared IsIntialized As Boolean = False
+    ''' <summary>
+    ''' Reads the saved setting only on the first call and falls back to "3000" when none exists;
+    ''' later calls return the shared value, which Show replaces.
+    ''' </summary>
+    Public Shared Function GetViewMode() As typeViewMode
+        If Not IsIntialized Then
+            ReturnTypeViewMode = GetViewModeFromParam(BCSystem.BCSettings.GetBCSettings(conReg_MainUI, conReg_Key_ViewDays, "3000", DalriVan.IBCSettings.conSaveSettings.Registry))
+            IsIntialized = True
+        End If
+
+        Return ReturnTypeViewMode
+    End Function
+
+
+    Public Shared Function Show() As Boolean
+        Return Show(GetViewMode)
+    End Function
+    Public Shared Function Show(ByVal ViewMode As typeViewMode) As Boolean
+        Dim frmVMDlg As New frmViewModeDlg
+        With frmVMDlg
+            .ViewDays = ViewMode.ViewDays
+            .DateFrom = ViewMode.DateFrom
+            .DateTo = ViewMode.DateTo
+            .boolByPeriod = ViewMode.boolByPeriod
+            .ShowDialog()
+            ' On cancel the shared view mode is left unchanged; either OK button replaces it,
+            ' whether or not the choice was also written to the registry.
+            If .boolOK Then
+                ReturnTypeViewMode = GetViewModeFromParam(.ReturnParam)
+                Return True
+            Else
+                Return False
+            End If
+
+        End With
+    End Function
+
+  
+End Class

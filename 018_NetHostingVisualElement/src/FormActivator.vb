@@ -1,0 +1,10 @@
+Public Class FormActivator
+
+    ''' <summary>
+    ''' Closes itself once focus moves on, so it never stays open.
+    ''' </summary>
+    Private Sub FormActivator_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
+        Me.Close()
+    End Sub
+
+End Class

@@ -1506,7 +1506,7 @@ Public Class BCListView
 
     Private WithEvents _Columns As BCColumnHeaderCollection
     <System.ComponentModel.Category("Behavior"), _
-     System.ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Content)> _
+     System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Content)> _
     Public Shadows ReadOnly Property Columns() As BCColumnHeaderCollection
         Get
             Return Me._Columns

@@ -42,6 +42,9 @@ Partial Public Class BCTextBox
     Public Enum enumInputType
         ControlTypeString
         ControlTypeNumeric
+        Numeric = ControlTypeNumeric
+        [Integer] = ControlTypeNumeric
+        IsIntegerNumber = ControlTypeNumeric
     End Enum
     Private _InputType As enumInputType = enumInputType.ControlTypeString
     <System.ComponentModel.Description("тип вводимых данных"), System.ComponentModel.Category("GALDALIA Properties")> _
@@ -212,6 +215,7 @@ Partial Public Class BCTextBox
         Email
         URL
         UNC
+        NoValidation = None
     End Enum
 
     Private _StringInputValidation As enumStringInputValidation = enumStringInputValidation.None

@@ -26,8 +26,8 @@ Partial Class BCListBoxUPDown
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.CheckedListBox = New System.Windows.Forms.CheckedListBox
-        Me.btnUp = New BCViews.BCButton
-        Me.btnDown = New BCViews.BCButton
+        Me.btnUp = New BCButton
+        Me.btnDown = New BCButton
         Me.TimerItemCheck = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
         '
@@ -47,7 +47,7 @@ Partial Class BCListBoxUPDown
         'btnUp
         '
         Me.btnUp.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnUp.BCButtonAppearance = BCViews.BCButton.BCButtonStyle.VerticalUpArrow
+        Me.btnUp.BCButtonAppearance = BCButton.BCButtonStyle.VerticalUpArrow
         Me.btnUp.BCDisabledColor = System.Drawing.SystemColors.InactiveCaption
         Me.btnUp.BCDrawingColor = System.Drawing.SystemColors.ControlDarkDark
         Me.btnUp.Enabled = False
@@ -64,7 +64,7 @@ Partial Class BCListBoxUPDown
         'btnDown
         '
         Me.btnDown.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnDown.BCButtonAppearance = BCViews.BCButton.BCButtonStyle.VerticalDownArrow
+        Me.btnDown.BCButtonAppearance = BCButton.BCButtonStyle.VerticalDownArrow
         Me.btnDown.BCDisabledColor = System.Drawing.SystemColors.InactiveCaption
         Me.btnDown.BCDrawingColor = System.Drawing.SystemColors.ControlDarkDark
         Me.btnDown.Enabled = False

@@ -52,7 +52,7 @@ Partial Class BCSelect
         '
         resources.ApplyResources(Me.BCSelectView, "BCSelectView")
         Me.BCSelectView.BCMainUI = Nothing
-        Me.BCSelectView.BCSideItemMenuBehavior = BCSystem2007.enumBCSideItemMenuBehavior.MenuList
+        Me.BCSelectView.BCSideItemMenuBehavior = enumBCSideItemMenuBehavior.MenuList
         Me.BCSelectView.CheckBoxes = False
         Me.BCSelectView.IsCanGroupCheck = True
         Me.BCSelectView.IsCanItemCheck = True

@@ -89,6 +89,7 @@ Public Class BCSelect
         AjustToHalfWidth
         AjustToHalfScreen
         AjustTo70percentScreen
+        DoNotUpdate = AdjustManual
     End Enum
 
     Private _Adjusting As enumBCSelectAdjusting = enumBCSelectAdjusting.AdjustToOwner

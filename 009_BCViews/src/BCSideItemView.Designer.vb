@@ -30,7 +30,7 @@ Partial Class BCSideItemView
         Me.timerOpen = New System.Windows.Forms.Timer(Me.components)
         Me.mnuItems = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ListItems = New BCViews.BCSideListItem()
-        Me.Button = New BCViews.BCButtonV(Me.components)
+        Me.Button = New BCButtonV(Me.components)
         Me.SuspendLayout()
         '
         'timerAnim
@@ -97,7 +97,7 @@ Partial Class BCSideItemView
         Me.Button.HoverColor = System.Drawing.SystemColors.Highlight
         Me.Button.Location = New System.Drawing.Point(225, 2)
         Me.Button.Name = "Button"
-        Me.Button.PictureType = BCViews.BCButtonV.PictureTypes.PictureTypeDoubleArrow
+        Me.Button.PictureType = BCButtonV.PictureTypes.PictureTypeDoubleArrow
         Me.Button.Size = New System.Drawing.Size(17, 17)
         Me.Button.StaticButton = False
         Me.Button.TabIndex = 12

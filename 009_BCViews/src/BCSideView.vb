@@ -181,7 +181,8 @@ System.ComponentModel.Description("Варианты вобора окружен�
         If mvarViewMode <> ViewMode.ViewModeBCSelect Then Exit Sub
         trvMain.Tag = Catalogue
     End Sub
-    Private Sub BCSideView_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BCSideView_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        trvMain.BusyIndicator = BusyIndicator
         SetUpFonts(Me)
         If mvarViewMode = ViewMode.ViewModeBCSelect AndAlso _
             trvMain.Tag IsNot Nothing Then
@@ -207,7 +208,7 @@ System.ComponentModel.Description("Варианты вобора окружен�
 
     End Sub
     
-    Private Sub BCSideView_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BCSideView_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         BCLayout.ForceResize()
         trvMain.Height = Me.Height - trvMain.Top - 1
     End Sub

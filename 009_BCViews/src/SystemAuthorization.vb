@@ -171,7 +171,7 @@ Friend Class Registration
         Return New DalriVan.BCIcons With {.Icon = "Module"}
     End Function
 
-    Public Overrides Function GetBCObject(ByVal OIDR As String, Optional ByVal OType As String = "", Optional ByVal boolWithoutDependedSources As Boolean = False) As BCSystem2007.BCObjectUIO
+    Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, ByVal boolWithoutDependedSources As Boolean) As BCSystem2007.BCObjectUIO
         Return Nothing
     End Function
 End Class

@@ -21,8 +21,8 @@ Partial Class frmLayoutsOrder
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmLayoutsOrder))
         Me.lvwOrder = New System.Windows.Forms.ListView
         Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader
-        Me.btnUp = New BCViews.BCButton
-        Me.btnDown = New BCViews.BCButton
+        Me.btnUp = New BCButton
+        Me.btnDown = New BCButton
         Me.SuspendLayout()
         '
         'btnSave
@@ -53,7 +53,7 @@ Partial Class frmLayoutsOrder
         '
         resources.ApplyResources(Me.btnUp, "btnUp")
         Me.btnUp.BackColor = System.Drawing.Color.Transparent
-        Me.btnUp.BCButtonAppearance = BCViews.BCButton.BCButtonStyle.VerticalUpArrow
+        Me.btnUp.BCButtonAppearance = BCButton.BCButtonStyle.VerticalUpArrow
         Me.btnUp.BCDisabledColor = System.Drawing.SystemColors.InactiveCaption
         Me.btnUp.BCDrawingColor = System.Drawing.SystemColors.ControlDarkDark
         Me.btnUp.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
@@ -66,7 +66,7 @@ Partial Class frmLayoutsOrder
         '
         resources.ApplyResources(Me.btnDown, "btnDown")
         Me.btnDown.BackColor = System.Drawing.Color.Transparent
-        Me.btnDown.BCButtonAppearance = BCViews.BCButton.BCButtonStyle.VerticalDownArrow
+        Me.btnDown.BCButtonAppearance = BCButton.BCButtonStyle.VerticalDownArrow
         Me.btnDown.BCDisabledColor = System.Drawing.SystemColors.InactiveCaption
         Me.btnDown.BCDrawingColor = System.Drawing.SystemColors.ControlDarkDark
         Me.btnDown.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
@@ -93,9 +93,9 @@ Partial Class frmLayoutsOrder
 
     Friend WithEvents lvwOrder As System.Windows.Forms.ListView
 
-    Friend WithEvents btnDown As BCViews.BCButton
+    Friend WithEvents btnDown As BCButton
 
-    Friend WithEvents btnUp As BCViews.BCButton
+    Friend WithEvents btnUp As BCButton
 
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
 End Class

@@ -149,8 +149,8 @@ Public Class frmLayoutsOrder
         '--------------------------------------------------------------------
         boolOK = True
         ' Without a user row, the dialog closes and nothing is saved.
-        If BCSettings.UserSettings.Row Is Nothing Then Me.Close() : Exit Sub
-        intUserID = BCSettings.UserSettings.Row.Item("ID")
+        If BCMainUI.BCSettings.UserSettings.Row Is Nothing Then Me.Close() : Exit Sub
+        intUserID = BCMainUI.BCSettings.UserSettings.Row.Item("ID")
         'ORder holen, in DS zwischenspeichern
         objUserLayoutOrder = Me.BCMainUI.Properties("BC_GetLayoutOrderedListByUserID", intUserID.ToString, "BCLayoutOrder")
         ' A nonzero ErrCode leaves the dialog open before anything has been deleted.

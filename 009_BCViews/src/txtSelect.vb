@@ -1771,7 +1771,7 @@ Partial Public Class txtSelect
         If Me._Objects Is Nothing Then Exit Sub
         If Me._Objects.Count = 0 Then Exit Sub
 
-        Dim MultiObject As BCSystem2007.BCMultiObject
+        Dim MultiObject As BCMultiObject
         For Each MultiObject In Me._Objects
             mnuMain = New System.Windows.Forms.ToolStripMenuItem
             mnuMain.Text = MultiObject.Caption
@@ -1812,7 +1812,7 @@ Partial Public Class txtSelect
         If Me._Objects Is Nothing Then Exit Sub
         If Me._Objects.Count = 0 Then Exit Sub
 
-        Dim MultiObject As BCSystem2007.BCMultiObject
+        Dim MultiObject As BCMultiObject
         For Each MultiObject In Me._Objects
             mnuMain = New System.Windows.Forms.ToolStripMenuItem
             mnuMain.Text = MultiObject.Caption
@@ -1913,7 +1913,7 @@ Partial Public Class txtSelect
                         Dim boolAccept As Boolean
                         boolAccept = False
                         If Me._MultiObject Then
-                            For Each MultiObject As BCSystem2007.BCMultiObject In Me._Objects
+                            For Each MultiObject As BCMultiObject In Me._Objects
                                 If Me._SelectedObject.OID = MultiObject.OID Then
                                     boolAccept = True
                                     Exit For

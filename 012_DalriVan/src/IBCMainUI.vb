@@ -51,4 +51,18 @@ Public Interface IBCMainUI
     ''' </summary>
     Function BCHandlerRemove(ByVal BCObject As IBCObjectEvents) As Boolean
 
+    Function Properties(ByVal PropertyName As String, ByVal ParamArray par() As Object) As BOResultCommon
+    Function Properties(ByVal Name As String) As BOResult
+    Function Properties(ByVal Name As String, ByVal Params As String) As BOResult
+    Function Properties(ByVal Name As String, ByVal Params As String, ByVal TableName As String) As BOResult
+    Function Properties(ByVal Name As String, ByVal Params As String, ByVal TableName As String, ByVal boolWithTransaction As Boolean) As BOResult
+    Function Properties(ByVal Name As String, ByVal Params As String, ByVal TableName As String, ByVal boolWithTransaction As Boolean, ByVal connectionNumber As Integer) As BOResult
+    Function SaveProperties(ByVal tbl As DataTable, Optional ByVal Params As String = "") As BOResult
+    Sub Inicialize()
+    Function GetLayouts() As Object
+    Function GetBCObjects() As Hashtable
+    Function CreateObjectFromModule(ByVal ClassName As String, ByVal ModuleName As String) As Object
+    Sub RaiseEventBCObjectUIOEvent(ByVal EventGUID As String, ByVal OIDR As String, ByVal Parameters As String)
+    Function PutBCObjectToDesktop(ByVal OIDR As String, ByVal EventDelegate As IBCMainUI.EventDelegate, ByVal EventName As String) As Object
+
 End Interface

@@ -19,4 +19,15 @@ Public Interface IBCObjectUIO
   Function GetBCObjectUIOWithErrors(ByVal OIDR As String, ByVal boolWithoutDependedSources As Boolean) As BCObjectUIOResult
 
   Property BCObjectErrorResult As BOResult
+
+  Property Preview As String
+  Property OName As String
+  Property Ds As DataSet
+  ReadOnly Property Fields As DataRow
+  ReadOnly Property Row As DataRow
+  ReadOnly Property BCCaption As String
+  Function GetIconKey(ByVal Row As DataRow) As BCIcons
+  Function GetIconKey(ByVal OType As String) As BCIcons
+  Function GetIconKey() As BCIcons
+  Function FindObject(ByVal strFind As String) As BOResult
 End Interface

@@ -11,6 +11,11 @@ Public Interface IBCSettings
     enum conSaveSettings
         cbcSaveLocally = 0
         cbcSaveGlobally
+        Registry = cbcSaveLocally
+        User = cbcSaveLocally
+        BCUserSettings = cbcSaveLocally
+        conSSNetworkSettings = cbcSaveGlobally
+        enuFromEnviroment_Default = cbcSaveGlobally
     End Enum
 
     Function GetBCSettings(ByVal Section As String, ByVal Key As String, _

@@ -7,5 +7,6 @@ Public Interface IBCTabPage
   ''' </summary>
   Property BCToolTipText As String
   Property Key As String
+  Property Thumbnail As System.Drawing.Image
 
 End Interface

@@ -15,5 +15,15 @@ Public Enum enumPeriod
     Months 'not Used
     Custom
     All
-
+    PeriodToday = Today
+    PeriodWeek = ThisWeek
+    PeriodMonth = ThisMonth
+    PeriodYear = ThisYear
+    PeriodLastDay = LastDay
+    PeriodLastWeek = LastWeek
+    PeriodLastMonth = LastMonth
+    PeriodLastYear = LastYear
+    PeriodDays = Days
+    PeriodCustom = Custom
+    PeriodAllAvailable = All
   End Enum

@@ -123,7 +123,7 @@ Public Class ApplicationSettings
     ''' Collection.Add throws on a duplicate key, so an existing entry is removed first. Keys
     ''' are case-insensitive. Empty names are ignored.
     ''' </summary>
-    Public Sub SettingsAdd(ByVal Name As String, ByVal Value As Object)
+    Public Sub SettingsAdd(ByVal Name As String, ByVal Value As Object) Implements IApplicationSettings.SettingsAdd
         If Name.Length = 0 Then Exit Sub
         Try
             If colSettings.Contains(Name) Then colSettings.Remove(Name)

@@ -309,7 +309,7 @@ Public Class BCMainUI
         Dim FinalPath As String
         Dim Path As String = OriginalPath
         '//1)
-        FinalPath = String.Format("{0}\{1}.DLL", OriginalPath, ModuleName)
+        FinalPath = IO.Path.Combine(OriginalPath, ModuleName & ".dll")
         If My.Computer.FileSystem.FileExists(FinalPath) Then Return FinalPath
         '//2)
         FinalPath = String.Format("{0}\{1}\BIN\Release\{1}.DLL", OriginalPath, ModuleName)
@@ -1337,6 +1337,13 @@ Public Class BCMainUI
     Public Shared Property IsAvailableMultiConnectionMode As Boolean = False
     Public Shared ReadOnly Property AuthorizationType As AuthorizationTypes = AuthorizationTypes.SyroLixFull
     Private Const LocalDB2012 As String = "(localdb)\v11.0"
+    ''' <summary>
+    ''' Authorize result codes. ERR_LOGIN_ATTACHED is a value that no failure path of Authorize gives.
+    ''' </summary>
+    Public Enum ErrCodeEnum
+        NO_ERROR = 0
+        ERR_LOGIN_ATTACHED = 32
+    End Enum
     '// This is method should be invoked from .Net interface to perform the authorization process
     Public Function Authorize(ByVal UserName As String, ByVal UserPassword As String) As AuthorizeResult
         Dim AuthorizeResult As AuthorizeResult = UserAuthorize(UserName, UserPassword, BCSettings.ApplicationSettings.Database, BCSettings.ApplicationSettings.ServerName)
@@ -1861,7 +1868,7 @@ Public Class BCMainUI
 
     Private _BCHandlersCollection As New ObjectModel.Collection(Of BCHandlerInfo)
 
-    Public Function BCHandlerAdd(ByVal BCObject As DalriVan.IBCObjectEvents, ByVal EventDelegate As DalriVan.IBCMainUI.EventDelegate, ByVal EventName As String) As Guid
+    Public Function BCHandlerAdd(ByVal BCObject As DalriVan.IBCObjectEvents, ByVal EventDelegate As DalriVan.IBCMainUI.EventDelegate, ByVal EventName As String) As Guid Implements DalriVan.IBCMainUI.BCHandlerAdd
 
         Dim newBCHandlerInfo As New BCHandlerInfo With {.EventGUID = Guid.NewGuid, .BCObject = BCObject, .EventDelegate = EventDelegate, .EventName = EventName}
 
@@ -1885,7 +1892,7 @@ Public Class BCMainUI
 
     End Function
 
-    Public Function BCHandlerRemove(ByVal Guid As Guid) As Boolean
+    Public Function BCHandlerRemove(ByVal Guid As Guid) As Boolean Implements DalriVan.IBCMainUI.BCHandlerRemove
         Dim handlerInfo = (From row In _BCHandlersCollection
                             Where row.EventGUID = Guid).FirstOrDefault
 
@@ -1893,7 +1900,7 @@ Public Class BCMainUI
             _BCHandlersCollection.Remove(handlerInfo)
         End If
     End Function
-    Public Function BCHandlerRemove(ByVal BCObject As DalriVan.IBCObjectEvents) As Boolean
+    Public Function BCHandlerRemove(ByVal BCObject As DalriVan.IBCObjectEvents) As Boolean Implements DalriVan.IBCMainUI.BCHandlerRemove
         Dim handlerInfo = (From row In _BCHandlersCollection
                             Where row.EventGUID = BCObject.EventGUID).FirstOrDefault
 

@@ -99,7 +99,7 @@ Public MustInherit Class BCObjectUIO
         End Set
     End Property
 
-    Public Property OIDR() As String
+    Public Property OIDR() As String Implements IBCObjectUIO.OIDR
         Get
             Return _OIDR
         End Get
@@ -120,13 +120,13 @@ Public MustInherit Class BCObjectUIO
         End Set
     End Property
 
-    Public ReadOnly Property BCSettings() As DalriVan.IBCSettings
+    Public ReadOnly Property BCSettings() As DalriVan.IBCSettings Implements IBCObjectUIO.BCSettings
         Get
             Return BCSystem.BCSettings
         End Get
     End Property
 
-    Public ReadOnly Property Table() As System.Data.DataTable
+    Public ReadOnly Property Table() As System.Data.DataTable Implements IBCObjectUIO.Table
         Get
             If mvarDS IsNot Nothing AndAlso mvarDS.Tables.Count > 0 Then
                 Return mvarDS.Tables(0)
@@ -254,7 +254,7 @@ Public MustInherit Class BCObjectUIO
         End Get
     End Property
 
-    Public Property BCObjectErrorResult() As DalriVan.BOResult
+    Public Property BCObjectErrorResult() As DalriVan.BOResult Implements IBCObjectUIO.BCObjectErrorResult
         Get
             Return _BCObjectErrorResult
         End Get
@@ -263,7 +263,7 @@ Public MustInherit Class BCObjectUIO
         End Set
     End Property
 
-    Public Property EventGUID() As System.Guid
+    Public Property EventGUID() As System.Guid Implements IBCObjectEvents.EventGUID
         Get
             Return _Key
         End Get
@@ -288,7 +288,7 @@ Public MustInherit Class BCObjectUIO
 
 #Region "Public Methods"
 
-    Public Overridable Function Validate() As DalriVan.BOResultCommon
+    Public Overridable Function Validate() As DalriVan.BOResultCommon Implements IBCObjectUIO.Validate
         Return New DalriVan.BOResultCommon With {.ErrCode = 0, .ErrDescription = String.Empty}
     End Function
 
@@ -525,11 +525,11 @@ Public MustInherit Class BCObjectUIO
         Return GetBCObject(OIDR, String.Empty, boolWithoutDependedSources)
     End Function
 
-    Public Overridable Function GetBCObjectUIOWithErrors(ByVal OIDR As String, ByVal boolWithoutDependedSources As Boolean) As DalriVan.BCObjectUIOResult
+    Public Overridable Function GetBCObjectUIOWithErrors(ByVal OIDR As String, ByVal boolWithoutDependedSources As Boolean) As DalriVan.BCObjectUIOResult Implements IBCObjectUIO.GetBCObjectUIOWithErrors
         Return GetBCObjectUIOWithErrors(OIDR, String.Empty, boolWithoutDependedSources)
     End Function
 
-    Public Overridable Function GetBCObjectUIOWithErrors(ByVal OIDR As String, ByVal OType As String, Optional ByVal boolWithoutDependedSources As Boolean = False) As DalriVan.BCObjectUIOResult
+    Public Overridable Function GetBCObjectUIOWithErrors(ByVal OIDR As String, ByVal OType As String, Optional ByVal boolWithoutDependedSources As Boolean = False) As DalriVan.BCObjectUIOResult Implements IBCObjectUIO.GetBCObjectUIOWithErrors
         IsRelizedGetBCObjectUIOWithErrors = False
         Return New DalriVan.BCObjectUIOResult
     End Function
@@ -785,6 +785,50 @@ Public MustInherit Class BCObjectUIO
         Return result
     End Function
 
+    ''' <summary>
+    ''' Reads the object's own record. Classes with depended sources override this and read them
+    ''' through Read(BCDependedSources) unless boolWithoutDependedSources is set.
+    ''' </summary>
+    Public Overridable Function Read(Optional ByVal boolWithoutDependedSources As Boolean = False) As DalriVan.BOResult
+        _BCDependedSources = Nothing
+        Return Read(CType(Nothing, System.Data.DataSet))
+    End Function
+
+    ''' <summary>
+    ''' Reads the object's record, then each depended source (a Collection of DalriVan.BCSource) into
+    ''' its own table of Ds, as RefreshTable does for one; Save then saves these tables too.
+    ''' </summary>
+    Public Overridable Function Read(ByVal BCDependedSources As Object) As DalriVan.BOResult
+        Dim result As DalriVan.BOResult = Read(CType(Nothing, System.Data.DataSet))
+        Dim resultExt As DalriVan.BOResultExtended
+        If result.ErrCode <> 0 Then Return result
+        _BCDependedSources = BCDependedSources
+        colSelectCommand = New Microsoft.VisualBasic.Collection
+        colInsertCommand = Nothing
+        For Each source As DalriVan.BCSource In BCDependedSources
+            resultExt = mdlBCMainUI.GetDSE(String.Format("exec dbo.[D{0}_{1}", _OID, source.StProcedure.Replace("OIDR", String.Format("] '{0}'", QuoteSql(_OIDR)))), False, mvarDS, source.Table, True, 0)
+            If resultExt.ErrCode <> 0 Then
+                result.ErrCode = resultExt.ErrCode
+                result.ErrDescription = resultExt.ErrDescription
+                Exit For
+            End If
+            colSelectCommand.Add(resultExt.SelectComand, source.Table)
+            Try
+                If Not source.NotCreateRelation AndAlso Not mvarDS.Relations.Contains(source.Table) Then
+                    With mvarDS
+                        .Relations.Add(source.Table, .Tables(source.ParentTable).Columns(source.PrimaryKey), .Tables(source.Table).Columns(source.ForeignKey), Not source.NotCreateConstraint)
+                    End With
+                End If
+            Catch ex As Exception
+                result.ErrCode = 16
+                result.ErrDescription = ex.Message & vbCrLf & source.Table
+                Exit For
+            End Try
+        Next
+        BCObjectErrorResult = result
+        Return result
+    End Function
+
     Public Function RefreshTable(ByVal TableName As String) As DalriVan.BOResult
         If _BCDependedSources Is Nothing Then
             Return Nothing
@@ -846,6 +890,32 @@ Public MustInherit Class BCObjectUIO
             result.ErrDescription = ex.Message & vbCrLf & source.Table
         End Try
         If Not boolHasTransaction Then
+            BCSystem2007.BCMainUI.CommitTransaction(0)
+        End If
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' Saves the object, its depended sources and the tables of ds1 in a transaction of its own.
+    ''' </summary>
+    Public Overridable Function Save(Optional ByVal ds1 As System.Data.DataSet = Nothing) As DalriVan.BOResult
+        Return Save(ds1, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Saves this object and BCObjectUIO in one transaction; ObjectOrder tells whether BCObjectUIO
+    ''' is saved before or after this object.
+    ''' </summary>
+    Public Overridable Function Save(ByVal BCObjectUIO As BCObjectUIO, ByVal ObjectOrder As enumObjectOrder) As DalriVan.BOResult
+        Dim trResult As sqlTransactionResult = BCSystem2007.BCMainUI.BeginTransaction(0)
+        Dim result As New DalriVan.BOResult With {.ErrCode = trResult.ErrCode, .ErrDescription = trResult.ErrDescription}
+        If result.ErrCode <> 0 Then Return result
+        If ObjectOrder = enumObjectOrder.SaveAsFirstObject Then result = BCObjectUIO.Save(Nothing, trResult.sqlTransaction)
+        If result.ErrCode = 0 Then result = Save(Nothing, trResult.sqlTransaction)
+        If result.ErrCode = 0 AndAlso ObjectOrder = enumObjectOrder.SeveAsLastObject Then result = BCObjectUIO.Save(Nothing, trResult.sqlTransaction)
+        If result.ErrCode <> 0 Then
+            BCSystem2007.BCMainUI.RollbackTransaction(0)
+        Else
             BCSystem2007.BCMainUI.CommitTransaction(0)
         End If
         Return result

@@ -42,6 +42,25 @@ Partial Public Class ViewMode
         Return ReturnTypeViewMode
     End Function
 
+    ''' <summary>
+    ''' Param is a day count ("30": the last 30 days up to today) or a period "from_to", as
+    ''' frmViewModeDlg.ReturnParam gives it.
+    ''' </summary>
+    Public Shared Function GetViewModeFromParam(ByVal Param As String) As typeViewMode
+        Dim Result As New typeViewMode
+        Dim Parts() As String = Split(Param, conDelimiter)
+        If Parts.Length > 1 Then
+            Result.boolByPeriod = True
+            Result.DateFrom = CDate(Parts(0))
+            Result.DateTo = CDate(Parts(1))
+        Else
+            Result.ViewDays = CInt(Val(Param))
+            Result.DateTo = Date.Today
+            Result.DateFrom = Date.Today.AddDays(-Result.ViewDays)
+        End If
+        Return Result
+    End Function
+
 
     Public Shared Function Show() As Boolean
         Return Show(GetViewMode)

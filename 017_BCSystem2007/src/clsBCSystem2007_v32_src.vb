@@ -25,6 +25,13 @@ End Enum
 Public Enum enumCatalogueType
     SingleCatalogue
     MultiCatalogue
+    ' A catalogue whose Settings hold a BCCatalogueDescriptions list; the modules name it so.
+    MultiObject = MultiCatalogue
+    Folder = MultiCatalogue
+    Catalogues = MultiCatalogue
+    Documents = MultiCatalogue
+    PrintableTemplates = MultiCatalogue
+    BCReportCatalogue = MultiCatalogue
 End Enum
 
 Public Structure BCModuleDescription

@@ -63,7 +63,7 @@ End Class
 Public Class DocumentContextMenu
     Public Property MenuName As String
 
-    Public tagGenerator As tagGenerator
+    Public tagGenerator As BCObjectUIO.tagGenerator
 End Class
 
 <Serializable()> _

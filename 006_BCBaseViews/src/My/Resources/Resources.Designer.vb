@@ -61,6 +61,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property con_Caption_Refresh() As String
+            Get
+                Return ResourceManager.GetString("con_Caption_Refresh", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property con_ElapsedTime() As String
             Get
                 Return ResourceManager.GetString("con_ElapsedTime", resourceCulture)

@@ -102,6 +102,24 @@ Namespace My.Resources
         End Property
 
         '''<summary>
+        '''  Looks up a localized string similar to Sistemos registracija.
+        '''</summary>
+        Friend ReadOnly Property conAuthorization_Caption() As String
+            Get
+                Return ResourceManager.GetString("conAuthorization_Caption", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Pakeitus įmonę, jos registracija bus tikrinama iš naujo.{0}Ar tikrai norite pakeisti įmonę?.
+        '''</summary>
+        Friend ReadOnly Property conAuthorization_Msg_Warning() As String
+            Get
+                Return ResourceManager.GetString("conAuthorization_Msg_Warning", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
         '''  Looks up a localized string similar to Automatische Nummer.
         '''</summary>
         Friend ReadOnly Property conAutoNumber() As String

@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 Imports BCSystem2007
-Imports DalriVan.IBCSettings
+Imports conSaveSettings = DalriVan.IBCSettings.conSaveSettings
 
 Public Class Catalogue
     Public Const conMyDllName As String = "BCCommonUI"

@@ -14,7 +14,7 @@ Public Class EMailSendingUIO
     End Function
 
 
-    Public Sub PutViewToDeskTop(ByVal ViewName As String, ByVal ExtenderOID As String)
+    Public Sub PutViewToDeskTop(ByVal ViewName As String, ByVal ExtenderOID As String) Implements IBCCommonOwnerView.PutViewToDeskTop
         Dim NewView = New EmailCenterView With {.ExtenderOID = ExtenderOID, .BCObjectUIO = New EMailSendingUIO With {.Preview = My.Resources.con_mnu_EMailSendigCenter, .OID = "O0002700"}}
         BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCMainUI.BCDeskTopEventArgs With {.Form = NewView, .OIDR = "EmailCenter"})
     End Sub
@@ -28,7 +28,7 @@ Public Class EMailSendingUIO
         End With
         Return res
     End Function
-    Overrides Default ReadOnly Property PrintableDocumentTags(Optional ByVal IsOnlyDescription As Boolean = False) As BCSystem2007.documentTags
+    Overrides ReadOnly Property PrintableDocumentTags(Optional ByVal IsOnlyDescription As Boolean = False) As BCSystem2007.documentTags
         Get
             ' Base tags are fetched once and cached, using the IsOnlyDescription value of the
             ' first call.

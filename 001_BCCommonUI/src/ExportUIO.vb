@@ -988,7 +988,7 @@ Public Class ExportUIO
         End If
     End Function
 
-    Public Function Word_OpenXML_FillTags(ByVal DocumentTags As Object, Optional ByVal ConvertToPDF As Boolean = False) As String
+    Public Function Word_OpenXML_FillTags(ByVal DocumentTags As Object, Optional ByVal ConvertToPDF As Boolean = False) As String Implements DalriVan.IExportUIO.Word_OpenXML_FillTags
         If DocumentTags Is Nothing Then Return String.Empty
         If Me.Row.IsNull("ImageContent") Then Return String.Empty
         If BCSystem2007.BCMainUI.IsLegacyBCInterface = False Then

@@ -517,7 +517,7 @@ Public Class FirmUIO
         Return boResult
     End Function
 
-    Public Function GetMyDebt() As BOResult
+    Public Function GetMyDebt() As BOResult Implements IGetDebt.GetMyDebt
         Return GetDebt(OIDR)
     End Function
 

@@ -403,7 +403,7 @@ Public Class GoodUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPara
 #End Region
 
 #Region "Get BCObject list"
-    Public Overrides Function GetBCObject(ByVal OIDR As String) As DalriVan.BCObjectUIO
+    Public Overrides Function GetBCObject(ByVal OIDR As String) As BCObjectUIO
         Return GetBCObject(OIDR, String.Empty, False)
     End Function
 

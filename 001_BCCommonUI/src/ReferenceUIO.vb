@@ -483,7 +483,7 @@ Public Class ReferenceUIO
     ''' <summary>
     ''' Without the "CReference" permission nothing is deleted, and ErrCode 16 is returned.
     ''' </summary>
-    Overridable Function DeleteBCObject(ByVal BCTreeNode As Object, Optional ByVal boolQuery As Boolean = True) As BOResult
+    Overrides Function DeleteBCObject(ByVal BCTreeNode As Object, Optional ByVal boolQuery As Boolean = True) As BOResult
         If BCSecurity.IsPermission("CReference") Then
             Return DeleteBCObject(BCTreeNode, boolQuery, True)
         Else

@@ -531,7 +531,7 @@ Public Class UserUIO
     ''' ErrCode 4 means there is no OIDR or no company info. The own company and other firms use
     ''' different server properties, and server errors are returned unchanged.
     ''' </summary>
-    Public Function GetDebt(ByVal OIDR As String) As DalriVan.BOResult
+    Public Function GetDebt(ByVal OIDR As String) As DalriVan.BOResult Implements IGetDebt.GetDebt
         Dim _BOResult As New DalriVan.BOResult
         With _BOResult
             .ErrCode = 0
@@ -560,7 +560,7 @@ Public Class UserUIO
         Return Prepare_MyDebtResult(_BOResult.Table)
     End Function
 
-    Public Function GetMyDebt() As DalriVan.BOResult
+    Public Function GetMyDebt() As DalriVan.BOResult Implements IGetDebt.GetMyDebt
         Return GetDebt(OIDR)
     End Function
 

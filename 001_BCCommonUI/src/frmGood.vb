@@ -534,9 +534,9 @@ Public Class frmGood
 
 #Region "     Parent Select"
 
-    Private Sub TxtParentSelect_BCTreeViewNodeAdd(ByVal Row As System.Data.DataRow, ByRef Cancel As Boolean) Handles TxtParentSelect.BCTreeViewNodeAdd
+    Private Sub TxtParentSelect_BCTreeViewNodeAdd(ByVal sender As Object, ByVal e As BCViews.ViewEventNodeArgs) Handles TxtParentSelect.BCTreeViewNodeAdd
         ' Only group nodes can be chosen as a parent; every other node is left out of the tree.
-        Cancel = Not (Row("OType").ToString = "Group")
+        e.Cancel = Not (e.Row("OType").ToString = "Group")
     End Sub
 
 #End Region

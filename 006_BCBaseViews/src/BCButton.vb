@@ -21,6 +21,45 @@ Imports System.Runtime.InteropServices
         SettingsGear
         Check
         Refresh
+        FlatStyle = ThreeDots
+        [Default] = ThreeDots
+        AdditionalOptions = ThreeDots
+        BCPercent = ThreeDots
+        BPrev = ThreeDots
+        BCTotal = ThreeDots
+        Browse = ThreeDots
+        BrowserButton = ThreeDots
+        [Custom] = ThreeDots
+        Darker = ThreeDots
+        GradientStyle = ThreeDots
+        Line = ThreeDots
+        FontAppearance = ThreeDots
+        WordTemplate = ThreeDots
+        Hidden = ThreeDots
+        Add = Plus
+        PlusStyle = Plus
+        BCPlusSymbolButton = Plus
+        SmallAdd = Plus
+        Clear = Minus
+        DeleteStyle = Minus
+        CleanTemplate = Minus
+        ArrowDown = VerticalDownArrow
+        DownArrow = VerticalDownArrow
+        Down = VerticalDownArrow
+        CloseButton = VerticalDownArrow
+        ArrowUp = VerticalUpArrow
+        UpArrow = VerticalUpArrow
+        Up = VerticalUpArrow
+        NewButton = VerticalUpArrow
+        CircleDown = VerticalSmoothingDownArrow
+        Share = HorizontalRightArrow
+        BCPrevousPageButtonStyle = HorizontalLeftArrow
+        [Double] = Check
+        BCC = Check
+        Refreshable = Refresh
+        RefreshStyle = Refresh
+        Find = Refresh
+        ToolbarButton = Refresh
     End Enum
     Public Sub New()
         MyBase.New()

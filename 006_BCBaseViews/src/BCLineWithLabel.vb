@@ -67,6 +67,20 @@ Public Class BCLineWithLabel
         enumLeft = 0
         enumMiddle = 1
         enumRight = 2
+        Left = enumLeft
+        eaLeft = enumLeft
+        laLEFT = enumLeft
+        Left_Aligment = enumLeft
+        LeftAligment = enumLeft
+        LeftAlign = enumLeft
+        LeftFromLine = enumLeft
+        ToTheLeft = enumLeft
+        [Text] = enumLeft
+        Center = enumMiddle
+        labelMiddle = enumMiddle
+        MIDDLE = enumMiddle
+        Right = enumRight
+        RightTop = enumRight
     End Enum
 
 #End Region

@@ -340,7 +340,7 @@ Public Class BCListView
     Public Function AddColumn(ByVal Name As String, ByVal Text As String, ByVal TextAlign As HorizontalAlignment, ByVal Width As Integer, ByVal Resizable As Boolean, ByVal Converter As BCColumn.ColumnCoverterDelegate) As BCColumn
         Return AddColumn(Name, Text, TextAlign, Width, Resizable, False, String.Empty, Converter)
     End Function
-    Public Function AddColumn(ByVal Name As String, ByVal Text As String, ByVal TextAlign As HorizontalAlignment, ByVal Width As Integer, ByVal Resizable As Boolean, Optional ByVal Format As String = "") As BCColumn
+    Public Function AddColumn(ByVal Name As String, ByVal Text As String, ByVal TextAlign As HorizontalAlignment, ByVal Width As Integer, Optional ByVal Resizable As Boolean = True, Optional ByVal Format As String = "") As BCColumn
         Return AddColumn(Name, Text, TextAlign, Width, Resizable, False, Format, Nothing)
     End Function
     Public Function AddColumn(ByVal Name As String, ByVal Text As String, ByVal TextAlign As HorizontalAlignment, ByVal Width As Integer, ByVal Resizable As Boolean, ByVal CalculateSum As Boolean, Optional ByVal Format As String = "#0.00#", Optional ByVal Converter As BCColumn.ColumnCoverterDelegate = Nothing) As BCColumn

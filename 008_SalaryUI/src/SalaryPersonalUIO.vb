@@ -5,7 +5,7 @@ Public Class SalaryPersonalUIO
     Implements DalriVan.ISalaryPersonal
 
     Dim colDependedSources As Collection
-    Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, Optional ByVal boolWithoutDependedSources As Boolean = False) As BCSystem2007.BCObjectUIO
+    Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, ByVal boolWithoutDependedSources As Boolean) As BCSystem2007.BCObjectUIO
         Dim objReturn As New SalaryPersonalUIO()
         With objReturn
             .OID = OID

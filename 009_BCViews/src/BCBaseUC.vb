@@ -268,7 +268,7 @@ Public Class BCBaseUC
     Dim PropertyName As String = "Text"
     If TypeOf Control Is DateTimePicker Then
       PropertyName = "Value"
-    ElseIf TypeOf Control Is BCDate Then
+    ElseIf TypeOf Control Is BCBaseViews.BCDate Then
       PropertyName = "BindingDateValue"
     ElseIf TypeOf Control Is CheckBox OrElse TypeOf Control Is RadioButton Then
       PropertyName = "Checked"

@@ -110,7 +110,7 @@ Public Class BCBaseUCSimple
         Dim PropertyName As String = "Text"
         If TypeOf Control Is System.Windows.Forms.DateTimePicker Then
             PropertyName = "Value"
-        ElseIf TypeOf Control Is BCDate Then
+        ElseIf TypeOf Control Is BCBaseViews.BCDate Then
             PropertyName = "BindingDateValue"
         ElseIf TypeOf Control Is System.Windows.Forms.CheckBox OrElse TypeOf Control Is System.Windows.Forms.RadioButton Then
             PropertyName = "Checked"

@@ -8,16 +8,71 @@ End Enum
 Public Enum enumProfessionalRenderMode
     DefaultMode = 0
     ParentMode = 1
+    [Default] = DefaultMode
+    Default1 = DefaultMode
+    Normal = DefaultMode
+    Office2007 = DefaultMode
+    PROFESSIONAL_RENDER_MODE_FALSE = DefaultMode
 End Enum
 Public Enum enumDateDayType
     AnyDay = 0
     FirstMonthDay = 1
     LastMonthDay = 2
+    FirstDayWithHour = FirstMonthDay
+    LastDayOfMonth = LastMonthDay
+    LastDayWithHour = LastMonthDay
+    AllDays = AnyDay
+    Common = AnyDay
+    DayStart = AnyDay
+    ddt1 = AnyDay
+    [Default] = AnyDay
+    dtWorkDay = AnyDay
+    enumCalendarDay = AnyDay
+    HolidayWorkday = AnyDay
+    None = AnyDay
+    Work = AnyDay
+    WorkDay = AnyDay
 End Enum
 
 Public Enum enumConnectedBCDateType
     ConnectedDTPTypeDateFrom = 0
     ConnectedDTPTypeDateTo = 1
+    ' These names tell the picker's own side: a start-date picker is linked to the end date.
+    Before = ConnectedDTPTypeDateTo
+    BeginOfPeriod = ConnectedDTPTypeDateTo
+    Connected_to_Range_Max = ConnectedDTPTypeDateTo
+    ConnectFromTo = ConnectedDTPTypeDateTo
+    DateFrom = ConnectedDTPTypeDateTo
+    DOWN = ConnectedDTPTypeDateTo
+    [From] = ConnectedDTPTypeDateTo
+    Max = ConnectedDTPTypeDateTo
+    NextDateTo = ConnectedDTPTypeDateTo
+    ValidFrom = ConnectedDTPTypeDateTo
+    BCMinDTP = ConnectedDTPTypeDateTo
+    BCDateAfter = ConnectedDTPTypeDateFrom
+    bcdtpNone = ConnectedDTPTypeDateFrom
+    Biger = ConnectedDTPTypeDateFrom
+    cdtNone = ConnectedDTPTypeDateFrom
+    cdttNone = ConnectedDTPTypeDateFrom
+    Connected = ConnectedDTPTypeDateFrom
+    ConnectedBCDate_None = ConnectedDTPTypeDateFrom
+    ConnectedLittle = ConnectedDTPTypeDateFrom
+    DateTo = ConnectedDTPTypeDateFrom
+    [Default] = ConnectedDTPTypeDateFrom
+    dterIgnore = ConnectedDTPTypeDateFrom
+    Empty = ConnectedDTPTypeDateFrom
+    EndOfPeriod = ConnectedDTPTypeDateFrom
+    enumNone = ConnectedDTPTypeDateFrom
+    Generic = ConnectedDTPTypeDateFrom
+    NoConnect = ConnectedDTPTypeDateFrom
+    None = ConnectedDTPTypeDateFrom
+    NormalDTP = ConnectedDTPTypeDateFrom
+    notConnected = ConnectedDTPTypeDateFrom
+    NULL = ConnectedDTPTypeDateFrom
+    Standart = ConnectedDTPTypeDateFrom
+    [To] = ConnectedDTPTypeDateFrom
+    UP = ConnectedDTPTypeDateFrom
+    ValidTo = ConnectedDTPTypeDateFrom
 End Enum
 
 Public Enum enumLabelTextType
@@ -29,4 +84,53 @@ Public Enum enumLabelTextType
     LabelTextTo = 5
     LabelTextNone = 6
     LabelTextCustom = 7
+    enumFirst = LabelTextValidFrom
+    LabelDefaultText = LabelTextValidFrom
+    StartDate = LabelTextBegin
+    EndDate = LabelTextEnd
+    FromDate = LabelTextFrom
+    ToDate = LabelTextTo
+    Atidejimo_data = LabelTextCustom
+    ByLabelText = LabelTextCustom
+    ByText = LabelTextCustom
+    ClearDate = LabelTextCustom
+    ControlText = LabelTextCustom
+    [Custom] = LabelTextCustom
+    Darbo_uzmokestis = LabelTextCustom
+    Date_BirthBCDate = LabelTextCustom
+    English = LabelTextCustom
+    [From] = LabelTextCustom
+    Funkciju_nustatymai = LabelTextCustom
+    [IN] = LabelTextCustom
+    LabelControl = LabelTextCustom
+    Left = LabelTextCustom
+    LeftText = LabelTextCustom
+    LeftText_MiddleText = LabelTextCustom
+    LeftVisibleAlways = LabelTextCustom
+    ltBefore = LabelTextCustom
+    ltCustomText = LabelTextCustom
+    ltNone = LabelTextCustom
+    ltt1 = LabelTextCustom
+    Medium = LabelTextCustom
+    Middle = LabelTextCustom
+    NewValue = LabelTextCustom
+    None = LabelTextCustom
+    NoOrganisations = LabelTextCustom
+    NormalText = LabelTextCustom
+    [On] = LabelTextCustom
+    Only_label_text = LabelTextCustom
+    Organisations = LabelTextCustom
+    overriderTextWithoutSeparator = LabelTextCustom
+    PostText = LabelTextCustom
+    ReplaceText = LabelTextCustom
+    Right = LabelTextCustom
+    SimpleText = LabelTextCustom
+    Small = LabelTextCustom
+    Standard = LabelTextCustom
+    Tekst = LabelTextCustom
+    [Text] = LabelTextCustom
+    TextFromText = LabelTextCustom
+    TextOnly = LabelTextCustom
+    ThreeDots = LabelTextCustom
+    TopText = LabelTextCustom
 End Enum

@@ -21,7 +21,7 @@ Imports DocumentFormat.OpenXml.Spreadsheet
 <Serializable()> Public Class clsActiveReport
     Implements DalriVan.IReport
 
-    Public PaperSize As Drawing.Printing.PaperKind = Drawing.Printing.PaperKind.A4
+    Public PaperSize As System.Drawing.Printing.PaperKind = System.Drawing.Printing.PaperKind.A4
     Public PageOrientation As DataDynamics.ActiveReports.Document.PageOrientation = DataDynamics.ActiveReports.Document.PageOrientation.Portrait
     Public FontSize As Byte = 10
     Public FontName As String = "Arial"
@@ -794,7 +794,7 @@ Imports DocumentFormat.OpenXml.Spreadsheet
     ''' Works like PrintListView but takes the title, headers, footers, columns and items from
     ''' PritingParameters. Exceptions are not caught here.
     ''' </summary>
-    Public Sub PrintListViewAdvanced(PritingParameters As DalriVan.IReport.PritingParameters) Implements DalriVan.IReport.PrintListView
+    Public Sub PrintListViewAdvanced(PritingParameters As DalriVan.IReport.PritingParameters) Implements DalriVan.IReport.PrintListViewAdvanced
         Dim cur As Cursor
         cur = Cursors.WaitCursor
         Cursor.Current = cur
@@ -887,7 +887,7 @@ Imports DocumentFormat.OpenXml.Spreadsheet
     ''' <summary>
     ''' IsLegacyInterface selects the COM server; otherwise the workbook is built with Open XML.
     ''' </summary>
-    Public Function ExportToExcelNew(ExportSections As clsReportSections, Optional boolSilent As Boolean = False) As Boolean Implements DalriVan.IReport.ExportToExcelNew
+    Public Function ExportToExcelNew(ExportSections As clsReportSections, Optional boolSilent As Boolean = False) As Boolean
         If DalriVan.RootBCSystem.IsLegacyInterface = True Then
             ExportToExcelUsingCom(ExportSections, boolSilent)
         Else

@@ -256,6 +256,20 @@ Public Class dsrBCReport
         Next
     End Sub
     '
+    Private Sub FillSingleRow()
+        ' The row's one field fills txtRow across the print width, in the field's font and alignment.
+        Dim rowField As clsRowField = mySections.Item(SectionIndex).Rows.Item(RowIndex).Fields(1)
+        Dim FontSize As Byte = rowField.FontSize
+        If FontSize < conMinFontSize OrElse FontSize > conMaxFontSize Then FontSize = myReportFontSize
+        With txtRow
+            .Width = CSng(Me.PrintWidth)
+            .Height = CSng(SetHeight(FontSize))
+            .Font = Catalogue.GetFont(myReportFontName, FontSize, rowField.FontBold, rowField.FontUnderline, rowField.FontItalic)
+            .Alignment = rowField.Alignment
+            .Text = Convert.ToString(rowField.Value)
+        End With
+    End Sub
+    '
     Private Sub PrepareTableColumns()
         Dim iColCount As Integer = 0
         Dim nCols As Integer = ActiveReportSection.Columns.Count

@@ -7,6 +7,7 @@ Public Enum ErrorCodes
     ecNoError = NoError
     Success = NoError
     eBONoError = NoError
+    OK = NoError
     ecPermissionOnDelete
     DocumentNoSaveByPaymentExist
     DocumentNoSaveByWrongDocumentDate

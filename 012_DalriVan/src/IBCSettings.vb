@@ -16,6 +16,34 @@ Public Interface IBCSettings
         BCUserSettings = cbcSaveLocally
         conSSNetworkSettings = cbcSaveGlobally
         enuFromEnviroment_Default = cbcSaveGlobally
+        bcUser = cbcSaveLocally
+        Desktop = cbcSaveLocally
+        conApplication = cbcSaveLocally
+        conSaveLocally = cbcSaveLocally
+        conSaveSettingsNone = cbcSaveLocally
+        conSaveSystemSettings = cbcSaveLocally
+        DoNotSave = cbcSaveLocally
+        dontSave = cbcSaveLocally
+        Form = cbcSaveLocally
+        Local = cbcSaveLocally
+        Locally = cbcSaveLocally
+        Metodika = cbcSaveLocally
+        None = cbcSaveLocally
+        NotSave = cbcSaveLocally
+        Settings = cbcSaveLocally
+        Sys = cbcSaveLocally
+        UserSettings = cbcSaveLocally
+        awh_User = cbcSaveGlobally
+        contSaveEMPLOYEE = cbcSaveGlobally
+        Database = cbcSaveGlobally
+        Enterprise = cbcSaveGlobally
+        OnlySecurityClasses = cbcSaveGlobally
+        Save = cbcSaveGlobally
+        SaveDefault = cbcSaveGlobally
+        SaveIfNotExists = cbcSaveGlobally
+        SaveToBase = cbcSaveGlobally
+        Server = cbcSaveGlobally
+        SharedSettings = cbcSaveGlobally
     End Enum
 
     Function GetBCSettings(ByVal Section As String, ByVal Key As String, _

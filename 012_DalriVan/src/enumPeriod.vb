@@ -26,4 +26,19 @@ Public Enum enumPeriod
     PeriodDays = Days
     PeriodCustom = Custom
     PeriodAllAvailable = All
+    ThisDay = Today
+    PeriodThisDay = Today
+    PeriodThisWeek = ThisWeek
+    PeriodThisMonth = ThisMonth
+    PeriodThisYear = ThisYear
+    LastXXX_Days = Days
+    LastXXX_Weeks = Weeks
+    PeriodWeeks = Weeks
+    LastXXX_Months = Months
+    PeriodMonthes = Months
+    PeriodFree = Custom
+    todate = Custom
+    AllPeriod = All
+    BCAnytime = All
+    Unspecified = All
   End Enum

@@ -64,16 +64,14 @@ Public Class PersonalCertificateUIO
         MyBase.BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = frm})
     End Sub
     Private Sub CreateMenuItems()
-        With My.Resources.Resources
             ' The items are created only once and reused on every GetMenu call, so the Handles
             ' wiring stays attached to the same objects.
             If Not mnuToDeskTop Is Nothing Then
                 Exit Sub
             End If
-            mnuToDeskTop = New ToolStripMenuItem(.con_mnuToDeskTop)
-            mnuFind = New ToolStripMenuItem(.con_mnu_Find)
-            mnuPreview = New ToolStripMenuItem(.con_mnu_Preview)
-        End With
+            mnuToDeskTop = New ToolStripMenuItem(My.Resources.con_mnuToDeskTop)
+            mnuFind = New ToolStripMenuItem(My.Resources.con_mnu_Find)
+            mnuPreview = New ToolStripMenuItem(My.Resources.con_mnu_Preview)
     End Sub
     Public Overrides Function GetMenu(ByVal BCTreeViewNode As Object, ByVal mnuMain As ToolStripItemCollection) As ToolStripItemCollection
         CreateMenuItems()

@@ -71,7 +71,7 @@ Public Class frmQualificationCertificate
 
 
         With txtSQualifications
-            .Adjusting = BCViews.txtSelect.enumBCSelectAdjusting.Resize
+            .Adjusting = BCViews.BCSelect.enumBCSelectAdjusting.Resize
             Dim smallr As New Rectangle
             Dim screenHeight As Integer = My.Computer.Screen.WorkingArea.Height
             ' The picker takes 80% of the working area height and starts 10% down, e.g. 1000 px

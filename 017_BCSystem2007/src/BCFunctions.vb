@@ -24,6 +24,13 @@ Public Class BCFunctions
         Return DalriVan.Extensions.ToShortDateString(CDate(value))
     End Function
 
+    ''' <summary>
+    ''' A date for quoted SQL text, as yyyyMMdd (read alike under any server date format).
+    ''' </summary>
+    Public Shared Function DateToUniversalDateString(ByVal value As Date) As String
+        Return value.ToString("yyyyMMdd")
+    End Function
+
     Public Shared Function NullToILong(ByVal value As Object) As Long
         If value Is Nothing OrElse IsDBNull(value) Then Return 0
         Return CLng(value)

@@ -34,7 +34,7 @@ Public Class CheckConsistencyView
             If Not CheckDBProcedure Is Nothing Then
                 ' Only ErrCode 4 from the procedure matters here, because ret is overwritten by
                 ' the query result below.
-                ret = CheckDBProcedure()
+                ret = CheckDBProcedure.Invoke()
             End If
             ' ErrCode 4 means the check is skipped. It is reset to 0 so the loop in btnCheck_Click
             ' goes on to the next check, and no result row is added.

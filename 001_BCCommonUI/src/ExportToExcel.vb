@@ -425,7 +425,7 @@ Public Class ExportToExcel
         ' The count attribute taken before the increment is the new fill's index. This relies on
         ' count equalling the number of fills; for example, 2 fills gives index 2 and count 3.
         Dim fillIndex As UInt32Value = styleSheet.Fills.Count
-        styleSheet.Fills.Count = fillIndex + 1
+        styleSheet.Fills.Count = fillIndex.Value + 1
         Return fillIndex
 
     End Function
@@ -461,7 +461,7 @@ Public Class ExportToExcel
         styleSheet.CellFormats.Append(cellFormat)
         ' Same index rule as the fills: the old count attribute is the appended format's position.
         Dim cellFormatIndex As UInt32Value = styleSheet.CellFormats.Count
-        styleSheet.CellFormats.Count = cellFormatIndex + 1
+        styleSheet.CellFormats.Count = cellFormatIndex.Value + 1
         Return cellFormatIndex
 
     End Function

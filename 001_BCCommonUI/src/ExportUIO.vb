@@ -48,7 +48,7 @@ Public Class ExportUIO
     Public Overrides Function GetBCObjectList(Params As String, Optional ByVal DataRow As DataRow = Nothing) As DalriVan.BOResult
         Dim res As DalriVan.BOResult
         ' The parameter string is already built here, so no DataRow is passed on.
-        res = MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params, Nothing)
+        res = MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params)
         Return res
     End Function
 

@@ -148,6 +148,11 @@ Public Class FirmGroupView
 
 
     End Sub
+    Private Sub TxtParentSelect_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Changing the parent enables saving only once a name is present (as in frmGood).
+        If Not boolValidateName Then Exit Sub
+        ShowButtons(True)
+    End Sub
 
     Private Sub BcGrid_ListViewDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BcGrid.ListViewDoubleClick
         ' sender is late-bound here, so any list view raising this event must expose SelectedItems

@@ -211,7 +211,7 @@ Public Class FirmUIO
         ' The first argument stays empty and the find text goes second, the reverse of the
         ' list query. Quotes are doubled so the text stays one N'' literal: O'Neil becomes
         ' N'O''Neil'.
-        Return MyBase.GetBCObjectList(String.Format("'',N'{0}',{1},{2}", Replace(strFind, "'", "''"), ParArr, ParArr1), Nothing)
+        Return MyBase.GetBCObjectList(String.Format("'',N'{0}',{1},{2}", Replace(strFind, "'", "''"), ParArr, ParArr1))
     End Function
 
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
@@ -238,7 +238,7 @@ Public Class FirmUIO
             If .boolOK Then
                 ParPreview = .ParPreview
                 Dim Params As String = String.Format("'','',{0}", ParPreview)
-                Dim boResult = MyBase.GetBCObjectList(Params, Nothing)
+                Dim boResult = MyBase.GetBCObjectList(Params)
                 If boResult.ErrCode = DalriVan.ErrorCode.ERROR_NOT_ERROR Then
                     sender.Owner.Sourcecontrol.parent.RefreshNode(Nothing, boResult.Ds.Tables(0), "")
                 End If

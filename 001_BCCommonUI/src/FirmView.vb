@@ -282,6 +282,11 @@ Public Class FirmView
         ' Only Group rows may appear in the parent tree, so a parent is always a group.
         e.Cancel = e.Row.Item("OType").ToString <> "Group"
     End Sub
+    Private Sub TxtParentSelect_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Changing the parent enables saving only once a name is present (as in frmGood).
+        If Not boolValidateName Then Exit Sub
+        ShowButtons(True)
+    End Sub
     Private Sub BcGrid_ListViewDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BcGrid.ListViewDoubleClick
 
         ' Double-clicks do nothing for an unsaved firm.

@@ -483,7 +483,7 @@ Public Class GoodGroupView
         If _lvwGoods Is Nothing Then Exit Sub
 
         ' Listing by this group's own OIDR returns its direct members, goods and subgroups.
-        Dim boResult As DalriVan.BOResult = BCObjectUIO.GetBCObjectList(BCObjectUIO.OIDR, Nothing)
+        Dim boResult As DalriVan.BOResult = BCObjectUIO.GetBCObjectList(BCObjectUIO.OIDR)
 
         If boResult.ErrCode <> 0 Then
             BCMainUI.MessageExclamation(boResult.ErrDescription)

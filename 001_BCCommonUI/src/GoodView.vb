@@ -1025,7 +1025,7 @@ Public Class GoodView
     Private Sub btnNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Dim bItems As Boolean
         Dim sOIDR As String
-        Dim uio = CType(BCObjectUIO.GetBCObject(), GoodUIO)
+        Dim uio = CType(BCObjectUIO.GetBCObject(String.Empty), GoodUIO)
 
         With BCObjectUIO.Fields
             uio.Fields("ParentID") = .Item("ParentID")
@@ -1605,7 +1605,7 @@ Public Class GoodView
         Dim uio As BCSystem2007.BCObjectUIO
         ' One menu entry is added per warehouse, with the row kept in Tag for its ID.
         uio = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0001605", True)
-        With uio.GetBCObjectList()
+        With uio.GetBCObjectList(String.Empty)
             If .ErrCode <> 0 Then
                 BCMainUI.MessageError(.ErrDescription)
                 Exit Sub

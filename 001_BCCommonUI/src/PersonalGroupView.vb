@@ -55,7 +55,7 @@ Public Class PersonalGroupView
         dt = Nothing
 
         Dim oBOResult As BOResult
-        oBOResult = BCObjectUIO.GetBCObjectList(BCObjectUIO.OIDR, Nothing)
+        oBOResult = BCObjectUIO.GetBCObjectList(BCObjectUIO.OIDR)
 
         If oBOResult.ErrCode <> 0 Then
             BCMainUI.MessageError(oBOResult.ErrDescription)

@@ -198,22 +198,22 @@ Public Class SystemAuthorizationView
             .PageOrientation = CType(DataDynamics.ActiveReports.Document.PageOrientation.Portrait, DataDynamics.ActiveReports.Document.PageOrientation)
             .FontName = "Arial"
             .FontSize = 8
-            .PageNumbering = CType(clsActiveReport.enumPageNumbering.pnJustNumberOfPages, ReportPageNumbering)
+            .PageNumbering = ReportPageNumbering.BottomRight
             .UserSignature = BCSystem.BCSettings.UserSettings.FullName
-            .CreationDateTime = CType(clsActiveReport.enumCreationDateType.cdDate, ReportCreationDate)
+            .CreationDateTime = ReportCreationDate.CurrentDate
             .Excel = True
 
             Dim rows As clsSectionRows
             Dim row As DataRow
 
-            s = .Sections.Add(CType(clsActiveReport.enumSectionTypes.stReportHeader, Catalogue.ReportSectionType))
+            s = .Sections.Add(ReportSectionType.SingleRow)
             With s
                 rows = .Rows
-                rows.Row("SyroLix", CType(clsActiveReport.enumHAlign.haCenter, DataDynamics.ActiveReports.TextAlignment), 12, True, False, True)
-                rows.Row("REGISTRACIJOS KORTELĖ", CType(clsActiveReport.enumHAlign.haCenter, DataDynamics.ActiveReports.TextAlignment), 12, True)
+                rows.Row("SyroLix", DataDynamics.ActiveReports.TextAlignment.Center, 12, True, False, True)
+                rows.Row("REGISTRACIJOS KORTELĖ", DataDynamics.ActiveReports.TextAlignment.Center, 12, True)
                 rows.Row(String.Empty).BorderBottom = True
 
-                rows.Row("Užregistruotų įmonių sąrašas", CType(clsActiveReport.enumHAlign.haCenter, DataDynamics.ActiveReports.TextAlignment), 12, True)
+                rows.Row("Užregistruotų įmonių sąrašas", DataDynamics.ActiveReports.TextAlignment.Center, 12, True)
                 rows.Row("")
 
                 ' Firms are listed in masterID order.

@@ -353,7 +353,7 @@ Public Class UserUIO
             ' clickedOIDR comes from the last GetMenu call, including when the search starts
             ' from Ctrl+F.
             Dim Params As String = String.Format("'{0}',N'{1}',1", clickedOIDR, Replace(.FindString, "'", "''"))
-            Dim result As BOResult = MyBase.GetBCObjectList(Params, Nothing)
+            Dim result As BOResult = MyBase.GetBCObjectList(Params)
             With result
                 ' On error the tree is left unchanged, with no message.
                 If .ErrCode <> 0 Then Exit Sub

@@ -210,6 +210,27 @@ Partial Public Class WinWordControl
     Private Sub OnDocumentChanged()
     End Sub
 
+    ''' <summary>
+    ''' Opens the file in Word; an empty name gives a new document, saved at once to a temporary .docx so that filename
+    ''' always names a file (as WinExcelControl.LoadWorkbook does). Written from its callers.
+    ''' </summary>
+    Public Sub LoadDocument(ByVal t_filename As String)
+        filename = t_filename
+        PreActivate()
+        deactivateevents = True
+        If document IsNot Nothing Then document.Close()
+        deactivateevents = False
+        If filename.Length = 0 Then
+            document = wd.Documents.Add()
+            filename = ExportUIO.GetFileUniqueName("docx", "tmp", True)
+            document.SaveAs(filename, 12)
+        Else
+            document = wd.Documents.Open(filename)
+        End If
+        wd.Visible = isVisible
+        PrepareDocument()
+    End Sub
+
     Public Sub LoadXMLDocument(XML As Object)
         Try
             ' InsertXML works on the document set by this call, so that call must come first.

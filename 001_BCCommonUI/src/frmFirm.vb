@@ -361,6 +361,11 @@ Public Class frmFirm
         e.Cancel = Not (e.Row("OType").ToString = "Group")
 
     End Sub
+    Private Sub TxtParentSelect_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Changing the parent enables saving only once a name is present (as in frmGood).
+        If Not boolValidateName Then Exit Sub
+        ShowButtons(True)
+    End Sub
 
     ''' <summary>
     ''' Lists are told apart by name, which equals their key. For documents and firms,
@@ -1525,7 +1530,7 @@ Public Class frmFirm
         Dim frm As New frmFirmInfo
         With frm
             .BCObjectUIO = Me.BCObjectUIO
-            .infoRow = Row
+            .rowInfo = Row
             .ShowDialog()
             If .boolOK Then
                 FillFirmInfo()
@@ -1572,7 +1577,7 @@ Public Class frmFirm
     End Sub
     Private Function GetFirmDebt() As DataRow
         If BCObjectUIO.Fields("GroupFlag") = 1 Then Return Nothing
-        Return (CType(BCObjectUIO, FirmUIO)).GetFirmDebt(BCObjectUIO.OIDR).Row
+        Return (CType(BCObjectUIO, FirmUIO)).GetDebt(BCObjectUIO.OIDR).Row
 
 
     End Function

@@ -813,7 +813,7 @@ Public Class frmGood
 
         ' Show returns False when the dialog is cancelled; the period is then left unchanged.
         If Not BCSystem2007.ViewMode.Show(ViewMode) Then Exit Sub
-        ViewMode = BCSystem2007.ViewMode.ReturnTypeViewMode()
+        ViewMode = BCSystem2007.ViewMode.ReturnTypeViewMode
         FillTraffic(True)
     End Sub
 
@@ -869,7 +869,7 @@ Public Class frmGood
     Private Sub Prepare_mnuTrafficByLocation()
         ' Loads the list of locations and adds one checkable sub-item per location. The row is
         ' kept in the Tag so GetParameters can read its ID.
-        Dim boretult As BOResult = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0001605", True).GetBCObjectList(String.Empty, Nothing)
+        Dim boretult As BOResult = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0001605", True).GetBCObjectList(String.Empty)
         If boretult.ErrCode <> BOResult.RES_SUCCEEDED Then
             BCMainUI.MessageError(boretult.ErrDescription)
             Exit Sub
@@ -1286,9 +1286,9 @@ Public Class frmGood
         If CBool(BCObjectUIO.Fields("PriceWithVAT")) Then
             ' Example with tariff 21: a VAT-inclusive Price of 121 shows "Kaina be PVM: 100.00",
             ' and a net Price of 100 shows "Kaina su PVM: 121.00". Both are rounded to 2 decimals.
-            sbVat = String.Concat(" Kaina be PVM: ", FormatNumber(BCSystem2007.Extensions.Round(Convert.ToDouble(Price) / (1.0 + Convert.ToDouble(VAT) * 0.01), 2), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
+            sbVat = String.Concat(" Kaina be PVM: ", FormatNumber(BCSystem2007.BCFunctions.Round(Convert.ToDouble(Price) / (1.0 + Convert.ToDouble(VAT) * 0.01), 2), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
         Else
-            sbVat = String.Concat(" Kaina su PVM: ", FormatNumber(BCSystem2007.Extensions.Round(Convert.ToDouble(Price) * (1.0 + Convert.ToDouble(VAT) * 0.01), 2), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
+            sbVat = String.Concat(" Kaina su PVM: ", FormatNumber(BCSystem2007.BCFunctions.Round(Convert.ToDouble(Price) * (1.0 + Convert.ToDouble(VAT) * 0.01), 2), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
         End If
 
         sbVat = String.Concat(sbVat, " (Tarifas: ", CStr(VAT), "%)")
@@ -1337,7 +1337,7 @@ Public Class frmGood
         If Not bRefresh Then Exit Sub
 
         ' Passing this group's OIDR lists the objects directly under it, both items and subgroups.
-        Dim res As BOResult = BCObjectUIO.GetBCObjectList(BCObjectUIO.OIDR, Nothing)
+        Dim res As BOResult = BCObjectUIO.GetBCObjectList(BCObjectUIO.OIDR)
         If res.ErrCode <> BOResult.RES_SUCCEEDED Then
             BCMainUI.MessageExclamation(res.ErrDescription)
             Exit Sub

@@ -783,6 +783,35 @@ Find_Next_Table:
 
     End Sub
 
+    ''' <summary>
+    ''' Fills the popup of text codes that the editor control added: all codes, each table's codes and each plain code.
+    ''' The buttons are kept in colButtons for RemoveContextMenu. Written from its callers.
+    ''' </summary>
+    Private Sub WinWordControl_WordContextMenuAdded(ByVal sender As Object, ByVal e As ContextMenuAddedEventArgs)
+        If tmpDocumentFUIO Is Nothing Then tmpDocumentFUIO = BCMainUI.GetObjectUIOtemp(FOID, True)
+        If tmpDocumentFUIO Is Nothing Then Return
+        Dim DocTags As BCSystem2007.documentTags = tmpDocumentFUIO.PrintableDocumentTags(True)
+        If DocTags Is Nothing Then Return
+        buttonPopUp = e.CommandBarPopup
+        AddHandler AddTagButton("Visi kodai", "").Click, AddressOf ClickfFillAllTagsButton
+        For Each TableTags As BCSystem2007.documentTableTags In DocTags.tablesTags
+            AddHandler AddTagButton(TableTags.Description, TableTags.Key).Click, AddressOf ClickTagAllTableTags
+        Next
+        For Each PlainTags As BCSystem2007.documentPlainTags In DocTags.plainTags
+            For Each aTag As BCSystem2007.documentTag In PlainTags.plainTags
+                AddHandler AddTagButton(aTag.Description, aTag.TAG).Click, AddressOf ClickTagButton
+            Next
+        Next
+    End Sub
+
+    Private Function AddTagButton(ByVal Caption As String, ByVal Tag As String) As CommandBarButton
+        Dim btn As CommandBarButton = CType(buttonPopUp.Controls.Add(MsoControlType.msoControlButton), CommandBarButton)
+        btn.Caption = Caption
+        btn.Tag = Tag
+        colButtons.Add(btn)
+        Return btn
+    End Function
+
     Private Sub ClickfFillAllTagsButton(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean)
         FillAllTagsDescription()
     End Sub

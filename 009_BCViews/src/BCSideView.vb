@@ -956,6 +956,7 @@ System.ComponentModel.Description("Варианты вобора окружен�
         ViewModeSideView
         ViewModeBCSelect
         ViewModeSideViewCatalagues
+        PermissionComponents = ViewModeSideViewCatalagues
     End Enum
 #End Region
 

@@ -5,6 +5,7 @@ Public Class Password
     Public Enum enumPasswordDialogMode
         enumModeOwnPassword
         enumModeOtherUserPassword
+        ChangePasswordAdmin = enumModeOtherUserPassword
     End Enum
 
     ''' <summary>

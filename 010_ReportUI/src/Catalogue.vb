@@ -12,11 +12,15 @@ Public Module Catalogue
         TopCenter = 2                                                         'Viršuje centre
         BottomRight = 3                                                       'Apačioje dešinėje
         BottomCenter = 4                                                      'Apačioje centre
+        OnBottomRight = BottomRight
+        PageCount = BottomRight
     End Enum
     Public Enum ReportCreationDate
         NoDate = 0
         CurrentDate = 1
         CurrentDate_Time = 2
+        None = NoDate
+        [Date] = CurrentDate
     End Enum
     ''' <summary>
     ''' This is the module's own numbering, not Word's. FillWordDocumentWithTable swaps right and
@@ -29,6 +33,9 @@ Public Module Catalogue
     Public Enum ReportSectionType
         SingleRow = 0                                                         'Vienos eilutės tipas
         Table = 1                                                             'Lentelės tipas
+        Header = SingleRow
+        Detail = Table
+        FreeStyle = Table
     End Enum
     ''' <summary>
     ''' 1 / 2.54.

@@ -51,6 +51,7 @@ Imports DocumentFormat.OpenXml.Spreadsheet
         Show = 0
         ReturnPDFPath = 1
         ReturnPDFArray = 2
+        Preview = ReturnPDFArray
     End Enum
 
     Public Enum BCAligment

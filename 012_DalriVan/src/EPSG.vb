@@ -9,6 +9,11 @@ Public Class BOResult
     Public Property Table As DataTable
     Public Property Rows As DataRowCollection
     Public Property Row As DataRow
+    ''' <summary>The no-error code under the names some parts use.</summary>
+    Public Const RES_SUCCEEDED As Integer = ErrorCodes.NoError
+    Public Enum enumBOErrorCode
+        OK = ErrorCodes.NoError
+    End Enum
 
     ''' <summary>
     ''' Only the code and description are copied; the wrapped object is not carried over.

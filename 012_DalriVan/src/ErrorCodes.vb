@@ -15,3 +15,12 @@ Public Enum ErrorCodes
     ParentLocked
     PendingView
 End Enum
+
+''' <summary>
+''' ErrorCodes under the name and members some parts use; an undefined id gets a code of its own.
+''' </summary>
+Public Enum ErrorCode
+    ERROR_NOT_ERROR = ErrorCodes.NoError
+    ERROR_NO_RIGTS = ErrorCodes.ecPermissionOnDelete
+    ERROR_ID_NOT_DEFINED = 16
+End Enum

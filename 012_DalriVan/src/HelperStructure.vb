@@ -5,6 +5,16 @@ Public Structure BCIcons
     Dim Icon As String
     Dim EIcon As String
     Dim SIcon As String
+    ''' <summary>The expanded icon of the standard icons (BCObjectUIO.GetIconKey).</summary>
+    Public Const conEIconDefault As String = "stdOpen"
+    ''' <summary>The currency icons that BCCommonUI registers under these keys.</summary>
+    Public Shared ReadOnly Currency As New BCIcons With {.Icon = "O0002200"}
+    Public Shared ReadOnly Currency_base As New BCIcons With {.Icon = "O0002200Base"}
+    Public Shared ReadOnly Currency_NA As New BCIcons With {.Icon = "O0002200NA"}
+    Public Sub New(Optional ByVal EIcon As String = "", Optional ByVal Icon As String = "")
+        Me.EIcon = EIcon
+        Me.Icon = Icon
+    End Sub
 End Structure
 
 Public Structure BCParameters

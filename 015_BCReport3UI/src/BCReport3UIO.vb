@@ -960,6 +960,11 @@ Partial Public Class BCReport3UIO
         parList = 4
         parValue = 5
         parStoredProcedure = 6
+        ' Names the parameter views use for the same codes.
+        parCore = parObject
+        parListBox = parList
+        parNumbers = parValue
+        parGroupBox = parStoredProcedure
     End Enum
 
     ''' <summary>
@@ -1570,6 +1575,15 @@ Partial Public Class BCReport3UIO
         End With
 
     End Sub
+
+    ' Tag generator of the "Ataskaitos lentelė" menu: the chosen report's tags, its table columns included.
+    Private Function SelectReportAndReturnTags() As BCSystem2007.documentTags
+        Dim frmSelect As New BCViews.BCSelect
+        frmSelect.BCObjectUIO = Me
+        frmSelect.ShowDialog()
+        If Not frmSelect.boolOK OrElse frmSelect.SelectedItem Is Nothing Then Return Nothing
+        Return BCMainUI.GetObjectUIOtemp(OID & frmSelect.SelectedItem("ID").ToString).PrintableDocumentTags
+    End Function
 
     Private Sub AddPlainTags(Optional IsOnlyDescription As Boolean = False)
 
@@ -2530,17 +2544,17 @@ Partial Public Class BCReport3UIO
                                             ' is used. Otherwise FormatNumber runs with digit
                                             ' grouping off, e.g. 1234.5 with two decimals gives
                                             ' "1234.50" in the current culture.
-                                            rResult.Item(ColumnName) = DalriVan.Catalogue.FormatSum(rResult.Item(ColumnName), CInt(rInfo.Item("Decimals")))
+                                            rResult.Item(ColumnName) = Catalogue.FormatSum(rResult.Item(ColumnName), CInt(rInfo.Item("Decimals")))
                                         Else
                                             rResult.Item(ColumnName) = FormatNumber(rResult.Item(ColumnName), CInt(rInfo.Item("Decimals")), TriState.UseDefault, TriState.UseDefault, TriState.False)
                                         End If
                                     Else
                                         ' Decimal and Double columns without a Decimals setting
                                         ' get two places. Other numeric columns get none.
-                                        rResult.Item(ColumnName) = DalriVan.Catalogue.FormatSum(rResult.Item(ColumnName), 2)
+                                        rResult.Item(ColumnName) = Catalogue.FormatSum(rResult.Item(ColumnName), 2)
                                     End If
                                 Else
-                                    rResult.Item(ColumnName) = DalriVan.Catalogue.FormatSum(rResult.Item(ColumnName), 0)
+                                    rResult.Item(ColumnName) = Catalogue.FormatSum(rResult.Item(ColumnName), 0)
                                 End If
                             End If
                         End If

@@ -59,6 +59,9 @@ Public Module Catalogue
     Public Enum ReportSectionType
         SingleRow = 0
         Table = 1
+        ' Names the report preview uses: header rows, and the column table.
+        ReportHeader = SingleRow
+        PageHeader = Table
     End Enum
 
     Public Enum ReportOrientation

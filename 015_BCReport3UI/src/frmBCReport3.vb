@@ -632,7 +632,7 @@ Public Class frmBCReport3
         Dim templateExporter As DalriVan.IExportUIO
         Dim templateOIDR As String
 
-        templateExporter = DirectCast(BCSystem2007.BCMainUI.GetObjectUIOtemp("O0005000", False), IExportUIO)
+        templateExporter = DirectCast(BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0005000", False), IExportUIO)
         templateOIDR = BCObjectUIO.Fields("DocumentExportTemplateOIDR").ToString
 
         templateExporter.CreateDocumentFromTemplate(templateOIDR, String.Empty, BCObjectUIO, "O0003000", True, "", False)
@@ -644,7 +644,7 @@ Public Class frmBCReport3
         Dim objUI As BCSystem2007.BCObjectUIO
 
         ' The extension button is optional: any missing step leaves the form without it.
-        objUI = BCSystem2007.BCMainUI.GetObjectUI(BCObjectUIO.Fields("FOID"))
+        objUI = BCObjectUIO.BCMainUI.GetObjectUI(BCObjectUIO.Fields("FOID"))
 
         If objUI Is Nothing Then
             Exit Sub

@@ -582,7 +582,7 @@ Public Class ucStandardParameters
         ' Value stores the indexes of the checked options and the caption stores their texts. For
         ' example, with options A|B|C and A and C checked, Value is "0,2" and the caption is "A /
         ' C".
-        Dim arrayIndex() As String = (From Li As ListViewItem In Me.lstSelect.CheckedItems Select Li.Index.ToString).ToArray
+        Dim arrayIndex() As String = (From Li As ListViewItem In Me.lstSelect.CheckedItems Select Index = Li.Index.ToString).ToArray
         Dim ValueV As String = CType(Join(arrayIndex, ","), String)
 
         arrayIndex = (From Li As ListViewItem In Me.lstSelect.CheckedItems Select Li.Text).ToArray

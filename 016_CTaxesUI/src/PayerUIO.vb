@@ -178,7 +178,7 @@ Public Class PayerUIO
 
     End Sub
 
-    Public Sub FillViewSending(ByVal View As Object, ByVal ds As System.Data.DataSet) Implements DalriVan.IBCCommonExtenderView.FillViewSending
+    Public Sub FillViewSending(ByVal View As Object, ByVal ds As System.Data.DataSet)
         Dim LView As BCListView = View
         ' The detail table is renamed to match DependentTableName set in AddColumns. If either
         ' name changes alone, the list can no longer find its detail rows.

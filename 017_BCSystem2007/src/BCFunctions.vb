@@ -54,6 +54,14 @@ Public Class BCFunctions
     End Function
 
     ''' <summary>
+    ''' Writes stored content (bytes, or text) to the file; True once written.
+    ''' </summary>
+    Public Shared Function SaveImageToDisk(ByVal FileName As String, ByVal Content As Object) As Boolean
+        If TypeOf Content Is String Then IO.File.WriteAllText(FileName, CStr(Content)) Else IO.File.WriteAllBytes(FileName, CType(Content, Byte()))
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Opens the file with the program the system associates with it.
     ''' </summary>
     Public Shared Sub ShowFile(ByVal FileName As String)

@@ -6,6 +6,12 @@ Public Class BCSecurity
         FullPermission = 1
         AccessPemission = 2
         NonPermission = 10
+        ' The component kinds of a component row's Type column (ComponentUIO, Permission).
+        Component = 0
+        [Object] = 1
+        Command = 2
+        Reports = 3
+        [Public] = 4
     End Enum
 #Region " STRUCTURES "
     Structure BCPermissionShort

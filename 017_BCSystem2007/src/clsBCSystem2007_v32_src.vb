@@ -20,6 +20,10 @@ Public Enum BCJustificationValues
     Start = &H1
     Center = &H2
     Right = &H3
+    ' Names BCReport3UI uses; its column alignment 1 (the "justify" one) is Right.
+    bcJusLeft = Left
+    bcJusCenter = Center
+    bcJusJustify = Right
 End Enum
 
 Public Enum enumCatalogueType

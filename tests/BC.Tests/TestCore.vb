@@ -3,13 +3,32 @@
 ''' modules folder is given as "." with the test assemblies' folder as the current directory.
 ''' </summary>
 Friend Module TestCore
+    ''' <summary>The database stand-in (stubs/BCSqlServer) with its settings' log-in.</summary>
+    Friend Const ConnectionString As String = "Data Source=127.0.0.1;Initial Catalog=BC;User ID=sa;Password=bc;MultipleActiveResultSets=True"
     Private _MainUI As BCSystem2007.BCMainUI
+    Private _Connection As SqlClient.SqlConnection
 
     Friend Function MainUI() As BCSystem2007.BCMainUI
         If _MainUI Is Nothing Then
             Environment.CurrentDirectory = IO.Path.GetDirectoryName(GetType(TestCore).Assembly.Location)
             _MainUI = BCHost.Program.StartCore({"/S127.0.0.1", "/M.", "BC"})
         End If
+        Return _MainUI
+    End Function
+
+    ''' <summary>
+    ''' Behind the log-in, which the licence check refuses on the stand-in: the main connection that
+    ''' Authorize would open, and the user's row that it reads.
+    ''' </summary>
+    Friend Function LoggedIn() As BCSystem2007.BCMainUI
+        MainUI()
+        If _Connection Is Nothing Then
+            _Connection = New SqlClient.SqlConnection(ConnectionString)
+            _Connection.Open()
+            BCSystem2007.BCSystem.BCSettings.UserSettings.Name = "sa"
+        End If
+        BCSystem2007.BCMainUI.SetSQLConnection(_Connection, ConnectionString)
+        BCSystem2007.BCSystem.BCSettings.UserSettings.Row = _MainUI.Properties("DOMain_GetUserInfo", "'sa'").Row
         Return _MainUI
     End Function
 End Module

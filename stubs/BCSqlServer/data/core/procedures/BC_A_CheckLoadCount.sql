@@ -1,0 +1,2 @@
+-- Stand-in procedure (BCSqlServer): licence count check. Unlicensed database: always refused.
+SELECT raiserror('Duomenų bazė neregistruota: licencijų nėra.');

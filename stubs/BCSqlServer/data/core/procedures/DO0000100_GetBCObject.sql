@@ -1,0 +1,6 @@
+-- Stand-in procedure (BCSqlServer): the generic object pattern, D{OID}_GetBCObject, for firms (O0000100).
+-- BCObjectUIO.Read: @OIDR is OID + ID ('O00001001'), or '' for a new object (no row: the client adds an empty one).
+-- The first result is the object's table row (all columns of the table, so that Save can write them) plus OIDR and Preview.
+-- params: @OIDR
+SELECT f.*, 'O0000100' || f.[ID] AS [OIDR], f.[Name] AS [Preview]
+FROM [Firms] f WHERE f.[ID] = CAST(substr(@OIDR, 9) AS INTEGER);

@@ -20,7 +20,7 @@ Public Class AccountPlanListView
             .Header = BCObjectUIO.Preview
         End With
         SetCursorWait()
-        Bres = BCObjectUIO.GetBCObjectList("All", Nothing)
+        Bres = BCObjectUIO.GetBCObjectList("All")
         ' On a nonzero error code the cursor is restored before leaving, so the list keeps its
         ' columns but gets no rows.
         If Bres.ErrCode <> 0 Then

@@ -142,7 +142,7 @@ Public Class BROperDebtAdjustmentGroupUIO
                 ' Quotes in the search text are doubled and the text is sent as N'...' so it keeps
                 ' Unicode characters. The call goes to MyBase, which skips the quoting that the
                 ' GetBCObjectList override adds.
-                BCResult = MyBase.GetBCObjectList(String.Format("'',N'{0}',0", Replace(objFind.FindString, "'", "''")), Nothing)
+                BCResult = MyBase.GetBCObjectList(String.Format("'',N'{0}',0", Replace(objFind.FindString, "'", "''")))
                 If BCResult.ErrCode <> 0 Then
                     Return
                 End If
@@ -373,6 +373,26 @@ Public Class BROperDebtAdjustmentGroupUIO
     End Sub
 #Region "IBCObjectDocument"
     Public Function GetDocumentImage(ByVal Row As System.Data.DataRow, ByVal TemplateOIDR As String, ByVal ConvertToPDF As Boolean) As Object Implements IBCObjectDocument.GetDocumentImage
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The act of the row (O0202600), filled into the chosen template.
+    ''' </summary>
+    Public Function GetDocumentImage(ByVal Row As System.Data.DataRow, ByVal DS As System.Data.DataSet, ByVal TemplateOIDR As String, ByVal ConvertToPDF As Boolean) As Object Implements IBCObjectDocument.GetDocumentImage
+        If TemplateOIDR.Length = 0 Then Return Nothing
+        Dim act As BCObjectUIO = BCMainUI.GetObjectUIO(Row("OIDR").ToString, False)
+        Dim template As IExportUIO = BCMainUI.GetObjectUIOtemp(TemplateOIDR, True)
+        If act Is Nothing OrElse template Is Nothing Then Return Nothing
+        Dim filePath As String = template.Word_OpenXML_FillTags(act.PrintableDocumentTags, ConvertToPDF)
+        If filePath.Length = 0 Then Return Nothing
+        Return BCSystem2007.BCFunctions.GetFileImage(filePath)
+    End Function
+
+    ''' <summary>
+    ''' The e-mail tags are left as they are.
+    ''' </summary>
+    Public Function GetPrintableDocumentTags(ByRef PrintableDocumentTags As Object, Optional ByVal IsOnlyDescription As Boolean = False) As Object Implements IBCObjectDocument.GetPrintableDocumentTags
         Return Nothing
     End Function
 #End Region

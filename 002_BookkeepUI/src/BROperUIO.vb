@@ -140,7 +140,7 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
 			' '','O''Brien'.
 			strParams = String.Format("'','{0}'", .FindString.Replace("'", "''"))
 
-			Dim mvarBo As BOResult = MyBase.GetBCObjectList(strParams, Nothing)
+			Dim mvarBo As BOResult = MyBase.GetBCObjectList(strParams)
 			With mvarBo
 				If .ErrCode <> 0 Then Exit Sub
 			End With
@@ -149,7 +149,7 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
 		End With
 	End Sub
 
-	Private Sub AddNewItem(ByVal GroupID As Integer, ByVal Preview As String, Optional ByVal OType As String = "")
+	Friend Sub AddNewItem(ByVal GroupID As Integer, ByVal Preview As String, Optional ByVal OType As String = "")
 		' The OIDR is the bare type code, which GetBCObject treats as a new, unsaved entry.
 		Dim frm = PrepareBCObjectForDesktop("O0201500", OType)
         If frm Is Nothing Then Exit Sub

@@ -16,7 +16,7 @@ Public Class BRTemplateListView
             .Header = BCObjectUIO.Preview
         End With
         SetCursorWait()
-        Dim bor As DalriVan.BOResult = BCObjectUIO.GetBCObjectList("All", Nothing)
+        Dim bor As DalriVan.BOResult = BCObjectUIO.GetBCObjectList("All")
         If bor.ErrCode <> 0 Then
             BCSystem2007.BCMainUI.MessageError(bor.ErrDescription)
             SetCursorDefault()

@@ -348,7 +348,7 @@ Public Class BRTemplateView
     Private Sub IsCanDelete(ByVal Sender As Object, ByVal e As BCViews.BCBaseUC.BCDeleteEventArgs)
 
         ' Deletion is refused unless the user has the CTemplatesLock permission.
-        e.Cancel = Not BCSecurity.IsPermission("CTemplatesLock", "")
+        e.Cancel = Not BCSystem.BCSecurity.IsPermission("CTemplatesLock", "")
 
     End Sub
 

@@ -549,7 +549,7 @@ Public Class SaleAndPaymentsJournalUIO
                             .SumBaseCurrency = Group.Sum(Function(p) If(Not p.IsNull("PaymentDate"), 0, CDec(p("SumA")))),
                             .PaymentBaseCurrency = Group.Sum(Function(p) If(Not p.IsNull("PaymentDate"), CDec(-p("SumA")), 0)),
                             .RestBaseCurrency = Group.Sum(Function(p) CDec(p("debt")) + CDec(p("SumA")))
-                        } Order By ClientName).ToList
+                        }).OrderBy(Function(x) x.ClientName).ToList
 
         ' The detail mode is read once before the loop and applies to every client.
         Dim _DetalizationMode = paramDetailMode()
@@ -629,7 +629,7 @@ Public Class SaleAndPaymentsJournalUIO
                       .PaymentBaseCurrency = Group.Sum(Function(p) If(Not p.IsNull("PaymentDate"), CDec(-p("SumA")), 0)),
                       .PymentInfo = Group.Aggregate(New System.Text.StringBuilder, Function(current, r1) If(r1.IsNull("RelatedDateD"), current.Append(String.Empty), current.AppendFormat("{0} {1},", CDate(r1("RelatedDateD")).ToShortDateString(), r1("RelatedNr")))),
                       .RestBaseCurrency = Group.Sum(Function(p) CDec(p("debt")) + CDec(p("SumA")))
-                } Order By DateD).ToList()
+                }).OrderBy(Function(x) x.DateD).ToList()
 
 
         For Each BaseCurrencyDocumentRow In _BaseCurrencyDocumentRows
@@ -685,7 +685,7 @@ Public Class SaleAndPaymentsJournalUIO
                             .SumBaseCurrency = Group.Sum(Function(p) If(Not p.IsNull("PaymentDate"), 0, CDec(p("SumA")))),
                             .PaymentBaseCurrency = Group.Sum(Function(p) If(Not p.IsNull("PaymentDate"), CDec(-p("SumA")), 0)),
                             .RestBaseCurrency = Group.Sum(Function(p) CDec(p("debt")) + CDec(p("SumA")))
-                        } Order By ClientName).ToList
+                        }).OrderBy(Function(x) x.ClientName).ToList
 
         ' These are sums per client and currency pair. Each client gets one row per currency,
         ' ordered by code, under its base currency row.
@@ -817,7 +817,7 @@ Public Class SaleAndPaymentsJournalUIO
                           .PaymentCurrency = Group.Sum(Function(p) If(Not p.IsNull("PaymentDate"), CDec(-p("SumCurr")), 0)),
                           .RestBaseCurrency = Group.Sum(Function(p) CDec(p("debt")) + CDec(p("SumA"))),
                           .RestCurrency = Group.Sum(Function(p) CDec(p("debtCurr")) + CDec(p("SumCurr")))
-                    } Order By DateD).ToList()
+                    }).OrderBy(Function(x) x.DateD).ToList()
 
         'в пореводах нету строк в которых значение изменении больше нуля.
         'Значит придеться писать код для прохода тупо по строкам
@@ -982,7 +982,7 @@ Public Class SaleAndPaymentsJournalUIO
                               .PaymentCurrency = Group.Sum(Function(p) If(Not p.IsNull("PaymentDate"), CDec(-p("SumCurr")), 0)),
                               .RestBaseCurrency = Group.Sum(Function(p) CDec(p("debt")) + CDec(p("SumA"))),
                               .RestCurrency = Group.Sum(Function(p) CDec(p("debtCurr")) + CDec(p("SumCurr")))
-                            } Order By CurrencyCode).ToList
+                            }).OrderBy(Function(x) x.CurrencyCode).ToList
 
         Dim oTotalRowBaseCurrency As DataRow
 

@@ -45,7 +45,7 @@ Public Class frmBRAccountPlanAccountBase
         End With
 
         ''parent group account number
-        ParentUIO = GetObjectUIOtemp("O0200400" & BCObjectUIO.Fields("ParentID").ToString, False)
+        ParentUIO = BCMainUI.GetObjectUIOtemp("O0200400" & BCObjectUIO.Fields("ParentID").ToString, False)
         ' strParentAccount must be set before txtAccountNr.Text is assigned, because that
         ' assignment runs the prefix check in txtAccountNr_TextChanged.
         strParentAccount = ParentUIO.Fields("Account").ToString

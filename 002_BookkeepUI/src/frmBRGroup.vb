@@ -215,7 +215,7 @@ Public Class frmBRGroup
         If OID = "O1000100" Then
             If sParameters = "" Then sParameters = CStr(BCObjectUIO.Fields("Parameters"))
             If Len(sParameters) > 0 Then
-                With BCMainUI.GetObjectUIOtemp("O0001612").GetBCObjectList()
+                With BCMainUI.GetObjectUIOtemp("O0001612").GetBCObjectList("")
                     If .ErrCode <> 0 Then Exit Sub
                     rws = .Ds.Tables(0).Rows
                 End With
@@ -527,7 +527,7 @@ Public Class frmBRGroup
     Private Sub btnNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNew.Click
         ' The new object inherits GroupFlag, ParentID and OType, so it is created in the same
         ' place as the current one.
-        Dim objNew As OperGroupUIO = CType(BCObjectUIO.GetBCObject(), OperGroupUIO)
+        Dim objNew As OperGroupUIO = CType(BCObjectUIO.GetBCObject(""), OperGroupUIO)
         Dim strOIDR As String
         With BCObjectUIO.Fields
             objNew.Fields.Item("GroupFlag") = .Item("GroupFlag")

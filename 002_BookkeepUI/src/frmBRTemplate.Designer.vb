@@ -28,7 +28,7 @@ Partial Class frmBRTemplate
         Me.ColumnHeader3 = New System.Windows.Forms.ColumnHeader
         Me.gbBRDetails = New System.Windows.Forms.GroupBox
         Me.txtFactor = New BCBaseViews.BCTextBoxWithLabel
-        Me.BRDetails = New BookkeepUI.ucBRDetails
+        Me.BRDetails = New BookkeepUI.ucBRTemplateDetails
         Me.mnuTemplate = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuAdd = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuDelete = New System.Windows.Forms.ToolStripMenuItem
@@ -219,7 +219,7 @@ Partial Class frmBRTemplate
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
     Friend WithEvents gbBRDetails As System.Windows.Forms.GroupBox
-    Friend WithEvents BRDetails As BookkeepUI.ucBRDetails
+    Friend WithEvents BRDetails As BookkeepUI.ucBRTemplateDetails
     Friend WithEvents txtFactor As BCBaseViews.BCTextBoxWithLabel
     Friend WithEvents mnuTemplate As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mnuAdd As System.Windows.Forms.ToolStripMenuItem

@@ -201,3 +201,11 @@ Public Class ucBRCommonDetails
         RaiseEvent ValueChanged(sender, e)
     End Sub
 End Class
+
+''' <summary>
+''' What the details control edits: a BR line (currencies shown) or a template line.
+''' </summary>
+Public Enum enumBRDetailType
+    enumBR
+    enumBRTemplate
+End Enum

@@ -13,7 +13,7 @@ Public Class ucCashJournalSettings
     ''' Always returns True and the setter discards its value, so this tab never reports a missing
     ''' required value.
     ''' </summary>
-    Public Property IsAllRequiredValueSetted As Boolean Implements BCReport3UI.IAdditionalSettings.IsAllRequiredValueSetted
+    Public Property IsAllRequiredValueSetted As Boolean Implements BCReport3UI.ICommonSettings.IsAllRequiredValueSetted
         Get
             Return True
         End Get

@@ -8,6 +8,7 @@ Public Enum ErrorCodes
     Success = NoError
     eBONoError = NoError
     OK = NoError
+    NonError = NoError
     ecPermissionOnDelete
     DocumentNoSaveByPaymentExist
     DocumentNoSaveByWrongDocumentDate

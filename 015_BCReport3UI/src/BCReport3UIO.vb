@@ -965,6 +965,7 @@ Partial Public Class BCReport3UIO
         parListBox = parList
         parNumbers = parValue
         parGroupBox = parStoredProcedure
+        LabelValue = parObject
     End Enum
 
     ''' <summary>
@@ -972,7 +973,7 @@ Partial Public Class BCReport3UIO
     ''' culture's date format. In February of a leap year the second part is day 29. Every other
     ''' period type returns an empty string.
     ''' </summary>
-    Public Function GetParameter_PeriodForDate(DateForPeriod As Date, PeriodType As BCReport3UI.PeriodType) As String
+    Public Function GetParameter_PeriodForDate(DateForPeriod As Date, Optional PeriodType As BCReport3UI.PeriodType = BCReport3UI.PeriodType.MonthCurrent) As String
         Select Case PeriodType
             Case BCReport3UI.PeriodType.MonthCurrent
                 Return String.Format("{0}_{1}", New Date(DateForPeriod.Year, DateForPeriod.Month, 1), New Date(DateForPeriod.Year, DateForPeriod.Month, System.DateTime.DaysInMonth(DateForPeriod.Year, DateForPeriod.Month)))

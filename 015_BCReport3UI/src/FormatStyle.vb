@@ -10,4 +10,6 @@ Public Enum FormatStyle
     ''' applied only between rows
     ''' </summary>
     DetailFormat
+    ' Name the journals use for total lines formatted across the whole row.
+    TotallineStyle = FullRowFormat
 End Enum

@@ -1332,6 +1332,11 @@ Public Class BCMainUI
     Public Overridable Function GetObjectUIOWithErrors(ByVal OIDR As String) As DalriVan.BCObjectUIOResult Implements DalriVan.IBCMainUI.GetObjectUIOWithErrors
         Return GetObjectUIOWithErrors(OIDR, String.Empty, False)
     End Function
+
+    ' Name the bookkeeping module uses for GetObjectUIOWithErrors.
+    Public Function GetBCObjectUIOWithErrors(ByVal OIDR As String) As DalriVan.BCObjectUIOResult
+        Return GetObjectUIOWithErrors(OIDR)
+    End Function
 #Region "Authorization"
     Public Shared Property maximumConnectionCount As Integer = 0
     Public Shared Property IsAvailableMultiConnectionMode As Boolean = False

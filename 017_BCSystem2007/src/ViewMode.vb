@@ -21,6 +21,8 @@ Partial Public Class ViewMode
         ByDate
         ByFirm
         ByUser
+        Date_ = ByDate : Firm = ByFirm : User = ByUser
+        ViewByDate = ByDate : ViewByFirm = ByFirm : ViewByUser = ByUser
     End Enum
 #End Region
 

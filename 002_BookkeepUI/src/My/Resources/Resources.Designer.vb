@@ -1378,5 +1378,77 @@ Namespace My.Resources
                 Return ResourceManager.GetString("ucBRCommonDetails_UnknownAccount", resourceCulture)
             End Get
         End Property
+        
+        Friend ReadOnly Property conEmailing_DocumentCatalogCommonName() As String
+            Get
+                Return ResourceManager.GetString("conEmailing_DocumentCatalogCommonName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property conGroupTotal() As String
+            Get
+                Return ResourceManager.GetString("conGroupTotal", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Cat_Name_PrintableTemplates() As String
+            Get
+                Return ResourceManager.GetString("con_Cat_Name_PrintableTemplates", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_ColumnSettings_No() As String
+            Get
+                Return ResourceManager.GetString("con_ColumnSettings_No", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_ColumnSettings_Yes() As String
+            Get
+                Return ResourceManager.GetString("con_ColumnSettings_Yes", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Message_Have_not_delete_permission() As String
+            Get
+                Return ResourceManager.GetString("con_Message_Have_not_delete_permission", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Obj_BanksName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_BanksName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Q_Delete() As String
+            Get
+                Return ResourceManager.GetString("con_Q_Delete", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_mnuDelete() As String
+            Get
+                Return ResourceManager.GetString("con_mnuDelete", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_mnuToDeskTop() As String
+            Get
+                Return ResourceManager.GetString("con_mnuToDeskTop", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_mnu_Find() As String
+            Get
+                Return ResourceManager.GetString("con_mnu_Find", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_mnu_GroupNew() As String
+            Get
+                Return ResourceManager.GetString("con_mnu_GroupNew", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

@@ -524,7 +524,7 @@ Module Catalogue
         If dtYearHolidays Is Nothing Then Return Result
         For Each drRow As DataRow In dtYearHolidays.Select("Not DateMoveTo Is NULL")
             If drRow("DateD") >= BCFunctions.DateFirstDay(DatePreview) AndAlso drRow("DateD") <= BCFunctions.DateLastDay(DatePreview) Then
-                Result += Day(CDate(drRow("DateD"))).ToString + ","
+                Result += DateAndTime.Day(CDate(drRow("DateD"))).ToString + ","
             End If
         Next
         Return Result
@@ -539,7 +539,7 @@ Module Catalogue
         If dtYearHolidays Is Nothing Then Return Result
         For Each drRow As DataRow In dtYearHolidays.Select("Not DateMoveTo Is NULL")
             If drRow("DateMoveTo") >= BCFunctions.DateFirstDay(DatePreview) AndAlso drRow("DateMoveTo") <= BCFunctions.DateLastDay(DatePreview) Then
-                Result += Day(CDate(drRow("DateD"))).ToString + ","
+                Result += DateAndTime.Day(CDate(drRow("DateD"))).ToString + ","
             End If
         Next
         Return Result

@@ -2,6 +2,7 @@
 ''' Contract for an order category panel: supplies its control and code, validates, loads, saves and
 ''' clears its data.
 ''' </summary>
+Namespace Global.DalriVan
 Public Interface IOrderCategoryExtention
 
     ReadOnly Property uc() As System.Windows.Forms.UserControl
@@ -24,3 +25,4 @@ Public Interface IOrderCategoryExtention
     Sub RefreshOrderDateFrom(ByVal DateFrom As Date)
 
 End Interface
+End Namespace

@@ -122,7 +122,7 @@ Public Class PersonalHolidaysUIO
         mvarMainBCNode = GetMainNode()
 
         'Setup dataviewuio security
-        mvarSec = BCSystem2007.BCSecurity.CheckPermission("CPersonalHolidays")
+        mvarSec = BCSecurity.CheckPermission("CPersonalHolidays")
 
 
         'Visible buttons

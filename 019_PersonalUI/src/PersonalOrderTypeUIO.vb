@@ -29,7 +29,7 @@ Public Class PersonalOrderTypeUIO
     Public Overloads Overrides Function GetBCObjectList(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
         ' Only the parameter string reaches the base list call. The row itself is passed as
         ' Nothing.
-        GetBCObjectList = MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params, Nothing)
+        GetBCObjectList = MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params)
     End Function
 
     Overloads Function GetBCObjectListParemeters(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BCParameters Implements DalriVan.IAsyncGetObjectListParameters.GetBCObjectListParemeters
@@ -106,7 +106,7 @@ Public Class PersonalOrderTypeUIO
         mvarClickedDataRow = CType(BCTreeViewNode.Row, DataRow)
         mvarClickedBCNodeParent = CType(mvarClickedBCNode.Parent, BCViews.BCTreeNode)
         mvarMainBCNode = GetMainNode()
-        mvarSec = BCSystem2007.BCSecurity.CheckPermission("CPersonalOrderTypes")
+        mvarSec = BCSecurity.CheckPermission("CPersonalOrderTypes")
         ' i is the insert position, so the entries land at the top of mnuMain in this order, ahead
         ' of the entries already there.
         Dim i As Integer = 0

@@ -140,7 +140,7 @@ Public Class PersonalTimeCodeUIO
         mvarMainBCNode = GetMainNode()
 
         'Setup dataviewuio security
-        mvarSec = BCSystem2007.BCSecurity.CheckPermission("CPersonalTimeTableCodes")
+        mvarSec = BCSecurity.CheckPermission("CPersonalTimeTableCodes")
 
         'Are there indication types?
         Dim lTimeIndicationExists As Boolean = Properties("GetPersonalTimeIndications", String.Empty).Table.Rows.Count > 0

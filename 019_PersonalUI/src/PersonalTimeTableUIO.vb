@@ -30,7 +30,7 @@ Public Class PersonalTimeTableUIO : Inherits BCSystem2007.BCObjectUIO
     Dim mvarSec As BCSystem2007.BCSecurity.BCPermission 'Csecurity for given root 
 
     Public Overrides Function GetBCObjectList(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
-        Dim Result As BOResult = MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params, Nothing)
+        Dim Result As BOResult = MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params)
         Return Result
     End Function
 

@@ -105,7 +105,7 @@ Public Class PersonalUIO
         Return _BCObjectUIO
     End Function
 
-    Public Function GetBCObject(ByVal OIDR As String, ByVal CheckPermission As Boolean, Optional ByVal boolWithoutDependedSources As Boolean = False) As BCObjectUIO
+    Public Overloads Function GetBCObject(ByVal OIDR As String, ByVal CheckPermission As Boolean, Optional ByVal boolWithoutDependedSources As Boolean = False) As BCObjectUIO
 
         Dim _BCObjectUIO As New PersonalUIO
 
@@ -473,7 +473,7 @@ Public Class PersonalUIO
 
     Private _PrintableDocumentTags As BCSystem2007.documentTags
 
-    Default Public Overrides ReadOnly Property PrintableDocumentTags(Optional IsOnlyDescription As Boolean = False) As BCSystem2007.documentTags
+    Public Overrides ReadOnly Property PrintableDocumentTags(Optional IsOnlyDescription As Boolean = False) As BCSystem2007.documentTags
         Get
             If _PrintableDocumentTags Is Nothing Then
                 _PrintableDocumentTags = MyBase.PrintableDocumentTags(IsOnlyDescription)

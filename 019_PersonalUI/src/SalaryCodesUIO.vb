@@ -9,7 +9,7 @@ Public Class SalaryCodesUIO
 
 #Region " BCObjectUIO Functions "
 
-    Public Overrides Function GetBCObject(ByVal OIDR As String, Optional ByVal OType As String = "", Optional ByVal boolWithoutDependedSources As Boolean = False) As BCObjectUIO
+    Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, ByVal boolWithoutDependedSources As Boolean) As BCObjectUIO
         Dim BO As New SalaryCodesUIO()
 
         With BO

@@ -271,7 +271,7 @@ Public Class ScheduleUIO
         mvarClickedBCNodeParent = mvarClickedBCNode.Parent
 
         ' Permissions are checked again each time the menu opens.
-        mvarSec = BCSystem2007.BCSecurity.CheckPermission("CPersonalSchedules")
+        mvarSec = BCSecurity.CheckPermission("CPersonalSchedules")
 
         Dim intMenuIndex As Integer = 0
         ' A schedule node gets desktop, new, a separator and delete at the top of the menu; any

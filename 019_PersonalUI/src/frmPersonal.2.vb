@@ -3,7 +3,7 @@ Partial Public Class frmPersonal
 
 #Region "Darbuotojo kortelė"
 
-    Private Sub frmPersonal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmPersonal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' With update rights, the general right is replaced by the department right. Each flag is
         ' then OR-ed with the right of the employee's own department, or with "CPersonal" when no
         ' department is set. Without update rights, the "CPersonalRights" permission is used

@@ -246,12 +246,12 @@ Partial Class frmPersonal
                 .AddColumn("OrderDate", "Įsakymo data", HorizontalAlignment.Center, 80, , "d")
                 .AddColumn("OrderNumber", "Įsakymo numeris", HorizontalAlignment.Left, 80)
                 .AddColumn("OrderName", "Įsakymo pavadinimas", HorizontalAlignment.Left, 170)
-                .AddColumn("ValidityPeriod", "Duomenų galiojimo laikotarpis", HorizontalAlignment.Left, 130, , AddressOf ColumnCoverter_ValidityPeriod)
-                .AddColumn("Salary", "Atlyginimas", HorizontalAlignment.Right, 60, , AddressOf ColumnCoverter_Salary)
-                .AddColumn("PersonalTitle", "Pareigos", HorizontalAlignment.Left, 170, , AddressOf ColumnCoverter_OtherFields)
-                .AddColumn("DepartmentName", "Skyrius", HorizontalAlignment.Left, 100, , AddressOf ColumnCoverter_OtherFields)
-                .AddColumn("TimeNormName", "Darbo grafiko šablonas", HorizontalAlignment.Left, 170, , AddressOf ColumnCoverter_OtherFields)
-                .AddColumn("UserGroupName", "Personalo grupė", HorizontalAlignment.Left, 150, , AddressOf ColumnCoverter_OtherFields)
+                .AddColumn("ValidityPeriod", "Duomenų galiojimo laikotarpis", HorizontalAlignment.Left, 130, True, AddressOf ColumnCoverter_ValidityPeriod)
+                .AddColumn("Salary", "Atlyginimas", HorizontalAlignment.Right, 60, True, AddressOf ColumnCoverter_Salary)
+                .AddColumn("PersonalTitle", "Pareigos", HorizontalAlignment.Left, 170, True, AddressOf ColumnCoverter_OtherFields)
+                .AddColumn("DepartmentName", "Skyrius", HorizontalAlignment.Left, 100, True, AddressOf ColumnCoverter_OtherFields)
+                .AddColumn("TimeNormName", "Darbo grafiko šablonas", HorizontalAlignment.Left, 170, True, AddressOf ColumnCoverter_OtherFields)
+                .AddColumn("UserGroupName", "Personalo grupė", HorizontalAlignment.Left, 150, True, AddressOf ColumnCoverter_OtherFields)
             End With
         End If
 

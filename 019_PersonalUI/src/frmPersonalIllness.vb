@@ -114,14 +114,14 @@ Public Class frmPersonalIllness
             ' The day lists hold day numbers for CalcDate's month, so they must be rebuilt when
             ' the second day falls in a new month. GetYearHolidays refetches only when the year
             ' changes.
-            If i = 1 And Day(CalcDate) = 1 Then
+            If i = 1 And DateAndTime.Day(CalcDate) = 1 Then
                 GetYearHolidays(CalcDate)
                 strHolidays = Catalogue.GetAllHolidayList(dtYearHolidays, CalcDate)
                 strDayForMoveToWorkDay = Catalogue.GetWorkDaysMovedToList(dtYearHolidays, CalcDate)
                 strDayForMoveToRestDay = Catalogue.GetRestDaysMovedToList(dtYearHolidays, CalcDate)
             End If
             ' Commas on both sides stop day 1 from matching inside 11 or 21.
-            sDay = "," & Day(CalcDate).ToString & ","
+            sDay = "," & DateAndTime.Day(CalcDate).ToString & ","
             If InStr(1, strHolidays, sDay) = 0 Then
                 ' With Sunday as the first day, Weekday returns 1 for Sunday and 7 for Saturday,
                 ' matching these enum values. A weekend day counts only when moved to a working

@@ -299,7 +299,7 @@ Public Class frmPersonalOrderType
 
     Private Sub FillAutonumber()
 
-        BcAutoNumber.BCObjectUIO() = BCObjectUIO
+        BcAutoNumber.BCObjectUIO = BCObjectUIO
         With BCObjectUIO.Fields
             ' Null numeric settings become 0, and a null start date becomes today.
             If .IsNull("ANCycle") Then

@@ -1,5 +1,5 @@
 Imports BCSystem2007
-Imports DalriVan.IBCSettings
+Imports conSaveSettings = DalriVan.IBCSettings.conSaveSettings
 
 ''' <summary>
 ''' Settings panel for the personnel module; every value is read from and saved to the

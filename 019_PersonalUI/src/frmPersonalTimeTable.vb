@@ -16,7 +16,7 @@ Public Class frmPersonalTimeTable
     ''' Read once per form. CreateTimeTable and UpdateTableMembersByContractsChanges can switch it
     ''' off for the rest of the form's life.
     ''' </summary>
-    Private _IsSchedulesUsed As Boolean = BCSettings.GetBCSettings("O0100100", "IsSchedulesUsed", "0") = 1
+    Private _IsSchedulesUsed As Boolean = BCSystem.BCSettings.GetBCSettings("O0100100", "IsSchedulesUsed", "0") = 1
 
     Private _dtTimeCodes As DataTable
     Private _dtSalaryPersonalNorms As DataTable
@@ -343,7 +343,7 @@ Public Class frmPersonalTimeTable
             ' WorkTimeCheck_MonthCount: 0 or unparsable adds no check columns. 1 adds a
             ' single-month column. More shows a month span, for example beginning month 4 with
             ' count 3 gives "4 - 6 mėn.".
-            Integer.TryParse(BCSettings.GetBCSettings("O0100100", "WorkTimeCheck_MonthCount", "0"), intMonthCount)
+            Integer.TryParse(BCSystem.BCSettings.GetBCSettings("O0100100", "WorkTimeCheck_MonthCount", "0"), intMonthCount)
 
 
             If intMonthCount = 0 Then Exit Sub
@@ -668,7 +668,7 @@ Public Class frmPersonalTimeTable
         Dim objExportUIO As IExportUIO = Me.BCMainUI.GetObjectUIOtemp("O0005000", False)
         Dim strTemplateOIDR As String
 
-        strTemplateOIDR = BCSettings.GetBCSettings("O0100100", "PersonalTimeTableTemplate", String.Empty)
+        strTemplateOIDR = BCSystem.BCSettings.GetBCSettings("O0100100", "PersonalTimeTableTemplate", String.Empty)
         ' A value shorter than 9 characters holds no template ID, so the user picks a template.
         ' Cancelling the pick exits.
         If strTemplateOIDR.Length < 9 Then
@@ -1890,7 +1890,7 @@ Public Class frmPersonalTimeTable
 
         objBOResult = Me.BCObjectUIO.BCMainUI.Properties("DO0110100_GetSchedule", _
                                                           String.Format("'{0}',{1},'{2}'", Me.dtpDate.Value.ToLastDateOfMounth.ToShortDateString, _
-                                                                        Me.txtDepartment.SelectedRow("ID").ToString, BCSettings.UserSettings.Name))
+                                                                        Me.txtDepartment.SelectedRow("ID").ToString, BCSystem.BCSettings.UserSettings.Name))
 
         If objBOResult.ErrCode <> 0 Then
             BCMainUI.MessageError(objBOResult.ErrDescription)

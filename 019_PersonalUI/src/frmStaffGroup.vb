@@ -82,7 +82,7 @@ Public Class frmStaffGroup
     End Sub
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        Dim objObjectUIO As BCSystem2007.BCObjectUIO = BCSystem2007.BCObjectUIO.GetBCObject("")
+        Dim objObjectUIO As BCSystem2007.BCObjectUIO = BCObjectUIO.GetBCObject("")
         ' Kept before BCObjectUIO is replaced, so the desktop entry for the old object can be
         ' swapped for the new one.
         Dim strOIDR As String = BCObjectUIO.OIDR

@@ -45,7 +45,7 @@ Public Class frmStaffPretender
         BOResult = BCObjectUIO.Save(Nothing)
 
         ' On failure the dialog stays open with the entered data, and DialogResult is left unset.
-        If BOResult.ErrCode <> DalriVan.enumBOErrorType.OK Then
+        If BOResult.ErrCode <> DalriVan.ErrorCodes.OK Then
             BCSystem2007.BCMainUI.MessageError(BOResult.ErrDescription)
 
             Exit Sub

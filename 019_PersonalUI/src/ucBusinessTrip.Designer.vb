@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ucBusinessTrip
-    Inherits BCBaseViews.BCBaseControl
+    Inherits BCViews.BCBaseUCSimple
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

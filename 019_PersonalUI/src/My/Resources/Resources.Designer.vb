@@ -1719,5 +1719,41 @@ Namespace My.Resources
                 Return CType(obj, System.Drawing.Icon)
             End Get
         End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Spausdinami dokumentai ir šablonai.
+        '''</summary>
+        Friend ReadOnly Property con_Cat_Name_PrintableDocumentsAndTemplates() As String
+            Get
+                Return ResourceManager.GetString("con_Cat_Name_PrintableDocumentsAndTemplates", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Ataskaitos.
+        '''</summary>
+        Friend ReadOnly Property con_Obj_ReportsName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_ReportsName", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Žinynai.
+        '''</summary>
+        Friend ReadOnly Property con_obj_ReferencesName() As String
+            Get
+                Return ResourceManager.GetString("con_obj_ReferencesName", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Ar tikrai norite ištrinti?{0}{1}.
+        '''</summary>
+        Friend ReadOnly Property con_Q_Delete() As String
+            Get
+                Return ResourceManager.GetString("con_Q_Delete", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

@@ -13,6 +13,24 @@ Public Enum enumTradeOperationCommonType
 End Enum
 
 ''' <summary>
+''' VATIndication of a BR line made from a trade document: no VAT, the trade sum, or the VAT sum.
+''' </summary>
+Public Enum enumVATRegister
+    VATNone = 0
+    VATPayament = 1
+    OtherVATPayament = 2
+    SaleVAT = OtherVATPayament
+End Enum
+
+''' <summary>
+''' TradeOperationType of a BR line made from a sale or a purchase document.
+''' </summary>
+Public Enum enumTradeOperationType
+    Betarifinisoperacijossaskaitosfaktura = 1
+    ACCOUNT12 = 2
+End Enum
+
+''' <summary>
 ''' The BR lines of one operation (table "BR") with their addressees ("BRProperties") and
 ''' currencies ("BRCurrency").
 ''' </summary>

@@ -8,6 +8,12 @@ Public Class BROperTypes
         Public Property Type As String
         Public Property FOIDR As String
         Public Property ShowString As String
+        ''' <summary>The object type of FOIDR: its first eight characters.</summary>
+        Public ReadOnly Property FOID As String
+            Get
+                Return Left(FOIDR, 8)
+            End Get
+        End Property
     End Class
 End Class
 

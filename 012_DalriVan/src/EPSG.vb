@@ -11,6 +11,11 @@ Public Class BOResult
     Public Property Row As DataRow
     ''' <summary>The no-error code under the names some parts use.</summary>
     Public Const RES_SUCCEEDED As Integer = ErrorCodes.NoError
+    Public Const conErr_NoError As Integer = ErrorCodes.NoError
+    Public Enum errCodes
+        NoErrors = ErrorCodes.NoError
+        OtherError = -1
+    End Enum
     Public Enum enumBOErrorCode
         OK = ErrorCodes.NoError
     End Enum

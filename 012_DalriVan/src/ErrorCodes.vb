@@ -24,4 +24,13 @@ Public Enum ErrorCode
     ERROR_NOT_ERROR = ErrorCodes.NoError
     ERROR_NO_RIGTS = ErrorCodes.ecPermissionOnDelete
     ERROR_ID_NOT_DEFINED = 16
+    Ok = ErrorCodes.NoError
+End Enum
+
+''' <summary>
+''' A BOResultCommon code: 0 passes, 4 is a warning that still lets the caller go on.
+''' </summary>
+Public Enum BOResultErrCode
+    OK = ErrorCodes.NoError
+    Warning = 4
 End Enum

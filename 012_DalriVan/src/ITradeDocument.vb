@@ -22,5 +22,21 @@ Public Interface ITradeDocument
   Sub AdditionalAddressee_Add(ByVal FOIDR As String, ByVal ShowString As String, Optional ByVal TargetRowGUID As String = "")
   Function AdditionalAddressee_Get(ByVal FOIDR As String) As BROperTypes.structBRProperty()
   Function AdditionalAddressee_IsExist(ByVal FOIDR As String) As Boolean
+  Function AdditionalAddressee_GetFromBROper(ByVal FOID As String) As System.Data.DataRow()
+  Function CheckContractSum() As BOResultCommon
+  Function TradeDocumentInicialization(Optional ByVal dtDocumentDate As DateTime = Nothing) As BOResult
+  Function GetIconKey() As BCIcons
+  ReadOnly Property DocumentCurrencyCode() As String
+  Function TagConverter_CurrencyAndRate(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_DocumentInfo(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_DocumentSums(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_DocumentSumsInText(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_DocumentSumInTextInBaseCurrency(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_DocumentAmount(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_DocumentAmountInText(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_Nr(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_SerialsWithNewLine(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_Serials(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
+  Function TagConverter_SerialsSN(ByVal FieldName As String, ByVal Params As Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As String
 
 End Interface

@@ -23,6 +23,7 @@ Partial Public Class ViewMode
         ByUser
         Date_ = ByDate : Firm = ByFirm : User = ByUser
         ViewByDate = ByDate : ViewByFirm = ByFirm : ViewByUser = ByUser
+        egDATE = ByDate : egFIRM = ByFirm : egUSER = ByUser
     End Enum
 #End Region
 

@@ -5,13 +5,6 @@ Partial Public Class DocumentsUIO
     Inherits BCObjectUIO
     Implements ITradeDocument
 
-    Public Structure AutonumberResult
-
-        Public ErrCode As Integer
-        Public ErrDescription As String
-        Public AutoNumber As String
-    End Structure
-
     Protected Friend Structure SumCash
         Public sumWithVAT As Decimal
         Public priceWithVAT As Decimal
@@ -98,7 +91,7 @@ Public Class DocumentOfferUIO
         If BOResult.ErrCode = 0 Then BOResult = PrepareDocumentHeaderForSave()
 
         If BOResult.ErrCode = 0 And boolWithBROper Then
-            BOResult = BROper.Save(, Sqltr)
+            BOResult = BROper.Save(Nothing, Sqltr)
             ' Error code 4 from the operation save is not treated as failure here: the operation
             ' is re-read and the document save goes on.
             If BOResult.ErrCode = 0 OrElse BOResult.ErrCode = 4 Then
@@ -125,7 +118,7 @@ Public Class DocumentOfferUIO
             ' operation is saved a second time. For ID 25 it becomes "O100010025".
             CType(Me.BROper, BCSystem2007.BCObjectUIO).Fields.Item("FOIDR") = "O1000100" & Fields.Item("ID").ToString
 
-            BOResult = BROper.Save(, Sqltr)
+            BOResult = BROper.Save(Nothing, Sqltr)
         End If
 
         If BOResult.ErrCode = 0 Then

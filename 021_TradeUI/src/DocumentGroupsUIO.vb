@@ -446,7 +446,7 @@ Public Class DocumentGroupsUIO
             ' Single quotes are doubled so the search text stays inside its SQL string literal.
             ' This call bypasses GetParameters and uses its own three-value list.
             Params = String.Format("'','{0}','{1}'", .FindString.Replace("'", "''"), BCSettings.UserSettings.Name)
-            boResult = MyBase.GetBCObjectList(Params, Nothing)
+            boResult = MyBase.GetBCObjectList(Params)
             With boResult
                 ' A failed search closes quietly with no message.
                 If Not .ErrCode = 0 Then
@@ -903,7 +903,7 @@ Public Class DocumentGroupsUIO
     End Sub
 
 
-    Public Sub FillViewSending(ByVal View As Object, ByVal ds As System.Data.DataSet) Implements DalriVan.IBCCommonExtenderView.FillView
+    Public Sub FillViewSending(ByVal View As Object, ByVal ds As System.Data.DataSet)
         Dim listView1 As BCBaseViews.BCListView = View
 
         ' The second table must be named "Details" to match DependentTableName set in AddColumns.

@@ -4,12 +4,12 @@ Imports BCViews.BCListViewSubItems
 Imports BCWPFControls
 Imports System.Runtime.CompilerServices
 
-Friend Class DocumentOrderView
+Public Class DocumentOrderView
     Inherits BCViews.BCBaseUC
 
     Protected _DocumentUIO As DocumentsUIO
     Protected tblCurrency As DataTable
-    Private mDocumentSecurity As BCSystem2007.BCSecurity.BCPermissionShort
+    Protected mDocumentSecurity As BCSystem2007.BCSecurity.BCPermissionShort
 
     'Document totals
     Protected SumWithoutDiscount As Decimal
@@ -243,9 +243,9 @@ Friend Class DocumentOrderView
         Dim decDiscountPercent As Decimal
 
         If IsShowDocumentInCurrency() Then
-            SumTotal = _DocumentUIO.getTotalSum
+            SumTotal = _DocumentUIO.getTotalSum(False)
         Else
-            SumTotal = _DocumentUIO.getTotalSumInBaseCurrency
+            SumTotal = _DocumentUIO.getTotalSumInBaseCurrency(False)
         End If
 
         intSumWithoutDiscount = SumTotal
@@ -666,7 +666,7 @@ Friend Class DocumentOrderView
         mnuBROperation.Enabled = Not boolNew AndAlso CType(BCObjectUIO, DocumentsUIO).BROper IsNot Nothing
     End Sub
 
-    Private Sub mnuBROperation_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBROperation.Click
+    Protected Friend Overridable Sub mnuBROperation_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBROperation.Click
         DirectCast(BCObjectUIO, DocumentsUIO).BROper.ShowBROperModal()
     End Sub
 

@@ -72,7 +72,7 @@ Public Class DocumentReturnPurchaseView
 			e.Item.ImageKey = "Service"
 		End If
 	End Sub
-	Private Sub lvwGoods_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwGoods.MouseDoubleClick
+	Private Sub lvwGoods_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 		If lvwGoods.SelectedItems.Count > 0 Then
 			EditGood(lvwGoods.SelectedItems(0).Tag)
 		End If

@@ -123,7 +123,7 @@ Public Class DocumentReturnSaleUIO
 		If Not Row.IsNull("VATDifference") Then VATDifference = CType(Row("VATDifference"), Decimal)
 
 		Dim ts = (From p1 In Me.GetDocumentMainTable.Select Group By VatFactor = p1("VatFactor") _
-				Into Group, VATFlag = Max(CType(p1("VATFlag"), Boolean)), _
+				Into Group, VATFlag = Max(If(CBool(p1("VATFlag")), 1, 0)), _
 				SumReturnTotal = Sum(CType(p1("SumaReturn"), Decimal)), _
 				SumWithVATTotal = Sum(CType(p1("SumAWithVAT"), Decimal)), _
 				SumABaseCurrency = Sum(CType(p1("SumAReturnBaseCurrency"), Decimal)) _

@@ -403,6 +403,12 @@ Partial Public Class DocumentsUIO
             mvarBROper = value
         End Set
     End Property
+    ''' <summary>BROper under the name the older document forms use.</summary>
+    Public ReadOnly Property BROperUIO(Optional ByVal boolRefresh As Boolean = False) As BROperUIO
+        Get
+            Return BROper(boolRefresh)
+        End Get
+    End Property
 
     Protected Friend Function DocumentBRTemplatesView(Optional ByVal Filter As String = "") As DataView
         ' mvarTemplatesView exists only after DocumentBRTemplatesTable has run once.

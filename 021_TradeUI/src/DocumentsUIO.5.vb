@@ -58,44 +58,44 @@ Partial Public Class DocumentsUIO : Inherits BCSystem2007.BCObjectUIO
 
         ' Several tags share one converter, so keep each FieldName spelled exactly as it is
         ' unless that converter is changed with it.
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Name, .FieldName = "Name", .Converter = New tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Code, .FieldName = "Code", .Converter = New tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_VATCode, .FieldName = "VATCode", .Converter = New tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Address, .FieldName = "Address", .Converter = New tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Telephone, .FieldName = "Tel", .Converter = New tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_PostCode, .FieldName = "PostCode", .Converter = New tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Fax, .FieldName = "Fax", .Converter = New tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Email, .FieldName = "email", .Converter = New tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Name, .FieldName = "Name", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Code, .FieldName = "Code", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_VATCode, .FieldName = "VATCode", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Address, .FieldName = "Address", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Telephone, .FieldName = "Tel", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_PostCode, .FieldName = "PostCode", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Fax, .FieldName = "Fax", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Client_Email, .FieldName = "email", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Client)}) 'IAt3
         citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Series, .FieldName = "Serija"}) 'IAt3
         citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Number, .FieldName = "Number"}) '  IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_NumberAndSeries, .FieldName = "FullNumber", .Converter = New tagValueConverter(AddressOf TagConverter_Document)}) '  IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_NumberAndSeries, .FieldName = "FullNumber", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_Document)}) '  IAt3
         ' Format "d" prints the short date pattern of the current culture.
         citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Date, .FieldName = "Date", .Format = "d"}) 'IAt3
         citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Info, .FieldName = "Info"}) 'IAt3
         citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Pay_Date, .FieldName = "PayDate", .Format = "d"}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Header, .FieldName = "Header", .Converter = New tagValueConverter(AddressOf TagConverter_HeaderFooter)}) '  IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Footer, .FieldName = "Footer", .Converter = New tagValueConverter(AddressOf TagConverter_HeaderFooter)}) '  IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Sum, .FieldName = "Suma", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT, .FieldName = "SumaWithWAT", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVATEUR, .FieldName = "SumaEUR", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVATX, .FieldName = "SumaX", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVATInBaseCurrency, .FieldName = "SumaInBaseCurrency", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Currency, .FieldName = "CurrencyCode", .Converter = New tagValueConverter(AddressOf TagConverter_CurrencyAndRate)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_CurrencyX, .FieldName = "CurrencyCodeX", .Converter = New tagValueConverter(AddressOf TagConverter_CurrencyAndRate)}) '        IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_CurrencyRate, .FieldName = "CurrencyRate", .Converter = New tagValueConverter(AddressOf TagConverter_CurrencyAndRate)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_CurrencyAndRate, .FieldName = "CurrrencyAndRate", .Converter = New tagValueConverter(AddressOf TagConverter_CurrencyAndRate)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT_Text_In_Base_Currency, .FieldName = "SumaTInBaseCurrency", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSumInTextInBaseCurrency)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Sum_Text, .FieldName = "SumaT", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT_Text, .FieldName = "SumaTWithVAT", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT_Text_RU, .FieldName = "SumaT_RU", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT_Text_EN, .FieldName = "SumaT_EN", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Header, .FieldName = "Header", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_HeaderFooter)}) '  IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Footer, .FieldName = "Footer", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_HeaderFooter)}) '  IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Sum, .FieldName = "Suma", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT, .FieldName = "SumaWithWAT", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVATEUR, .FieldName = "SumaEUR", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVATX, .FieldName = "SumaX", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVATInBaseCurrency, .FieldName = "SumaInBaseCurrency", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Currency, .FieldName = "CurrencyCode", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_CurrencyAndRate)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_CurrencyX, .FieldName = "CurrencyCodeX", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_CurrencyAndRate)}) '        IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_CurrencyRate, .FieldName = "CurrencyRate", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_CurrencyAndRate)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_CurrencyAndRate, .FieldName = "CurrrencyAndRate", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_CurrencyAndRate)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT_Text_In_Base_Currency, .FieldName = "SumaTInBaseCurrency", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSumInTextInBaseCurrency)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Sum_Text, .FieldName = "SumaT", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT_Text, .FieldName = "SumaTWithVAT", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT_Text_RU, .FieldName = "SumaT_RU", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_SumWithVAT_Text_EN, .FieldName = "SumaT_EN", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
         ' IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Amount, .FieldName = "Amount", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Amount_Text, .FieldName = "AmountT", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_VAT_Factor, .FieldName = "VATFactor", .Converter = New tagValueConverter(AddressOf TagConverter_VATFactor)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_VAT_Sum, .FieldName = "VAT", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Manager, .FieldName = "ManagerName", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentInfo)}) 'IAt3
-        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Manager_Title, .FieldName = "ManagerTitleName", .Converter = New tagValueConverter(AddressOf TagConverter_DocumentInfo)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Amount, .FieldName = "Amount", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Amount_Text, .FieldName = "AmountT", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSumsInText)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_VAT_Factor, .FieldName = "VATFactor", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_VATFactor)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_VAT_Sum, .FieldName = "VAT", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentSums)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Manager, .FieldName = "ManagerName", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentInfo)}) 'IAt3
+        citmPlainTags.Add(New documentTag With {.Description = My.Resources.conTAG_Document_Manager_Title, .FieldName = "ManagerTitleName", .Converter = New BCSystem2007.tagValueConverter(AddressOf TagConverter_DocumentInfo)}) 'IAt3
 
         ' The key "O1000100" is also what the getter checks before skipping a rebuild.
         ' plainTagsRow binds every plain tag to the current Row, and a tag with no Converter

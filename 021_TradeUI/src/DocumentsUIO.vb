@@ -335,7 +335,7 @@ Partial Public Class DocumentsUIO
 
     'BOUIT-2316
     Public Overridable Function CreateNewDocument(ByVal ExistingDocumentOIDR As String, _
-        ByVal TargetGroupOIDR As String) As DalriVan.BOResultCommon
+        ByVal TargetGroupOIDR As String) As DalriVan.BOResultCommon Implements ITradeDocument.CreateNewDocument
 
         Dim ExistingDocumentUIO As DocumentsUIO
         Dim iResult As New DalriVan.BOResultCommon
@@ -384,7 +384,7 @@ Partial Public Class DocumentsUIO
 
 
     Public Overridable Function CreateNewDocument(ByVal ExistingDocumentOIDR As String, _
-                ByVal TargetGroupOIDR As String, ByVal TargetLocationOIDR As String) As DalriVan.BOResultCommon
+                ByVal TargetGroupOIDR As String, ByVal TargetLocationOIDR As String) As DalriVan.BOResultCommon Implements ITradeDocument.CreateNewDocument
 
         Dim iResult As New DalriVan.BOResultCommon
         With iResult
@@ -405,7 +405,7 @@ Partial Public Class DocumentsUIO
 
     End Function
 
-    Public Overridable Function CreateNewDocument(ByVal IExistingDocumentUIO As DalriVan.IBCObjectUIO, ByVal TargetGroupOIDR As String, ByVal TargetLocationOIDR As String) As DalriVan.BOResultCommon
+    Public Overridable Function CreateNewDocument(ByVal IExistingDocumentUIO As DalriVan.IBCObjectUIO, ByVal TargetGroupOIDR As String, ByVal TargetLocationOIDR As String) As DalriVan.BOResultCommon Implements ITradeDocument.CreateNewDocument
 
 
         Dim iResult As New DalriVan.BOResultCommon
@@ -455,7 +455,7 @@ Partial Public Class DocumentsUIO
     ''' the source document's group, and the new document is created with that group's
     ''' DocumentTypeCode.
     ''' </summary>
-    Public Overridable Function CreateNewDocument(ByRef IExistingDocumentUIO As DalriVan.IBCObjectUIO, ByRef ITargetGroupUIO As DalriVan.IBCObjectUIO, ByRef ITargetLocationUIO As DalriVan.IBCObjectUIO, ByRef INewDocument As DalriVan.IBCObjectUIO) As DalriVan.BOResultCommon
+    Public Overridable Function CreateNewDocument(ByRef IExistingDocumentUIO As DalriVan.IBCObjectUIO, ByRef ITargetGroupUIO As DalriVan.IBCObjectUIO, ByRef ITargetLocationUIO As DalriVan.IBCObjectUIO, ByRef INewDocument As DalriVan.IBCObjectUIO) As DalriVan.BOResultCommon Implements ITradeDocument.CreateNewDocument
 
         Dim iResult As New DalriVan.BOResultCommon
 
@@ -505,7 +505,7 @@ Partial Public Class DocumentsUIO
         Return iResult
     End Function
 
-    Public Sub AdditionalAddressee_Add(ByVal FOIDR As String, ByVal ShowString As String, Optional ByVal TargetRowGUID As String = "")
+    Public Sub AdditionalAddressee_Add(ByVal FOIDR As String, ByVal ShowString As String, Optional ByVal TargetRowGUID As String = "") Implements ITradeDocument.AdditionalAddressee_Add
         ' FOIDR values shorter than 8 characters are ignored silently.
         If FOIDR.Length < 8 Then Exit Sub
 

@@ -244,7 +244,7 @@ Partial Public Class frmBuildingObjects
 
     Private Sub mnuGoodToDeskTop_Click( _
     ByVal sender As Object, _
-    ByVal e As EventArgs)
+    ByVal e As EventArgs) Handles mnuGoodToDeskTop.Click
 
         Dim GoodID As Integer = 0
 
@@ -260,7 +260,7 @@ Partial Public Class frmBuildingObjects
 
     Private Sub mnuShowPurchase_Click( _
     ByVal sender As Object, _
-    ByVal e As EventArgs)
+    ByVal e As EventArgs) Handles mnuShowPurchase.Click
 
         Dim DocumentOIDR As String = ""
         If lvwMovement.SelectedItems.Count = 0 Then Exit Sub
@@ -411,14 +411,14 @@ Partial Public Class frmBuildingObjects
 
     Private Sub btnRestFill_Click( _
     ByVal sender As System.Object, _
-    ByVal e As System.EventArgs)
+    ByVal e As System.EventArgs) Handles btnRestFill.Click
 
         FillRest()
     End Sub
 
     Private Sub btnRestPrint_Click( _
     ByVal sender As System.Object, _
-    ByVal e As System.EventArgs)
+    ByVal e As System.EventArgs) Handles btnRestPrint.Click
 
         Dim frmRep As rptReport
         Dim Report As rptBuildingObjectRest

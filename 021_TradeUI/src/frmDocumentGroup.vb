@@ -207,7 +207,7 @@ Public Class frmDocumentGroup
                 Else
                     ' Left-pads the number with zeros to the template width, e.g. width 5 and
                     ' number 42 give "0000042", whose last 5 characters are "00042".
-                    Return Strings.Right(StrDup(Val(mANTemplate), "0") & mAutoNumber.ToString, Val(mANTemplate))
+                    Return Strings.Right(StrDup(CInt(Val(mANTemplate)), "0") & mAutoNumber.ToString, Val(mANTemplate))
                 End If
             Case conAN_KEY_PREFIX
                 Return mPrefix
@@ -418,7 +418,7 @@ Public Class frmDocumentGroup
             .Item("ANGroupBy") = cmbGroupBy.SelectedIndex
             .Item("ANCycle") = cmbCycle.SelectedIndex
             .Item("ANTemplate") = _
-                StrDup(Val(txtANTemplate.Text), "0")
+                StrDup(CInt(Val(txtANTemplate.Text)), "0")
             For Each item In clbAutoNumber.CheckedItems
                 If autoNumber.Length > 0 Then
                     autoNumber += conDelimiter
@@ -542,7 +542,7 @@ Public Class frmDocumentGroup
         ValidateInput()
     End Sub
 
-    Private Sub AutonumberControl_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMinimal.TextChanged, txtPrefix.TextChanged, txtANTemplate.TextChanged, chbUserPrefInSN.CheckedChanged, cmbGroupBy.TextChanged, cmbCycle.TextChanged
+    Private Sub AutonumberControl_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMinimal.TextChanged, txtPrefix.TextChanged, txtANTemplate.TextChanged, chbUserPrefInSN.CheckedChanged, chbUserPrefInSN.TextChanged, cmbGroupBy.TextChanged, cmbCycle.TextChanged
         If boolChanging Then Exit Sub
         ValidateInput()
         UpdateExample()

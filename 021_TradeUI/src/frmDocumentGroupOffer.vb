@@ -29,7 +29,7 @@ Public Class frmDocumentGroupOffer
     End Sub
 
 
-    Private Sub txtVATValue_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtVATValue_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVATvalue.TextChanged
         If Me.boolChanging Then Return
         ValidateInput()
     End Sub

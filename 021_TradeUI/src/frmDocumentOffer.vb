@@ -669,7 +669,7 @@ Friend Class frmDocumentOffer
     End Sub
 
     Private Sub CreateNewDocumentWithCopy(ByVal Row As DataRow)
-        Dim m_Document As DocumentSale
+        Dim m_Document As DocumentSaleUIO
         Dim doc2add As BCSystem2007.BCObjectUIO
         Dim mRes As DalriVan.BOResultCommon
         Dim frmResult As Object
@@ -686,7 +686,7 @@ Friend Class frmDocumentOffer
         End If
 
         ' pridedam i desktop prezidujanti dokumenta
-        m_Document = CType(mRes.BCProperty, DocumentSale)
+        m_Document = CType(mRes.BCProperty, DocumentSaleUIO)
         CType(m_Document, DocumentsUIO).PrepareBCObjectForDesktop(m_Document)
 
         frmResult = (CType(m_Document, DocumentsUIO)).PrepareBCObjectForDesktop(m_Document)

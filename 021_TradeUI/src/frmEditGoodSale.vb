@@ -10,7 +10,7 @@ Public Class frmEditGoodSale
     Public strLocationOIDR As String
 
     Private BoldFont As Font
-    Private DocumentSale As DocumentSale
+    Private DocumentSale As DocumentSaleUIO
 
     Public Sub New()
         MyBase.New()
@@ -33,7 +33,7 @@ Public Class frmEditGoodSale
         ' Keeps txtSGood_AfterSelect and ValidateInput from reacting while the fields are filled.
         boolChanging = True
 
-        Me.DocumentSale = CType(Me.BCObjectUIO, DocumentSale)
+        Me.DocumentSale = CType(Me.BCObjectUIO, DocumentSaleUIO)
 
         ' An existing line keeps its good, measure, code and warehouse. Only the amount and price
         ' can change, so focus starts on the amount.

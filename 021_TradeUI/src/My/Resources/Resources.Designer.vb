@@ -977,5 +977,23 @@ Namespace My.Resources
                 Return CType(obj,System.Drawing.Icon)
             End Get
         End Property
+        
+        Friend ReadOnly Property conEmailing_DocumentCatalogCommonName() As String
+            Get
+                Return ResourceManager.GetString("conEmailing_DocumentCatalogCommonName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Obj_ReportsName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_ReportsName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Cat_Name_PrintableDocumentsAndTemplates() As String
+            Get
+                Return ResourceManager.GetString("con_Cat_Name_PrintableDocumentsAndTemplates", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

@@ -27,6 +27,9 @@ Public Class broperDocumentDebtsDialog
         prepareAccounts()
         prepareEnabledAddressee()
         prepareListView()
+        ' Mono raises no SelectedValueChanged when ValueMember is set, so the bound choices are taken up here.
+        cmbAccount_SelectedValueChanged(cmbAccount, EventArgs.Empty)
+        cmbAddresseType_SelectedValueChanged(cmbAddresseType, EventArgs.Empty)
     End Sub
 
     Private Sub prepareAccounts()

@@ -2,7 +2,7 @@ Imports TradeUI.MainWindow
 Imports DalriVan.DalProxy.ConMainDAO
 Imports BCSystem2007
 Imports BCSystem2007.BCSystem
-Imports DalriVan.IBCSettings
+Imports conSaveSettings = DalriVan.IBCSettings.conSaveSettings
 
 Public Class ContractSettingsView
 

@@ -69,7 +69,7 @@ Partial Public Class ContractView
         With BCObjectUIO
             ' Without a payment template the list is left empty.
             If .Fields.IsNull("PaymentTemplateID") Then Exit Sub
-            dt = .Properties("GetPaymentTemplateItemsList", .Fields("PaymentTemplateID")).Ds.Tables(0)
+            dt = .Properties("GetPaymentTemplateItemsList", .Fields("PaymentTemplateID").ToString).Ds.Tables(0)
         End With
         For Each dr In dt.Select
             lItem = lvwPaymentTemplates.Items.Add(dr("Days"))

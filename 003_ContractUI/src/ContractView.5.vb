@@ -122,8 +122,8 @@ Partial Public Class ContractView
         With lvwStatus
             If .Columns.Count = 0 Then
                 .AddColumn("Date", "Data", HorizontalAlignment.Left, 90, False, "d")
-                .AddColumn("StatusName", "Būsena", HorizontalAlignment.Left, 200, , AddressOf ColumnCoverter_StatusName)
-                .AddColumn("DateTo", String.Empty, HorizontalAlignment.Left, 200, , AddressOf ColumnCoverter_DateTo)
+                .AddColumn("StatusName", "Būsena", HorizontalAlignment.Left, 200, True, AddressOf ColumnCoverter_StatusName)
+                .AddColumn("DateTo", String.Empty, HorizontalAlignment.Left, 200, True, AddressOf ColumnCoverter_DateTo)
                 .AddColumn("Comment", "Komentaras", HorizontalAlignment.Left, 500)
             End If
         End With
@@ -253,11 +253,11 @@ Partial Public Class ContractView
     Private Sub FillContractContents(Optional ByVal boolRefresh As Boolean = False)
         With lvwContent
             If .Columns.Count = 0 Then
-                .AddColumn("Name", "Pavadinimas", , 250)
-                .AddColumn("CreateDate", "Sukūrimo data", , 120)
-                .AddColumn("Creator", "Sukūrė", , 150)
-                .AddColumn("UpdateDate", "Redagavimo data", , 120)
-                .AddColumn("Editor", "Redagavo", , 120)
+                .AddColumn("Name", "Pavadinimas", HorizontalAlignment.Left, 250)
+                .AddColumn("CreateDate", "Sukūrimo data", HorizontalAlignment.Left, 120)
+                .AddColumn("Creator", "Sukūrė", HorizontalAlignment.Left, 150)
+                .AddColumn("UpdateDate", "Redagavimo data", HorizontalAlignment.Left, 120)
+                .AddColumn("Editor", "Redagavo", HorizontalAlignment.Left, 120)
             End If
         End With
 
@@ -350,10 +350,10 @@ Partial Public Class ContractView
     Private Sub FillDocuments(ByVal IsRefresh As Boolean)
         With lvwDocuments
             If .Columns.Count = 0 Then
-                .AddColumn("", "Dok. grupė", , 190)
-                .AddColumn("", "Dok. Nr", , 170)
-                .AddColumn("", "Data", , 70)
-                .AddColumn("", "Įmonė", , 170)
+                .AddColumn("", "Dok. grupė", HorizontalAlignment.Left, 190)
+                .AddColumn("", "Dok. Nr", HorizontalAlignment.Left, 170)
+                .AddColumn("", "Data", HorizontalAlignment.Left, 70)
+                .AddColumn("", "Įmonė", HorizontalAlignment.Left, 170)
                 .AddColumn("", "Suma", HorizontalAlignment.Right, 90)
                 .AddColumn("", "Skola", HorizontalAlignment.Right, 90)
             End If

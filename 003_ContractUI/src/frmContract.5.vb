@@ -381,7 +381,7 @@ Partial Public Class frmContract
             ' The template list is filled only when the contract has a template. Otherwise it
             ' stays empty.
             If Not .Fields.IsNull("PaymentTemplateID") Then
-                Result = BCObjectUIO.Properties("GetPaymentTemplateItemsList", .Fields("PaymentTemplateID"))
+                Result = BCObjectUIO.Properties("GetPaymentTemplateItemsList", .Fields("PaymentTemplateID").ToString)
                 dt = Result.Ds.Tables(0)
 
                 Dim row As DataRow

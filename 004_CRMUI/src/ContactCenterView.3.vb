@@ -293,7 +293,7 @@ Partial Public Class ContactCenterView
 
 
     Private Sub mnuContractNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuContractNew.Click
-        Dim Row As DataRow = BCMainUI.GetObjectUI("O3010100").SelectContractType(txtSFirm)
+        Dim Row As DataRow = CObj(BCMainUI.GetObjectUI("O3010100")).SelectContractType(txtSFirm)
         If Row Is Nothing Then Exit Sub
         ' A new object is opened by the key "type#chosen type ID#firm OIDR".
         BCMainUI.PutBCObjectToDesktop(String.Format("{0}#{1}#{2}", "O3010100", Row("ID"), txtSFirm.SelectedOIDR), False)

@@ -97,6 +97,9 @@ Partial Public Class ContactCenterView
     Public Function ColumnCoverter_RepairNumber(ByVal Item As System.Object, ByVal Row As System.Data.DataRow) As String
         Return Item.ToString()
     End Function
+    Public Function ColumnCoverter_Name(ByVal Item As System.Object, ByVal Row As System.Data.DataRow) As String
+        Return Item.ToString()
+    End Function
     Private Sub lvwRepairs_Refresh()
         If txtSFirm.SelectedOIDR.Length < 9 Then Exit Sub
         ElapsedTimerRepair.StartTimerWithDisabling(btnRepairRefreshCancel, Nothing)
@@ -144,7 +147,7 @@ Partial Public Class ContactCenterView
     End Sub
 
     Private Sub mnuRepairNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRepairNew.Click
-        Dim Row As DataRow = CType(BCMainUI.GetObjectUI("O3020100").SelectOrderType(Me.txtSFirm), DataRow)
+        Dim Row As DataRow = CType(CObj(BCMainUI.GetObjectUI("O3020100")).SelectOrderType(Me.txtSFirm), DataRow)
         If Row Is Nothing Then
             Exit Sub
         End If
@@ -167,7 +170,7 @@ Partial Public Class ContactCenterView
 #Region "Tasks"
     Private Sub InitTasks()
         txtSFirm.BCObjectUIO = CType(BCMainUI.GetObjectUIO("O0000100", True), BCObjectUIO)
-        txtSTargetManager.BCObjectUIO = CType(BCMainUI.GetObjectUIO(CStr(BCSettings.UserSettings.Row.Item("OIDR")), True), BCObjectUIO)
+        txtSTargetManager.BCObjectUIO = CType(BCMainUI.GetObjectUIO(CStr(BCMainUI.BCSettings.UserSettings.Row.Item("OIDR")), True), BCObjectUIO)
         txtSProject.BCObjectUIO = CType(BCMainUI.GetObjectUIO("O3000204", True), BCObjectUIO)
         txtSObject.BCObjectUIO = CType(BCMainUI.GetObjectUIO("O3000206", True), BCObjectUIO)
         txtSContract.BCObjectUIO = CType(BCMainUI.GetObjectUIO("O3010100", True), BCObjectUIO)
@@ -242,7 +245,7 @@ Partial Public Class ContactCenterView
         Else
             S = String.Format("{0}'',", S)
         End If
-        S += String.Format("'{0}','{1}'", BCSettings.UserSettings.Name, BCSettings.ApplicationSettings.CultureName)
+        S += String.Format("'{0}','{1}'", BCMainUI.BCSettings.UserSettings.Name, BCMainUI.BCSettings.ApplicationSettings.CultureName)
         Return S
     End Function
     Private Sub TaskRefreshAsync()
@@ -302,7 +305,7 @@ Partial Public Class ContactCenterView
         If OType.StartsWith("O3000100") OrElse OType.StartsWith("O3010100") Then
             'start bold
 
-            If OType.StartsWith("O3000100") AndAlso e.Row.Item("UserRead").ToString.ToUpper.Contains(String.Format("_{0}_", BCSettings.UserSettings.Name.ToUpper())) = False Then
+            If OType.StartsWith("O3000100") AndAlso e.Row.Item("UserRead").ToString.ToUpper.Contains(String.Format("_{0}_", BCMainUI.BCSettings.UserSettings.Name.ToUpper())) = False Then
                 e.Item.Font = fntTaskBold
             End If
             If e.Row.Item("Rejected") Then
@@ -325,7 +328,7 @@ Partial Public Class ContactCenterView
             End If
         End If
         If OType.StartsWith("O3020100") Then
-            If e.Row.Item("UserRead").ToString.Contains(String.Format("_{0}_", BCSettings.UserSettings.Name)) = False Then
+            If e.Row.Item("UserRead").ToString.Contains(String.Format("_{0}_", BCMainUI.BCSettings.UserSettings.Name)) = False Then
                 e.Item.Font = fntTaskBold
             End If
             If e.Row.IsNull("CompleteDate") AndAlso e.Row.IsNull("PlanDate") = False AndAlso e.Row.Item("PlanDate") < Now() Then
@@ -394,7 +397,7 @@ Partial Public Class ContactCenterView
         mnuTaskEdit.Enabled = Row IsNot Nothing
         mnuTaskEdit.Tag = Row
         If mnuTaskEdit.Enabled AndAlso Row("OIDR").ToString.StartsWith("O3000100") Then mnuTaskEdit.Enabled = Row.IsNull("TaskID") = False
-        mnuTaskDelete.Enabled = If(mnuTaskEdit.Enabled, BCMainUI.BCSecurity.IsUpdate("CCRMMaster", "") OrElse Row("ManagerOIDR") = BCSettings.UserSettings.Row.Item("OIDR"), False)
+        mnuTaskDelete.Enabled = If(mnuTaskEdit.Enabled, BCMainUI.BCSecurity.IsUpdate("CCRMMaster", "") OrElse Row("ManagerOIDR") = BCMainUI.BCSettings.UserSettings.Row.Item("OIDR"), False)
         mnuTaskDelete.Tag = Row
         PrepareMenuNewCrmContacts(mnuTaskAdd, Row)
     End Sub
@@ -402,7 +405,7 @@ Partial Public Class ContactCenterView
         If mnuNewCantact.DropDownItems.Count > 0 Then Exit Sub
         mnuNewCantact.DropDownItems.Clear()
         Dim item As ToolStripItem
-        Dim Result As BOResult = BCObjectUIO.Properties("GetProjectList", String.Format("'{0}'", BCSettings.UserSettings.Name))
+        Dim Result As BOResult = BCObjectUIO.Properties("GetProjectList", String.Format("'{0}'", BCMainUI.BCSettings.UserSettings.Name))
         If Result.ErrCode <> 0 Then
             mnuNewCantact.Enabled = False
             Exit Sub

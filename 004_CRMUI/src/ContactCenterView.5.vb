@@ -45,6 +45,14 @@ Partial Public Class ContactCenterView
         Client
         ClienList
     End Enum
+    ''' <summary>Priority column value: 2 shows no priority icon.</summary>
+    Private Enum ActualListViewPriority As Integer
+        Quastionable = 2
+    End Enum
+    ''' <summary>Bold column value: 2 draws the row in Courier New.</summary>
+    Private Enum ActualListViewBackground As Integer
+        BCModule = 2
+    End Enum
     Private Sub EditTasks(ByVal row As DataRow, Optional ByVal RowStatusType As DataRow = Nothing)
         Dim objectOIDR As String = CStr(row.Item("OIDR"))
 

@@ -298,7 +298,7 @@ Public Class ContactUIO
         Params = par.Params + String.Format(",'{0}',N'{1}'", sQuery.Replace("'", "''"), clientSettings.Replace("'", "''"))
         ' Goes straight to the base list call. The override would rebuild Params from the preview
         ' settings and drop the two find arguments added above.
-        Dim br As DalriVan.BOResult = MyBase.GetBCObjectList(Params, Nothing)
+        Dim br As DalriVan.BOResult = MyBase.GetBCObjectList(Params)
         If br.ErrCode <> 0 Then
             Exit Sub
         End If

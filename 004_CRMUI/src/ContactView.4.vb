@@ -132,7 +132,7 @@ Partial Public Class ContactView
             Me.lvwDocuments.AddColumn("CommonInfo", String.Empty, HorizontalAlignment.Left, 400, True, "")
             Me.lvwDocuments.AddColumn("DetailInfo", String.Empty, HorizontalAlignment.Left, 700, False, "")
             Me.lvwDocuments.Font = BCSystem2007.ApplicationSettings.Font
-            Me.lvwDocuments.SmallImageList = BCSystem2007.BCMainUI.ImageList16
+            Me.lvwDocuments.SmallImageList = BCMainUI.ImageList16
             Me.lvwDocuments.RefreshDelegate = AddressOf Me.lvwDocuments_Refresh
         End If
 
@@ -317,7 +317,7 @@ Partial Public Class ContactView
         ' The key reads type#groupID#clientOIDR#; for example, group ID 5 gives "O3020100#5#" plus
         ' the client OIDR and a closing "#". AddNewRepair then runs on AfterSaveObject to link the
         ' saved repair.
-        PutBCObjectToDesktop(String.Format("{0}#{1}#{2}#", "O3020100", RowRepair("ID"), txtSClient.SelectedOIDR), AddressOf Me.AddNewRepair, "AfterSaveObject")
+        BCMainUI.PutBCObjectToDesktop(String.Format("{0}#{1}#{2}#", "O3020100", RowRepair("ID"), txtSClient.SelectedOIDR), AddressOf Me.AddNewRepair, "AfterSaveObject")
     End Sub
     Private Sub AddNewRepair(ByVal NewRepair As IBCObjectEvents, ByVal e As DalriVan.BCObjectEventArgs)
         Dim RepairID As String
@@ -339,7 +339,7 @@ Partial Public Class ContactView
             ' passed, otherwise by the registered event GUID.
             RemoveHandler CType(NewRepair, BCSystem2007.BCObjectUIO).AfterSaveObject, AddressOf AddNewRepair
         Else
-            BCHandlerRemove(e.EventGUID)
+            BCMainUI.BCHandlerRemove(e.EventGUID)
         End If
     End Sub
     Private Sub mnuRepairConnect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRepairConnect.Click
@@ -373,7 +373,7 @@ Partial Public Class ContactView
         Dim LVItemTypeInfo = CType(lvw.SelectedItems(0).Tag, LVItemTypeInfo)
         ' This is reached only through mnuRepairs, whose Opening handler enables this item only
         ' for a selected row that has data.
-        PutBCObjectToDesktop(LVItemTypeInfo.Row("OIDR"), False)
+        BCMainUI.PutBCObjectToDesktop(LVItemTypeInfo.Row("OIDR"), False)
     End Sub
 #End Region
 
@@ -397,7 +397,7 @@ Partial Public Class ContactView
         End If
         ' The wait cursor covers the time taken to open the new document.
         SetCursorWait()
-        PutBCObjectToDesktop(String.Format("{0}#{1}#{2}#", "O1000100", RowDocument("ID"), txtSClient.SelectedOIDR), AddressOf Me.AddNewDocuments, "AfterSaveObject")
+        BCMainUI.PutBCObjectToDesktop(String.Format("{0}#{1}#{2}#", "O1000100", RowDocument("ID"), txtSClient.SelectedOIDR), AddressOf Me.AddNewDocuments, "AfterSaveObject")
         Call SetCursorDefault()
     End Sub
     Private Sub AddNewDocuments(ByVal NewDocument As DalriVan.IBCObjectEvents, ByVal e As DalriVan.BCObjectEventArgs)
@@ -414,7 +414,7 @@ Partial Public Class ContactView
         If NewDocument IsNot Nothing Then
             RemoveHandler CType(NewDocument, BCSystem2007.BCObjectUIO).AfterSaveObject, AddressOf AddNewDocuments
         Else
-            BCHandlerRemove(e.EventGUID)
+            BCMainUI.BCHandlerRemove(e.EventGUID)
         End If
     End Sub
     Private Sub mnuDocumentsToDesktop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDocumentsToDesktop.Click
@@ -423,7 +423,7 @@ Partial Public Class ContactView
             Exit Sub
         End If
         Dim LVItemTypeInfo = CType(lvw.SelectedItems(0).Tag, LVItemTypeInfo)
-        PutBCObjectToDesktop(LVItemTypeInfo.Row("OIDR"), False)
+        BCMainUI.PutBCObjectToDesktop(LVItemTypeInfo.Row("OIDR"), False)
     End Sub
     Private Sub mnuDocumentAddNewFromOld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDocumentAddNewFromOld.Click
         Dim lvw = CType(Me.mnuDocuments.Tag, ListView)
@@ -438,7 +438,7 @@ Partial Public Class ContactView
         SetCursorWait()
         ' The third slot stays empty and the fourth carries the selected document's OIDR, unlike a
         ' plain new document whose third slot holds the client OIDR.
-        PutBCObjectToDesktop(String.Format("{0}#{1}##{2}", "O1000100", RowDocument("ID"), LVItemTypeInfo.Row("OIDR")), AddressOf Me.AddNewDocuments, "AfterSaveObject")
+        BCMainUI.PutBCObjectToDesktop(String.Format("{0}#{1}##{2}", "O1000100", RowDocument("ID"), LVItemTypeInfo.Row("OIDR")), AddressOf Me.AddNewDocuments, "AfterSaveObject")
         Call SetCursorDefault()
     End Sub
     Private Sub mnuDocumentDisconnect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDocumentDisconnect.Click

@@ -378,7 +378,7 @@ Partial Public Class ContactView
         ' Columns and dependency settings are set up only on the first refresh. Later calls just
         ' reload rows.
         If lvwTasks.Columns.Count = 0 Then
-            lvwTasks.AddColumn("TaskTypeName", My.Resources.con_ContactCenterView_lvwTasksColumn_Type, HorizontalAlignment.Left, 100).DependentItemConverter = AddressOf ContactTaskGetIcons
+            lvwTasks.AddColumn("TaskTypeName", My.Resources.con_ContactCenterView_lvwTasksColumn_Type, HorizontalAlignment.Left, 100).DependentItemConverter = AddressOf DependentColumnConverter_TaskTypeName
             lvwTasks.AddColumn("Description", My.Resources.con_ContactCenterView_lvwTasksColumn_Description, HorizontalAlignment.Left, 400)
             lvwTasks.AddColumn("StatusTypeName", My.Resources.con_ContactCenterView_lvwTasksColumn_StatusTypeName, HorizontalAlignment.Left, 60)
             lvwTasks.AddColumn("PlanDate", My.Resources.con_ContactCenterView_lvwTasksColumn_PlanDate, HorizontalAlignment.Left, 100)

@@ -1,5 +1,4 @@
 Imports BCBaseViews.BCBaseControls, BCBaseViews.BCDialog, BCBaseViews.BCBaseDialogEvents
-Imports DalriVan.IBCObjectUIO
 Imports BCSystem2007
 Imports BCSystem2007.BOSearchParameters
 Imports System.Drawing.Drawing2D

@@ -37,6 +37,9 @@ Public Class BCColumnHeaderCollection
         MyBase.New(owner)
 
         Me._owner = owner
+        ' Mono keeps the headers in a list of each collection object: share the list view's own list, as .NET does.
+        Dim List As Reflection.FieldInfo = GetType(ListView.ColumnHeaderCollection).GetField("list", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If List IsNot Nothing Then List.SetValue(Me, List.GetValue(CType(owner, ListView).Columns))
 
     End Sub
 

@@ -2070,10 +2070,15 @@ Partial Public Class txtSelect
         Try
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(BindingObjectIDPropertyName))
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(BindingObjectOIDRPropertyName))
+            RaiseEvent BindingObjectIDChanged(Me, EventArgs.Empty)
+            RaiseEvent BindingObjectOIDRChanged(Me, EventArgs.Empty)
         Catch ex As Exception
 
         End Try
     End Sub
+    ''' <summary>Mono's Binding listens only to "property"Changed events, not to INotifyPropertyChanged.</summary>
+    Public Event BindingObjectIDChanged As EventHandler
+    Public Event BindingObjectOIDRChanged As EventHandler
     <Browsable(False)> _
     Public Property BindingObjectOID() As String
         Get

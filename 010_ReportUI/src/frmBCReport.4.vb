@@ -185,7 +185,7 @@ Partial Public Class frmBCReport
                 ' RowNumberWidth is in centimetres, and 37.795 is pixels per cm at 96 DPI.
                 ' Example: 1.5 cm gives 57 px. This column is added without a key, so
                 ' SaveColumnWidth skips it.
-                lvwRows.Columns.Add(Caption0, Math.Round(.Item("RowNumberWidth") * 37.795, 0), HorizontalAlignment.Left)
+                lvwRows.Columns.Add(Caption0, CInt(Math.Round(.Item("RowNumberWidth") * 37.795, 0)), HorizontalAlignment.Left)
             End If
         End With
         dt = BCObjectUIO.Ds.Tables("ReportColumns2")

@@ -35,7 +35,7 @@ Public Class RepairProductUIO
     End Function
 
 
-    Public Overrides Function GetBCObjectList(Optional ByVal Params As String = "", Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
+    Public Overrides Function GetBCObjectList(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
         GetBCObjectList = MyBase.GetBCObjectList(GetParameters(Params, DataRow), DataRow)
     End Function
 
@@ -231,7 +231,7 @@ Public Class RepairProductUIO
     ''' The new instance shares this OID, and an empty OIDR falls back to that OID. It returns
     ''' Nothing only for keys longer than 8 characters that read no fields.
     ''' </summary>
-    Public Overrides Function GetBCObject(ByVal OIDR As String, Optional ByVal OType As String = "", Optional ByVal boolWithoutDependedSources As Boolean = False) As BCSystem2007.BCObjectUIO
+    Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, ByVal boolWithoutDependedSources As Boolean) As BCSystem2007.BCObjectUIO
         Dim localRepairProduct As New RepairProductUIO
         With localRepairProduct
             'Key

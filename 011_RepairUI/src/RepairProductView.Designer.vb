@@ -20,6 +20,26 @@ Partial Class RepairProductView
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         components = New System.ComponentModel.Container()
+        Me.txtName = New BCBaseViews.BCTextBoxWithLabel
+        Me.SuspendLayout()
+        '
+        'txtName
+        '
+        Me.txtName.IsCanBeEmpty = False
+        Me.txtName.LabelText = "Pavadinimas"
+        Me.txtName.LeftMarginTextBox = 80
+        Me.txtName.Location = New System.Drawing.Point(3, 25)
+        Me.txtName.Name = "txtName"
+        Me.txtName.Size = New System.Drawing.Size(489, 20)
+        Me.txtName.TabIndex = 5
+        Me.txtName.TextMaxLength = 200
+        '
+        'RepairProductView
+        '
+        Me.Controls.Add(Me.txtName)
+        Me.Name = "RepairProductView"
+        Me.ResumeLayout(False)
     End Sub
+    Friend WithEvents txtName As BCBaseViews.BCTextBoxWithLabel
 
 End Class

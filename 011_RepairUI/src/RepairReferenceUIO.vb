@@ -12,7 +12,7 @@ Imports DalriVan
 Public Class RepairReferenceUIO
     Inherits BCCommonUI.ReferenceUIO
 
-    Public Overrides Function GetBCObjectList(Optional ByVal Params As String = "", Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
+    Public Overrides Function GetBCObjectList(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
         'Parameters
         Dim localBCParameters As BCParameters = GetBCObjectListParemeters(Params, DataRow)
         'Zoznam 
@@ -97,7 +97,7 @@ Public Class RepairReferenceUIO
         Return GetIconKey(Fields)
     End Function
 
-    Public Overrides Function GetBCObject(ByVal OIDR As String, Optional ByVal OType As String = "", Optional ByVal boolWithoutDependedSources As Boolean = False) As BCSystem2007.BCObjectUIO
+    Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, ByVal boolWithoutDependedSources As Boolean) As BCSystem2007.BCObjectUIO
         Dim localBCObjectUIO As New RepairReferenceUIO
         With localBCObjectUIO
             'Key

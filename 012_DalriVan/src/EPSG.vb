@@ -19,6 +19,14 @@ Public Class BOResult
     Public Enum enumBOErrorCode
         OK = ErrorCodes.NoError
     End Enum
+    Public Enum enumErrorCode
+        errOK = ErrorCodes.NoError
+        errSF = ErrorCodes.ecPermissionOnDelete
+    End Enum
+    Public Enum BOFindError
+        OK = ErrorCodes.NoError
+        BadPermission = ErrorCodes.ecPermissionOnDelete
+    End Enum
 
     ''' <summary>
     ''' Only the code and description are copied; the wrapped object is not carried over.

@@ -34,3 +34,7 @@ Public Enum BOResultErrCode
     OK = ErrorCodes.NoError
     Warning = 4
 End Enum
+
+Public Enum enumBOErrors
+    OK = ErrorCodes.NoError
+End Enum

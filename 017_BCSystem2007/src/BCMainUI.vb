@@ -72,6 +72,9 @@ Public Class BCMainUI
         Prop_IsObjectExist
         Prop_TSQL
         Prop_Other
+        BCOBjectJurisdiction = Prop_IsObjectExist
+        PropertyTabPages = Prop_IsObjectExist
+        Config = Prop_IsObjectExist
     End Enum
 
     Public Function Properties(ByVal PropertyName As String, ByVal ParamArray par() As Object) As DalriVan.BOResultCommon Implements DalriVan.IBCMainUI.Properties
@@ -1851,7 +1854,8 @@ Public Class BCMainUI
             sqlTransactionPool(connectionNumber) = Nothing
         End If
 
-        myTransaction.Commit()
+        ' A Save inside the caller's transaction already committed it (as Rollback, nothing left to do).
+        If myTransaction IsNot Nothing Then myTransaction.Commit()
         myTransaction = Nothing
 
         CloseConnection(connectionNumber)

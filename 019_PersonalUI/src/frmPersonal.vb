@@ -41,7 +41,7 @@ Partial Public Class frmPersonal
     ''' The array stays Nothing until one is created. Its length is fixed from then on, so holding a
     ''' different number of pages needs a new array or ReDim.
     ''' </summary>
-    Private tcCardTabPages As TabPage()
+    Private tcCardTabPages(10) As TabPage
     ''' <summary>
     ''' Nothing until assigned. VB's = operator treats Nothing and "" as equal, but Is Nothing and
     ''' String.Equals do not, so pick one kind of test and use it everywhere.

@@ -143,6 +143,12 @@ Partial Class frmPersonalContract
         Me.mnuExtraHolideyFixedEdit = New System.Windows.Forms.ToolStripMenuItem("Redaguoti")
         Me.mnuExtraHolideyFixedDelete = New System.Windows.Forms.ToolStripMenuItem("Panaikinti")
         Me.SuspendLayout()
+        ' Names: CreateColumns tells the lists apart by name.
+        Me.txtNumber.Name = "txtNumber" : Me.txtContractType.Name = "txtContractType" : Me.txtTestPeriod.Name = "txtTestPeriod" : Me.txtSUserGroup.Name = "txtSUserGroup"
+        Me.txtSDepartment.Name = "txtSDepartment" : Me.txtSTitle.Name = "txtSTitle" : Me.txtStaffItem.Name = "txtStaffItem" : Me.txtSScheduleTemplate.Name = "txtSScheduleTemplate"
+        Me.txtWorkDuration.Name = "txtWorkDuration" : Me.txtSWorkDuration.Name = "txtSWorkDuration" : Me.txtTariff.Name = "txtTariff" : Me.txtHolidaysRest.Name = "txtHolidaysRest"
+        Me.lvwHolidaysNorm.Name = "lvwHolidaysNorm" : Me.lvwWorkYears.Name = "lvwWorkYears" : Me.lvwNotExperiencePeriods.Name = "lvwNotExperiencePeriods"
+        Me.lvwExtraHolidays.Name = "lvwExtraHolidays" : Me.lvwExtraHolidaysFixed.Name = "lvwExtraHolidaysFixed"
         Me.mnuBasic1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuAdd1, Me.mnuEdit1, Me.mnuDelete1})
         Me.mnuBasic2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuAdd2, Me.mnuEdit2, Me.mnuDelete2})
         Me.mnuBasic3.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuAdd3, Me.mnuEdit3, Me.mnuDelete3})

@@ -75,7 +75,7 @@ Public Class RenterClientUIO
 
         ' The calculate item exists only when this property lookup returns a nonzero ErrCode.
         ' GetMenu adds it only when it is not Nothing.
-        Dim booAfterTax As Boolean = (BCMainUI.Properties(1, "O1205000").ErrCode = 0)
+        Dim booAfterTax As Boolean = (BCMainUI.Properties(BCMainUI.enumProperties.Prop_IsObjectExist, "O1205000").ErrCode = 0)
 
         mnuToDeskTop = New ToolStripMenuItem(My.Resources.con_mnuToDeskTop)
         mnuNew = New ToolStripMenuItem(My.Resources.con_mnu_RenterObjectNew)

@@ -134,7 +134,7 @@ Public Class RenterDestinationUIO
         Return tmpForm
     End Function
 
-    Public Overrides Function GetBCObject(Optional ByVal OIDR As String = "", Optional ByVal OType As String = "", Optional ByVal boolWithoutDependedSources As Boolean = False) As BCObjectUIO
+    Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, ByVal boolWithoutDependedSources As Boolean) As BCObjectUIO
         Dim tmpBCObject As New RenterDestinationUIO
         With tmpBCObject
             .OID = OID

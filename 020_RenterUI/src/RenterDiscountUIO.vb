@@ -100,7 +100,7 @@ Public Class RenterDiscountUIO
             ' The first argument is empty and the search text is the second, e.g. FindString abc
             ' gives '','abc'.
             Dim strParam As String = String.Format("'','{0}'", .FindString)
-            Dim boRes As BOResult = MyBase.GetBCObjectList(strParam, Nothing)
+            Dim boRes As BOResult = MyBase.GetBCObjectList(strParam)
             With boRes
                 ' On a non-zero error code the tree is left as it was.
                 If (.ErrCode) Then

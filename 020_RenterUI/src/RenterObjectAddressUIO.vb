@@ -145,7 +145,7 @@ Public Class RenterObjectAddressUIO : Inherits BCSystem2007.BCObjectUIO : Implem
         Dim strParams As String
         ' Quotes are doubled before going into the literal, e.g. a'b becomes a''b.
         strParams = String.Format("'','{0}'", EscapeLiteral(strFind))
-        Return GetBCObjectList(strParams, Nothing)
+        Return GetBCObjectList(strParams)
     End Function
     Private Shared Function EscapeLiteral(ByVal strValue As String) As String
         ' Nothing becomes an empty string, so callers always get a string back.

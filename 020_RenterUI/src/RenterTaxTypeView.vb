@@ -90,7 +90,7 @@ Public Class RenterTaxTypeView
                 ' The stock group for new goods comes from the user's settings. If that object
                 ' cannot be loaded, the value is cleared, so saving stops at the group check
                 ' instead of linking to a group that is gone.
-                GoodGroupOIDR = BCSettings.GetBCSettings("RenterTaxCalculation", "GoodGroup", "O0000200", DalriVan.IBCSettings.conSaveSettings.User)
+                GoodGroupOIDR = BCSystem.BCSettings.GetBCSettings("RenterTaxCalculation", "GoodGroup", "O0000200", DalriVan.IBCSettings.conSaveSettings.User)
                 If GoodGroupOIDR.Length > 0 Then
                     If BCMainUI.GetObjectUIOtemp(GoodGroupOIDR, False) Is Nothing Then
                         GoodGroupOIDR = String.Empty

@@ -1,6 +1,6 @@
 Imports BCSystem2007.BCFunctions
 Imports DalriVan
-Imports DalriVan.IBCSettings
+Imports conSaveSettings = DalriVan.IBCSettings.conSaveSettings
 
 Public Class frmCalculate
   Private mvarBCObjectUIO As BCSystem2007.BCObjectUIO

@@ -393,6 +393,7 @@ FINALLY_END:
         frm.ProgressBar.Maximum = lvwInvoices.Items.Count * 10
         frm.btnCancel.Visible = True
 
+        Dim writer As New IO.StreamWriter(path, False, System.Text.Encoding.UTF8)
         For Each item In lvwInvoices.Items
             frm.ProgressBar.PerformStep()
             Application.DoEvents()
@@ -400,7 +401,13 @@ FINALLY_END:
             If frm.boolCancel Then
                 Exit For
             End If
+            ' One tab-separated line per invoice row as listed, from the marked row on; the totals
+            ' row has no Tag and is left out, as in PrintInvoices.
+            If item.Tag IsNot Nothing AndAlso item.Index >= DocumentRowIndex Then
+                writer.WriteLine(String.Join(vbTab, (From s As ListViewItem.ListViewSubItem In item.SubItems Select s.Text).ToArray))
+            End If
         Next
+        writer.Close()
         frm.Close()
     End Sub
 
@@ -423,9 +430,8 @@ FINALLY_END:
             If .ShowDialog() <> Windows.Forms.DialogResult.OK Then
                 Return String.Empty
             Else
-                ' The folder part of the chosen file, up to the last backslash, becomes the
-                ' starting folder for the next export.
-                BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "InvoiceExportPath", .FileName.Substring(0, .FileName.LastIndexOf("\")), IBCSettings.conSaveSettings.conSaveSystemSettings)
+                ' The folder of the chosen file becomes the starting folder for the next export.
+                BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "InvoiceExportPath", IO.Path.GetDirectoryName(.FileName), IBCSettings.conSaveSettings.conSaveSystemSettings)
                 Return .FileName
             End If
         End With

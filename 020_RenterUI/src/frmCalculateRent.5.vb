@@ -219,7 +219,7 @@ Partial Public Class frmCalculateRent
                 End If
             End With
             intRows += 1
-            lvwItem = TradeUI.Catalogue.GetNewLI(lvwFineDocuments)
+            lvwItem = Catalogue.GetNewLI(lvwFineDocuments)
             lvwItem.Text = intRows.ToString
             lvwItem.Tag = dr
             With lvwItem.SubItems
@@ -248,7 +248,7 @@ Partial Public Class frmCalculateRent
         ' The totals row is added only when there is data. Its bold font is how the menu handlers
         ' recognise and skip it.
         If dt.Rows.Count > 0 Then
-            lvwItem = TradeUI.Catalogue.GetNewLI(lvwFineDocuments)
+            lvwItem = Catalogue.GetNewLI(lvwFineDocuments)
             lvwItem.Font = New Font(lvwFineDocuments.Font.Name, lvwFineDocuments.Font.Size, Drawing.FontStyle.Bold)
             lvwItem.Text = "Viso:"
 

@@ -30,7 +30,7 @@ Partial Public Class frmRenterClient
         lvwTaxValues.BeginUpdate()
         For Each item As ListViewItem In lvwTaxValues.SelectedItems
             Dim obo As BCSystem2007.BCObjectUIO
-            obo = BCSystem2007.BCObjectUIO.BCMainUI.GetObjectUI("O1200200")
+            obo = BCObjectUIO.BCMainUI.GetObjectUI("O1200200")
 
             Dim bores As BOResult
             bores = obo.Methods("DeleteRenterTaxValue", item.Tag.Item("id").ToString)
@@ -83,7 +83,7 @@ Partial Public Class frmRenterClient
     Private Sub ShowCalculateDialog(ByVal SelectedItems As ListView.SelectedListViewItemCollection)
         Dim frm As New frmCalculate
         With frm
-            .BCObjectUIO = BCSystem2007.BCObjectUIO.BCMainUI.GetObjectUIOtemp("O1200200", False)
+            .BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O1200200", False)
             .SelectedItems = SelectedItems
             ' The default period is the current calendar month.
             .dtpFrom.Value = DateFirstDay(Today)

@@ -553,52 +553,52 @@ Partial Public Class frmRenterClient
                 li.SubItems.Add(String.Empty)
                 li.SubItems.Add(String.Empty)
                 If .First.IsNull("ClientArea") Then
-                    sAddress = .First("AreaAddress").ToString()
+                    sAddress = .First()("AreaAddress").ToString()
                 Else
-                    sAddress = String.Format("{0} [{1}]", .First("AreaAddress"), .First("ClientArea"))
+                    sAddress = String.Format("{0} [{1}]", .First()("AreaAddress"), .First()("ClientArea"))
                 End If
 
                 Dim sub1 As ListViewItem.ListViewSubItem
                 sub1 = li.SubItems.Add(sAddress)
-                sub1.Tag = .First("RenterAddressAreaID")
+                sub1.Tag = .First()("RenterAddressAreaID")
 
-                li.SubItems.Add(CDate(.First("ValidFrom")).ToShortDateString())
+                li.SubItems.Add(CDate(.First()("ValidFrom")).ToShortDateString())
 
                 If Not .First.IsNull("ValidTo") Then
-                    li.SubItems.Add(CDate(.First("ValidTo")).ToShortDateString())
+                    li.SubItems.Add(CDate(.First()("ValidTo")).ToShortDateString())
                 Else
                     li.SubItems.Add(String.Empty)
                 End If
 
-                li.SubItems.Add(.First("ClientArea").ToString())
+                li.SubItems.Add(.First()("ClientArea").ToString())
 
                 If .First.IsNull("IncludeInCount") Then
                     li.SubItems.Add("")
-                ElseIf .First("IncludeInCount") = 1 Then
+                ElseIf .First()("IncludeInCount") = 1 Then
                     li.SubItems.Add("Taip")
                 Else
                     li.SubItems.Add("Ne")
                 End If
 
-                li.SubItems.Add(.First("Note").ToString())
+                li.SubItems.Add(.First()("Note").ToString())
 
-                sub1 = li.SubItems.Add(BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0001619" & .First("RegionID").ToString, False).Preview)
-                sub1.Tag = .First("RegionID").ToString
+                sub1 = li.SubItems.Add(BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0001619" & .First()("RegionID").ToString, False).Preview)
+                sub1.Tag = .First()("RegionID").ToString
 
-                li.SubItems.Add(.First("PostCode").ToString())
+                li.SubItems.Add(.First()("PostCode").ToString())
 
-                li.SubItems.Add(.First("Street").ToString())
+                li.SubItems.Add(.First()("Street").ToString())
 
-                li.SubItems.Add(.First("Building").ToString())
+                li.SubItems.Add(.First()("Building").ToString())
 
-                li.SubItems.Add(.First("Room").ToString())
+                li.SubItems.Add(.First()("Room").ToString())
 
-                li.SubItems.Add(.First("Email").ToString())
+                li.SubItems.Add(.First()("Email").ToString())
 
-                li.SubItems.Add(.First("CanceledReason").ToString())
+                li.SubItems.Add(.First()("CanceledReason").ToString())
 
                 If Not .First.IsNull("CanceledDate") Then
-                    li.SubItems.Add(CDate(.First("CanceledDate")).ToShortDateString())
+                    li.SubItems.Add(CDate(.First()("CanceledDate")).ToShortDateString())
                 Else
                     li.SubItems.Add(String.Empty)
                 End If

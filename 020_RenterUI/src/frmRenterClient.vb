@@ -118,6 +118,102 @@ Partial Public Class frmRenterClient
         InitializeComponent()
     End Sub
 
+    Private Sub frmRenterClient_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        lvwAreas.SmallImageList = BCMainUI.ImageList16
+        InitForm()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the card from BCObjectUIO.Fields and its RenterAreaClients table. boolLoading keeps
+    ''' the change handlers from showing the save buttons meanwhile.
+    ''' </summary>
+    Private Sub InitForm()
+        boolLoading = True
+        mSec = BCMainUI.BCSecurity.GetPermissionShort("CRenterClients", "")
+        With BCObjectUIO.Fields
+            boolNew = .IsNull("ID")
+            ' A stored number means manual numbering; otherwise the ID is shown (chkAuto_CheckedChanged).
+            txtNumber.Text = .Item("ClientInternalCode").ToString
+            chkAuto.Checked = txtNumber.Text.Length > 0
+            chkAuto_CheckedChanged(chkAuto, EventArgs.Empty)
+            txtSClient.BCObjectUIO = BCMainUI.GetObjectUIOtemp(If(.IsNull("ClientOIDR"), "O0000100", .Item("ClientOIDR").ToString), False)
+            txtSPayer.BCObjectUIO = BCMainUI.GetObjectUIOtemp(If(.IsNull("PayerOIDR"), "O0000100", .Item("PayerOIDR").ToString), False)
+            txtGroup.BCObjectUIO = BCMainUI.GetObjectUIOtemp("O1200100" & .Item("ParentID").ToString, False)
+            txtGroup.Fields = BCObjectUIO.Fields
+            If Not .IsNull("ValidFrom") Then dtpValidFrom.DateTimePicker.Value = .Item("ValidFrom")
+            dtpValidTo.DateTimePicker.Checked = Not .IsNull("ValidTo")
+            If Not .IsNull("ValidTo") Then dtpValidTo.DateTimePicker.Value = .Item("ValidTo")
+            txtDescription.Text = .Item("Description").ToString
+            txtNote.Text = .Item("Note").ToString
+            txtEmail.TextBox.Text = .Item("InvoiceDeliveryEMail").ToString
+            ' 0 post, 1 e-mail, 2 not sent (getInvoiceDeliveryTypeName).
+            cmbInvoceDelivery.SelectedIndex = If(.IsNull("InvoiceDeliveryType"), 0, CInt(.Item("InvoiceDeliveryType")))
+        End With
+        dtpDate.DateTimePicker.Value = Today
+        FillAreas(False)
+        If Not boolNew Then
+            FillTaxes()
+            FillValues()
+        End If
+        FillAttachments()
+        FillHistory()
+        FillKadastrasClient()
+        ShowButtons(False)
+        boolLoading = False
+    End Sub
+
+    ''' <summary>
+    ''' Saving is offered, with the matching permission, once a client and a group are chosen.
+    ''' </summary>
+    Private Sub ValidateControls()
+        If boolLoading Then Exit Sub
+        If boolNew AndAlso Not mSec.IsInsert Then Exit Sub
+        If Not boolNew AndAlso Not mSec.IsUpdate Then Exit Sub
+        ShowButtons(txtSClient.SelectedOIDR.Length > 0 AndAlso txtGroup.IsValid)
+    End Sub
+
+    Private Sub dtpValidFrom_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpValidFrom.ValueChanged
+        ValidateControls()
+    End Sub
+
+    Private Sub dtpValidTo_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpValidTo.ValueChanged
+        If boolLoading Then Exit Sub
+        ValidateControls()
+        If Not boolNew AndAlso dtpValidTo.DateTimePicker.Checked Then SetCurrentAction(ClientAtions.actionSetUpClientValidTo)
+    End Sub
+
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        With BCObjectUIO.Fields
+            .Item("ClientInternalCode") = If(chkAuto.Checked, CObj(txtNumber.Text), DBNull.Value)
+            .Item("ValidFrom") = dtpValidFrom.DateTimePicker.Value
+            .Item("ValidTo") = If(dtpValidTo.DateTimePicker.Checked, CObj(dtpValidTo.DateTimePicker.Value), DBNull.Value)
+            .Item("Description") = txtDescription.Text
+            .Item("Note") = txtNote.Text
+            .Item("InvoiceDeliveryType") = cmbInvoceDelivery.SelectedIndex
+            .Item("InvoiceDeliveryEMail") = txtEmail.TextBox.Text
+        End With
+        If Not Save(txtSClient.textBox.Text, Nothing) Then Exit Sub
+        boolNew = False
+        FillAreas(True)
+        FillTaxes()
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        BCObjectUIO.Ds.RejectChanges()
+        SetCurrentAction(ClientAtions.ActionNon)
+        InitForm()
+    End Sub
+
+    Private Sub lvwTaxValues_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwTaxValues.MouseDoubleClick
+        ' lvwTaxValues_MouseUp has just set mnuEdit for the selected row.
+        If lvwTaxValues.SelectedItems.Count > 0 AndAlso mnuEdit.Enabled Then EditValue()
+    End Sub
+
+    Private Sub lvwTaxes_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwTaxes.MouseUp
+        mnuToDesktopTax.Enabled = lvwTaxes.SelectedItems.Count > 0
+        mnuToDesktopArea.Enabled = mnuToDesktopTax.Enabled
+    End Sub
+
     'RenterClient overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

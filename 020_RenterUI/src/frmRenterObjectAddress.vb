@@ -557,7 +557,7 @@ Public Class frmRenterObjectAddress
     Private Sub mnuChangeAddress_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuChangeAddress.Click
         Dim objArea As RenterObjectAddressAreaUIO = BCMainUI.GetObjectUI("O1200600")
         Dim lst As String() = (From vArea As ListViewItem In lvwAreas.SelectedItems
-                               Select CType(vArea.Tag, DataRow).Item("OIDR").ToString).ToArray
+                               Select OIDR = CType(vArea.Tag, DataRow).Item("OIDR").ToString).ToArray
         ' On success the areas belong to another address, so the table is re-read from storage.
         If objArea.ChangeAreasAddress(lst) Then
             FillAreas(True)

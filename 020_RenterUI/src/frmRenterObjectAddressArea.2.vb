@@ -344,7 +344,7 @@ Partial Public Class frmRenterObjectAddressArea
 
         ' The current row is looked up by the group's OriginalID in the loaded RenterAreaTaxes
         ' table.
-        Dim TaxRow() As DataRow = ds.Tables("RenterAreaTaxes").Select("ID=" & TaxID.ToString)
+        Dim TaxRow() As DataRow = BCObjectUIO.Ds.Tables("RenterAreaTaxes").Select("ID=" & TaxID.ToString)
         ' When the tax is no longer in the current data, no current row is added to the list.
         If TaxRow.Length = 0 Then Exit Sub
 

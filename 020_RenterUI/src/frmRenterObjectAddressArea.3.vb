@@ -462,7 +462,7 @@ Partial Public Class frmRenterObjectAddressArea
     Private Function DependentColumnConverter_UpdateDate(ByVal Item As Object, ByVal Row As System.Data.DataRow, ByVal ParentRow As System.Data.DataRow) As String
         Return ColumnConverter_UpdateDate(Item, Row)
     End Function
-    Private Sub lvwTaxByClient_ItemAdd(ByVal sender As Object, ByVal e As BCBaseViews.BCListViewEventArgs)
+    Private Sub lvwTaxByClient_ItemAdd(ByVal sender As Object, ByVal e As BCBaseViews.BCListViewEventArgs) Handles lvwTaxByClient.ItemAdd
         ' Subitems keep their own style, so the item's colors and font are copied to each one
         ' below.
         e.Item.UseItemStyleForSubItems = False
@@ -509,10 +509,10 @@ Partial Public Class frmRenterObjectAddressArea
             If i = MaxIndex Then Exit Sub
         Next
     End Sub
-    Private Sub btnTaxByClient_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnTaxByClient_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTaxByClient_Refresh.Click
         lvwTaxByClient_Refresh()
     End Sub
-    Private Sub lvwTaxByClient_ItemAdding(ByVal sender As Object, ByVal e As BCBaseViews.BCListViewEventArgs)
+    Private Sub lvwTaxByClient_ItemAdding(ByVal sender As Object, ByVal e As BCBaseViews.BCListViewEventArgs) Handles lvwTaxByClient.ItemAdding
         Dim Row As DataRow = e.Row
         If Row.Table.TableName = "RenterAreaTaxes" Then
             If Row.IsNull("GroupName") Then Exit Sub
@@ -537,7 +537,7 @@ Partial Public Class frmRenterObjectAddressArea
             End If
         End If
     End Sub
-    Private Sub lvwTaxByClient_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lvwTaxByClient_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwTaxByClient.MouseDoubleClick
         If lvwTaxByClient.SelectedItems.Count = 0 Then Exit Sub
 
         Dim Row As DataRow = CType(lvwTaxByClient.SelectedItems(0).Tag, DataRow)

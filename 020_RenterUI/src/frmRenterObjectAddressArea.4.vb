@@ -306,7 +306,7 @@ Partial Public Class frmRenterObjectAddressArea
         actionChangeDestination = 2
     End Enum
 
-    Private Sub rbTaxValid_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub rbTaxValid_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rbTaxByClientAll.CheckedChanged, rbTaxByClientOnlyValid.CheckedChanged
         dtpDateTaxByClient.Visible = rbTaxByClientOnlyValid.Checked
     End Sub
 End Class

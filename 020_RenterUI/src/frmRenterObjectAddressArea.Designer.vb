@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmRenterObjectAddressArea
   Inherits BCViews.BCBaseUC
 
@@ -926,4 +927,28 @@ Partial Class frmRenterObjectAddressArea
     Me.PerformLayout()
 
   End Sub
+  Private components As System.ComponentModel.IContainer
+  Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+  Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+  Friend WithEvents ColumnHeader41 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader31 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader42 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader32 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader33 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader34 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader35 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader36 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader37 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader38 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader39 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader40 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents mnuNewTaxFromClient As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents mnuNewClientWithTax As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents btnTaxByClient_Refresh As BCViews.BCButton
+  Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+  Friend WithEvents ColumnHeader27 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader28 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader29 As System.Windows.Forms.ColumnHeader
+  Friend WithEvents ColumnHeader30 As System.Windows.Forms.ColumnHeader
 End Class

@@ -63,7 +63,151 @@ Partial Public Class frmRenterObjectAddressArea
 
 
 #Region "DataChange"
-    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmRenterObjectAddressArea_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Indexed by AreaAtions; the texts follow frmRenterObjectAddressAreaActions' titles.
+        msgActions = New String() {"", "Ar pageidaujate atlikti klientų uždarymą patalpoje bei mokesčių perskaičiavimą?", "Ar pageidaujate uždaryti plotams netaikomus mokesčius?"}
+        IsNotInicialized = True
+        boolFirstTimeHistory = True
+        DeletedColor = Color.DarkGray
+        InitForm(True)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the card from BCObjectUIO.Fields. The lists are built on the first call only and
+    ''' refilled from the data set afterwards.
+    ''' </summary>
+    Private Sub InitForm(ByVal boolFirstTime As Boolean)
+        boolChanging = True
+        boolLoading = True
+        mSec = BCMainUI.BCSecurity.GetPermissionShort("CRenterRealEstate", "")
+        boolSecRegPerson = BCObjectUIO.BCSecurity.IsPermission("CRenterRegisteredPersons")
+        With BCObjectUIO.Fields
+            txtBuilding.Text = String.Format("{0} {1}", .Item("BuildingNumber"), .Item("CorpsNumber")).Trim
+            txtNumber.Text = .Item("Number").ToString
+            txtCommonArea.Text = .Item("CommonArea").ToString
+            txtClientArea.Text = .Item("ClientArea").ToString
+            txtDescription.Text = .Item("Description").ToString
+            txtValidToDescription.Text = .Item("ValidToDescription").ToString
+            If Not .IsNull("ValidFrom") Then dtpValidFrom.DateTimePicker.Value = .Item("ValidFrom")
+            dtpValidTo.DateTimePicker.Checked = Not .IsNull("ValidTo")
+            If Not .IsNull("ValidTo") Then dtpValidTo.DateTimePicker.Value = .Item("ValidTo")
+            txtSDestination.BCObjectUIO = BCMainUI.GetObjectUIOtemp("O1200700" & .Item("DestinationID").ToString, False)
+            txtSDestination.Fields = BCObjectUIO.Fields
+            txtSDestination.ColumnName = "DestinationID"
+            boolNew = .IsNull("ID")
+        End With
+        btnNew.Enabled = Not boolNew
+        If boolFirstTime Then
+            FirstInitTaxByClient()
+            InitForm_TaxByClients()
+            FillHistory()
+        Else
+            lvwTaxByClient_Refresh()
+        End If
+        FillKadastras()
+        boolIsReadyForRegisteredPersons = True
+        boolIsReadyForClients = True
+        boolLoading = False
+        boolChanging = False
+    End Sub
+
+    Private Sub dtpValidTo_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpValidTo.ValueChanged
+        If boolChanging Then Exit Sub
+        txtNumber_TextChanged(sender, e)
+        If dtpValidTo.DateTimePicker.Checked Then SetCurrentAction(AreaAtions.actionSetUpAreaValidTo)
+    End Sub
+
+    Private Sub txtSDestination_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSDestination.AfterSelect
+        If boolChanging Then Exit Sub
+        txtNumber_TextChanged(sender, e)
+        If Not boolNew Then SetCurrentAction(AreaAtions.actionChangeDestination)
+    End Sub
+
+#Region "Clients"
+    ''' <summary>
+    ''' The client row (RenterAreaClients) of the selected line, or Nothing; the "Be kliento" line
+    ''' is not in the table.
+    ''' </summary>
+    Private Function SelectedClientRow() As DataRow
+        If lvwTaxByClient.SelectedItems.Count = 0 Then Return Nothing
+        Dim Row As DataRow = TryCast(lvwTaxByClient.SelectedItems(0).Tag, DataRow)
+        If Row Is Nothing OrElse Row.RowState = DataRowState.Detached OrElse Row.Table.TableName <> "RenterAreaClients" Then Return Nothing
+        Return Row
+    End Function
+
+    Private Sub mnuClients_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mnuClients.Opening
+        Dim boolEdit As Boolean = mSec.IsUpdate AndAlso Not boolNew AndAlso boolIsReadyForClients
+        Dim boolRow As Boolean = SelectedClientRow() IsNot Nothing
+        mnuNewClient.Enabled = boolEdit
+        mnuNewClientWithClose.Enabled = boolEdit AndAlso boolRow
+        mnuNewClientWithTax.Enabled = boolEdit AndAlso boolRow
+        mnuNewTaxFromClient.Enabled = boolEdit AndAlso boolRow
+        mnuClientCancel.Enabled = boolEdit AndAlso boolRow
+        mnuDeleteClient.Enabled = boolEdit AndAlso boolRow
+        mnuEditClient.Enabled = boolRow AndAlso boolIsReadyForClients
+        mnuToDesktopClient.Enabled = boolRow
+    End Sub
+
+    Private Sub EditClient(ByVal Row As DataRow)
+        ShowClientDialog(New frmAddClient With {.Row = Row})
+    End Sub
+
+    Private Sub ShowClientDialog(ByVal frm As frmAddClient)
+        With frm
+            .BCObjectUIO = BCObjectUIO
+            .ShowDialog()
+            If .boolOK Then
+                lvwTaxByClient_Refresh()
+                If mSec.IsUpdate Then ShowButtons(True)
+            End If
+        End With
+    End Sub
+
+    Private Sub mnuNewClient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewClient.Click
+        EditClient(Nothing)
+    End Sub
+
+    Private Sub mnuEditClient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEditClient.Click
+        EditClient(SelectedClientRow())
+    End Sub
+
+    Private Sub mnuNewClientWithClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewClientWithClose.Click
+        ShowClientDialog(New frmAddClientWithClose With {.OldRow = SelectedClientRow()})
+    End Sub
+
+    Private Sub mnuNewClientWithTax_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewClientWithTax.Click
+        ShowClientDialog(New frmAddClientWithTax With {.OldRow = SelectedClientRow()})
+    End Sub
+
+    Private Sub mnuNewTaxFromClient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewTaxFromClient.Click
+        EditTax(Nothing, False, Nothing, SelectedClientRow())
+    End Sub
+
+    Private Sub mnuToDesktopClient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToDesktopClient.Click
+        BCObjectUIO.BCMainUI.PutBCObjectToDesktop(SelectedClientRow().Item("ClientOIDR").ToString, False)
+    End Sub
+
+    Private Sub mnuClientCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuClientCancel.Click
+        With New frmCancel
+            .BCObjectUIO = Me.BCObjectUIO
+            .Row = SelectedClientRow()
+            .ShowDialog()
+            If .boolOK Then
+                lvwTaxByClient_Refresh()
+                If mSec.IsUpdate Then ShowButtons(True)
+            End If
+        End With
+    End Sub
+
+    Private Sub mnuDeleteClient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDeleteClient.Click
+        ' Only marks the row in the dataset. It is written by Save or restored by Cancel.
+        SelectedClientRow().Delete()
+        lvwTaxByClient_Refresh()
+        If mSec.IsUpdate Then ShowButtons(True)
+    End Sub
+#End Region
+
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' Save sets boolNew to False, so the state before saving is kept here to choose which
         ' lists to refresh afterwards.
         Dim boolNewSave As Boolean = boolNew
@@ -125,7 +269,7 @@ Partial Public Class frmRenterObjectAddressArea
         SetCursorDefault()
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' This reverts every unsaved change in the dataset, including tax rows marked deleted or
         ' edited through the tax dialogs.
         BCObjectUIO.Ds.RejectChanges()
@@ -135,7 +279,7 @@ Partial Public Class frmRenterObjectAddressArea
         boolIsReadyForRegisteredPersons = True
     End Sub
 
-    Private Sub txtNumber_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumber.TextChanged
+    Private Sub txtNumber_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumber.TextChanged, txtClientArea.TextChanged, txtCommonArea.TextChanged, txtDescription.TextChanged, txtValidToDescription.TextChanged, dtpValidFrom.ValueChanged
         ' Suppresses reactions while the form fills the fields itself.
         If boolChanging Then Exit Sub
         ' A new record without insert permission never shows the save buttons.
@@ -146,7 +290,7 @@ Partial Public Class frmRenterObjectAddressArea
         End If
     End Sub
 
-    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         ' A new record can only be started from one that has been saved, since it copies the
         ' parent address from the current record.
         If BCObjectUIO.Fields.IsNull("ID") Then Exit Sub
@@ -224,7 +368,7 @@ Partial Public Class frmRenterObjectAddressArea
         End If
     End Sub
 
-    Private Sub mnuChangeTax_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuChangeTax_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuChangeTax.Click
         Dim frm As frmInputTaxes_OtherTaxBase = New frmInputTaxes_OtherTaxBase
         With frm
             .OldTaxRow = lvwTaxByClient.SelectedItems(0).Tag
@@ -386,7 +530,7 @@ Partial Public Class frmRenterObjectAddressArea
 
     End Sub
 
-    Private Sub mnuKadastrasLink_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuKadastrasLink_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuKadastrasLink.Click
 
     End Sub
 
@@ -447,11 +591,11 @@ Partial Public Class frmRenterObjectAddressArea
         End With
     End Sub
 
-    Private Sub btnActions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnActions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnActions.Click
         InvokeCurrentAction()
     End Sub
 
-    Private Sub btnNoAcion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNoAcion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNoAcion.Click
         SetCurrentAction(AreaAtions.ActionNon)
     End Sub
 

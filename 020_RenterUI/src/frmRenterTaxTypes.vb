@@ -270,7 +270,7 @@ Public Class frmRenterTaxTypes
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         If BCObjectUIO.Fields.IsNull("ID") Then Exit Sub
 
-        Dim newBCObjectUIO As RenterTaxTypesUIO = CType(BCObjectUIO.GetBCObject("", "", False), BCSystem2007.RenterTaxTypesUIO)
+        Dim newBCObjectUIO As RenterTaxTypesUIO = CType(BCObjectUIO.GetBCObject("", "", False), RenterTaxTypesUIO)
         Dim OIDR As String
 
         With BCObjectUIO.Fields

@@ -273,7 +273,8 @@ Partial Public Class Session
     ''' <summary>Runs a procedure file: arguments bound as parameters, RETURNSTATUS and DONEPROC after its results.</summary>
     Public Function ExecProc(name As String, fullName As String, positional As List(Of Object), named As Dictionary(Of String, Object), w As TokenWriter, depth As Integer, last As Boolean) As Boolean
         Dim p As Procedure = Nothing
-        If Not Engine.Procedures.TryGetValue(name, p) Then Throw New SqlError(2812, 16, String.Format("Could not find stored procedure '{0}'.", fullName))
+        ' SQL Server ignores trailing blanks of a name: BCObjectUIO sends "exec dbo.[DO..._Name ] 'OIDR'" for depended sources.
+        If Not Engine.Procedures.TryGetValue(name.TrimEnd(), p) Then Throw New SqlError(2812, 16, String.Format("Could not find stored procedure '{0}'.", fullName))
         If positional.Count > p.Params.Count Then Throw New SqlError(8144, 16, String.Format("Procedure or function {0} has too many arguments specified.", name))
         If depth > 16 Then Throw New SqlError(217, 16, "Maximum stored procedure nesting level exceeded (limit 16).")
         Dim pars As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)

@@ -683,5 +683,32 @@ Namespace My.Resources
                 Return CType(obj, System.Drawing.Icon)
             End Get
         End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Spausdinami dokumentai ir šablonai.
+        '''</summary>
+        Friend ReadOnly Property con_Cat_Name_PrintableDocumentsAndTemplates() As String
+            Get
+                Return ResourceManager.GetString("con_Cat_Name_PrintableDocumentsAndTemplates", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Į darbalaukį.
+        '''</summary>
+        Friend ReadOnly Property con_mnuToDeskTop() As String
+            Get
+                Return ResourceManager.GetString("con_mnuToDeskTop", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Ataskaitos.
+        '''</summary>
+        Friend ReadOnly Property con_Obj_ReportsName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_ReportsName", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

@@ -943,5 +943,29 @@ Namespace My.Resources
                 Return CType(obj,System.Drawing.Icon)
             End Get
         End Property
+        
+        Friend ReadOnly Property con_Cat_Name_PrintableDocumentsAndTemplates() As String
+            Get
+                Return ResourceManager.GetString("con_Cat_Name_PrintableDocumentsAndTemplates", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Obj_ReportsName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_ReportsName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Text_No() As String
+            Get
+                Return ResourceManager.GetString("con_Text_No", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Text_Yes() As String
+            Get
+                Return ResourceManager.GetString("con_Text_Yes", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

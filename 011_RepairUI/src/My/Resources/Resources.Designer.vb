@@ -103,5 +103,59 @@ Namespace My.Resources
                 Return CType(obj,System.Drawing.Icon)
             End Get
         End Property
+
+        Friend ReadOnly Property con_mnu_Find() As String
+            Get
+                Return ResourceManager.GetString("con_mnu_Find", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_mnuToDeskTop() As String
+            Get
+                Return ResourceManager.GetString("con_mnuToDeskTop", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Obj_DocumentsName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_DocumentsName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Obj_FirmsName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_FirmsName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Obj_GoodsName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_GoodsName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Obj_PersonName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_PersonName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Obj_ReportsName() As String
+            Get
+                Return ResourceManager.GetString("con_Obj_ReportsName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_obj_ReferencesName() As String
+            Get
+                Return ResourceManager.GetString("con_obj_ReferencesName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property con_Q_Delete() As String
+            Get
+                Return ResourceManager.GetString("con_Q_Delete", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

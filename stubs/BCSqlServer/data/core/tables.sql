@@ -20,7 +20,7 @@ CREATE TABLE [Firms] ([ID] INTEGER PRIMARY KEY, [ParentID] int, [GroupFlag] bit 
   [NameCountry] nvarchar(100), [Tel] nvarchar(50), [Fax] nvarchar(50), [email] nvarchar(100),
   [DirectorName] nvarchar(100), [DirectorTitle] nvarchar(100), [Financier] nvarchar(100), [FinancierTitle] nvarchar(100),
   [Cashier] nvarchar(100), [CashierTitle] nvarchar(100), [BaseCurrencyID] int REFERENCES [Currencies] ([ID]),
-  [IsMyFirm] bit DEFAULT 0, [CreatedByUser] nvarchar(100), [CreationDate] datetime, [UpdatedByUser] nvarchar(100),
+  [IsMyFirm] bit DEFAULT 0, [Active] bit DEFAULT 1, [CreatedByUser] nvarchar(100), [CreationDate] datetime, [UpdatedByUser] nvarchar(100),
   [UpdateDate] datetime, [rowguid] uniqueidentifier);
 
 -- Users (object O0001401); LoginName is the SQL log-in (DOMain_GetUserInfo).

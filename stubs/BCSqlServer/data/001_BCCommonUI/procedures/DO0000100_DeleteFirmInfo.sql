@@ -1,0 +1,3 @@
+-- Stand-in procedure (BCSqlServer): deletes an info note of a firm (FirmView).
+-- params: @ID
+DELETE FROM [FirmInfo] WHERE [ID] = @ID;

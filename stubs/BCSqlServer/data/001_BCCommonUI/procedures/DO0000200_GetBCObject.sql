@@ -1,0 +1,5 @@
+-- Stand-in procedure (BCSqlServer): the generic object pattern, D{OID}_GetBCObject, for goods (O0000200).
+-- params: @OIDR
+SELECT g.*, 'O0000200' || g.[ID] AS [OIDR], g.[Name] AS [Preview],
+  CASE WHEN g.[GroupFlag] = 1 THEN 'Group' WHEN g.[WithRest] = 1 THEN 'Good' ELSE 'Service' END || CASE WHEN g.[Active] = 0 THEN 'NA' ELSE '' END AS [OType]
+FROM [Goods] g WHERE g.[ID] = CAST(substr(@OIDR, 9) AS INTEGER);

@@ -1,0 +1,4 @@
+-- Stand-in procedure (BCSqlServer): a good's other units (GoodView list: MeasureName, Price, Scale, Scale2, OIDR of O0000400).
+-- params: @OIDR
+SELECT gm.*, 'O0000400' || gm.[ID] AS [OIDR], m.[Name] AS [MeasureName] FROM [GoodMeasures] gm JOIN [Measures] m ON m.[ID] = gm.[MeasureID]
+WHERE 'O0000200' || gm.[GoodID] = @OIDR ORDER BY gm.[ID];

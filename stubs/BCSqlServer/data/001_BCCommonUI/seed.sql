@@ -1,0 +1,73 @@
+-- Stand-in data (BCSqlServer): BCCommonUI's object headers and a few rows for its jobs (J16-J30, J108).
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
+  ('O0000300', 'Bankai', 'Banks'), ('O0000500', 'Sąskaitos', 'Accounts'), ('O0002000', 'Adresai', 'FirmAddresses'),
+  ('O0002100', 'Kontaktai', 'FirmContacts'), ('O0002400', 'Atsakingi vadybininkai', 'FirmServers'),
+  ('O0002500', 'Veiklos', 'FirmActivities');
+
+-- J16 a group of clients with one client, its address, contact and account; J20 banks.
+INSERT INTO [Firms] ([ID], [ParentID], [GroupFlag], [Name], [Active]) VALUES (2, NULL, 1, 'Klientai', 1);
+INSERT INTO [Firms] ([ID], [ParentID], [GroupFlag], [Name], [Code], [VATCode], [Street], [NameRegion], [Tel], [Active])
+VALUES (3, 2, 0, 'UAB "Klientas"', '300000002', 'LT100000000022', 'Laisvės al. 10', 'Kaunas', '+370 37 200 000', 1);
+INSERT INTO [Banks] ([ID], [Name], [Code], [SWIFT], [Country], [City], [Active]) VALUES
+  (1, 'AB SEB bankas', '70440', 'CBVILT2X', 'Lietuva', 'Vilnius', 1), (2, 'Swedbank, AB', '73000', 'HABALT22', 'Lietuva', 'Vilnius', 1),
+  (3, 'Senasis bankas', '99999', NULL, 'Lietuva', 'Vilnius', 0);
+INSERT INTO [Accounts] ([FirmID], [FOIDR], [BankID], [AccountNumber], [MainAccountFlag]) VALUES
+  (1, 'O00001001', 1, 'LT120000000000000001', 1), (3, 'O00001003', 2, 'LT730000000000000002', 1);
+INSERT INTO [FirmAddresses] ([FirmID], [AddressType], [Region], [PostCode], [Street], [FlagMain]) VALUES
+  (3, 'Buveinė', 'Kaunas', 'LT-44001', 'Laisvės al. 10', 1);
+INSERT INTO [FirmContacts] ([FirmID], [Name], [LastName], [PersonalTitleID], [Phone], [Email], [FlagMain]) VALUES
+  (3, 'Petras', 'Petraitis', 1, '+370 600 00000', 'petras@klientas.lt', 1);
+
+-- J17 the base currency's words and a second currency with a rate.
+UPDATE [Currencies] SET [BaseCurrency] = 1, [State] = '', [OneCurr] = 'euras', [TwoCurr] = 'eurai', [TenCurr] = 'eurų',
+  [GenderSmall] = 0, [OneSmall] = 'centas', [TwoSmall] = 'centai', [TenSmall] = 'centų' WHERE [Code] = 'EUR';
+INSERT INTO [Currencies] ([ID], [Code], [Name], [State], [OneCurr], [TwoCurr], [TenCurr], [OneSmall], [TwoSmall], [TenSmall])
+VALUES (2, 'USD', 'JAV doleris', 'JAV', 'doleris', 'doleriai', 'dolerių', 'centas', 'centai', 'centų');
+INSERT INTO [DayRate] ([CurrencyID], [DateD], [Rate], [currencyRate]) VALUES (2, date('now') || ' 00:00:00', 0.905, 1.105);
+
+-- J18 goods: a group with a good and a service; units.
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0000200', 'Prekės, paslaugos', 'Goods'),
+  ('O0000400', 'Matavimo vienetai', 'GoodMeasures'), ('O0000600', 'Kainos', 'GoodPrices'),
+  ('O0000700', 'Minimalūs kiekiai', 'GoodMinAmounts'), ('O0001000', 'Pakuotės', 'GoodPacks');
+INSERT INTO [Goods] ([ID], [ParentID], [GroupFlag], [Name], [Active]) VALUES (1, 0, 1, 'Prekės', 1);
+INSERT INTO [Goods] ([ID], [ParentID], [GroupFlag], [Code], [Name], [Active], [MeasureID], [CurrencyID], [Price], [VAT], [WithRest])
+VALUES (2, 1, 0, 'P001', 'Kava', 1, 2, 1, 10.00, 21, 1), (3, 1, 0, 'S001', 'Konsultacija', 1, 3, 1, 50.00, 21, 0);
+INSERT INTO [GoodMeasures] ([GoodID], [MeasureID], [Price], [Scale], [Scale2]) VALUES (2, 1, 5.00, 0.5, 2);
+
+-- J26 the settings rows and the fields the settings grid shows.
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001800', 'Administravimas', 'AppSettingsSystem'),
+  ('O0001801', 'Sistemos nustatymai', 'AppSettingsSystem'), ('O0001802', 'Prekių nustatymai', 'AppSettingsGoods'),
+  ('O0001803', 'Prekybos nustatymai', 'AppSettingsTrade');
+INSERT INTO [AppSettingsSystem] ([ID], [FirmName]) VALUES (1, 'UAB "Bandymas"');
+INSERT INTO [AppSettingsGoods] ([ID], [StructuredCode]) VALUES (1, 0);
+INSERT INTO [AppSettingsTrade] ([ID], [SupplierDisplayingLimitation]) VALUES (1, 0);
+INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [Length]) VALUES
+  ('O0001801', 'FirmName', 'Įmonės pavadinimas ataskaitose', 1, 1, 1, 0, 200),
+  ('O0001802', 'StructuredCode', 'Struktūrinis prekių kodas', 1, 1, 1, 0, 0),
+  ('O0001803', 'SupplierDisplayingLimitation', 'Riboti tiekėjų rodymą', 1, 1, 1, 0, 0);
+
+-- J25 reference kinds (object headers, the catalogue's list) and their rows.
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001600', 'Žinynai', 'BC_ReferenceKinds'),
+  ('O0001605', 'Sandėliai', 'Locations'), ('O0001606', 'Matavimo vienetai', 'Measures'),
+  ('O0001615', 'Papildomos paskirtys', 'AdditionalDestinations'), ('O0001623', 'Pareigos', 'PersonalTitles'),
+  ('O0001629', 'PVM tarifai', 'VATTariffs'), ('O0001632', 'Pakuočių kategorijos', 'GoodPackCategories'),
+  ('O0001633', 'Pakuočių rūšys', 'GoodPackTypes'), ('O0001638', 'Dokumentų tipai', 'PersonalDocumentTypes');
+INSERT INTO [BC_ReferenceKinds] ([OID], [Name], [Settings], [SortOrder]) VALUES ('O0001605', 'Sandėliai', '', 1),
+  ('O0001606', 'Matavimo vienetai', '', 2), ('O0001615', 'Papildomos paskirtys', '', 3), ('O0001623', 'Pareigos', '', 4),
+  ('O0001629', 'PVM tarifai', 'GroupsDisabled', 5), ('O0001632', 'Pakuočių kategorijos', 'GroupsDisabled', 6),
+  ('O0001633', 'Pakuočių rūšys', 'GroupsDisabled', 7), ('O0001638', 'Dokumentų tipai', 'GroupsDisabled', 8);
+INSERT INTO [Locations] ([ID], [Code], [Name]) VALUES (1, 'C', 'Centrinis sandėlis');
+INSERT INTO [Measures] ([ID], [Code], [Name]) VALUES (1, 'vnt', 'vnt.'), (2, 'kg', 'kg'), (3, 'val', 'val.');
+INSERT INTO [PersonalTitles] ([ID], [ParentID], [GroupFlag], [Code], [Name]) VALUES (1, 0, 0, 'DIR', 'Direktorius'),
+  (2, 0, 0, 'BUH', 'Buhalteris');
+INSERT INTO [PersonalDocumentTypes] ([ID], [Code], [Name], [IsRequiredSignature]) VALUES (1, 'INSTR', 'Pareiginė instrukcija', 1);
+INSERT INTO [VATTariffs] ([ID], [Code], [Name], [Value], [DateFrom]) VALUES (1, '21', 'Standartinis tarifas', 21, '2009-09-01 00:00:00');
+INSERT INTO [AdditionalDestinations] ([ID], [ParentID], [GroupFlag], [Name]) VALUES (1, 0, 1, 'Paskirtys');
+INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [RelatedOID], [Length]) VALUES
+  ('O0001605', 'Code', 'Kodas', 1, 1, 1, 0, NULL, 20), ('O0001605', 'Name', 'Pavadinimas', 1, 2, 1, 0, NULL, 100),
+  ('O0001606', 'Code', 'Kodas', 1, 1, 1, 0, NULL, 20), ('O0001606', 'Name', 'Pavadinimas', 1, 2, 1, 0, NULL, 50),
+  ('O0001623', 'Code', 'Kodas', 1, 1, 1, 0, NULL, 20), ('O0001623', 'Name', 'Pavadinimas', 1, 2, 1, 0, NULL, 200),
+  ('O0001629', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100), ('O0001629', 'Value', 'Tarifas, %', 1, 2, 1, 0, NULL, 0),
+  ('O0001629', 'DateFrom', 'Galioja nuo', 1, 3, 1, 0, NULL, 0),
+  ('O0001632', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100), ('O0001633', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100),
+  ('O0001638', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100);

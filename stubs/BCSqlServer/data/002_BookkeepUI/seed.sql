@@ -1,0 +1,71 @@
+-- Stand-in data (BCSqlServer): BookkeepUI's object headers and a small set of books: a chart of accounts, operation
+-- groups and templates, three operations with their BR lines, a debt adjustment group with one act.
+-- Firm 3 (O00001003, "UAB "Klientas"") is BCCommonUI's client.
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
+  ('O0201400', 'Finansinių operacijų grupės', 'BROperGroups'), ('O0201500', 'Finansinės operacijos', 'BROper'),
+  ('O0200400', 'Sąskaitų planas', 'BRAccountPlan'), ('O0201600', 'Finansinių operacijų šablonai', 'BRTemplate'),
+  ('O0202500', 'Skolų suderinimo aktų grupės', 'BROperDebtAdjustmentGroups'),
+  ('O0202600', 'Skolų suderinimo aktai', 'BROperDebtAdjustments');
+
+UPDATE [Users] SET [UserPref] = 'SA' WHERE [LoginName] = 'sa';
+
+-- J36 classes 2, 4, 5 with their accounts and sub-accounts.
+INSERT INTO [BRAProperties] ([ID], [Code], [Name]) VALUES (1, 'CASH', 'Kasa'), (2, 'BANK', 'Bankas'),
+  (3, 'BUYERS', 'Pirkėjai'), (4, 'SUPPLIERS', 'Tiekėjai');
+INSERT INTO [BRAccountPlan] ([ID], [ParentID], [GroupFlag], [Account], [Name], [Type], [BRAPropertyID]) VALUES
+  (1, 0, 1, '2', 'Trumpalaikis turtas', 'D', NULL), (2, 0, 1, '4', 'Mokėtinos sumos ir įsipareigojimai', 'K', NULL),
+  (3, 0, 1, '5', 'Pajamos', 'K', NULL),
+  (4, 1, 1, '24', 'Per vienus metus gautinos sumos', 'D', NULL), (5, 4, 0, '2410', 'Pirkėjų įsiskolinimas', 'D', 3),
+  (6, 1, 1, '27', 'Pinigai ir pinigų ekvivalentai', 'D', NULL), (7, 6, 0, '2710', 'Pinigai banke', 'D', 2),
+  (8, 6, 0, '2720', 'Pinigai kasoje', 'D', 1),
+  (9, 2, 1, '44', 'Prekybos skolos', 'K', NULL), (10, 9, 0, '4430', 'Skolos tiekėjams', 'K', 4),
+  (11, 3, 1, '50', 'Pardavimo pajamos', 'K', NULL), (12, 11, 0, '5000', 'Pardavimo pajamos', 'K', NULL);
+
+-- J38 two template groups; "Pirkėjo apmokėjimas" needs a firm on the credit side.
+INSERT INTO [BRTemplate] ([ID], [GUID], [ParentID], [GroupFlag], [Name], [Comment], [ParentCode], [NewMode]) VALUES
+  (1, 'A0000000-0000-0000-0000-000000000001', 0, 1, 'Banko šablonai', '', '', 0),
+  (2, 'A0000000-0000-0000-0000-000000000002', 0, 1, 'Kasos šablonai', '', '', 0),
+  (3, 'A0000000-0000-0000-0000-000000000003', 1, 0, 'Pirkėjo apmokėjimas', 'Apmokėjimas į banką', '', 0),
+  (4, 'A0000000-0000-0000-0000-000000000004', 2, 0, 'Kasos pajamos', '', '', 0);
+INSERT INTO [BRTemplateAcc] ([ID], [GUID], [BRTemplateGUID], [AccountD], [AccountC], [Factor]) VALUES
+  (1, 'B0000000-0000-0000-0000-000000000001', 'A0000000-0000-0000-0000-000000000003', '2710', '2410', 1),
+  (2, 'B0000000-0000-0000-0000-000000000002', 'A0000000-0000-0000-0000-000000000004', '2720', '5000', 1);
+INSERT INTO [BRTemplateAddr] ([BRTemplateAccGUID], [FOID], [FOIDR], [Sign]) VALUES
+  ('B0000000-0000-0000-0000-000000000001', 'O0000100', NULL, -1);
+
+-- J35 a common group with two operation groups; the bank operations are numbered "B-0001" and use template 3.
+INSERT INTO [BROperGroups] ([ID], [ParentID], [GroupFlag], [Name], [OType], [Settings], [FormOID], [Parameters],
+  [DefaultTemplateID], [BRTemplateID], [SerijaIndication], [Serija], [ANMask], [ANPrefix], [ANGroupBy], [ANCycle], [ANMinimal],
+  [ANTemplate], [ANDateFormat]) VALUES
+  (1, 0, 1, 'Įmonės operacijos', 'Group', '', NULL, '', 0, 0, 0, '', '', '', 0, 0, 0, '', ''),
+  (2, 1, 0, 'Banko operacijos', 'O0201500', '', 'O0201500', '', 3, 1, 1, 'BNK', 'Prefix_AutoNumber', 'B', 0, 0, 0, '0000', ''),
+  (3, 1, 0, 'Kasos operacijos', 'O0201500', '', 'O0201500', '', 4, 0, 0, '', '', '', 0, 0, 0, '', '');
+
+-- J31/J32 a sale to the client, its payment to the bank and a cash income.
+INSERT INTO [BROper] ([ID], [GUID], [LockGUID], [BROperGroupID], [FOIDR], [DateD], [Serija], [Number], [AutoNumber], [Comment],
+  [VATRegisterIndication], [CreatedByUserName], [CreatedByUserOIDR], [CreationDate]) VALUES
+  (1, 'C0000000-0000-0000-0000-000000000001', 'D0000000-0000-0000-0000-000000000001', 2, 'O0201500', '2026-11-12 00:00:00', 'BNK', 'B-0001', 1,
+   'Apmokėjimas už prekes', 0, 'sa', 'O00014011', '2026-11-12 09:00:00'),
+  (2, 'C0000000-0000-0000-0000-000000000002', 'D0000000-0000-0000-0000-000000000002', 3, 'O0201500', '2026-11-05 00:00:00', '', 'K-0001', 0,
+   'Grynųjų įnešimas į kasą', 0, 'sa', 'O00014011', '2026-11-05 09:00:00'),
+  (3, 'C0000000-0000-0000-0000-000000000003', 'D0000000-0000-0000-0000-000000000003', 3, 'O0201500', '2026-11-10 00:00:00', '', 'P-0001', 0,
+   'Prekių pardavimas', 0, 'sa', 'O00014011', '2026-11-10 09:00:00');
+INSERT INTO [BR] ([ID], [GUID], [BROperGUID], [DateD], [AccountD], [AccountC], [SumA], [Info], [RestoringSign], [TradeOperationType],
+  [VATTariff], [VATReversed], [VATIndication], [VATFlag], [BRTemplateAccID], [BRTemplateOIDR]) VALUES
+  (1, 'E0000000-0000-0000-0000-000000000001', 'C0000000-0000-0000-0000-000000000001', '2026-11-12 00:00:00', '2710', '2410', 120, '', 1, 0, 0, 0, 0, 0, 1, 'O02016003'),
+  (2, 'E0000000-0000-0000-0000-000000000002', 'C0000000-0000-0000-0000-000000000002', '2026-11-05 00:00:00', '2720', '5000', 50, '', 1, 0, 0, 0, 0, 0, NULL, NULL),
+  (3, 'E0000000-0000-0000-0000-000000000003', 'C0000000-0000-0000-0000-000000000003', '2026-11-10 00:00:00', '2410', '5000', 300, '', 1, 0, 0, 0, 0, 0, NULL, NULL);
+INSERT INTO [BRProperties] ([BRGUID], [FOIDR], [ShowString], [Sign]) VALUES
+  ('E0000000-0000-0000-0000-000000000001', 'O00001003', 'UAB "Klientas"', -1),
+  ('E0000000-0000-0000-0000-000000000001', 'O02015003', 'P-0001 Prekių pardavimas', -1),
+  ('E0000000-0000-0000-0000-000000000003', 'O00001003', 'UAB "Klientas"', 1);
+INSERT INTO [BRComments] ([OID], [Name]) VALUES ('O0201500', 'Apmokėjimas už prekes'), ('O0201500', 'Avansas');
+
+-- J39 buyers' debts are reconciled in "Pirkėjų skolų suderinimas", numbered "SA-001".
+INSERT INTO [BROperDebtAdjustmentGroups] ([ID], [ParentID], [GroupFlag], [Name], [Serija], [IsFirms], [ClientGroupOIDR], [ANMask],
+  [ANPrefix], [ANGroupBy], [ANCycle], [ANMinimal], [ANTemplate], [ANDateFormat]) VALUES
+  (1, 0, 0, 'Pirkėjų skolų suderinimas', 'SA', 1, '', 'Prefix_AutoNumber', 'SA', 0, 0, 0, '000', '');
+INSERT INTO [BROperDebtAdjustmentGroupAccountSettings] ([BROperDebtAdjustmentGroupID], [Account], [IsDebt]) VALUES
+  (1, '2410', 1), (1, '4430', 0);
+INSERT INTO [BROperDebtAdjustments] ([ID], [BROperDebtAdjustmentGroupID], [Date], [Serija], [Number], [AutoNumber], [ClientOIDR]) VALUES
+  (1, 1, '2026-10-31 00:00:00', 'SA', 'SA-001', 1, 'O00001003');

@@ -1,0 +1,12 @@
+-- Stand-in data (BCSqlServer): SalaryUI's tables. An employee's salary data (O0400100) and salary card (O0400300) are read
+-- as the user's row (O0001401); SalaryPersonalUIO ties the employee's extra charges to that row's GUID
+-- (SalaryPersonalExtraChargeRowView: PersonalExtraChargesGUID = the user's GUID).
+ALTER TABLE [Users] ADD COLUMN [GUID] uniqueidentifier;
+CREATE TABLE [SalaryPersonalExtraCharges] ([GUID] uniqueidentifier NOT NULL PRIMARY KEY,
+  [PersonalExtraChargesGUID] uniqueidentifier NOT NULL, [DateFrom] datetime, [DateTo] datetime, [ExtraPayValue] decimal(18,4));
+CREATE TABLE [SalaryPersonalExtraChargesRows] ([GUID] uniqueidentifier NOT NULL PRIMARY KEY,
+  [PersonalExtraChargesGUID] uniqueidentifier NOT NULL REFERENCES [SalaryPersonalExtraCharges] ([GUID]) ON DELETE CASCADE,
+  [DateFrom] datetime, [DateTo] datetime, [ExtraPayValue] decimal(18,4));
+-- Salary codes (O0400400); OType: 0 income, 1 tax, 2 payment (the icon SalaryCodeUIO shows).
+CREATE TABLE [SalaryCodes] ([ID] INTEGER PRIMARY KEY, [GroupFlag] bit DEFAULT 0, [OType] nvarchar(10), [Code] nvarchar(20),
+  [Name] nvarchar(200));

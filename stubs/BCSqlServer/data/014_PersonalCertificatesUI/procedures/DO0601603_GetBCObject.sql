@@ -1,0 +1,5 @@
+-- Stand-in procedure (BCSqlServer): an item of the qualifications reference (O0601603) by its OIDR, for BCObjectUIO.Read, with the
+-- parent's and its own code (frmPersonalSReference).
+-- params: @OIDR
+SELECT c.*, 'O0601603' || c.[ID] AS [OIDR], c.[Name] AS [Preview], p.[Code] AS [ParentCode], c.[Code] AS [OwnCode]
+FROM [PersonalSQualifications] c LEFT JOIN [PersonalSQualifications] p ON p.[ID] = c.[ParentID] WHERE c.[ID] = CAST(substr(@OIDR, 9) AS INTEGER);

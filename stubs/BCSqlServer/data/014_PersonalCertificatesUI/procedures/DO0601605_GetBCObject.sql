@@ -1,0 +1,5 @@
+-- Stand-in procedure (BCSqlServer): an item of the training methods reference (O0601605) by its OIDR, for BCObjectUIO.Read, with the
+-- parent's and its own code (frmPersonalSReference).
+-- params: @OIDR
+SELECT c.*, 'O0601605' || c.[ID] AS [OIDR], c.[Name] AS [Preview], p.[Code] AS [ParentCode], c.[Code] AS [OwnCode]
+FROM [PersonalSTrainingMethods] c LEFT JOIN [PersonalSTrainingMethods] p ON p.[ID] = c.[ParentID] WHERE c.[ID] = CAST(substr(@OIDR, 9) AS INTEGER);

@@ -1,0 +1,313 @@
+Imports Xunit
+Imports System.Windows.Forms
+
+''' <summary>J31-J41: BookkeepUI's operations, groups, chart of accounts, templates, debt adjustment acts and journals.</summary>
+Public Class BookkeepTests
+
+    ''' <summary>Texts of message boxes that came up (and were closed at once) during the tests.</summary>
+    Private Shared ReadOnly Messages As New List(Of String)
+    Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
+
+    Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If Frm.GetType.Name <> "MessageBoxForm" Then Continue For
+            Messages.Add(String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                          Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
+            Console.WriteLine("MESSAGE BOX: " & Messages.Last)
+            Frm.Close()
+        Next
+    End Sub
+
+    ''' <summary>Shows a view or dialog as the desktop or its caller does (dialogs not modal here).</summary>
+    Private Shared Function Open(Of T As Control)(ByVal View As T) As T
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("lt-LT")
+        If TypeOf View Is Form Then
+            CType(CObj(View), Form).Show()
+        Else
+            Dim Frm As New Form With {.Width = 1000, .Height = 700}
+            View.Dock = DockStyle.Fill
+            Frm.Controls.Add(View)
+            Frm.Show()
+        End If
+        Application.DoEvents()
+        Return View
+    End Function
+
+    ''' <summary>Pumps the window messages until the condition holds (asynchronous fills come back through Invoke).</summary>
+    Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
+        Dim Until As Date = Now.AddSeconds(20)
+        While Not Condition() AndAlso Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        End While
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    ''' <summary>The view's own Save button, pressed as the user does; no message box may come up meanwhile.</summary>
+    Private Shared Sub PressSave(ByVal View As Control)
+        Dim Count As Integer = Messages.Count
+        Dim Btn As Button = Find(Of Button)(View, "btnSave")
+        Btn.Enabled = True
+        Btn.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(String.Empty, String.Join(" | ", Messages.Skip(Count)))
+    End Sub
+
+    ''' <summary>Clicks the tree menu item of a row as the side view does, and returns the view put on the desktop.</summary>
+    Private Shared Function ClickMenu(ByVal UIO As BCSystem2007.BCObjectUIO, ByVal Row As DataRow, ByVal Text As String) As Control
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Try
+            Dim Menu As New ContextMenuStrip
+            UIO.GetMenu(New BCViews.BCTreeNode With {.Row = Row}, Menu.Items)
+            Dim Item As ToolStripItem = Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Text)
+            Assert.True(Item.Enabled)
+            Item.PerformClick()
+        Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        End Try
+        Return CType(Shown, Control)
+    End Function
+
+    Private Shared Function Texts(ByVal List As ListView) As String()
+        Return (From Item As ListViewItem In List.Items Select Item.Text).ToArray
+    End Function
+
+    Private Shared Function Previews(ByVal Table As DataTable) As String()
+        Return (From Row As DataRow In Table.Rows Select CStr(Row("Preview"))).ToArray
+    End Function
+
+    <Fact>
+    Public Sub J31_OperationIsAddedToItsGroupFoundAndDeleted()
+        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
+        Assert.Equal({"Įmonės operacijos"}, Previews(Groups.GetBCObjectList("").Table))
+        Dim Bank As DataRow = Groups.GetBCObjectList("O02014001").Table.Select("Preview = 'Banko operacijos'")(0)
+        Dim View As Control = Open(ClickMenu(Groups, Bank, "Nauja operacija"))
+        Assert.Equal("B-0002", Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text)
+        Dim Oper As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New BookkeepUI.frmBROperRecord With {.BCObjectUIO = Oper}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtSum").Text = "25"
+            Dim Debit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountD"), Credit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountC")
+            Debit.SelectedIndex = Debit.FindString("2710")
+            Credit.SelectedIndex = Credit.FindString("2410")
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+        End Using
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtComment").TextBox.Text = "Avansas"
+        PressSave(View)
+        Dim Saved As DataRow = Groups.GetBCObjectList(CStr(Bank("OIDR"))).Table.Select("Preview = 'B-0002 Avansas'")(0)
+        Assert.Equal("BNK", Saved("Serija"))
+        Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
+        Dim Found As DataRow = Opers.FindObject("B-0002").Table.Rows(0)
+        Assert.Equal(Saved("OIDR"), Found("OIDR"))
+        Assert.Equal(25D, CDec(Opers.GetBCObject(CStr(Found("OIDR"))).Ds.Tables("BR").Rows(0)("SumA")))
+        Assert.Equal(0, Opers.DeleteBCObject(Found, False).ErrCode)
+        Assert.Empty(Opers.FindObject("B-0002").Table.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub J32_OperationCardTakesLinesByTemplateAndWithoutAndDropsOne()
+        Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
+        Dim View As Control = Open(CType(Opers.PrepareBCObjectForDesktop("O02015001", "O0201500"), Control))
+        Dim Lines As ListView = Find(Of ListView)(View, "lvwBRRecord")
+        Assert.Equal({"2710"}, From Item As ListViewItem In Lines.Items Select Item.SubItems(1).Text)
+        Dim Oper As BookkeepUI.BROperUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, BookkeepUI.BROperUIO)
+        Using Dlg As New BookkeepUI.frmTemplateSelect With {.BCObjectUIO = Oper, .BRRow = Oper.AddBRRecordWithoutTemplate()}
+            Open(Dlg)
+            Assert.Equal("Pirkėjo apmokėjimas", Find(Of TextBox)(Dlg, "txtSelectedTemplate").Text)
+            Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtSum").TextBox.Text = "80"
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+        End Using
+        Using Dlg As New BookkeepUI.frmBROperRecord With {.BCObjectUIO = Oper}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtSum").Text = "15"
+            Dim Debit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountD"), Credit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountC")
+            Debit.SelectedIndex = Debit.FindString("2720")
+            Credit.SelectedIndex = Credit.FindString("5000")
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+        End Using
+        Lines.Items(0).Selected = True
+        Lines.ContextMenuStrip.Items("mnuDeleteSelectedRecord").PerformClick()
+        Assert.Equal({"80.00", "15.00"}, From Item As ListViewItem In Lines.Items Select Item.SubItems(3).Text)
+        Assert.True(Find(Of Button)(View, "btnSave").Enabled)
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = Opers.GetBCObject("O02015001")
+        Assert.Equal({80D, 15D}, From Row As DataRow In Saved.Ds.Tables("BR").Rows Select CDec(Row("SumA")))
+        Dim ByTemplate As DataRow = Saved.Ds.Tables("BR").Rows(0)
+        Assert.Equal("O02016003", ByTemplate("BRTemplateOIDR"))
+        Assert.Equal("O00001003", Saved.Ds.Tables("BRProperties").Select(String.Format("BRGUID = '{0}' AND Sign = -1", ByTemplate("GUID")))(0)("FOIDR"))
+        Using Dlg As New BookkeepUI.frmProtocol With {.BCObjectUIO = Saved}
+            Open(Dlg)
+            Assert.Equal(2, Find(Of ListView)(Dlg, "lvwBRLog").Items.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J34_DebtIsCoveredAgainstTheCorrespondentAccount()
+        Dim Oper As BookkeepUI.BROperUIO = CType(LoggedIn.GetObjectUI("O0201500").GetBCObject(""), BookkeepUI.BROperUIO)
+        Oper.Fields("BROperGroupID") = 3
+        Oper.BROperInicialization(False)
+        Dim Base As String = BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency = "EUR"
+        Try
+            Using Dlg As New BookkeepUI.broperCoverDebtsDialog With {.BROper = Oper}
+                Open(Dlg)
+                Find(Of BCBaseViews.BCDate)(Dlg, "dateDebts").Value = Today
+                Find(Of ComboBox)(Dlg, "cmbAccount").SelectedValue = "2410"
+                Find(Of ComboBox)(Dlg, "cmbAddresseType").SelectedValue = "O0000100"
+                Find(Of BCViews.txtSelect)(Dlg, "txtSCorrespoondentAccout").BCObjectUIO = LoggedIn.GetObjectUIO("O02004008")
+                Find(Of Button)(Dlg, "btnFill").PerformClick()
+                Dim Debts As ListView = Find(Of ListView)(Dlg, "lvwBROpers")
+                WaitUntil(Function() Debts.Items.Count > 0)
+                Assert.Equal({"UAB ""Klientas""", "P-0001"}, {Debts.Items(0).Text, Debts.Items(0).SubItems(1).Text})
+                Dim Rest As Decimal = CDec(CType(Debts.Items(0).Tag, DataRow)("RestInBaseCurrency"))
+                Debts.Items(0).Checked = True
+                PressSave(Dlg)
+                Dim Line As DataRow = Oper.Ds.Tables("BR").Rows(0)
+                Assert.Equal({"2720", "2410", Rest.ToString}, {Line("AccountD"), Line("AccountC"), CDec(Line("SumA")).ToString})
+                Assert.Equal({"O00001003", "O02015003"}, From Row As DataRow In Oper.Ds.Tables("BRProperties").Select("Sign = -1", "FOIDR") Select CStr(Row("FOIDR")))
+            End Using
+        Finally
+            BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency = Base
+        End Try
+        Assert.Equal(0, Oper.Save().ErrCode)
+    End Sub
+
+    <Fact>
+    Public Sub J35_GroupCardKeepsItsSeriesAndMainTemplate()
+        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
+        Dim View As Control = Open(CType(Groups.PrepareBCObjectForDesktop("O02014003"), Control))
+        Assert.IsType(Of BookkeepUI.frmBRGroup)(View)
+        Dim Main As TreeNode = Find(Of TreeView)(View, "trwTemplates").Nodes.Find("4K", True)(0)
+        Assert.Equal("Kasos pajamos", Main.Text)
+        Assert.Equal(Drawing.Color.Blue, Main.ForeColor)
+        Find(Of CheckBox)(View, "chkSerija").Checked = True
+        Find(Of Control)(View, "txtSerija").Text = "KAS"
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Kasos operacijos (EUR)"
+        Assert.True(Find(Of Button)(View, "btnSave").Enabled)
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = Groups.GetBCObject("O02014003")
+        Assert.Equal({"Kasos operacijos (EUR)", "1", "KAS", "4", "O0201500"}, {Saved.Fields("Name"), Saved.Fields("SerijaIndication").ToString,
+                     Saved.Fields("Serija"), Saved.Fields("DefaultTemplateID").ToString, Saved.Fields("FormOID")})
+    End Sub
+
+    <Fact>
+    Public Sub J36_SubAccountIsAddedUnderItsAccountAndListed()
+        Dim Plan As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0200400")
+        Assert.Equal({"2 Trumpalaikis turtas", "4 Mokėtinos sumos ir įsipareigojimai", "5 Pajamos"}, Previews(Plan.GetBCObjectList("").Table))
+        Dim Money As DataRow = Plan.GetBCObjectList("O02004001").Table.Select("Account = '27'")(0)
+        Dim View As Control = Open(ClickMenu(Plan, Money, "Nauja subsąskaita"))
+        Assert.Equal("2", Find(Of TextBox)(View, "txtAccountClass").Text)
+        Dim Number As TextBox = Find(Of TextBox)(View, "txtAccountNr")
+        Assert.Equal("27", Number.Text)
+        Number.Text = "2730"
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtAccountName").TextBox.Text = "Pinigai kelyje"
+        Find(Of ListView)(View, "lvwProperty").Items(1).Checked = True
+        Assert.True(Find(Of Button)(View, "btnSave").Enabled)
+        PressSave(View)
+        Dim Added As DataRow = Plan.GetBCObjectList(CStr(Money("OIDR"))).Table.Select("Account = '2730'")(0)
+        Assert.Equal("SubAccount", Plan.GetIconKey(Added).Icon)
+        Assert.Equal(2, CInt(Plan.GetBCObject(CStr(Added("OIDR"))).Fields("BRAPropertyID")))
+        Dim List As Control = Open(New BookkeepUI.AccountPlanListView With {.BCObjectUIO = Plan})
+        Assert.Contains("2730", Texts(Find(Of ListView)(List, "lvwList")))
+        Assert.Equal(0, Plan.DeleteBCObject(Added, False).ErrCode)
+    End Sub
+
+    <Fact>
+    Public Sub J38_TemplateTakesASecondLineWithItsFactorAndAddressee()
+        Dim Templates As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201600")
+        Assert.Equal({"Banko šablonai", "Kasos šablonai"}, Previews(Templates.GetBCObjectList("").Table))
+        Dim Template As DataRow = Templates.GetBCObjectList("O02016002").Table.Rows(0)
+        Assert.Equal("O0201600", Templates.GetIconKey(Template).Icon)
+        Dim View As Control = Open(CType(Templates.PrepareBCObjectForDesktop(CStr(Template("OIDR"))), Control))
+        Dim Rows As ListView = Find(Of ListView)(View, "lvwRows")
+        Assert.Equal({"2720 Pinigai kasoje"}, Texts(Rows))
+        Rows.ContextMenuStrip.Items("mnuAdd").PerformClick()
+        Dim Debit As ComboBox = Find(Of ComboBox)(View, "cmbAccountD"), Credit As ComboBox = Find(Of ComboBox)(View, "cmbAccountC")
+        Debit.SelectedIndex = Debit.FindString("2410")
+        Credit.SelectedIndex = Credit.FindString("5000")
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtFactor").TextBox.Text = "0.5"
+        Find(Of ListView)(View, "lvwAddrD").Items("O0000100").Checked = True
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = Templates.GetBCObject(CStr(Template("OIDR")))
+        Dim Lines As DataTable = Saved.Ds.Tables("BRTemplateAcc")
+        Assert.Equal({"2720 5000 1", "2410 5000 0.5"}, From Row As DataRow In Lines.Rows Select String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1} {2:0.##}", Row("AccountD"), Row("AccountC"), Row("Factor")))
+        Dim Addressee As DataRow = Saved.Ds.Tables("BRTemplateAddr").Rows(0)
+        Assert.Equal({"O0000100", "1", Lines.Rows(1)("GUID").ToString}, {Addressee("FOID"), Addressee("Sign").ToString, Addressee("BRTemplateAccGUID").ToString})
+    End Sub
+
+    <Fact>
+    Public Sub J39_NewActTakesTheClientsDocumentsAndIsSaved()
+        Dim Adjustments As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202500")
+        Dim Group As DataRow = Adjustments.GetBCObjectList("").Table.Rows(0)
+        Assert.Equal({"SA SA-001 UAB ""Klientas"""}, Previews(Adjustments.GetBCObjectList(CStr(Group("OIDR"))).Table))
+        Dim View As Control = Open(ClickMenu(Adjustments, Group, "Naujas skolų suderinimo aktas"))
+        Assert.Equal("SA-002", Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text)
+        Dim Act As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Act.Fields("ClientOIDR") = "O00001003"
+        Find(Of Button)(View, "btnRefresh").PerformClick()
+        Dim Documents As ListView = Find(Of ListView)(View, "lvwDocuments")
+        Assert.Equal("P-0001", Documents.Items(0).Text)
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202600").GetBCObject(Act.OIDR)
+        Assert.Equal({"SA-002", "O00001003", "UAB ""Klientas"""}, {Saved.Fields("Number"), Saved.Fields("ClientOIDR"), Saved.Fields("ClientName")})
+        Dim Sale As DataRow = Saved.Ds.Tables("BROperDebtAdjustmentDetails").Select("DocumentName = 'P-0001'")(0)
+        Assert.Equal({"O02015003", "300"}, {Sale("DocumentOIDR"), CDec(Sale("DebtBaseCurrency")).ToString("0.##")})
+    End Sub
+
+    <Fact>
+    Public Sub GroupsAndAccountsInUseAreKeptAndTheMenuFollowsTheKindOfGroup()
+        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
+        Dim Common As DataRow = Groups.GetBCObjectList("").Table.Rows(0)
+        Dim Cash As DataRow = Groups.GetBCObjectList(CStr(Common("OIDR"))).Table.Select("ID = 3")(0)
+        Assert.Equal("O0201400", Groups.GetIconKey(Cash).Icon)
+        Assert.Equal(547, Groups.DeleteBCObject(Cash, False).ErrCode)
+        Assert.Equal({True, False}, {MenuTexts(Groups, Common).Contains("Nauja operacijų grupė"), MenuTexts(Groups, Common).Contains("Nauja operacija")})
+        Assert.Equal({False, True}, {MenuTexts(Groups, Cash).Contains("Nauja operacijų grupė"), MenuTexts(Groups, Cash).Contains("Nauja operacija")})
+        Dim Plan As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0200400")
+        Assert.Equal(547, Plan.DeleteBCObject(Plan.GetBCObjectList("All").Table.Select("Account = '2410'")(0), False).ErrCode)
+    End Sub
+
+    Private Shared Function MenuTexts(ByVal UIO As BCSystem2007.BCObjectUIO, ByVal Row As DataRow) As String()
+        Dim Menu As New ContextMenuStrip
+        UIO.GetMenu(New BCViews.BCTreeNode With {.Row = Row}, Menu.Items)
+        Return (From Item As ToolStripItem In Menu.Items Select Item.Text).ToArray
+    End Function
+
+    <Fact>
+    Public Sub BookkeepingLayoutListsTheOperationGroupsInTheSideView()
+        Using Window As New BCHost.MainWindow(LoggedIn)
+            Window.Show()
+            Assert.Contains("Buhalterija", SideTexts(Window.BCSideView))
+            Window.BCSideView.RefreshLayout("L02020011")
+            WaitUntil(Function() SideTexts(Window.BCSideView).Contains("Įmonės operacijos"))
+            Assert.Contains("Finansinės operacijos", SideTexts(Window.BCSideView))
+            Assert.Contains("Įmonės operacijos", SideTexts(Window.BCSideView))
+        End Using
+    End Sub
+
+    ''' <summary>The texts a user sees: controls, list items and tree nodes.</summary>
+    Private Shared Function SideTexts(ByVal Parent As Control) As List(Of String)
+        Dim Result As New List(Of String)
+        For Each Child As Control In Parent.Controls
+            Result.Add(Child.Text)
+            If TypeOf Child Is ListView Then Result.AddRange(Texts(CType(Child, ListView)))
+            If TypeOf Child Is TreeView Then AddNodes(CType(Child, TreeView).Nodes, Result)
+            Result.AddRange(SideTexts(Child))
+        Next
+        Return Result
+    End Function
+
+    Private Shared Sub AddNodes(ByVal Nodes As TreeNodeCollection, ByVal Result As List(Of String))
+        For Each Node As TreeNode In Nodes
+            Result.Add(Node.Text)
+            AddNodes(Node.Nodes, Result)
+        Next
+    End Sub
+
+End Class

@@ -1,0 +1,136 @@
+Imports Xunit
+Imports System.Windows.Forms
+
+''' <summary>J61, J62: PersonalCertificatesUI's employees' certificates and its references, through its UIOs and forms.</summary>
+Public Class CertificatesTests
+
+    ''' <summary>Shows a view or dialog as the desktop or its caller does (dialogs not modal here).</summary>
+    Private Shared Function Open(Of T As Control)(ByVal View As T) As T
+        If TypeOf View Is Form Then
+            CType(CObj(View), Form).Show()
+        Else
+            Dim Frm As New Form With {.Width = 900, .Height = 700}
+            View.Dock = DockStyle.Fill
+            Frm.Controls.Add(View)
+            Frm.Show()
+        End If
+        Application.DoEvents()
+        Return View
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    Private Shared Function Texts(ByVal List As ListView) As String()
+        Return (From Item As ListViewItem In List.Items Select Item.Text).ToArray
+    End Function
+
+    ''' <summary>The rows the side view loads for a node of an object that supplies its own list parameters.</summary>
+    Private Shared Function List(ByVal UIO As BCSystem2007.BCObjectUIO, ByVal Params As String, Optional ByVal Row As DataRow = Nothing) As DataTable
+        Dim Par As DalriVan.BCParameters = CType(UIO, DalriVan.IAsyncGetObjectListParameters).GetBCObjectListParemeters(Params, Row)
+        Return LoggedIn.Properties(String.Format("D{0}_GetBCObjectList", If(Par.OID, UIO.OID)), Par.Params).Table
+    End Function
+
+    <Fact>
+    Public Sub J61_MedicalCertificateIsAddedToTheEmployeesCertificates()
+        Dim Employees As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000")
+        Dim View As Control = Open(CType(Employees.PrepareBCObjectForDesktop("O0601000601"), Control))
+        Assert.Equal("Gamyba", Find(Of TextBox)(View, "txtDepartment").Text)
+        Assert.Equal({"SP-100"}, Texts(Find(Of ListView)(View, "lvwMedicalCertificates")))
+        Using Dlg As New PersonalCertificatesUI.frmMedicalCertificate With {.BCObjectUIO = CType(View, BCViews.BCBaseUCSimple).BCObjectUIO}
+            Open(Dlg)
+            Dim Factors As ListView = Find(Of ListView)(Dlg, "lvwDetrimentalFactors")
+            Assert.Equal({True, False, False}, From Item As ListViewItem In Factors.Items Select Item.Checked)
+            Factors.Items(1).Checked = True
+            Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtNumber").TextBox.Text = "SP-200"
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        View = Open(CType(Employees.PrepareBCObjectForDesktop("O0601000601"), Control))
+        Dim List As ListView = Find(Of ListView)(View, "lvwMedicalCertificates")
+        Assert.Equal({"SP-200", "SP-100"}, Texts(List))
+        Assert.Equal("Triukšmas, Vibracija", List.Items(0).SubItems(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub PreviewSettingsGroupTheEmployeesAndHideThoseDismissedOutsideTheDates()
+        Dim Employees As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000")
+        Dim Departments As DataTable = List(Employees, "")
+        Assert.Equal({"Administracija", "Gamyba"}, From Row As DataRow In Departments.Rows Select CStr(Row("Preview")))
+        Dim Workers As DataTable = List(Employees, "", Departments.Rows(1))
+        Assert.Equal("UserRelieved", Employees.GetIconKey(Workers.Select("ID = 603")(0)).Icon)
+        Assert.Equal("O0601000", Employees.GetIconKey(Workers.Select("ID = 601")(0)).Icon)
+        Try
+            Using Dlg As New PersonalCertificatesUI.frmPreviewSettings With {.ViewMode = "0", .DateFrom = #1/1/2021#, .DateTo = #12/31/2021#}
+                Open(Dlg)
+                Find(Of RadioButton)(Dlg, "rdbByGroup").Checked = True
+                Find(Of Button)(Dlg, "btnWrite").PerformClick()
+            End Using
+            Dim Fresh As BCSystem2007.BCObjectUIO = Employees.GetBCObject("O0601000")
+            Dim Groups As DataTable = List(Fresh, "")
+            Assert.Equal({"Darbininkai", "Specialistai"}, From Row As DataRow In Groups.Rows Select CStr(Row("Preview")))
+            Workers = List(Fresh, "", Groups.Rows(0))
+            Assert.Equal({"Tomaitis Tomas"}, From Row As DataRow In Workers.Rows Select CStr(Row("Preview")))
+        Finally
+            For Each Key As String In {"ViewSetup", "DismissedDateFrom", "DismissedDateTo"}
+                BCSystem2007.BCSystem.BCSettings.DeleteBCSettings("O0100100", Key)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewWorkSafetyBookStartsFromTheLastAndOnlyTheLastActualIsShown()
+        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000").GetBCObject("O0601000601")
+        Using Dlg As New PersonalCertificatesUI.frmWorkSafetyBook With {.BCObjectUIO = Employee, .LastCertificateNumber = "DSK-2"}
+            Open(Dlg)
+            Assert.Equal("DSK-2", Find(Of Control)(Dlg, "txtBookNumber").Text)
+            Assert.Equal(Today.AddYears(5), Find(Of BCViews.BCDate)(Dlg, "dtpValidTo").DateTimePicker.Value.Date)
+            Find(Of BCViews.txtSelect)(Dlg, "txtSQualificationCertificates").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O06002001")
+            Find(Of BCViews.txtSelect)(Dlg, "txtSCertificateDrawer").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00001001")
+            Find(Of Control)(Dlg, "txtBookNumber").Text = "DSK-3"
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0601000").PrepareBCObjectForDesktop("O0601000601"), Control))
+        Dim Books As ListView = Find(Of ListView)(View, "lvwWorkSafetyBook")
+        Assert.Equal({"DSK-3"}, Texts(Books))
+        Find(Of RadioButton)(View, "rbWorkSafetyBools_ShowAll").Checked = True
+        Assert.Equal({"DSK-3", "DSK-2", "DSK-1"}, Texts(Books))
+    End Sub
+
+    <Fact>
+    Public Sub J62_ReferenceItemIsAddedToAGroupAndDeleted()
+        Dim References As DataTable = List(LoggedIn.GetObjectUI("O0601600"), "")
+        Assert.Equal("Kvalifikacijos", References.Select("OIDR = 'O0601603'")(0)("Preview"))
+        Dim Qualifications As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601603")
+        Dim Item As BCSystem2007.BCObjectUIO = Qualifications.GetBCObject("")
+        Item.Fields("GroupFlag") = 0 : Item.Fields("ParentID") = 1 : Item.Fields("ParentCode") = ""
+        Dim View As New PersonalCertificatesUI.frmPersonalSReference With {.BCObjectUIO = Item}
+        Open(View)
+        Assert.Equal("Grupė", Find(Of BCViews.txtSelect)(View, "txtSParent").LabelText)
+        Item.Fields("Name") = "Elektromontuotojas"
+        Item.Fields("Code") = "E2"
+        Dim Save As Button = Find(Of Button)(View, "btnSave")
+        Save.Enabled = True
+        Save.PerformClick()
+        Dim Group As DataTable = List(Qualifications, "O06016031")
+        Dim Added As DataRow = Group.Select("Name = 'Elektromontuotojas'")(0)
+        Assert.Equal("ReferenceItem", Qualifications.GetIconKey(Added).Icon)
+        Assert.Equal(0, Qualifications.DeleteBCObject(Added, False).ErrCode)
+        Assert.Empty(List(Qualifications, "O06016031").Select("Name = 'Elektromontuotojas'"))
+    End Sub
+
+    <Fact>
+    Public Sub ReferenceInUseIsNotDeletedAndTheReferenceMenuOffersNewGroupAndItem()
+        Dim Qualifications As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601603")
+        Assert.Equal(547, Qualifications.DeleteBCObject(List(Qualifications, "O06016031").Select("ID = 2")(0), False).ErrCode)
+        Dim References As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601600")
+        Dim Node As New BCViews.BCTreeNode With {.Row = List(References, "").Select("OIDR = 'O0601603'")(0)}
+        Dim Menu As New ContextMenuStrip
+        Qualifications.GetMenu(Node, Menu.Items)
+        Assert.Equal(5, Menu.Items.Count)
+        Assert.True(Menu.Items(2).Enabled)
+    End Sub
+
+End Class

@@ -301,6 +301,8 @@ Public Class BCBaseUC
       Else
         bn = New System.Windows.Forms.Binding(PropertyName, Table, FieldName, True, _
                                               System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged)
+        ' Mono cannot format DBNull into txtSelect's Integer? BindingObjectID; 0 means "no record" there too.
+        If PropertyName = "BindingObjectID" Then bn.NullValue = 0
       End If
       Control.DataBindings.Add(bn)
 
@@ -401,7 +403,7 @@ Public Class BCBaseUC
     ' DoWork runs on a worker thread, so this branch is normally taken. The procedure is then
     ' marshalled back and runs on the UI thread. The worker only defers the work and does not move
     ' it off the UI thread.
-    If btnClose.InvokeRequired Then
+    If Me.InvokeRequired Then
       Dim d As New delegateFillAsync(AddressOf FillAsync)
       Try
         Me.Invoke(d)

@@ -209,7 +209,7 @@ Public Class BCBaseUCSimple
             ' DoWork calls this on a pool thread, where btnClose reports InvokeRequired, so the
             ' first branch re-enters on the UI thread. The worker thread then waits while
             ' ProcedureAsync runs on the UI thread.
-            If Me.btnClose.InvokeRequired Then
+            If Me.InvokeRequired Then
                 Dim _MaA As New delegateFillAsync(AddressOf FillAsync)
                 Me.Invoke(_MaA)
             Else

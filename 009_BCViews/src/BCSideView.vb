@@ -280,6 +280,9 @@ System.ComponentModel.Description("Варианты вобора окружен�
         RaiseEvent BCTreeViewBeforeShowMenu(mnuMain.Items, Cancel)
         If Cancel = False AndAlso mnuMain.Items.Count > 0 Then
             mnuMain.Show(trvMain, e.X, e.Y)
+            ' Mono sets SourceControl only for a control's own menu; the objects' menus read it (sender.Owner.SourceControl).
+            Dim SetSource As Reflection.MethodInfo = GetType(ContextMenuStrip).GetMethod("SetSourceControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If SetSource IsNot Nothing Then SetSource.Invoke(mnuMain, New Object() {trvMain})
         End If
     End Sub
     Private Function GetBCObjectFromNode(ByVal sender As Object) As BCObjectUIO
@@ -956,7 +959,7 @@ System.ComponentModel.Description("Варианты вобора окружен�
         ViewModeSideView
         ViewModeBCSelect
         ViewModeSideViewCatalagues
-        PermissionComponents = ViewModeSideViewCatalagues
+        PermissionComponents = ViewModeBCSelect
     End Enum
 #End Region
 

@@ -48,7 +48,7 @@ Partial Public Class frmBCReport
             lvwRows.BeginUpdate()
             CreateReport(False, False)
             CreateMenu()
-        Catch ex As Exception : Console.WriteLine(ex.ToString) : BCMainUI.MessageError(ex.Message) : End Try
+        Catch ex As Exception : BCMainUI.MessageError(ex.Message) : End Try
         ' These run after the Try even when building the report fails, so the list redraws, the
         ' timer stops and the controls are enabled again.
         lvwRows.EndUpdate()

@@ -49,6 +49,7 @@ Public Class ucStandardHeader
         drs = BCObjectUIO.Ds.Tables("ReportFilters3").Select("Isnull(HeaderPeriod,0)=1", "ParOrder")
         If drs.Length = 0 Then
             BcPeriod.Visible = False
+            boolChanging = False
             Return
         End If
         PeriodRow = drs(0)

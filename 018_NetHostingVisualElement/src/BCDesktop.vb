@@ -303,6 +303,9 @@ Imports BCSystem2007
         FormActivator.Show()
         FormActivator.Focus()
         Application.DoEvents()
+        ' Opacity 0 is not honoured without a compositing window manager (Mono, X), nor does the
+        ' focus move on by itself there: closed here, so it never stays open over the desktop.
+        FormActivator.Close()
         FormActivator = Nothing
     End Sub
 

@@ -305,10 +305,10 @@ Public Class RenterClientUIO
         frm.Show(BCMainUI.BCInterface)
         frm.lblAction.Text = "Panaikinimas"
         ' Each row counts 10 progress units, e.g. 5 clients give a maximum of 50.
-        frm.ProgressBar.Maximum = Ds.Tables(0).Rows.Count * 10
+        frm.ProgressBar.Maximum = BOResult.Ds.Tables(0).Rows.Count * 10
         frm.btnCancel.Visible = True
 
-        For Each dr As DataRow In Ds.Tables(0).Rows
+        For Each dr As DataRow In BOResult.Ds.Tables(0).Rows
             frm.lblAction.Text = dr.Item("Preview")
             ' Deletion stops at the first client that fails, and the clients deleted before it
             ' stay deleted.

@@ -76,7 +76,7 @@ FINALLY_END:
             Exit Sub
         End If
         ' Invoices can't be generated until a document group is set for RenterTaxCalculation.
-        If BCSystem.BCSettings.GetBCSettings("RenterTaxCalculation", "DocumentGroup").Length = 0 Then
+        If BCSystem.BCSettings.GetBCSettings("RenterTaxCalculation", "DocumentGroup", String.Empty, IBCSettings.conSaveSettings.Save).Length = 0 Then
             BCMainUI.MessageExclamation("Nenustatyta dokumentų grupė")
             Exit Sub
         End If

@@ -9,6 +9,14 @@ Public Class DiscountUIO
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
         Return New DiscountView With {.BCObjectUIO = GetBCObject(OIDR)}
     End Function
+
+    ''' <summary>An empty OIDR or the bare OID gives a new discount; a record that can't be read gives Nothing.</summary>
+    Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, ByVal boolWithoutDependedSources As Boolean) As BCSystem2007.BCObjectUIO
+        Dim Discount As New DiscountUIO With {.OID = OID, .OIDR = If(OIDR.Length > 0, OIDR, OID)}
+        Discount.Read(boolWithoutDependedSources)
+        If Discount.OIDR.Length > 8 AndAlso Discount.Fields Is Nothing Then Return Nothing
+        Return Discount
+    End Function
 End Class
 
 ''' <summary>The card of one discount.</summary>

@@ -28,15 +28,15 @@ Partial Public Class DocumentsUIO
         ' decimals.
         If boolRoundSum Then
 
-            Row.Item("SumWitoutDiscount") = (Row.Item("Price") * Row.Item("AmountMeasure")).RoundDecimal(0)
+            Row.Item("SumWitoutDiscount") = CDec(Row.Item("Price") * Row.Item("AmountMeasure")).RoundDecimal(0)
 
-            Row.Item("Suma") = ((Row.Item("SumWitoutDiscount")) * (1 - (Row("DiscountFactor") * 0.01))).RoundDecimal(0)
+            Row.Item("Suma") = CDec((Row.Item("SumWitoutDiscount")) * (1 - (Row("DiscountFactor") * 0.01))).RoundDecimal(0)
 
         Else
 
-            Row.Item("SumWitoutDiscount") = ((Row.Item("Price") * Row.Item("AmountMeasure"))).RoundDecimal(intDecimalsForSum)
+            Row.Item("SumWitoutDiscount") = CDec((Row.Item("Price") * Row.Item("AmountMeasure"))).RoundDecimal(intDecimalsForSum)
 
-            Row.Item("Suma") = ((Row.Item("SumWitoutDiscount")) * (1 - (Row("DiscountFactor") * 0.01))).RoundDecimal(intDecimalsForSum)
+            Row.Item("Suma") = CDec((Row.Item("SumWitoutDiscount")) * (1 - (Row("DiscountFactor") * 0.01))).RoundDecimal(intDecimalsForSum)
 
         End If
 
@@ -56,14 +56,14 @@ Partial Public Class DocumentsUIO
 
         Else
 
-            Row.Item("PriceWithVAT") = (Row.Item("Price") * (1 + (Row.Item("VATFactor") / 100))).RoundDecimal(9)
+            Row.Item("PriceWithVAT") = CDec(Row.Item("Price") * (1 + (Row.Item("VATFactor") / 100))).RoundDecimal(9)
 
             ' VAT is the rounded gross minus the net. For example, SumA 10.00 at 21 gives 12.10 -
             ' 10.00 = 2.10.
-            Row.Item("VAT") = (((Row.Item("SumA") * (1 + (Row.Item("VATFactor") * 0.01))).RoundDecimal(
+            Row.Item("VAT") = CDec((CDec(Row.Item("SumA") * (1 + (Row.Item("VATFactor") * 0.01))).RoundDecimal(
                                     intDecimalsForVAT)) - Row.Item("SumA")).RoundDecimal(intDecimalsForVAT)
 
-            Row.Item("SumAWithVAT") = (Row.Item("SumA") * (1 + (Row.Item("VATFactor") * 0.01))).RoundDecimal(2)
+            Row.Item("SumAWithVAT") = CDec(Row.Item("SumA") * (1 + (Row.Item("VATFactor") * 0.01))).RoundDecimal(2)
 
         End If
 
@@ -76,16 +76,16 @@ Partial Public Class DocumentsUIO
             Row.Item("SumABaseCurrency") = CType(Row.Item("Suma"), Decimal).RoundDecimal(2)
             Row.Item("VATBaseCurrency") = Row.Item("VAT")
         Else
-            Row.Item("PriceBaseCurrency") = (Row.Item("Price") * decCurrencyRate).RoundDecimal(8)
+            Row.Item("PriceBaseCurrency") = CDec(Row.Item("Price") * decCurrencyRate).RoundDecimal(8)
             If boolRoundSum Then
-                Row.Item("SumWitoutDiscountBaseCurrency") = ((Row.Item("Price") * Row.Item("AmountMeasure")) * decCurrencyRate).RoundDecimal(0)
-                Row.Item("SumABaseCurrency") = ((Row.Item("Price") * Row.Item("AmountMeasure") * (1 - (Row("DiscountFactor") * 0.01))).RoundDecimal(0) * decCurrencyRate).RoundDecimal(2)
+                Row.Item("SumWitoutDiscountBaseCurrency") = CDec((Row.Item("Price") * Row.Item("AmountMeasure")) * decCurrencyRate).RoundDecimal(0)
+                Row.Item("SumABaseCurrency") = CDec(CDec(Row.Item("Price") * Row.Item("AmountMeasure") * (1 - (Row("DiscountFactor") * 0.01))).RoundDecimal(0) * decCurrencyRate).RoundDecimal(2)
             Else
-                Row.Item("SumWitoutDiscountBaseCurrency") = ((Row.Item("Price") * Row.Item("AmountMeasure")) * decCurrencyRate).RoundDecimal(2)
-                Row.Item("SumABaseCurrency") = ((Row.Item("Price") * Row.Item("AmountMeasure") * (1 - (Row("DiscountFactor") * 0.01))) * decCurrencyRate).RoundDecimal(2)
+                Row.Item("SumWitoutDiscountBaseCurrency") = CDec((Row.Item("Price") * Row.Item("AmountMeasure")) * decCurrencyRate).RoundDecimal(2)
+                Row.Item("SumABaseCurrency") = CDec((Row.Item("Price") * Row.Item("AmountMeasure") * (1 - (Row("DiscountFactor") * 0.01))) * decCurrencyRate).RoundDecimal(2)
             End If
 
-            Row.Item("VATBaseCurrency") = (((Row.Item("SumABaseCurrency") * (1 + (Row.Item("VATFactor") * 0.01))).RoundDecimal(
+            Row.Item("VATBaseCurrency") = CDec((CDec(Row.Item("SumABaseCurrency") * (1 + (Row.Item("VATFactor") * 0.01))).RoundDecimal(
                intDecimalsForVAT)) - Row.Item("SumABaseCurrency")).RoundDecimal(intDecimalsForVAT)
 
         End If
@@ -100,10 +100,10 @@ Partial Public Class DocumentsUIO
     ''' </summary>
     Protected Friend Overridable Function getCashSums(ByVal r As DataRow) As SumCash
 
-        Dim priceWithVAT As Decimal = (r.Item("Price") * (1 + (r.Item("VATFactor") / 100))).RoundDecimal(2)
-        Dim sumWitoutVAT As Decimal = (priceWithVAT * r.Item("AmountMeasure") * (1 - (r.Item("DiscountFactor") * 0.01))).RoundDecimal(2)
+        Dim priceWithVAT As Decimal = CDec(r.Item("Price") * (1 + (r.Item("VATFactor") / 100))).RoundDecimal(2)
+        Dim sumWitoutVAT As Decimal = CDec(priceWithVAT * r.Item("AmountMeasure") * (1 - (r.Item("DiscountFactor") * 0.01))).RoundDecimal(2)
 
-        Dim VAT As Decimal = (sumWitoutVAT * (r.Item("VATFactor") / (100 + r.Item("VATFactor")))).RoundDecimal(4)
+        Dim VAT As Decimal = CDec(sumWitoutVAT * (r.Item("VATFactor") / (100 + r.Item("VATFactor")))).RoundDecimal(4)
 
         Dim rslt As New SumCash
         With rslt
@@ -136,14 +136,14 @@ Partial Public Class DocumentsUIO
 
             Dim decRecalculatedRate As Decimal = Row.Item("CurrencyRate")
             ' getTotalSum(False) returns the cached VAT table when it already has rows.
-            Dim difSumBaseCurrency As Decimal = (getTotalSum(False) * decRecalculatedRate).RoundDecimal(2) - getTotalSumInBaseCurrency(False)
+            Dim difSumBaseCurrency As Decimal = CDec(getTotalSum(False) * decRecalculatedRate).RoundDecimal(2) - getTotalSumInBaseCurrency(False)
 
             If difSumBaseCurrency = 0 Then Exit Sub
 
             Dim tblRows As DataRow() = Table.Select
             ' For example, a difference of 0.05 over 3 lines gives 0.02 each and a deviation of
             ' -0.01. The first line then takes 0.01, and the sum comes back to 0.05.
-            Dim spreadSumByRows As Decimal = (difSumBaseCurrency / tblRows.Length).RoundDecimal(2)
+            Dim spreadSumByRows As Decimal = CDec(difSumBaseCurrency / tblRows.Length).RoundDecimal(2)
             Dim deviation As Decimal = difSumBaseCurrency - (spreadSumByRows * tblRows.Length)
             Dim increment As Decimal = 0
 
@@ -226,7 +226,7 @@ Partial Public Class DocumentsUIO
         If Me.IsPayCashDocument Then Exit Sub
         Dim deviation As Decimal
         For Each r1 In tblTotalVats.Select("Not VATFactor is null")
-            deviation = r1.Item("SumAWithVAT") - (r1.Item("SumA") * (1 + (r1.Item("VATFactor") * 0.01))).RoundDecimal(2)
+            deviation = r1.Item("SumAWithVAT") - CDec(r1.Item("SumA") * (1 + (r1.Item("VATFactor") * 0.01))).RoundDecimal(2)
             If deviation <> 0 Then
                 ' The VAT-inclusive deviation goes onto the last line with this rate.
                 Dim r = tbl.Select(String.Format("VatFactor={0:00}", r1.Item("VATFactor"))).LastOrDefault
@@ -319,23 +319,23 @@ Partial Public Class DocumentsUIO
                 If IsDocumentWithCurrency Then
                     ' VAT is taken out of the inclusive sum with f/(100+f). For example, 121.00 at
                     ' 21 gives 21.00.
-                    newRow("VAT") = (vatRow.SumWithVAT * (vatRow.VatFactor / (100 + vatRow.VatFactor))).RoundDecimal(2)
-                    newRow("VATBaseCurrency") = (newRow("VAT") * Row("CurrencyRate")).RoundDecimal(2) + vatDifference
-                    newRow("SumABaseCurrency") = (vatRow.SumWithVAT * Row("CurrencyRate")).RoundDecimal(2) - newRow("VATBaseCurrency")
+                    newRow("VAT") = CDec(vatRow.SumWithVAT * (vatRow.VatFactor / (100 + vatRow.VatFactor))).RoundDecimal(2)
+                    newRow("VATBaseCurrency") = CDec(newRow("VAT") * Row("CurrencyRate")).RoundDecimal(2) + vatDifference
+                    newRow("SumABaseCurrency") = CDec(vatRow.SumWithVAT * Row("CurrencyRate")).RoundDecimal(2) - newRow("VATBaseCurrency")
                 Else
                     newRow("SumAWithVAT") = vatRow.SumWithVAT + vatDifference
-                    newRow("VAT") = (vatRow.SumWithVAT * (vatRow.VatFactor / (100 + vatRow.VatFactor))).RoundDecimal(2) + vatDifference
+                    newRow("VAT") = CDec(vatRow.SumWithVAT * (vatRow.VatFactor / (100 + vatRow.VatFactor))).RoundDecimal(2) + vatDifference
                     newRow("SumABaseCurrency") = newRow("SumAWithVAT") - newRow("VAT")
                     newRow("VATBaseCurrency") = newRow("VAT")
                     newRow("SumA") = newRow("SumABaseCurrency")
                 End If
             Else
                 If IsDocumentWithCurrency Then
-                    newRow("VAT") = (((vatRow.Sum * (1 + (vatRow.VatFactor * 0.01))).RoundDecimal(2)) - vatRow.Sum)
-                    newRow("VATBaseCurrency") = (((vatRow.SumWithVAT * Row("CurrencyRate")).RoundDecimal(2)) - vatRow.SumABaseCurrency) + vatDifference
+                    newRow("VAT") = ((CDec(vatRow.Sum * (1 + (vatRow.VatFactor * 0.01))).RoundDecimal(2)) - vatRow.Sum)
+                    newRow("VATBaseCurrency") = ((CDec(vatRow.SumWithVAT * Row("CurrencyRate")).RoundDecimal(2)) - vatRow.SumABaseCurrency) + vatDifference
                 Else
-                    newRow("VAT") = (((vatRow.Sum * (1 + (vatRow.VatFactor * 0.01))).RoundDecimal(2)) - vatRow.Sum) + vatDifference
-                    newRow("VATBaseCurrency") = (((vatRow.SumABaseCurrency * (1 + (vatRow.VatFactor * 0.01))).RoundDecimal(2)) + vatDifference) - vatRow.SumABaseCurrency
+                    newRow("VAT") = ((CDec(vatRow.Sum * (1 + (vatRow.VatFactor * 0.01))).RoundDecimal(2)) - vatRow.Sum) + vatDifference
+                    newRow("VATBaseCurrency") = ((CDec(vatRow.SumABaseCurrency * (1 + (vatRow.VatFactor * 0.01))).RoundDecimal(2)) + vatDifference) - vatRow.SumABaseCurrency
                 End If
             End If
             ' The document's VATDifference is applied to the first group only.
@@ -353,7 +353,7 @@ Partial Public Class DocumentsUIO
         If decSumWithoutDiscount = 0 Then Exit Function
         decSumWithDiscount = GetDocumentMainTable.Select.Sum(Function(row) CType(row("Suma"), Decimal))
         ' For example, 200 without discount and 180 with it gives 10.0000.
-        getTotalDiscountPercent = ((decSumWithoutDiscount - decSumWithDiscount) * 100 / decSumWithoutDiscount).RoundDecimal(4)
+        getTotalDiscountPercent = CDec((decSumWithoutDiscount - decSumWithDiscount) * 100 / decSumWithoutDiscount).RoundDecimal(4)
     End Function
 
     Public Overridable Function getTotalSumWithoutDiscount() As Decimal

@@ -284,6 +284,11 @@ Partial Public Class DocumentsUIO
         Return GetTradeFormByOType(BCObjectUIO, OType)
     End Function
 
+    ''' <summary>The desktop's PutBCObjectToDesktop (and group recalculation): the card of the type stored with the document.</summary>
+    Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
+        Return PrepareBCObjectForDesktop(OIDR, String.Empty)
+    End Function
+
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String, ByVal OType As String) As Object
         Dim BCObjectUIO As DocumentsUIO = GetBCObject(OIDR, OType)
         Return GetTradeFormByOType(BCObjectUIO, OType)

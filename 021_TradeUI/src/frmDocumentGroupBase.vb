@@ -18,6 +18,7 @@ Public Class frmDocumentGroupBase
     Protected Friend WithEvents txtSDocumentType As New BCViews.txtSelect
     Protected Friend WithEvents txtSFinaceGroup As New BCViews.txtSelect
     Protected Friend WithEvents chkSort As New CheckBox
+    Protected Friend WithEvents txtName As New TextBox With {.Name = "txtName"}
     Protected Friend WithEvents BRTemplates As New BookkeepUI.ucBRTemplates
 
     Public Sub New()
@@ -31,7 +32,8 @@ Public Class frmDocumentGroupBase
         tbpCommon.Controls.AddRange(New Control() {grbSort, grbSerija, grbHeader})
         txtSDocumentType.LabelText = "Dokumento tipas" : txtSDocumentType.SetBounds(6, 19, 460, 20)
         txtSFinaceGroup.LabelText = "Finansinė grupė" : txtSFinaceGroup.SetBounds(6, 45, 460, 20)
-        grbHeader.Controls.AddRange(New Control() {txtSDocumentType, txtSFinaceGroup})
+        txtName.SetBounds(110, 71, 356, 20)
+        grbHeader.Controls.AddRange(New Control() {txtSDocumentType, txtSFinaceGroup, New Label With {.Text = "Pavadinimas", .Left = 6, .Top = 74, .Width = 100}, txtName})
         chkSort.Text = "Prekes rikiuoti pagal pavadinimą" : chkSort.SetBounds(6, 19, 400, 20)
         grbSort.Controls.Add(chkSort)
         BRTemplates.Dock = DockStyle.Fill
@@ -53,6 +55,7 @@ Public Class frmDocumentGroupBase
             txtSFinaceGroup.Refresh()
             txtSFinaceGroup.ColumnName = "BROperGroupID"
             chkSort.Checked = Not .Fields.IsNull("GoodsSortOrder") AndAlso .Fields("GoodsSortOrder")
+            txtName.Text = .Fields("Name").ToString
             BRTemplates.TemplateSection = .OIDR
             BRTemplates.BCObjectUIO = BCObjectUIO
         End With
@@ -62,16 +65,17 @@ Public Class frmDocumentGroupBase
     ''' <summary>Writes the controls into the group's fields before it is saved.</summary>
     Public Overridable Sub SaveControls()
         BCObjectUIO.Fields("GoodsSortOrder") = chkSort.Checked
+        BCObjectUIO.Fields("Name") = txtName.Text
     End Sub
 
-    ''' <summary>False while the controls are being filled; the forms add their own checks.</summary>
+    ''' <summary>False while the controls are being filled or the group has no name; the forms add their own checks.</summary>
     Protected Overridable Function ValidateInput() As Boolean
         If boolChanging Then Return False
-        ShowButtons(True)
-        Return True
+        ShowButtons(txtName.TextLength > 0)
+        Return txtName.TextLength > 0
     End Function
 
-    Private Sub Control_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSFinaceGroup.AfterSelect, chkSort.CheckedChanged
+    Private Sub Control_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSFinaceGroup.AfterSelect, chkSort.CheckedChanged, txtName.TextChanged
         ValidateInput()
     End Sub
 

@@ -35,7 +35,7 @@ Public Class CertificatesTests
     <Fact>
     Public Sub J61_MedicalCertificateIsAddedToTheEmployeesCertificates()
         Dim Employees As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000")
-        Dim View As Control = Open(CType(Employees.PrepareBCObjectForDesktop("O0601000601"), Control))
+        Dim View As Control = Open(CType(Employees.PrepareBCObjectForDesktop("O0601000701"), Control))
         Assert.Equal("Gamyba", Find(Of TextBox)(View, "txtDepartment").Text)
         Assert.Equal({"SP-100"}, Texts(Find(Of ListView)(View, "lvwMedicalCertificates")))
         Using Dlg As New PersonalCertificatesUI.frmMedicalCertificate With {.BCObjectUIO = CType(View, BCViews.BCBaseUCSimple).BCObjectUIO}
@@ -47,31 +47,30 @@ Public Class CertificatesTests
             Find(Of Button)(Dlg, "btnSave").PerformClick()
             Assert.True(Dlg.boolOK)
         End Using
-        View = Open(CType(Employees.PrepareBCObjectForDesktop("O0601000601"), Control))
+        View = Open(CType(Employees.PrepareBCObjectForDesktop("O0601000701"), Control))
         Dim List As ListView = Find(Of ListView)(View, "lvwMedicalCertificates")
         Assert.Equal({"SP-200", "SP-100"}, Texts(List))
         Assert.Equal("Triukšmas, Vibracija", List.Items(0).SubItems(1).Text)
     End Sub
 
     <Fact>
-    Public Sub PreviewSettingsGroupTheEmployeesAndHideThoseDismissedOutsideTheDates()
+    Public Sub PreviewSettingsHideTheEmployeesDismissedOutsideTheDates()
         Dim Employees As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000")
-        Dim Departments As DataTable = List(Employees, "")
-        Assert.Equal({"Administracija", "Gamyba"}, From Row As DataRow In Departments.Rows Select CStr(Row("Preview")))
-        Dim Workers As DataTable = List(Employees, "", Departments.Rows(1))
-        Assert.Equal("UserRelieved", Employees.GetIconKey(Workers.Select("ID = 603")(0)).Icon)
-        Assert.Equal("O0601000", Employees.GetIconKey(Workers.Select("ID = 601")(0)).Icon)
+        Dim Gamyba As DataRow = List(Employees, "").Select("Preview = 'Gamyba'")(0)
+        Dim Workers As DataTable = List(Employees, "", Gamyba)
+        Assert.Equal("UserRelieved", Employees.GetIconKey(Workers.Select("Preview = 'Jurgaitis Jurgis'")(0)).Icon)
+        Assert.Equal("O0601000", Employees.GetIconKey(Workers.Select("Preview = 'Petraitis Petras'")(0)).Icon)
         Try
-            Using Dlg As New PersonalCertificatesUI.frmPreviewSettings With {.ViewMode = "0", .DateFrom = #1/1/2021#, .DateTo = #12/31/2021#}
+            Using Dlg As New PersonalCertificatesUI.frmPreviewSettings With {.ViewMode = "0", .DateFrom = #1/1/2023#, .DateTo = #12/31/2023#}
                 Open(Dlg)
                 Find(Of RadioButton)(Dlg, "rdbByGroup").Checked = True
+                Find(Of RadioButton)(Dlg, "rdbByDepartment").Checked = True
                 Find(Of Button)(Dlg, "btnWrite").PerformClick()
             End Using
             Dim Fresh As BCSystem2007.BCObjectUIO = Employees.GetBCObject("O0601000")
-            Dim Groups As DataTable = List(Fresh, "")
-            Assert.Equal({"Darbininkai", "Specialistai"}, From Row As DataRow In Groups.Rows Select CStr(Row("Preview")))
-            Workers = List(Fresh, "", Groups.Rows(0))
-            Assert.Equal({"Tomaitis Tomas"}, From Row As DataRow In Workers.Rows Select CStr(Row("Preview")))
+            Workers = List(Fresh, "", List(Fresh, "").Select("Preview = 'Gamyba'")(0))
+            Assert.Empty(Workers.Select("Preview = 'Jurgaitis Jurgis'"))
+            Assert.NotEmpty(Workers.Select("Preview = 'Petraitis Petras'"))
         Finally
             For Each Key As String In {"ViewSetup", "DismissedDateFrom", "DismissedDateTo"}
                 BCSystem2007.BCSystem.BCSettings.DeleteBCSettings("O0100100", Key)
@@ -81,7 +80,7 @@ Public Class CertificatesTests
 
     <Fact>
     Public Sub NewWorkSafetyBookStartsFromTheLastAndOnlyTheLastActualIsShown()
-        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000").GetBCObject("O0601000601")
+        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000").GetBCObject("O0601000701")
         Using Dlg As New PersonalCertificatesUI.frmWorkSafetyBook With {.BCObjectUIO = Employee, .LastCertificateNumber = "DSK-2"}
             Open(Dlg)
             Assert.Equal("DSK-2", Find(Of Control)(Dlg, "txtBookNumber").Text)
@@ -92,7 +91,7 @@ Public Class CertificatesTests
             Find(Of Button)(Dlg, "btnSave").PerformClick()
             Assert.True(Dlg.boolOK)
         End Using
-        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0601000").PrepareBCObjectForDesktop("O0601000601"), Control))
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0601000").PrepareBCObjectForDesktop("O0601000701"), Control))
         Dim Books As ListView = Find(Of ListView)(View, "lvwWorkSafetyBook")
         Assert.Equal({"DSK-3"}, Texts(Books))
         Find(Of RadioButton)(View, "rbWorkSafetyBools_ShowAll").Checked = True

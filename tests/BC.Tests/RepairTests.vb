@@ -36,6 +36,7 @@ Public Class RepairTests
 
     <Fact>
     Public Sub J58_NewRepairOrderOfAClientIsSavedInItsGroup()
+        Assert.Equal("O3020100", LoggedIn.GetLayouts()("L30200001").Catalogues(1).ID)
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3020100")
         Dim Group As DataRow = Orders.GetBCObjectList("").Table.Select("Preview = 'Garantiniai remontai'")(0)
         Dim View As Control = Open(CType(Orders.PrepareBCObjectForDesktop("O3020100#" & Group("ID") & "#O00001001"), Control))

@@ -10,6 +10,8 @@ Friend Module TestCore
 
     Friend Function MainUI() As BCSystem2007.BCMainUI
         If _MainUI Is Nothing Then
+            ' The program's own language: views apply other cultures' resources at load.
+            Globalization.CultureInfo.DefaultThreadCurrentUICulture = New Globalization.CultureInfo("lt-LT")
             Environment.CurrentDirectory = IO.Path.GetDirectoryName(GetType(TestCore).Assembly.Location)
             _MainUI = BCHost.Program.StartCore({"/S127.0.0.1", "/M.", "BC"})
         End If
@@ -25,8 +27,8 @@ Friend Module TestCore
         If _Connection Is Nothing Then
             _Connection = New SqlClient.SqlConnection(ConnectionString)
             _Connection.Open()
-            BCSystem2007.BCSystem.BCSettings.UserSettings.Name = "sa"
         End If
+        BCSystem2007.BCSystem.BCSettings.UserSettings.Name = "sa"
         BCSystem2007.BCMainUI.SetSQLConnection(_Connection, ConnectionString)
         BCSystem2007.BCSystem.BCSettings.UserSettings.Row = _MainUI.Properties("DOMain_GetUserInfo", "'sa'").Row
         Return _MainUI

@@ -71,3 +71,41 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0001629', 'DateFrom', 'Galioja nuo', 1, 3, 1, 0, NULL, 0),
   ('O0001632', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100), ('O0001633', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100),
   ('O0001638', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100);
+
+-- J23 persons: a group with a person, an address and an account (the staff rows are 019_PersonalUI's and 008_SalaryUI's).
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001402', 'Asmenys', 'Persons'), ('O0002600', 'Adresai', 'UserAddresses');
+INSERT INTO [Persons] ([ID], [ParentID], [GroupFlag], [Name], [LastName]) VALUES (1, 0, 1, 'Klientai', ''),
+  (2, 1, 0, 'Jonas', 'Petrauskas');
+INSERT INTO [UserAddresses] ([User02ID], [AddressType], [Region], [PostCode], [Street], [Building], [FlagMain]) VALUES
+  (2, 'Gyvenamoji', 'Vilnius', 'LT-01100', 'Pilies g.', '5', 1);
+INSERT INTO [Accounts] ([FOIDR], [BankID], [AccountNumber], [MainAccountFlag]) VALUES ('O00014022', 1, 'LT120000000000000099', 1);
+INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [Length]) VALUES
+  ('O0001401', 'Name', 'Vardas', 1, 1, 1, 0, 50), ('O0001401', 'LastName', 'Pavardė', 1, 2, 1, 0, 50),
+  ('O0001401', 'UsrTitle', 'Pareigos', 1, 3, 1, 0, 100),
+  ('O0001402', 'Name', 'Vardas', 1, 1, 1, 0, 50), ('O0001402', 'LastName', 'Pavardė', 1, 2, 1, 0, 50),
+  ('O0001402', 'PersonalCode', 'Asmens kodas', 1, 3, 1, 0, 20);
+
+-- J24 a role with one user; the components of BCCommonUI's catalogues and the permissions its views ask for.
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001500', 'Saugumas', 'SecUsers'), ('O0000900', 'Komponentai', 'BC_Components');
+INSERT INTO [SecUsers] ([ID], [ParentID], [Name], [UserID]) VALUES (1, 0, 'Buhalteriai', NULL), (2, 1, 'buhalteris', NULL);
+INSERT INTO [BC_Components] ([ID], [ParentID], [ComponentID], [Name], [Type], [Icon], [SortOrder]) VALUES
+  (1, 0, NULL, 'Bendrieji duomenys', 0, 'stdClose', 1), (2, 0, NULL, 'Standartiniai', 0, 'stdClose', 2),
+  (10, 1, 'CFirms', 'Įmonės', 1, 'O0000100', 1), (11, 1, 'CBanks', 'Bankai', 1, 'O0000300', 2),
+  (12, 1, 'CGoods', 'Prekės, paslaugos', 1, 'Good', 3), (13, 1, 'CReference', 'Žinynai', 1, 'Reference', 4),
+  (14, 1, 'CCurrency', 'Valiutos', 1, 'O0002200', 5), (15, 1, 'CFirmsAC', 'Įmonių sąskaitos', 2, NULL, 6),
+  (16, 1, 'CFirmsCH', 'Įmonių pavadinimų keitimas', 2, NULL, 7), (17, 1, 'CGoodsPT', 'Prekių kainos', 2, NULL, 8),
+  (20, 2, 'CPersonal', 'Vartotojai', 1, 'Users', 1), (21, 2, 'CPerson', 'Asmenys', 1, 'Persons', 2),
+  (22, 2, 'CSecurity', 'Saugumas', 1, NULL, 3), (23, 2, 'CAdmin', 'Administravimas', 1, NULL, 4);
+
+-- J27 two periodic procedures, one failed run.
+INSERT INTO [BC_ScheduledJobs] ([ID], [Name], [ProcedureName], [IsEnabled], [FirstRunOn], [IsRepeatable], [NextRunOn], [LastStartOn],
+  [LastRunOn], [LastRunOK]) VALUES
+  (1, 'Skolų perskaičiavimas', 'BC_RecalculateDebts', 1, '2024-01-01 02:00:00', 1, '2024-01-02 02:00:00', '2024-01-01 02:00:00', '2024-01-01 02:01:00', 1),
+  (2, 'Valiutų kursų atnaujinimas', 'BC_UpdateRates', 0, '2024-01-01 03:00:00', 1, NULL, '2024-01-01 03:00:00', '2024-01-01 03:00:05', 0);
+INSERT INTO [BC_ScheduledJobsHistory] ([ScheduledJobID], [ErrorDate], [ErrorNumber], [ErrorLine], [ErrorMessage]) VALUES
+  (2, '2024-01-01 03:00:05', 50000, 12, 'Nepavyko gauti kursų.');
+INSERT INTO [BC_ServiceState] ([ID], [State]) VALUES (1, 1);
+
+-- J22 a template group for firms.
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0005000', 'Dokumentai', 'ExportDocuments');
+INSERT INTO [ExportDocuments] ([ID], [ParentID], [GroupFlag], [Name], [TYPE], [FOID]) VALUES (1, 0, 1, 'Sutartys', 'TEMPL', 'O0000100');

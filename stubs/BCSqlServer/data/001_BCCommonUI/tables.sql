@@ -26,42 +26,42 @@ CREATE TABLE [DocumentDeliveries] ([ID] INTEGER PRIMARY KEY, [OwnerOIDR] nvarcha
 
 -- J20 Banks (O0000300).
 CREATE TABLE [Banks] ([ID] INTEGER PRIMARY KEY, [Name] nvarchar(200) COLLATE NOCASE, [Code] nvarchar(20), [SWIFT] nvarchar(20),
-  [Country] nvarchar(100), [City] nvarchar(100), [Street] nvarchar(200), [Active] bit DEFAULT 1);
+  [Country] nvarchar(100), [City] nvarchar(100), [Street] nvarchar(200), [Active] int DEFAULT 1);
 
 -- J25 References (O00016xx): each kind of reference is an object of its own (ReferenceUIO with that OID) with its own
 -- table of ID, ParentID, GroupFlag, Code, Name (+ its own columns). BC_ReferenceKinds lists the kinds under the
 -- References catalogue (DO0001600_GetBCObjectList); Settings may hold ReadOnly / GroupsDisabled.
 CREATE TABLE [BC_ReferenceKinds] ([OID] nvarchar(8) NOT NULL PRIMARY KEY, [Name] nvarchar(100), [Settings] nvarchar(100),
   [SortOrder] int);
-CREATE TABLE [Locations] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0, [Code] nvarchar(20),
+CREATE TABLE [Locations] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
-CREATE TABLE [Measures] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0, [Code] nvarchar(20),
+CREATE TABLE [Measures] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(50) COLLATE NOCASE, [ParentCode] nvarchar(20));
-CREATE TABLE [AdditionalDestinations] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0,
+CREATE TABLE [AdditionalDestinations] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Code] nvarchar(20), [Name] nvarchar(200) COLLATE NOCASE, [ParentCode] nvarchar(20));
 -- A destination's bookkeeping templates per document group (AdditionalDestinationView, SaveBRTemplate); the templates
 -- (O0201600) and document groups (O1000200) are BookkeepUI's and TradeUI's.
 CREATE TABLE [AdditionalDestinationTemplates] ([ID] INTEGER PRIMARY KEY, [AdditionalDestinationID] int NOT NULL,
   [BRTemplateID] int, [DocumentGroupID] int);
-CREATE TABLE [PersonalTitles] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0, [Code] nvarchar(20),
+CREATE TABLE [PersonalTitles] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(200) COLLATE NOCASE, [ParentCode] nvarchar(20));
 -- Documents a title needs (frmPersonalTitles / frmPersonalTitleDocument; saved as table PersonalTitleDocuments).
 CREATE TABLE [PersonalTitleDocuments] ([ID] INTEGER PRIMARY KEY, [PersonalTitleID] int NOT NULL, [PersonalDocumentTypeID] int,
   [Note] nvarchar(500), [ValidTo] datetime, [DocumentName] nvarchar(260), [Content] varbinary, [UserName] nvarchar(128),
   [UserOIDR] nvarchar(20), [UpdateDate] datetime);
-CREATE TABLE [PersonalDocumentTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0,
+CREATE TABLE [PersonalDocumentTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20), [IsRequiredSignature] bit DEFAULT 0);
-CREATE TABLE [VATTariffs] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0, [Code] nvarchar(20),
+CREATE TABLE [VATTariffs] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20), [Value] decimal(5,2), [DateFrom] datetime);
-CREATE TABLE [GoodPackCategories] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0,
+CREATE TABLE [GoodPackCategories] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
-CREATE TABLE [GoodPackTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0,
+CREATE TABLE [GoodPackTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
 
 -- J17 Currencies (O0002200, core table Currencies): the card's fields and words for sums; day rates (table DayRate, saved
 -- by CurrencyView / CurrencyRateView): Rate in LTL times, currencyRate per base currency.
-ALTER TABLE [Currencies] ADD COLUMN [Active] bit DEFAULT 1;
-ALTER TABLE [Currencies] ADD COLUMN [BaseCurrency] bit DEFAULT 0;
+ALTER TABLE [Currencies] ADD COLUMN [Active] int DEFAULT 1;
+ALTER TABLE [Currencies] ADD COLUMN [BaseCurrency] int DEFAULT 0;
 ALTER TABLE [Currencies] ADD COLUMN [State] nvarchar(100);
 ALTER TABLE [Currencies] ADD COLUMN [FixedRate] decimal(18,9) DEFAULT 0;
 ALTER TABLE [Currencies] ADD COLUMN [FixedCurrencyRate] decimal(18,9) DEFAULT 0;
@@ -79,10 +79,10 @@ CREATE TABLE [DayRate] ([ID] INTEGER PRIMARY KEY, [CurrencyID] int NOT NULL REFE
 
 -- J18 Goods and services (O0000200) with measures (O0000400), prices (O0000600), minimal amounts (O0000700) and packs
 -- (O0001000). Units (Measures), price types and pack categories/types are references.
-CREATE TABLE [Goods] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0, [Code] nvarchar(50),
-  [Name] nvarchar(200) COLLATE NOCASE, [ParentCode] nvarchar(50), [Active] bit DEFAULT 1, [MeasureID] int, [CurrencyID] int,
+CREATE TABLE [Goods] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(50),
+  [Name] nvarchar(200) COLLATE NOCASE, [ParentCode] nvarchar(50), [Active] int DEFAULT 1, [MeasureID] int, [CurrencyID] int,
   [Price] decimal(18,6) DEFAULT 0, [PriceWithVAT] bit DEFAULT 0, [VAT] decimal(5,2), [VATIndication] bit DEFAULT 1,
-  [AmountPrecision] int DEFAULT 0, [WithRest] bit DEFAULT 1, [WithItems] bit DEFAULT 0, [Garanty] nvarchar(50),
+  [AmountPrecision] int DEFAULT 0, [WithRest] int DEFAULT 1, [WithItems] int DEFAULT 0, [Garanty] nvarchar(50),
   [Cost] decimal(18,6), [Comment] nvarchar(500), [CreatedByUser] nvarchar(100), [CreationDate] datetime,
   [UpdatedByUser] nvarchar(100), [UpdateDate] datetime);
 CREATE TABLE [GoodMeasures] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [MeasureID] int NOT NULL, [Price] decimal(18,6),
@@ -98,3 +98,55 @@ CREATE TABLE [GoodPacks] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [Good
 CREATE TABLE [AppSettingsSystem] ([ID] INTEGER PRIMARY KEY, [FirmName] nvarchar(200));
 CREATE TABLE [AppSettingsGoods] ([ID] INTEGER PRIMARY KEY, [StructuredCode] bit NOT NULL DEFAULT 0);
 CREATE TABLE [AppSettingsTrade] ([ID] INTEGER PRIMARY KEY, [SupplierDisplayingLimitation] bit NOT NULL DEFAULT 0);
+
+-- J23 Users / staff (O0001401, core table Users; staff without a log-in have no LoginName; 019_PersonalUI's tables.sql adds
+-- the tree columns ParentID, GroupFlag, ParentCode, Active, OType, PermanentResidenceIndetification) and persons (O0001402)
+-- with their addresses (O0002600, User02ID = the person's ID). Bank accounts and cards are Accounts rows (FOIDR = the owner).
+ALTER TABLE [Users] ADD COLUMN [CreatedByUser] nvarchar(100);
+ALTER TABLE [Users] ADD COLUMN [CreationDate] datetime;
+ALTER TABLE [Users] ADD COLUMN [UpdatedByUser] nvarchar(100);
+ALTER TABLE [Users] ADD COLUMN [UpdateDate] datetime;
+CREATE TABLE [Persons] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [ParentCode] nvarchar(50),
+  [Name] nvarchar(50) COLLATE NOCASE, [LastName] nvarchar(50) COLLATE NOCASE, [PersonalCode] nvarchar(20), [Active] int DEFAULT 1,
+  [PermanentResidenceIndetification] int DEFAULT 1, [Phone] nvarchar(50), [EMail] nvarchar(100), [CreatedByUser] nvarchar(100),
+  [CreationDate] datetime, [UpdatedByUser] nvarchar(100), [UpdateDate] datetime);
+CREATE TABLE [UserAddresses] ([ID] INTEGER PRIMARY KEY, [User02ID] int NOT NULL, [AddressType] nvarchar(50), [Region] nvarchar(100),
+  [PostCode] nvarchar(20), [Street] nvarchar(200), [Building] nvarchar(20), [Room] nvarchar(20), [Phone] nvarchar(50),
+  [Fax] nvarchar(50), [EMail] nvarchar(100), [FlagMain] bit DEFAULT 0);
+ALTER TABLE [Accounts] ADD COLUMN [CardType] nvarchar(50);
+ALTER TABLE [Accounts] ADD COLUMN [CardNumber] nvarchar(50);
+ALTER TABLE [Accounts] ADD COLUMN [ValidFrom] datetime;
+ALTER TABLE [Accounts] ADD COLUMN [ValidTo] datetime;
+
+-- J24 Security: roles (ParentID 0) and their users (ParentID = the role; UserID = the employee, O0001401), object
+-- O0001500; the components whose permissions are set (O0000900; Type: 0 folder/component, 1 object, 2 command, 3 reports,
+-- 4 public). Permissions themselves are the core's BC_Permissions (UserName = a role's or user's name).
+CREATE TABLE [SecUsers] ([ID] INTEGER PRIMARY KEY, [ParentID] int NOT NULL DEFAULT 0, [Name] nvarchar(128) NOT NULL COLLATE NOCASE UNIQUE,
+  [UserID] int);
+CREATE TABLE [BC_Components] ([ID] INTEGER PRIMARY KEY, [ParentID] int NOT NULL DEFAULT 0, [ComponentID] nvarchar(128) COLLATE NOCASE,
+  [Name] nvarchar(200), [Type] int NOT NULL DEFAULT 1, [Icon] nvarchar(50), [SortOrder] int);
+
+-- J27 Periodic database procedures (PeriodicalActionsView; saved as table BC_ScheduledJobs) and their error history;
+-- the scheduler's on/off state (GetServiceBrokerState).
+CREATE TABLE [BC_ScheduledJobs] ([ID] INTEGER PRIMARY KEY, [Name] nvarchar(100), [ProcedureName] nvarchar(128),
+  [IsEnabled] bit NOT NULL DEFAULT 0, [FirstRunOn] datetime, [IsRepeatable] bit NOT NULL DEFAULT 0, [NextRunOn] datetime,
+  [LastStartOn] datetime, [LastRunOn] datetime, [LastRunOK] bit);
+CREATE TABLE [BC_ScheduledJobsHistory] ([ID] INTEGER PRIMARY KEY, [ScheduledJobID] int NOT NULL, [ErrorDate] datetime,
+  [ErrorNumber] int, [ErrorLine] int, [ErrorMessage] nvarchar(2000));
+CREATE TABLE [BC_ServiceState] ([ID] INTEGER PRIMARY KEY, [State] bit NOT NULL DEFAULT 1);
+
+-- J29 Database backups (SQLRunnerUIO lists them under the backups node; BackUpDB writes one).
+CREATE TABLE [BC_Backups] ([ID] INTEGER PRIMARY KEY, [FileName] nvarchar(260) NOT NULL, [DateD] datetime, [IsValid] int DEFAULT 1);
+
+-- J22 Document templates and documents made from them (O0005000, ExportUIO): groups and items; TYPE is TEMPL/DOC plus
+-- WORD/EXCEL/RTF/WRITER, FOID the object kind they print (FOIDR the object a document was made for), ImageContent the file.
+CREATE TABLE [ExportDocuments] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
+  [ParentCode] nvarchar(50), [Name] nvarchar(200) COLLATE NOCASE, [TYPE] nvarchar(20), [FOID] nvarchar(8), [FOIDR] nvarchar(30),
+  [Content] ntext, [ImageContent] varbinary, [CreatedByUser] nvarchar(100), [CreationDate] datetime,
+  [UpdatedByUser] nvarchar(100), [UpdateDate] datetime);
+
+-- J21 The e-mail sending centre's register of sent documents (UID = the document's key within its extender, e.g. a payer's
+-- OIDR) and the clients whose sending is blocked (RenterUI's clients).
+CREATE TABLE [BC_EMailRegistry] ([ID] INTEGER PRIMARY KEY, [UID] nvarchar(100) NOT NULL, [UID_ID] int, [ExtenderOID] nvarchar(8),
+  [SentDate] datetime, [UserID] int, [SumA] decimal(18,2), [Param1] nvarchar(100), [Param2] nvarchar(100));
+CREATE TABLE [BC_EMailBlocking] ([RenterClientID] INTEGER PRIMARY KEY, [BlockDate] nvarchar(30), [BlockByUser] nvarchar(100));

@@ -8,23 +8,23 @@ CREATE TABLE [ObjectsHeaders] ([OID] nvarchar(8) NOT NULL PRIMARY KEY, [OName] n
 
 -- Field descriptions that BCGrid lays out (BC_GetObjectStructureByOID).
 CREATE TABLE [BC_ObjectStructure] ([ID] INTEGER PRIMARY KEY, [OID] nvarchar(8) NOT NULL, [Name] nvarchar(128),
-  [Caption] nvarchar(100), [Visible] bit, [SortOrder] int, [StandardFlag] bit, [GroupFlag] bit, [GroupCaption] nvarchar(100),
+  [Caption] nvarchar(100), [Visible] int, [SortOrder] int, [StandardFlag] int, [GroupFlag] int, [GroupCaption] nvarchar(100),
   [RelatedOID] nvarchar(8), [RelatedTable] nvarchar(128), [DateWithTime] bit, [Length] int);
 
 CREATE TABLE [Currencies] ([ID] INTEGER PRIMARY KEY, [Code] nvarchar(3) NOT NULL, [Name] nvarchar(50));
 
 -- Firms (object O0000100); IsMyFirm marks the firm the database is registered to (BC_A_GetAuthorizedFirm).
-CREATE TABLE [Firms] ([ID] INTEGER PRIMARY KEY, [ParentID] int, [GroupFlag] bit DEFAULT 0, [Name] nvarchar(200),
+CREATE TABLE [Firms] ([ID] INTEGER PRIMARY KEY, [ParentID] int, [GroupFlag] int DEFAULT 0, [Name] nvarchar(200),
   [Code] nvarchar(50), [VATCode] nvarchar(50), [FirmType] nvarchar(50), [FirmTypeCode] nvarchar(10),
   [FirmRegistration] nvarchar(200), [Street] nvarchar(200), [NameRegion] nvarchar(100), [PostCode] nvarchar(20),
   [NameCountry] nvarchar(100), [Tel] nvarchar(50), [Fax] nvarchar(50), [email] nvarchar(100),
   [DirectorName] nvarchar(100), [DirectorTitle] nvarchar(100), [Financier] nvarchar(100), [FinancierTitle] nvarchar(100),
   [Cashier] nvarchar(100), [CashierTitle] nvarchar(100), [BaseCurrencyID] int REFERENCES [Currencies] ([ID]),
-  [IsMyFirm] bit DEFAULT 0, [Active] bit DEFAULT 1, [CreatedByUser] nvarchar(100), [CreationDate] datetime, [UpdatedByUser] nvarchar(100),
+  [IsMyFirm] bit DEFAULT 0, [Active] int DEFAULT 1, [CreatedByUser] nvarchar(100), [CreationDate] datetime, [UpdatedByUser] nvarchar(100),
   [UpdateDate] datetime, [rowguid] uniqueidentifier);
 
 -- Users (object O0001401); LoginName is the SQL log-in (DOMain_GetUserInfo).
-CREATE TABLE [Users] ([ID] INTEGER PRIMARY KEY, [LoginName] nvarchar(128) NOT NULL COLLATE NOCASE UNIQUE,
+CREATE TABLE [Users] ([ID] INTEGER PRIMARY KEY, [LoginName] nvarchar(128) COLLATE NOCASE UNIQUE,
   [Name] nvarchar(50), [LastName] nvarchar(50), [UsrTitle] nvarchar(100));
 
 -- Component permissions of users other than SA (bit mask of BCSecurity: 1 select, 2 insert, 4 update, 8 delete, 16.. denies).

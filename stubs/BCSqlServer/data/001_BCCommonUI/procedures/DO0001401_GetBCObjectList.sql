@@ -1,0 +1,13 @@
+-- Stand-in procedure (BCSqlServer): the generic object pattern, D{OID}_GetBCObjectList, for staff (O0001401, table Users).
+-- UserUIO sends 'OIDR' ('O0001401' for the top level, a group's OIDR below it), or 'OID',N'text',1 to find.
+-- Rows: ID, OIDR, Preview, GroupFlag, ParentID, OType ('C' = a person; UserUIO.GetIconKey), Active, UsrSecName (the
+-- security user made for the employee: frmSecurity offers only employees without one).
+-- params: @OIDR, @Find, @OnlyActive
+SELECT t.[ID], 'O0001401' || t.[ID] AS [OIDR], trim(ifnull(t.[Name], '') || ' ' || ifnull(t.[LastName], '')) AS [Preview], t.[GroupFlag],
+  t.[ParentID], CASE WHEN t.[GroupFlag] = 1 THEN 'Group' ELSE 'C' END AS [OType], t.[Active],
+  (SELECT s.[Name] FROM [SecUsers] s WHERE s.[UserID] = t.[ID] AND s.[ParentID] <> 0) AS [UsrSecName]
+FROM [Users] t
+WHERE CASE WHEN ifnull(@Find, '') <> '' THEN t.[GroupFlag] = 0 AND (t.[Name] || ' ' || ifnull(t.[LastName], '')) LIKE '%' || @Find || '%'
+           WHEN length(@OIDR) > 8 THEN t.[ParentID] = CAST(substr(@OIDR, 9) AS INTEGER)
+           ELSE ifnull(t.[ParentID], 0) = 0 END
+ORDER BY t.[GroupFlag] DESC, t.[LastName], t.[Name];

@@ -1,0 +1,3 @@
+-- Stand-in procedure (BCSqlServer): ContractView's GetDocumentPayments; trade documents and payments are not linked to contracts here: no rows.
+-- params: @OIDR
+SELECT CAST(NULL AS nvarchar(30)) AS [OIDR], CAST(NULL AS nvarchar(30)) AS [ParentOIDR], CAST(NULL AS nvarchar(200)) AS [Preview], CAST(NULL AS datetime) AS [Date], CAST(NULL AS datetime) AS [PayDate], CAST(NULL AS decimal) AS [SumA], CAST(NULL AS decimal) AS [DocumentDebt], CAST(NULL AS nvarchar(10)) AS [CurrCode], CAST(NULL AS nvarchar(20)) AS [DocumentTypeCode], CAST(NULL AS int) AS [SortOrder], CAST(NULL AS nvarchar(200)) AS [info] WHERE 0;

@@ -1,0 +1,9 @@
+-- Stand-in procedure (BCSqlServer): the contact (task) types (O3000300). ContactTaskTypeUIO sends '','','' (root: the projects) or a
+-- project row's OIDR, OType, Settings (its task types).
+-- params: @OIDR, @OType, @Settings
+SELECT p.[ID], 'O3000204' || p.[ID] AS [OIDR], p.[Name] AS [Preview], 1 AS [GroupFlag], 'Project' AS [OType], p.[ID] AS [Settings], p.[ID] AS [ProjectID]
+FROM [CRMProjects] p WHERE ifnull(@OIDR, '') = ''
+UNION ALL
+SELECT t.[ID], 'O3000300' || t.[ID], t.[Name], t.[GroupFlag], t.[OType], t.[ProjectID], t.[ProjectID]
+FROM [CRMContactTypes] t WHERE @OType = 'Project' AND t.[ProjectID] = CAST(@Settings AS INTEGER)
+ORDER BY 4 DESC, 3;

@@ -1,0 +1,13 @@
+-- Stand-in data (BCSqlServer): CRMUI's object headers, a project with a contact and a task type with two states.
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O3000100', 'Kontaktai', 'CRMContacts'),
+  ('O3000204', 'Projektai', 'CRMProjects'), ('O3000201', 'Kontaktų šaltiniai', 'CRMContactSources'),
+  ('O3000203', 'Atmetimo priežastys', 'CRMRejectTypes'), ('O3000300', 'Kontaktų tipai', 'CRMContactTypes'),
+  ('O3000400', 'Užduotys', 'CRMContactTasks'), ('O3000500', 'Užduočių tipų būsenos', 'CRMContactStatusTypes');
+INSERT INTO [CRMProjects] ([ID], [Code], [Name], [AutoFillFirmData]) VALUES (1, '-P', 'Pardavimai', 1);
+INSERT INTO [CRMContacts] ([ID], [ProjectID], [Number], [Date], [OType], [FirmID], [Information], [ManagerID], [Result]) VALUES
+  (1, 1, '00000001', '2026-02-01 10:00:00', 'Contact', 3, 'Pasiūlymas klientui', 1, '');
+INSERT INTO [CRMStandardStatusTypes] ([ID], [Code], [Name]) VALUES (1, 'REC', 'Užregistruota'), (2, 'STA', 'Pradėta'), (3, 'CMP', 'Atlikta');
+INSERT INTO [CRMContactTypes] ([ID], [OType], [Code], [Name], [ProjectID]) VALUES (1, 'T', 'SKM', 'Skambutis', 1);
+INSERT INTO [CRMContactStatusTypes] ([TaskTypeID], [Code], [Name], [StandardStatusTypeID]) VALUES (1, '1', 'Naujas', 1), (1, '2', 'Baigtas', 3);
+INSERT INTO [CRMContactSources] ([ID], [Code], [Name]) VALUES (1, 'WEB', 'Internetas');
+INSERT INTO [CRMRejectTypes] ([ID], [Code], [Name]) VALUES (1, 'KAINA', 'Per didelė kaina');

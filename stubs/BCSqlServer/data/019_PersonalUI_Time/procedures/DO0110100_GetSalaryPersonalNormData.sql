@@ -1,0 +1,4 @@
+-- Stand-in procedure (BCSqlServer): a salary norm in force on a day (the month's last day), with its template.
+-- params: @SalaryPersonalNormID, @Date
+SELECT n.* FROM [SalaryPersonalNorms] n WHERE n.[ID] = @SalaryPersonalNormID AND substr(n.[DateFrom], 1, 10) <= CASE WHEN instr(@Date, '/') > 0 THEN substr(@Date, 7, 4) || '-' || substr(@Date, 1, 2) || '-' || substr(@Date, 4, 2) WHEN length(@Date) = 8 THEN substr(@Date, 1, 4) || '-' || substr(@Date, 5, 2) || '-' || substr(@Date, 7, 2) ELSE replace(substr(@Date, 1, 10), '.', '-') END
+  AND substr(ifnull(n.[DateTo], '2999-12-31'), 1, 10) >= CASE WHEN instr(@Date, '/') > 0 THEN substr(@Date, 7, 4) || '-' || substr(@Date, 1, 2) || '-' || substr(@Date, 4, 2) WHEN length(@Date) = 8 THEN substr(@Date, 1, 4) || '-' || substr(@Date, 5, 2) || '-' || substr(@Date, 7, 2) ELSE replace(substr(@Date, 1, 10), '.', '-') END;

@@ -1,0 +1,101 @@
+-- Stand-in data (BCSqlServer): RenterUI's tables (jobs J84-J95), with the columns its callers read and write. Firms (the
+-- renters and payers) are the core's; goods (the invoice lines of a tax type) and units are BCCommonUI's. GroupFlag and
+-- the other flags are int: the callers compare them with 1 and 0.
+
+-- A firm's payment term in days (frmGenerateInvoices: an invoice's pay date when the credit limit is applied).
+ALTER TABLE [Firms] ADD COLUMN [LimitDays] int DEFAULT 0;
+
+-- Regions (reference O0001619) and municipalities (O0001617): the streets' and tax types' places.
+CREATE TABLE [Municipalities] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
+  [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
+CREATE TABLE [Regions] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
+  [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20), [MunicipalityID] int);
+
+-- Streets (O1200500), buildings (addresses, O1200400) and their premises (O1200600).
+CREATE TABLE [RenterStreets] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
+  [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [RegionID] int);
+CREATE TABLE [RenterObjectAddress] ([ID] INTEGER PRIMARY KEY, [StreetID] int REFERENCES [RenterStreets] ([ID]), [FirmID] int,
+  [BuildingNumber] nvarchar(10) COLLATE NOCASE, [CorpsNumber] nvarchar(10), [MailIndex] nvarchar(10));
+CREATE TABLE [RenterObjectAddressAreas] ([ID] INTEGER PRIMARY KEY,
+  [RenterObjectAddressID] int NOT NULL REFERENCES [RenterObjectAddress] ([ID]) ON DELETE CASCADE, [Number] nvarchar(20) COLLATE NOCASE,
+  [ClientArea] decimal(18,2), [CommonArea] decimal(18,2), [Description] nvarchar(200), [ValidToDescription] nvarchar(200),
+  [ValidFrom] datetime, [ValidTo] datetime, [DestinationID] int);
+
+-- Destinations of premises (O1200700) and discounts (O1200300).
+CREATE TABLE [RenterDestinations] ([ID] INTEGER PRIMARY KEY, [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE);
+CREATE TABLE [RenterDiscounts] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
+  [Name] nvarchar(100) COLLATE NOCASE, [Percent] decimal(5,2));
+
+-- Tax types (O1200200): GoodId is the good the invoice line sells; InputType 0 = meter readings, 1 = by area.
+CREATE TABLE [RenterTaxTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
+  [Name] nvarchar(100) COLLATE NOCASE, [PeriodicityByMonth] int DEFAULT 1, [InputType] int DEFAULT 1, [ShowField12] int DEFAULT 0,
+  [IndicatorContainer] int DEFAULT 0, [ContainerValue] decimal(18,4), [GoodId] int, [MeasureId] int, [MunicipalityID] int);
+CREATE TABLE [RenterTaxTariffs] ([ID] INTEGER PRIMARY KEY,
+  [RenterTaxID] int NOT NULL REFERENCES [RenterTaxTypes] ([ID]) ON DELETE CASCADE, [ValidFrom] datetime, [ValidTo] datetime,
+  [Tariff] decimal(18,6), [TariffFullPeriod] decimal(18,6));
+-- Taxes of a building (shared by its premises, DistributionType how).
+CREATE TABLE [RenterAddressTaxes] ([ID] INTEGER PRIMARY KEY,
+  [RenterAddressID] int NOT NULL REFERENCES [RenterObjectAddress] ([ID]) ON DELETE CASCADE, [RenterTaxTypeID] int REFERENCES [RenterTaxTypes] ([ID]),
+  [ValidFrom] datetime, [ValidTo] datetime, [IndividualTariff] decimal(18,6), [IndividualValue] decimal(18,4), [DistributionType] int DEFAULT 0);
+-- A building tax's common value per month (frmInputAddresTaxValue).
+CREATE TABLE [RenterAddressTaxValues] ([ID] INTEGER PRIMARY KEY, [RenterAddressTaxID] int NOT NULL, [ValidFrom] datetime,
+  [CommonValue] decimal(18,4), [Value] decimal(18,4), [CounterValue] decimal(18,4));
+
+-- Renter clients (O1200100): groups and clients; ClientOIDR/PayerOIDR are firms (O0000100...).
+CREATE TABLE [RenterClients] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
+  [Name] nvarchar(200) COLLATE NOCASE, [ClientOIDR] nvarchar(20), [PayerOIDR] nvarchar(20), [ClientInternalCode] int,
+  [ValidFrom] datetime, [ValidTo] datetime, [Description] nvarchar(500), [Note] nvarchar(1000), [InvoiceDeliveryType] int DEFAULT 0,
+  [InvoiceDeliveryEMail] nvarchar(100), [CreatedByUser] nvarchar(100), [CreationDate] datetime, [UpdatedByUser] nvarchar(100),
+  [UpdateDate] datetime);
+-- A client in a premise (the client card's assets, the premise card's clients).
+CREATE TABLE [RenterAreaClients] ([ID] INTEGER PRIMARY KEY,
+  [RenterAddressAreaID] int NOT NULL REFERENCES [RenterObjectAddressAreas] ([ID]) ON DELETE CASCADE,
+  [RenterClientID] int NOT NULL REFERENCES [RenterClients] ([ID]) ON DELETE CASCADE, [ClientArea] decimal(18,2),
+  [IncludeInCount] int DEFAULT 0, [PersonCount] int, [ValidFrom] datetime, [ValidTo] datetime, [Note] nvarchar(500), [RegionID] int,
+  [PostCode] nvarchar(20), [Street] nvarchar(200), [Building] nvarchar(20), [Room] nvarchar(20), [EMail] nvarchar(100),
+  [CanceledDate] datetime, [CanceledReason] nvarchar(200), [CanceledbyUser] nvarchar(100), [CanceledByOIDR] nvarchar(20));
+-- Persons registered at a premise through a client.
+CREATE TABLE [RenterAreaRegisteredPersons] ([ID] INTEGER PRIMARY KEY,
+  [RenterAreaClientID] int NOT NULL REFERENCES [RenterAreaClients] ([ID]) ON DELETE CASCADE, [PersonID] int, [ValidFrom] datetime,
+  [ValidTo] datetime, [IncludeInCount] int DEFAULT 1, [Note] nvarchar(500), [CreateDate] datetime, [UpdateDate] datetime,
+  [UpdatedByUser] nvarchar(100));
+-- Taxes of a premise (RenterAreaClientID: the client who pays it; RenterAddressTaxID: taken from the building's tax).
+CREATE TABLE [RenterAreaTaxesGroups] ([ID] INTEGER PRIMARY KEY, [RenterObjectAddressAreaID] int NOT NULL, [Name] nvarchar(100),
+  [TemplateOIDR] nvarchar(20));
+CREATE TABLE [RenterAreaTaxes] ([ID] INTEGER PRIMARY KEY,
+  [RenterAddressAreaID] int NOT NULL REFERENCES [RenterObjectAddressAreas] ([ID]) ON DELETE CASCADE,
+  [RenterAreaClientID] int REFERENCES [RenterAreaClients] ([ID]) ON DELETE CASCADE, [RenterTaxTypeID] int REFERENCES [RenterTaxTypes] ([ID]),
+  [RenterAddressTaxID] int, [RenterAreaTaxesGroupID] int, [ValidFrom] datetime, [ValidTo] datetime, [IndividualTariff] decimal(18,6),
+  [IndividualValue] decimal(18,4), [Factor] decimal(18,6), [SumValueInInvoice] int, [Note] nvarchar(500), [CanceledDate] datetime,
+  [CanceledReason] nvarchar(200), [CanceledbyUser] nvarchar(100), [CanceledByOIDR] nvarchar(20), [CreateDate] datetime, [UpdateDate] datetime);
+
+-- Calculated taxes: one row per premise tax and month (Value = the quantity, SumA = Tariff x Value); DocumentGUID is the
+-- invoice (TradeUI sale document) the row went into.
+CREATE TABLE [RenterTaxValues] ([ID] INTEGER PRIMARY KEY,
+  [RenterAreaTaxID] int NOT NULL REFERENCES [RenterAreaTaxes] ([ID]) ON DELETE CASCADE, [RenterClientID] int, [RenterTaxTariffID] int,
+  [DateFrom] datetime, [DateTo] datetime, [Tariff] decimal(18,6), [Value] decimal(18,4), [SumA] decimal(18,2), [CounterFrom] decimal(18,4),
+  [CounterValue] decimal(18,4), [CreateDate] datetime, [CreatedByUser] nvarchar(100), [DocumentGUID] uniqueidentifier);
+-- Invoices made from calculated taxes (frmGenerateInvoices, saved with the sale document) and their export marks.
+CREATE TABLE [RenterExportedInvoices] ([ID] INTEGER PRIMARY KEY, [DocumentGUID] uniqueidentifier, [RenterClientId] int,
+  [MunicipalityID] int, [ExportDate] datetime);
+-- A client's attached files.
+CREATE TABLE [RenterClientAttachments] ([ID] INTEGER PRIMARY KEY,
+  [RenterClientID] int NOT NULL REFERENCES [RenterClients] ([ID]) ON DELETE CASCADE, [Name] nvarchar(200), [Note] nvarchar(500),
+  [FileName] nvarchar(260), [DocumentImage] image);
+
+-- The taxes of premises as the calculation lists them: one row per premise tax with its client, premise and tariff
+-- (TaxTariff: the individual tariff, else the newest tariff; TaxValue: the individual value, else the client's area).
+CREATE VIEW [RenterTaxLines] AS
+SELECT t.[ID] AS [RenterAreaTaxID], t.[RenterTaxTypeID], t.[RenterAddressAreaID], t.[ValidFrom] AS [TaxValidFrom], t.[ValidTo] AS [TaxValidTo],
+  t.[CanceledDate], t.[SumValueInInvoice], t.[Factor], t.[IndividualTariff], t.[IndividualValue], ac.[ClientArea], c.[ID] AS [RenterClientID], 'O1200100' || c.[ID] AS [ClientOIDR],
+  ifnull(f.[Name], c.[Name]) AS [ClientName], ifnull(c.[PayerOIDR], c.[ClientOIDR]) AS [PayerOIDR], c.[ClientInternalCode],
+  c.[InvoiceDeliveryType], ac.[ValidFrom], ac.[ValidTo], 'O1200600' || a.[ID] AS [AreaOIDR], b.[ID] AS [AddressId],
+  ifnull(s.[Name] || ' ', '') || b.[BuildingNumber] || '-' || a.[Number] AS [AddressName], tt.[Name] AS [TaxType],
+  'O1200200' || tt.[ID] AS [TaxOIDR], tt.[InputType], tt.[PeriodicityByMonth], tt.[GoodId], tt.[MeasureId], tt.[MunicipalityID],
+  ifnull(t.[IndividualTariff], (SELECT r.[Tariff] FROM [RenterTaxTariffs] r WHERE r.[RenterTaxID] = tt.[ID] ORDER BY r.[ValidFrom] DESC LIMIT 1))
+    * ifnull(t.[Factor], 1) AS [LineTariff],
+  ifnull(t.[IndividualValue], ac.[ClientArea]) AS [LineValue]
+FROM [RenterAreaTaxes] t JOIN [RenterAreaClients] ac ON ac.[ID] = t.[RenterAreaClientID] JOIN [RenterClients] c ON c.[ID] = ac.[RenterClientID]
+  LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = c.[ClientOIDR] JOIN [RenterTaxTypes] tt ON tt.[ID] = t.[RenterTaxTypeID]
+  JOIN [RenterObjectAddressAreas] a ON a.[ID] = t.[RenterAddressAreaID] JOIN [RenterObjectAddress] b ON b.[ID] = a.[RenterObjectAddressID]
+  LEFT JOIN [RenterStreets] s ON s.[ID] = b.[StreetID];

@@ -1,0 +1,3 @@
+-- Stand-in procedure (BCSqlServer): the server's date (DocumentsUIO.CheckDatePermission).
+-- params:
+SELECT getdate() AS [Date];

@@ -1,0 +1,51 @@
+-- Stand-in data (BCSqlServer): TradeUI's object headers and a few rows for its jobs (J97-J105). Firms, goods (2 Kava with
+-- stock, 3 Konsultacija a service), warehouses and currencies are BCCommonUI's rows.
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O1000100', 'Dokumentai', 'Documents'),
+  ('O1000200', 'Dokumentų grupės', 'DocumentGroups'), ('O1000500', 'Dokumentų savybės', 'DocumentProperties'),
+  ('O1000600', 'Nuolaidos', 'Discounts'), ('O0001602', 'Prekybos dokumentų tipai', 'DocumentTypes'),
+  ('O0001610', 'Nuolaidų tipai', 'DiscountTypes');
+
+INSERT INTO [DocumentTypes] ([ID], [Code], [Name]) VALUES (1, 'OFFER', 'Pasiūlymas'), (2, 'ORDER', 'Užsakymas'),
+  (3, 'SALE', 'Pardavimas'), (4, 'PURCHASE', 'Pirkimas'), (5, 'TRANSFER', 'Perkėlimas'), (6, 'WRITEOFF', 'Nurašymas'),
+  (7, 'PRODUCTION', 'Gamyba');
+INSERT INTO [DiscountTypes] ([ID], [Code], [Name], [Percent]) VALUES (1, 'PAST', 'Pastovaus kliento nuolaida', 5),
+  (2, 'KIEK', 'Kiekio nuolaida', 10);
+
+-- J101 a common group with purchase, sale, order and offer groups (numbered PREFIX-0001 on), warehouse 1.
+INSERT INTO [DocumentGroups] ([ID], [ParentID], [GroupFlag], [OType], [Name], [VATIndication], [VATFactor]) VALUES
+  (1, 0, 1, 'GroupGROUP', 'Prekyba', 0, 0);
+INSERT INTO [DocumentGroups] ([ID], [ParentID], [GroupFlag], [OType], [Name], [DocumentTypeID], [VATIndication], [VATFactor],
+  [RestoringSign], [ANMask], [ANPrefix], [ANTemplate], [SerijaIndication], [Serija], [LocationID]) VALUES
+  (2, 1, 0, 'Group', 'Pirkimai', 4, 1, 21, 1, 'Prefix_AutoNumber', 'PIR', '0000', 0, '', 1),
+  (3, 1, 0, 'Group', 'Pardavimai', 3, 1, 21, 1, 'Prefix_AutoNumber', 'PR', '0000', 1, 'BND', 1),
+  (4, 1, 0, 'Group', 'Užsakymai', 2, 1, 21, 1, 'Prefix_AutoNumber', 'U', '0000', 0, '', 1),
+  (5, 1, 0, 'Group', 'Pasiūlymai', 1, 1, 21, 1, 'Prefix_AutoNumber', 'PAS', '0000', 0, '', 1);
+
+-- J104 property types, one text property shown on the sales group's documents.
+INSERT INTO [DocumentPropertyTypes] ([ID], [Code], [Name]) VALUES (1, 'INFO', 'Papildoma informacija'),
+  (2, 'PAYCASH', 'Grynųjų pinigų dokumentas');
+INSERT INTO [DocumentProperties] ([ID], [DocumentPropertyTypeID], [Name], [FixedValue], [Footer], [SortOrder]) VALUES
+  (1, 1, 'Pristatymo sąlygos', 'Pristatoma per 3 d.d.', 0, 1);
+INSERT INTO [DocumentGroupProperties] ([DocumentGroupID], [DocumentPropertyID]) VALUES (3, 1);
+INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [Length]) VALUES
+  ('O1000500', 'Name', 'Pavadinimas', 1, 1, 1, 0, 100), ('O1000500', 'FixedValue', 'Numatyta reikšmė', 1, 2, 1, 0, 1000),
+  ('O1000500', 'Footer', 'Poraštėje', 1, 3, 1, 0, 0), ('O1000500', 'SortOrder', 'Eilės nr.', 1, 4, 1, 0, 0);
+
+-- J97/J98 a purchase of 10 kg coffee from UAB "Klientas" and a sale of 2 kg of it to the same firm, ten days ago.
+INSERT INTO [Documents] ([ID], [GUID], [DocumentGroupID], [OType], [DocumentTypeCode], [Date], [PayDate], [ManagerID],
+  [AddresseeOIDR], [CurrencyID], [VATFactor], [Serija], [Number], [AutoNumber], [Info], [RestoringSign], [CreatedByUserName])
+VALUES (1, '5B1A3C10-0000-4000-8000-000000000001', 2, 'PURCHASE', 'PURCHASE', date('now', '-10 days') || ' 00:00:00',
+  date('now', '-10 days') || ' 00:00:00', 1, 'O00001003', 1, 21, '', 'PIR-0001', 1, 'Kavos pirkimas', 1, 'sa'),
+  (2, '5B1A3C10-0000-4000-8000-000000000002', 3, 'SALE', 'SALE', date('now', '-10 days') || ' 00:00:00',
+  date('now', '-10 days') || ' 00:00:00', 1, 'O00001003', 1, 21, 'BND', 'PR-0001', 1, 'Kavos pardavimas', 1, 'sa');
+INSERT INTO [Purchases] ([ID], [GUID], [DocumentGUID], [GoodID], [MeasureID], [MeasureCode], [Amount], [AmountMeasure],
+  [AmountFlag], [Price], [DiscountFactor], [VATFactor], [VATFlag], [SumA], [LocationID]) VALUES
+  (1, '5B1A3C10-0000-4000-8000-000000000101', '5B1A3C10-0000-4000-8000-000000000001', 2, 2, 'kg', 10, 10, 1, 6, 0, 21, 1, 60, 1);
+INSERT INTO [Sales] ([ID], [GUID], [DocumentGUID], [GoodID], [MeasureID], [MeasureCode], [Amount], [AmountMeasure],
+  [AmountFlag], [Price], [DiscountFactor], [VATFactor], [VATFlag], [SumA], [LocationID], [PurchaseID]) VALUES
+  (1, '5B1A3C10-0000-4000-8000-000000000201', '5B1A3C10-0000-4000-8000-000000000002', 2, 2, 'kg', 2, 2, 1, 10, 0, 21, 1, 20, 1, 1);
+INSERT INTO [DocumentPropertyItems] ([GUID], [DocumentGUID], [DocumentPropertyID], [Info]) VALUES
+  ('5B1A3C10-0000-4000-8000-000000000301', '5B1A3C10-0000-4000-8000-000000000002', 1, 'Pristatoma per 3 d.d.');
+
+-- J105 the regular customer discount of UAB "Klientas".
+INSERT INTO [Discounts] ([ID], [DiscountTypeID], [FirmID], [GoodID], [Percent], [SumFrom], [SumTo]) VALUES (1, 1, 3, NULL, 5, 0, 0);

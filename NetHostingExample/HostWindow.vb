@@ -25,10 +25,9 @@ Public Class HostWindow
 
     ''' <summary>
     ''' The host's start: settings, the two initialise phases, the log-in. The licence check in
-    ''' ConnectToSource stays in force; /T then goes on as the tests do, with the connection set through
-    ''' BCMainUI.SetSQLConnection (a try behind the log-in, for the database stand-in).
+    ''' ConnectToSource stays in force.
     ''' </summary>
-    Public Sub Start(ByVal Settings As List(Of KeyValuePair(Of String, String)), ByVal TryBehindLogIn As Boolean)
+    Public Sub Start(ByVal Settings As List(Of KeyValuePair(Of String, String)))
         For Each Setting In Settings
             Wrapper.SetBCSetting(Setting.Key, Setting.Value)
         Next
@@ -37,15 +36,6 @@ Public Class HostWindow
         Write("icons", Icons)
         Dim Answer As String = Wrapper.ConnectToSource()
         Write("ConnectToSource", Answer)
-        If Answer.Length > 0 AndAlso TryBehindLogIn Then
-            Dim Builder As New SqlClient.SqlConnectionStringBuilder With {.DataSource = Wrapper.GetBCSetting("ServerName"), .InitialCatalog = Wrapper.GetBCSetting("Database"),
-                .UserID = BCSystem2007.BCSystem.BCSettings.UserSettings.Name, .Password = (From s In Settings Where s.Key = "Password" Select s.Value).FirstOrDefault, .MultipleActiveResultSets = True}
-            Dim Connection As New SqlClient.SqlConnection(Builder.ConnectionString)
-            Connection.Open()
-            BCSystem2007.BCMainUI.SetSQLConnection(Connection, Builder.ConnectionString)
-            BCSystem2007.BCSystem.BCSettings.UserSettings.Row = Wrapper.BCMainUI.Properties("DOMain_GetUserInfo", String.Format("'{0}'", Builder.UserID)).Row
-            Write("/T", "behind the log-in")
-        End If
     End Sub
 
     ''' <summary>A typed command: the entry point's name and its arguments (quoted where they hold spaces).</summary>

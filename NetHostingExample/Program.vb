@@ -2,7 +2,7 @@
 ''' The legacy host's part, no more: it drives NetHosting.WrapperSyroLix2008 as that COM host does and
 ''' shows each view the wrapper hands over (FormToDesktop) in a NetHostingVisualElement.BCDesktop.
 ''' Command line: /S&lt;server&gt; &lt;database&gt; /M&lt;modules folder&gt; /U&lt;user&gt; /P&lt;password&gt;, /X&lt;command&gt;
-''' (typed at start, any number), /T (a try behind the log-in, see HostWindow.Start).
+''' (typed at start, any number).
 ''' </summary>
 Public Module Program
 
@@ -11,7 +11,6 @@ Public Module Program
         Application.EnableVisualStyles()
         Dim Settings As New List(Of KeyValuePair(Of String, String))
         Dim Commands As New List(Of String)
-        Dim TryBehindLogIn As Boolean = False
         For Each arg As String In args
             Select Case Left(arg, 2).ToUpper
                 Case "/S" : Settings.Add(New KeyValuePair(Of String, String)("ServerName", arg.Substring(2)))
@@ -19,13 +18,12 @@ Public Module Program
                 Case "/U" : Settings.Add(New KeyValuePair(Of String, String)("User", arg.Substring(2)))
                 Case "/P" : Settings.Add(New KeyValuePair(Of String, String)("Password", arg.Substring(2)))
                 Case "/X" : Commands.Add(arg.Substring(2))
-                Case "/T" : TryBehindLogIn = True
                 Case Else : Settings.Add(New KeyValuePair(Of String, String)("Database", arg))
             End Select
         Next
         Dim Window As New HostWindow
         Window.Show()
-        Window.Start(Settings, TryBehindLogIn)
+        Window.Start(Settings)
         For Each Command As String In Commands
             Window.Run(Command)
         Next

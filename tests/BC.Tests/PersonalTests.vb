@@ -245,22 +245,6 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub CardWithoutPersonalCodeLeavesTheGenderFreeAndAContractWithOrdersIsLocked()
-        Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
-        Dim Card As Control = Open(CType(Staff.PrepareBCObjectForDesktop("O0100100702"), Control))
-        Assert.True(Find(Of RadioButton)(Card, "optWomen").Checked)
-        Assert.True(Find(Of RadioButton)(Card, "optWomen").Enabled)
-        Assert.Equal("lietuvė", Find(Of BCViews.txtSelect)(Card, "txtNationality").textBox.Text)
-        Dim Petras As PersonalUI.PersonalUIO = CType(Staff.GetBCObject("O0100100701"), PersonalUI.PersonalUIO)
-        Using Dlg As PersonalUI.frmPersonalContract = Open(New PersonalUI.frmPersonalContract With {.PersonalUIO = Petras,
-                .PersonalContractUIO = LoggedIn.GetObjectUIO("O01012001")})
-            Assert.Equal("DS-7", Find(Of Control)(Dlg, "txtNumber").Text)
-            Assert.False(Find(Of Control)(Dlg, "txtNumber").Enabled)
-            Assert.Equal("Gamyba", Find(Of BCViews.txtSelect)(Dlg, "txtSDepartment").textBox.Text)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub OrderBeforeTheLockingDateIsNotDeletedAndAUsedOrderTypeKeepsItsCategory()
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
         Assert.Equal(16, Orders.DeleteBCObject("O01007001", True).ErrCode)

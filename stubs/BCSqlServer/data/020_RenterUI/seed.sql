@@ -1,7 +1,8 @@
 -- Stand-in data (BCSqlServer): RenterUI's object headers and a small rented building: a street, a building with three
 -- premises, three tax types with tariffs (rent by area, electricity by meter, waste as a building tax); renter clients
--- (firms 2001-2003): two in groups, the first renting premise 1 with rent, electricity and the building tax, November
--- 2024's rent calculated; the third without premises; destinations, discounts, the calculation settings.
+-- (firms 2001-2003): two in groups, the first renting premise 1 with rent, electricity and the building tax, its
+-- October 2024 meter reading and November 2024 rent calculated; the third without premises; destinations, discounts,
+-- the calculation settings.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
   ('O1200100', 'Klientai', 'RenterClients'), ('O1200200', 'Mokesčiai', 'RenterTaxTypes'), ('O1200300', 'Nuolaidos', 'RenterDiscounts'),
   ('O1200400', 'Adresai', 'RenterObjectAddress'), ('O1200500', 'Gatvės', 'RenterStreets'), ('O1200600', 'Patalpos', 'RenterObjectAddressAreas'),
@@ -16,6 +17,7 @@ INSERT INTO [RenterObjectAddress] ([ID], [StreetID], [FirmID], [BuildingNumber],
 INSERT INTO [RenterObjectAddressAreas] ([ID], [RenterObjectAddressID], [Number], [ClientArea], [CommonArea], [Description], [ValidFrom], [DestinationID]) VALUES
   (1, 1, '1', 50, 60, 'Biuras', '2024-01-01 00:00:00', 1), (2, 1, '2', 30, 30, 'Parduotuvė', '2024-01-01 00:00:00', 2),
   (3, 2, '1', 80, 90, 'Sandėlis', '2024-01-01 00:00:00', NULL);
+INSERT INTO [RenterGroupTemplates] ([ID], [Text]) VALUES (1, 'Komunaliniai mokesčiai');
 INSERT INTO [RenterDestinations] ([ID], [Code], [Name]) VALUES (1, 'BIU', 'Biuras'), (2, 'PREK', 'Prekyba');
 INSERT INTO [RenterDiscounts] ([ID], [ParentID], [GroupFlag], [Name], [Percent]) VALUES (1, 0, 0, 'Pensininkams', 10), (2, 0, 0, 'Daugiavaikėms šeimoms', 20);
 
@@ -43,8 +45,10 @@ INSERT INTO [RenterAreaClients] ([ID], [RenterAddressAreaID], [RenterClientID], 
 INSERT INTO [RenterAreaTaxes] ([ID], [RenterAddressAreaID], [RenterAreaClientID], [RenterTaxTypeID], [RenterAddressTaxID], [ValidFrom], [IndividualValue]) VALUES
   (1, 1, 1, 2, NULL, '2024-01-01 00:00:00', NULL), (2, 1, 1, 3, NULL, '2024-01-01 00:00:00', 0), (3, 1, 1, 4, 1, '2024-01-01 00:00:00', NULL),
   (4, 3, 2, 2, NULL, '2024-01-01 00:00:00', NULL);
-INSERT INTO [RenterTaxValues] ([RenterAreaTaxID], [RenterClientID], [DateFrom], [DateTo], [Tariff], [Value], [SumA], [CreateDate], [CreatedByUser]) VALUES
-  (1, 3, '2024-11-01', '2024-11-30', 5, 50, 250, '2024-12-01 10:00:00', 'Sistemos Administratorius');
+INSERT INTO [RenterTaxValues] ([RenterAreaTaxID], [RenterClientID], [DateFrom], [DateTo], [Tariff], [Value], [SumA], [CounterFrom],
+  [CounterValue], [CreateDate], [CreatedByUser]) VALUES
+  (1, 3, '2024-11-01', '2024-11-30', 5, 50, 250, NULL, NULL, '2024-12-01 10:00:00', 'Sistemos Administratorius'),
+  (2, 3, '2024-10-01', '2024-10-31', 0.2, 80, 16, 100, 180, '2024-11-01 10:00:00', 'Sistemos Administratorius');
 
 -- The calculation settings (frmSettings): goods group for new tax types, TradeUI's sales group for the invoices.
 INSERT INTO [BC_GlobalSettings] ([Section], [Key], [Value]) VALUES ('RenterTaxCalculation', 'GoodGroup', 'O00002001'),

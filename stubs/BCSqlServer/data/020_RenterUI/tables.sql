@@ -60,6 +60,8 @@ CREATE TABLE [RenterAreaRegisteredPersons] ([ID] INTEGER PRIMARY KEY,
   [ValidTo] datetime, [IncludeInCount] int DEFAULT 1, [Note] nvarchar(500), [CreateDate] datetime, [UpdateDate] datetime,
   [UpdatedByUser] nvarchar(100));
 -- Taxes of a premise (RenterAreaClientID: the client who pays it; RenterAddressTaxID: taken from the building's tax).
+-- Names offered for premises' tax groups (frmSettings' templates, frmTaxGroups' list).
+CREATE TABLE [RenterGroupTemplates] ([ID] INTEGER PRIMARY KEY, [Text] nvarchar(100));
 CREATE TABLE [RenterAreaTaxesGroups] ([ID] INTEGER PRIMARY KEY, [RenterObjectAddressAreaID] int NOT NULL, [Name] nvarchar(100),
   [TemplateOIDR] nvarchar(20));
 CREATE TABLE [RenterAreaTaxes] ([ID] INTEGER PRIMARY KEY,
@@ -84,7 +86,8 @@ CREATE TABLE [RenterClientAttachments] ([ID] INTEGER PRIMARY KEY,
   [FileName] nvarchar(260), [DocumentImage] image);
 
 -- The taxes of premises as the calculation lists them: one row per premise tax with its client, premise and tariff
--- (TaxTariff: the individual tariff, else the newest tariff; TaxValue: the individual value, else the client's area).
+-- (LineTariff: the individual tariff, else the newest tariff; LineValue: the individual value, else the client's area;
+-- computed numbers are cast to REAL so that the client sees a float column whatever the values).
 CREATE VIEW [RenterTaxLines] AS
 SELECT t.[ID] AS [RenterAreaTaxID], t.[RenterTaxTypeID], t.[RenterAddressAreaID], t.[ValidFrom] AS [TaxValidFrom], t.[ValidTo] AS [TaxValidTo],
   t.[CanceledDate], t.[SumValueInInvoice], t.[Factor], t.[IndividualTariff], t.[IndividualValue], ac.[ClientArea], c.[ID] AS [RenterClientID], 'O1200100' || c.[ID] AS [ClientOIDR],
@@ -92,9 +95,9 @@ SELECT t.[ID] AS [RenterAreaTaxID], t.[RenterTaxTypeID], t.[RenterAddressAreaID]
   c.[InvoiceDeliveryType], ac.[ValidFrom], ac.[ValidTo], 'O1200600' || a.[ID] AS [AreaOIDR], b.[ID] AS [AddressId],
   ifnull(s.[Name] || ' ', '') || b.[BuildingNumber] || '-' || a.[Number] AS [AddressName], tt.[Name] AS [TaxType],
   'O1200200' || tt.[ID] AS [TaxOIDR], tt.[InputType], tt.[PeriodicityByMonth], tt.[GoodId], tt.[MeasureId], tt.[MunicipalityID],
-  ifnull(t.[IndividualTariff], (SELECT r.[Tariff] FROM [RenterTaxTariffs] r WHERE r.[RenterTaxID] = tt.[ID] ORDER BY r.[ValidFrom] DESC LIMIT 1))
-    * ifnull(t.[Factor], 1) AS [LineTariff],
-  ifnull(t.[IndividualValue], ac.[ClientArea]) AS [LineValue]
+  CAST(ifnull(t.[IndividualTariff], (SELECT r.[Tariff] FROM [RenterTaxTariffs] r WHERE r.[RenterTaxID] = tt.[ID] ORDER BY r.[ValidFrom] DESC LIMIT 1))
+    * ifnull(t.[Factor], 1) AS REAL) AS [LineTariff],
+  CAST(ifnull(t.[IndividualValue], ac.[ClientArea]) AS REAL) AS [LineValue]
 FROM [RenterAreaTaxes] t JOIN [RenterAreaClients] ac ON ac.[ID] = t.[RenterAreaClientID] JOIN [RenterClients] c ON c.[ID] = ac.[RenterClientID]
   LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = c.[ClientOIDR] JOIN [RenterTaxTypes] tt ON tt.[ID] = t.[RenterTaxTypeID]
   JOIN [RenterObjectAddressAreas] a ON a.[ID] = t.[RenterAddressAreaID] JOIN [RenterObjectAddress] b ON b.[ID] = a.[RenterObjectAddressID]

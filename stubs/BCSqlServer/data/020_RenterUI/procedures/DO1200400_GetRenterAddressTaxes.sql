@@ -3,7 +3,7 @@
 -- params: @OIDR
 SELECT x.*, tt.[Name] AS [TaxTypeName], 'O1200200' || tt.[ID] AS [TaxOIDR], tt.[InputType], r.[Tariff], r.[ValidFrom] AS [TariffValidFrom],
   ifnull(r.[ValidTo], '2099-12-31') AS [TariffValidTo], x.[ValidFrom] AS [TaxValidFrom], ifnull(x.[ValidTo], '2099-12-31') AS [TaxValidTo],
-  ifnull(x.[IndividualTariff], r.[Tariff]) AS [ResultTariff], x.[IndividualValue] AS [ResultValue]
+  CAST(ifnull(x.[IndividualTariff], r.[Tariff]) AS REAL) AS [ResultTariff], x.[IndividualValue] AS [ResultValue]
 FROM [RenterAddressTaxes] x JOIN [RenterTaxTypes] tt ON tt.[ID] = x.[RenterTaxTypeID]
   LEFT JOIN [RenterTaxTariffs] r ON r.[ID] = (SELECT r2.[ID] FROM [RenterTaxTariffs] r2 WHERE r2.[RenterTaxID] = tt.[ID] ORDER BY r2.[ValidFrom] DESC LIMIT 1)
 WHERE x.[RenterAddressID] = CAST(substr(@OIDR, 9) AS INTEGER) ORDER BY tt.[Name];

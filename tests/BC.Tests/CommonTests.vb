@@ -1,0 +1,381 @@
+Imports Xunit
+Imports System.Windows.Forms
+
+''' <summary>J16-J30, J108: BCCommonUI's catalogues and cards through their UIOs and views.</summary>
+Public Class CommonTests
+    Implements IDisposable
+
+    ''' <summary>Texts of message boxes that came up (and were closed at once) during these tests.</summary>
+    Private Shared ReadOnly Messages As New List(Of String)
+    Private Shared WithEvents Guard As New Timer With {.Interval = 300}
+
+    Private ReadOnly UICulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
+
+    ''' <summary>
+    ''' The views run as on a Lithuanian desktop (UI culture lt-LT: the forms keep their built-in texts);
+    ''' afterwards the test's forms are closed and the culture is restored.
+    ''' </summary>
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("lt-LT")
+        Guard.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each Frm As Form In Shown
+            Frm.Dispose()
+        Next
+        Shown.Clear()
+        Guard.Stop()
+        Threading.Thread.CurrentThread.CurrentUICulture = UICulture
+    End Sub
+
+    Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If Frm.GetType.Name <> "MessageBoxForm" Then Continue For
+            Messages.Add(String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                          Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
+            Console.WriteLine("MESSAGE BOX: " & Messages.Last)
+            Frm.Close()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Puts a view on a form as the desktop does and waits for its background fill. A message box
+    ''' that pops up meanwhile is closed and its text fails the test.
+    ''' </summary>
+    Private Shared ReadOnly Shown As New List(Of Form)
+    Private Shared Function Open(ByVal View As Control) As Control
+        Messages.Clear()
+        Dim Started, Done As Boolean
+        If TypeOf View Is BCViews.BCBaseUC Then
+            AddHandler CType(View, BCViews.BCBaseUC).BWorkerStart, Sub(s, e) Started = True
+            AddHandler CType(View, BCViews.BCBaseUC).BWorkerComplete, Sub(s, e) Done = True
+        End If
+        Dim Frm As Form = TryCast(View, Form)
+        If Frm Is Nothing Then
+            Frm = New Form With {.Width = 900, .Height = 700}
+            View.Dock = DockStyle.Fill
+            Frm.Controls.Add(View)
+        End If
+        Shown.Add(Frm)
+        Frm.Show()
+        Application.DoEvents()
+        Dim Until As Date = Now.AddSeconds(20)
+        While Started AndAlso Not Done AndAlso Now < Until
+            Application.DoEvents()
+        End While
+        Application.DoEvents()
+        Return View
+    End Function
+
+    ''' <summary>The view's own Save button, pressed as the user does.</summary>
+    Private Shared Sub PressSave(ByVal View As Control)
+        Dim Btn As Button = CType(View.Controls.Find("btnSave", True)(0), Button)
+        Btn.Enabled = True
+        Btn.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Behind the log-in as sa, whatever user name an earlier test left in the settings.</summary>
+    Private Shared Function Ready() As BCSystem2007.BCMainUI
+        BCSystem2007.BCSystem.BCSettings.UserSettings.Name = "sa"
+        Return LoggedIn()
+    End Function
+
+    ''' <summary>The list (tab) named Key that a view filled.</summary>
+    Private Shared Function List(ByVal View As Control, ByVal Key As String) As ListView
+        Return View.Controls.Find(Key, True).OfType(Of ListView).First
+    End Function
+
+    <Fact>
+    Public Sub J16_FirmCardShowsItsListsAndSavesEdits()
+        Dim Firms As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000100")
+        Dim Group As DataRow = Firms.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
+        Dim Client As DataRow = Firms.GetBCObjectList(Group("OIDR").ToString).Table.Rows(0)
+        Dim View As Control = Open(Firms.PrepareBCObjectForDesktop(Client("OIDR").ToString))
+        Assert.IsType(Of BCCommonUI.FirmView)(View)
+        Assert.Equal("LT730000000000000002", List(View, "Accounts").Items(0).Text)
+        Assert.Equal("Petraitis", List(View, "FirmContacts").Items(0).SubItems(1).Text)
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Fields("Tel") = "+370 37 211 111"
+        PressSave(View)
+        Assert.Empty(Messages)
+        Assert.Equal("+370 37 211 111", Firms.GetBCObject(Client("OIDR").ToString).Fields("Tel"))
+    End Sub
+
+    <Fact>
+    Public Sub J17_CurrencyCardListsRatesAndTheRateDialogAddsOne()
+        Dim Currencies As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0002200")
+        Dim Usd As DataRow = Currencies.GetBCObjectList("").Table.Select("Code = 'USD'")(0)
+        Dim View As Control = Open(Currencies.PrepareBCObjectForDesktop(Usd("OIDR").ToString))
+        Assert.Equal(1, List(View, "lvwCurrencyRates").Items.Count)
+        ' The host's currency-rate dialog (CurrencyUIO_ShowCurrencyRateDialog) for a day without a rate.
+        Dim Day As Date = Today.AddDays(-1)
+        Dim Rates As DataTable = Currencies.Properties("GetCurrencyRates", String.Format("'{0}','{1:yyyyMMdd}','{1:yyyyMMdd}'", Usd("OIDR"), Day)).Table
+        Dim Dialog As New BCCommonUI.CurrencyRateView With {.ParentRow = CType(View, BCViews.BCBaseUC).BCObjectUIO.Row, .TableSource = Rates, .BCObjectUIO = Currencies}
+        Open(Dialog)
+        Dialog.Controls.OfType(Of DateTimePicker).First.Value = Day
+        Dialog.Controls.OfType(Of TextBox).First.Text = "1.1"
+        PressSave(Dialog)
+        Assert.Empty(Messages)
+        Assert.Equal(1.1D, CDec(Currencies.Properties("GetCurrencyRates", String.Format("'{0}','{1:yyyyMMdd}','{1:yyyyMMdd}'", Usd("OIDR"), Day)).Row("currencyRate")))
+    End Sub
+
+    <Fact>
+    Public Sub J18_GoodCardShowsItsUnitsAndSavesThePrice()
+        Dim Goods As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000200")
+        Dim Group As DataRow = Goods.GetBCObjectList("").Table.Select("Preview = 'Prekės'")(0)
+        Dim Good As DataRow = Goods.GetBCObjectList(Group("OIDR").ToString).Table.Select("Preview LIKE '%Kava'")(0)
+        Dim View As Control = Open(Goods.PrepareBCObjectForDesktop(Good("OIDR").ToString))
+        Assert.IsType(Of BCCommonUI.GoodView)(View)
+        Assert.Equal("vnt.", List(View, "Measures").Items(0).Text)
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Fields("Price") = 12.5D
+        PressSave(View)
+        Assert.Empty(Messages)
+        Assert.Equal(12.5D, CDec(Goods.GetBCObject(Good("OIDR").ToString).Fields("Price")))
+    End Sub
+
+    <Fact>
+    Public Sub J19_PriceChangeRaisesTheGroupsPricesByPercent()
+        Dim Goods As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000200")
+        Dim Group As DataRow = Goods.GetBCObjectList("").Table.Select("Preview = 'Prekės'")(0)
+        Dim Before As Decimal = CDec(Goods.GetBCObject("O00002003").Fields("Price"))
+        Dim Dialog As Form = Open(New BCCommonUI.frmPriceChange With {.BCObjectUIO = Goods.GetBCObject(Group("OIDR").ToString)})
+        Dialog.Controls.Find("txtPrice", True)(0).Text = "10"
+        PressSave(Dialog)
+        Assert.Empty(Messages)
+        Assert.Equal(Math.Round(Before * 1.1D, 2), CDec(Goods.GetBCObject("O00002003").Fields("Price")))
+    End Sub
+
+    <Fact>
+    Public Sub J20_BankCardListsItsClientsAndSavesEdits()
+        Dim Banks As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000300")
+        Dim Active As DataTable = Banks.GetBCObjectList("").Table
+        Assert.Empty(Active.Select("Preview = 'Senasis bankas'"))
+        Dim Bank As DataRow = Active.Select("Preview = 'Swedbank, AB'")(0)
+        Dim View As Control = Open(Banks.PrepareBCObjectForDesktop(Bank("OIDR").ToString))
+        Assert.Equal("UAB ""Klientas""", List(View, "lvwFirms").Items(0).Text)
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Fields("Street") = "Konstitucijos pr. 20A"
+        PressSave(View)
+        Assert.Empty(Messages)
+        Assert.Equal("Konstitucijos pr. 20A", Banks.GetBCObject(Bank("OIDR").ToString).Fields("Street"))
+    End Sub
+
+    <Fact>
+    Public Sub J25_ReferenceItemIsAddedUnderItsKind()
+        Dim References As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001600")
+        Dim Kind As DataRow = References.GetBCObjectList("").Table.Select("Preview = 'Matavimo vienetai'")(0)
+        Dim Measures As BCSystem2007.BCObjectUIO = MainUI.GetObjectUI(Kind("OIDR").ToString)
+        Dim Item As BCSystem2007.BCObjectUIO = Measures.GetBCObject("")
+        Dim View As Control = Open(References.PrepareBCObjectForDesktop(Item))
+        Assert.IsType(Of BCCommonUI.frmReference)(View)
+        Item.Fields("Code") = "m"
+        Item.Fields("Name") = "metras"
+        PressSave(View)
+        Assert.Empty(Messages)
+        Assert.Single(Measures.GetBCObjectList(Kind("OIDR").ToString).Table.Select("Preview = 'metras'"))
+    End Sub
+
+    <Fact>
+    Public Sub J26_GoodsSettingIsSavedAndReadByTheApplication()
+        Dim Administration As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001800")
+        Dim Node As DataRow = Administration.GetBCObjectList("O00018000").Table.Select("OIDR = 'O0001802'")(0)
+        Dim View As Control = Open(Administration.PrepareBCObjectForDesktop(Node("OIDR").ToString))
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Fields("StructuredCode") = True
+        PressSave(View)
+        Assert.Empty(Messages)
+        Assert.True(CBool(MainUI.GetObjectUIO("O00018021").Fields("StructuredCode")))
+    End Sub
+
+    <Fact>
+    Public Sub J23_PersonCardShowsAccountsAndANewPersonIsSavedInTheGroup()
+        Dim Persons As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001402")
+        Dim Group As DataRow = Persons.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
+        Dim Person As DataRow = Persons.GetBCObjectList(Group("OIDR").ToString, Group).Table.Rows(0)
+        Dim View As Control = Open(Persons.PrepareBCObjectForDesktop(Person("OIDR").ToString))
+        Assert.IsType(Of BCCommonUI.PersonalView)(View)
+        Assert.Equal("LT120000000000000099", List(View, "ACC").Items(0).Text)
+        ' A new person in the group, as the tree's "new person" item opens it.
+        Dim NewPerson As BCSystem2007.BCObjectUIO = Persons.GetBCObject("")
+        NewPerson.Fields("ParentID") = Group("ID")
+        NewPerson.Fields("Name") = "Rasa"
+        NewPerson.Fields("LastName") = "Rasaitė"
+        View = Open(Persons.PrepareBCObjectForDesktop(NewPerson))
+        PressSave(View)
+        Assert.Empty(Messages)
+        Assert.Single(Persons.GetBCObjectList(Group("OIDR").ToString, Group).Table.Select("Preview = 'Rasa Rasaitė'"))
+    End Sub
+
+    <Fact>
+    Public Sub J24_NewRoleIsSavedAndGetsAComponentPermission()
+        Dim Security As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001500")
+        Dim View As Control = Open(Security.PrepareBCObjectForDesktop(String.Empty))
+        View.Controls.Find("txtUser", True)(0).Text = "Vadybininkai"
+        PressSave(View)
+        Assert.Empty(Messages)
+        Assert.Single(Security.GetBCObjectList("").Table.Select("Preview = 'Vadybininkai' AND OType = 'Group'"))
+        ' The Permission frame's check boxes store the role's permission on a component.
+        Dim Access As New BCSystem2007.BCSecurity.BCPermission With {.SelectPermission = True, .InsertPermission = True}
+        Assert.Equal(0, Security.BCSecurity.SetPermission("CBanks", Access, "Vadybininkai").ErrCode)
+        Dim Components As BCCommonUI.ComponentUIO = MainUI.GetObjectUI("O0000900")
+        Components.SecName = "Vadybininkai"
+        Dim Common As DataRow = Components.GetBCObjectList("").Table.Select("Preview = 'Bendrieji duomenys'")(0)
+        Dim Banks As DataRow = Components.GetBCObjectList(Common("OIDR").ToString, Common).Table.Select("ComponentID = 'CBanks'")(0)
+        Assert.NotEqual(0, CInt(Banks("Access")))
+    End Sub
+
+    <Fact>
+    Public Sub J108_PrintableTagsCarryOurFirmItsBankAndSumsInWords()
+        Dim Firms As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000100")
+        ' Authorize keeps the registered firm's row for the tags; the licence check stops it before that here.
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = MainUI.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Tags As BCSystem2007.documentTags = Firms.GetBCObject("O00001003").PrintableDocumentTags(False)
+        Dim Tag = Function(Key As String, Field As String) Tags.plainTags.First(Function(t) t.Key = Key).plainTags.First(Function(t) t.FieldName = Field).TagValue()
+        Assert.Equal("300000001", Tag("Company", "Code"))
+        Assert.Equal("LT120000000000000001", Tag("BankAccount", "AccountNumber"))
+        Assert.StartsWith("Vienas šimtas dvidešimt trys", MainUI.GetSumByWords(123.45D, "EUR"))
+    End Sub
+
+    <Fact>
+    Public Sub J27_PeriodicProcedureIsSwitchedOnAndScheduled()
+        Dim Administration As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001800")
+        Dim View As New BCCommonUI.PeriodicalActionsView With {.BCObjectUIO = Administration.GetBCObject("O0001801")}
+        Open(View)
+        Dim Jobs As ListView = List(View, "lvwPeriodicalActions")
+        Assert.Equal(2, Jobs.Items.Count)
+        Dim Job As DataRow = Jobs.Items.Cast(Of ListViewItem).Select(Function(i) CType(i.Tag, DataRow)).First(Function(r) Not CBool(r("IsEnabled")))
+        Dim Item As Form = Open(New BCCommonUI.PeriodicalActionItemView With {.Row = Job, .BCObjectUIO = View.BCObjectUIO})
+        CType(Item.Controls.Find("chkIsEnabled", True)(0), CheckBox).Checked = True
+        PressSave(Item)
+        Assert.Empty(Messages)
+        Dim Saved As DataRow = Administration.Properties("GetScheduledJobs", "'lt-LT'").Table.Select("ID = " & Job("ID").ToString)(0)
+        Assert.True(CBool(Saved("IsEnabled")))
+        Assert.False(Saved.IsNull("NextRunOn"))
+    End Sub
+
+    <Fact>
+    Public Sub J28_ConsistencyCheckRunsEachCheck()
+        Dim View As New BCCommonUI.CheckConsistencyView With {.BCObjectUIO = Ready.GetObjectUI("O0001800").GetBCObject("O0001801")}
+        Open(View)
+        CType(View.Controls.Find("btnCheck", True)(0), Button).PerformClick()
+        Dim Results = List(View, "lvwCheckResult").Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToList
+        Assert.True(Results.Count >= 3)
+        Assert.DoesNotContain(Results, Function(r) r.StartsWith("Tikrinimo klaida"))
+    End Sub
+
+    <Fact>
+    Public Sub J29_BackupIsMadeAndListedRestoreIsRefused()
+        Dim Runner As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001300")
+        Dim Backup As DalriVan.BOResult = MainUI.Properties("BackUpDB", "NONE", String.Empty, False)
+        Assert.Equal(0, Backup.ErrCode)
+        Assert.True(IO.File.Exists(Backup.Row(0).ToString))
+        Dim Listed As DataRow = Runner.GetBCObjectList("O00013001").Table.Select("Preview = '" & Backup.Row(0).ToString & "'")(0)
+        ' Restoring needs master.dbo.RestoreDB, which the stand-in, like a server without it, does not have.
+        Dim Restore As DalriVan.BOResult = MainUI.Properties(String.Format("Use Master; exec master.dbo.RestoreDB '{0}';", Listed("OIDR")), "NATIVE", String.Empty, False)
+        Assert.NotEqual(0, Restore.ErrCode)
+        MainUI.Properties("Use BC;", "NATIVE", String.Empty, False)
+        IO.File.Delete(Backup.Row(0).ToString)
+    End Sub
+
+    <Fact>
+    Public Sub J30_UserActionCentreOpensWithTheRegisteredHistoryKinds()
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler Ready.AddBCObjectToDesktop, Handler
+        CType(MainUI.GetObjectUI("O0002800"), DalriVan.IBCCommonOwnerView).PutViewToDeskTop("O0002800", String.Empty)
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+        Assert.IsType(Of BCCommonUI.UserActionCenterView)(Open(Opened))
+        ' No module of this repository registers a history kind (an O0002800 view extender), so the list stays empty.
+        Assert.Empty(CType(Opened.Controls.Find("cmbHistoryType", True)(0), ComboBox).Items)
+        Assert.Empty(Messages)
+    End Sub
+
+    ''' <summary>A Word file with one paragraph of text.</summary>
+    Private Shared Function WordFile(ByVal Text As String) As Byte()
+        Using Stream As New IO.MemoryStream
+            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
+                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
+                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text)))))
+            End Using
+            Return Stream.ToArray
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub J22_DocumentIsMadeFromAWordTemplateAndSaved()
+        Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = MainUI.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Client As BCSystem2007.BCObjectUIO = MainUI.GetObjectUI("O0000100").GetBCObject("O00001003")
+        Dim NameTag As String = Client.PrintableDocumentTags(True).plainTags.First(Function(t) t.Key = "Company").plainTags.First(Function(t) t.FieldName = "Name").TAG
+        ' A Word template of the firms' templates folder, as "new Word template" makes it.
+        Dim Folder As DataRow = Export.GetBCObjectList("O0000100Templ").Table.Select("OIDR = 'O0005000T'")(0)
+        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = "O0000100" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = "Pažyma"
+            .Item("ImageContent") = WordFile("Išdavė " & NameTag)
+        End With
+        Assert.Equal(0, Template.Save().ErrCode)
+        Dim Listed As DataRow = Export.GetBCObjectList(Folder("OIDR").ToString, Folder).Table.Select("Preview = 'Pažyma'")(0)
+        ' Printing the firm from the template opens the new document in the Word editor; its Save stores it.
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler MainUI.AddBCObjectToDesktop, Handler
+        Export.CreateDocumentFromTemplate(Listed("OIDR").ToString, String.Empty, Client)
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+        Assert.IsType(Of BCCommonUI.frmWordDocument)(Open(Opened))
+        PressSave(Opened)
+        Assert.Empty(Messages)
+        Dim Saved As BCSystem2007.BCObjectUIO = Export.GetObjectUIOByFOIDR(Client.OIDR)
+        Assert.Equal("DOCWORD", Saved.Row("TYPE"))
+        Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(New IO.MemoryStream(CType(Saved.Row("ImageContent"), Byte())), False)
+            Assert.Contains("Išdavė UAB ""Bandymas""", Doc.MainDocumentPart.Document.Body.InnerText)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J21_EMailCentreKeepsItsSmtpSettingsAndRegistersSentDocuments()
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler Ready.AddBCObjectToDesktop, Handler
+        DalriVan.BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", String.Empty)
+        Dim View As Control = Open(Opened)
+        Dim Find = Function(Name As String) View.Controls.Find(Name, True)(0)
+        Dim Page As TabPage = CType(Find("tpServerSettings"), TabPage)
+        CType(Page.Parent, TabControl).SelectedTab = Page
+        ' The settings are kept on the computer (registry), so each run saves a port of its own.
+        Dim Port As String = CStr(New Random().Next(2000, 9000))
+        Find("txtServerName").Text = "127.0.0.1" : Find("txtServerPort").Text = Port : Find("txtSenderEMail").Text = "info@bandymas.lt"
+        CType(Find("btnSaveSettings"), Button).PerformClick()
+        DalriVan.BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", String.Empty)
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+        View = Open(Opened)
+        Assert.Equal(Port, View.Controls.Find("txtServerPort", True)(0).Text)
+        ' After each message the centre registers the sent document (UID within the extender, sum).
+        Dim Centre As BCSystem2007.BCObjectUIO = CType(View, Object).BCObjectUIO
+        Assert.Equal(0, Centre.Properties("UpdateEMailRegistry", String.Format("N'O05001003',3,'O0500100','{0}',1,25.50,Null,Null", Now.ToString("yyyyMMdd HH:mm:ss"))).ErrCode)
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub FirmsAreFoundByNameAndADuplicateCodeIsNotSaved()
+        Dim Firms As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000100")
+        Assert.Equal({"UAB ""Klientas"""}, From r As DataRow In Firms.FindObject("Klient").Table.Rows Select CStr(r("Preview")))
+        Dim Firm As BCSystem2007.BCObjectUIO = Firms.GetBCObject(String.Empty)
+        Firm.Fields("Name") = "UAB ""Kopija"""
+        Firm.Fields("Code") = "300000002"
+        Dim Result As DalriVan.BOResult = Firm.Save()
+        Assert.Equal(DalriVan.ErrorCode.ERROR_NO_RIGTS, Result.ErrCode)
+        Assert.Empty(Firms.FindObject("Kopija").Table.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub GroupsThatHoldMembersAreNotDeleted()
+        Ready()
+        For Each Catalogue In {"O0000200|Prekės", "O0001500|Buhalteriai"}
+            Dim Uio As BCSystem2007.BCObjectUIO = MainUI.GetObjectUI(Catalogue.Split("|"c)(0))
+            Dim Group As DataRow = Uio.GetBCObjectList(String.Empty).Table.Rows.Cast(Of DataRow).First(Function(r) CStr(r("Preview")) = Catalogue.Split("|"c)(1))
+            Assert.Equal(547, Uio.DeleteBCObject(Group, False).ErrCode)
+        Next
+        Assert.Single(MainUI.GetObjectUI("O0000200").GetBCObjectList(String.Empty).Table.Select("Preview = 'Prekės'"))
+    End Sub
+
+End Class

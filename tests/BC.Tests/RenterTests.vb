@@ -1,0 +1,441 @@
+Imports Xunit
+Imports System.Windows.Forms
+
+''' <summary>J84-J88, J90-J94: RenterUI's clients, premises, tax types, calculation, invoices, meter acts, settings and
+''' reference lists (the program runs in the Lithuanian culture: dates yyyy-MM-dd, decimal comma).</summary>
+Public Class RenterTests
+    Implements IDisposable
+
+    ''' <summary>Texts of message boxes that came up (closed at once: answered OK / Yes while Confirm is set, else Cancel / No).</summary>
+    Private Shared ReadOnly Messages As New List(Of String)
+    Private Shared Confirm As Boolean
+    ''' <summary>The file the user names in the next save dialog.</summary>
+    Private Shared SaveAs As String
+    ''' <summary>Fills and closes the next modal dialog it is True for.</summary>
+    Private Shared OnDialog As Func(Of Form, Boolean)
+    ''' <summary>The row the user picks in the next select dialog (BCSelect).</summary>
+    Private Shared PickRow As DataRow
+    Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
+    Private ReadOnly Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    ''' <summary>While a test of this class runs its guard answers first: on every idle pass of the message loop, not only on the timer.</summary>
+    Private Shared Active As Boolean
+
+    Shared Sub New()
+        AddHandler Application.Idle, AddressOf Guard_Tick
+    End Sub
+
+    Public Sub New()
+        Active = True
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("lt-LT")
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        ' The main window the core shows its progress dialogs and wait cursor on (BCHost sets none).
+        If BCSystem2007.BCMainUI.BCInterface Is Nothing Then BCSystem2007.BCMainUI.BCInterface = New Form
+        Messages.Clear()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Active = False
+        OnDialog = Nothing
+        Threading.Thread.CurrentThread.CurrentCulture = Culture
+        Confirm = False
+    End Sub
+
+    Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
+        If Not Active Then Return
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If Frm.GetType.Name <> "MessageBoxForm" Then Continue For
+            Messages.Add(String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                          Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
+            Console.WriteLine("MESSAGE BOX: " & Messages.Last)
+            Dim YesNo As Boolean = Frm.Controls.OfType(Of Button).Any(Function(b) b.DialogResult = DialogResult.No)
+            Frm.DialogResult = If(YesNo, If(Confirm, DialogResult.Yes, DialogResult.No), If(Confirm, DialogResult.OK, DialogResult.Cancel))
+            Frm.Close()
+        Next
+        For Each Dlg As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If SaveAs Is Nothing OrElse Not Dlg.GetType.FullName.Contains("CommonDialog") Then Continue For
+            All(Dlg).OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = SaveAs
+            SaveAs = Nothing
+            All(Dlg).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+        Next
+        For Each Dlg As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If OnDialog IsNot Nothing AndAlso Dlg.Visible AndAlso OnDialog(Dlg) Then OnDialog = Nothing
+        Next
+        For Each Dlg As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If PickRow Is Nothing OrElse Not (TypeOf Dlg Is BCViews.BCSelect OrElse TypeOf Dlg Is BCViews.BCGroupSelect) Then Continue For
+            Find(Of TextBox)(Dlg, "txtSelect").Tag = PickRow
+            PickRow = Nothing
+            Find(Of Button)(Dlg, "btnSelect").PerformClick()
+        Next
+    End Sub
+
+    Private Shared Function All(ByVal Parent As Control) As List(Of Control)
+        Dim Result As New List(Of Control)
+        For Each c As Control In Parent.Controls
+            Result.Add(c) : Result.AddRange(All(c))
+        Next
+        Return Result
+    End Function
+
+    ''' <summary>Shows a view or dialog as the desktop or its caller does (dialogs not modal here).</summary>
+    Private Shared Function Open(Of T As Control)(ByVal View As T) As T
+        If TypeOf View Is Form Then
+            CType(CObj(View), Form).Show()
+        Else
+            Dim Frm As New Form With {.Width = 1000, .Height = 700}
+            View.Dock = DockStyle.Fill
+            Frm.Controls.Add(View)
+            Frm.Show()
+        End If
+        Application.DoEvents()
+        Return View
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    ''' <summary>Presses a Save button as the user does (enabled first); no message box may come up meanwhile.</summary>
+    Private Shared Sub PressSave(ByVal View As Control)
+        Dim Count As Integer = Messages.Count
+        Dim Btn As Button = Find(Of Button)(View, "btnSave")
+        Btn.Enabled = True
+        Btn.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(String.Empty, String.Join(" | ", Messages.Skip(Count)))
+    End Sub
+
+    ''' <summary>Picks an object in a select box: its button opens the select dialog, where the user takes the object.</summary>
+    Private Shared Sub Pick(ByVal Box As BCViews.txtSelect, ByVal OIDR As String)
+        Pick(Box, CType(LoggedIn.GetObjectUIO(OIDR, True), BCSystem2007.BCObjectUIO).Row)
+    End Sub
+
+    Private Shared Sub Pick(ByVal Box As BCViews.txtSelect, ByVal Row As DataRow)
+        PickRow = Row
+        Box.Button.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(Row("OIDR"), Box.SelectedOIDR)
+    End Sub
+
+    ''' <summary>Clicks the tree menu item of a row as the side view does; returns the view put on the desktop.</summary>
+    Private Shared Function ClickMenu(ByVal UIO As BCSystem2007.BCObjectUIO, ByVal Row As DataRow, ByVal Text As String) As Control
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Try
+            Dim Menu As New ContextMenuStrip
+            UIO.GetMenu(New BCViews.BCTreeNode With {.Row = Row}, Menu.Items)
+            Dim Item As ToolStripItem = Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Text)
+            Assert.True(Item.Enabled)
+            Item.PerformClick()
+        Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        End Try
+        Return CType(Shown, Control)
+    End Function
+
+    ''' <summary>Pumps the window messages until the condition holds (asynchronous fills come back through Invoke).</summary>
+    Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
+        Dim Until As Date = Now.AddSeconds(20)
+        While Not Condition() AndAlso Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        End While
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Previews(ByVal Table As DataTable) As String()
+        Return (From Row As DataRow In Table.Rows Select CStr(Row("Preview"))).ToArray
+    End Function
+
+    Private Shared Function Texts(ByVal List As ListView) As String()
+        Return (From Item As ListViewItem In List.Items Select Item.Text).ToArray
+    End Function
+
+    <Fact>
+    Public Sub J84_ClientsAreListedFoundAndAGroupsClientsDeleted()
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("O1200100", "Preview", "1")
+        Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
+        Dim Top As DataTable = Clients.GetBCObjectList("").Table
+        Assert.Equal({"Nuomininkai (1)", "Sandėlių nuomininkai (1)"}, Previews(Top).Take(2))
+        Dim Group As DataRow = Top.Rows(1)
+        Dim Client As DataRow = Clients.GetBCObjectList(CStr(Group("OIDR")), Group).Table.Rows(0)
+        Assert.Equal("UAB ""Sandėliai""", Client("Preview"))
+        Assert.Equal("O1200100", Clients.GetIconKey(Client).Icon)
+        Assert.Equal({"UAB ""Sandėliai"""}, Previews(Clients.FindObject("sandėl").Table))
+        Dim View As Control = Open(CType(Clients.PrepareBCObjectForDesktop(CStr(Group("OIDR"))), Control))
+        Assert.IsType(Of RenterUI.RenterClientGroupView)(View)
+        Dim List As BCBaseViews.BCListView = Find(Of BCBaseViews.BCListView)(View, "lvwGroupClients")
+        List.RefreshFromDelegate()
+        Assert.Equal({"UAB ""Sandėliai"""}, Texts(List))
+        Confirm = True
+        ClickMenu(Clients, Group, "Panaikinti visus grupės klientus")
+        Assert.Empty(Clients.GetBCObjectList(CStr(Group("OIDR")), Group).Table.Rows)
+        Assert.Equal("Sandėlių nuomininkai (0)", Clients.GetBCObjectList("").Table.Rows(1)("Preview"))
+    End Sub
+
+    <Fact>
+    Public Sub J85_ClientCardAttachesAndDetachesAPremise()
+        Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
+        Dim View As Control = Open(CType(Clients.PrepareBCObjectForDesktop("O12001003"), Control))
+        Assert.Equal({"Gedimino pr. 5-1"}, Texts(Find(Of ListView)(View, "lvwAreas")))
+        Assert.Equal({"Elektra", "Nuoma", "Šiukšlių išvežimas"}, Texts(Find(Of ListView)(View, "lvwTaxes")).Distinct)
+        Assert.Equal("saskaitos@nuomininkas.lt", Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtEmail").TextBox.Text)
+        Dim Client As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmAddClient With {.BCObjectUIO = Client, .IsAreaSettingMode = True}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSArea"), "O12006002")
+            Find(Of TextBox)(Dlg, "txtClientArea").Text = "30"
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        Dim Areas As ListView = Find(Of ListView)(View, "lvwAreas")
+        Assert.Equal({"Gedimino pr. 5-1", "Gedimino pr. 5-2"}, Texts(Areas))
+        Assert.Equal("saskaitos@nuomininkas.lt", Clients.GetBCObject("O12001003").Row("InvoiceDeliveryEMail"))
+        Areas.Items(1).Selected = True
+        Areas.ContextMenuStrip.Items("mnuAssetDetach").PerformClick()
+        PressSave(View)
+        Dim Saved As DataTable = Clients.GetBCObject("O12001003").Ds.Tables("RenterAreaClients")
+        Assert.Equal({"Gedimino pr. 5-1"}, From Row As DataRow In Saved.Rows Select CStr(Row("AreaAddress")))
+    End Sub
+
+    ''' <summary>The calculation view as the clients tree's "Apskaičiuoti" puts it on the desktop, filled with a client's taxes of a month.</summary>
+    Private Shared Function OpenCalculation(ByVal Month As Date) As Control
+        Dim Shown As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = CType(e.Form, Control)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        CType(LoggedIn.GetObjectUI("O1200200"), RenterUI.RenterTaxTypesUIO).ShowFormCalculateOnDesktop()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Dim View As Control = Open(Shown)
+        Find(Of DateTimePicker)(View, "dtpFrom").Value = Month
+        Find(Of DateTimePicker)(View, "dtpTo").Value = Month.AddMonths(1).AddDays(-1)
+        Pick(Find(Of BCViews.txtSelect)(View, "txtSClient"), "O12001003")
+        Dim List As ListView = Find(Of ListView)(View, "lvwTaxValues")
+        Find(Of Button)(View, "btnFill").PerformClick()
+        WaitUntil(Function() List.Items.Count = 3)
+        Return View
+    End Function
+
+    <Fact>
+    Public Sub J86_TaxesOfAMonthAreCalculatedReadEditedAndDeleted()
+        Dim View As Control = OpenCalculation(#12/1/2024#)
+        Dim List As ListView = Find(Of ListView)(View, "lvwTaxValues")
+        Dim Calculation As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUCSimple).BCObjectUIO
+        Using Dlg As New RenterUI.frmCalculate With {.BCObjectUIO = Calculation, .SelectedItems = List.Items}
+            Dlg.dtpFrom.Value = #12/1/2024#
+            Dlg.dtpTo.Value = #12/31/2024#
+            Open(Dlg)
+            PressSave(Dlg)
+        End Using
+        Find(Of Button)(View, "btnFill").PerformClick()
+        WaitUntil(Function() List.Items.Count = 3 AndAlso List.Items(2).SubItems.Count > 7 AndAlso List.Items(2).SubItems(7).Text.Length > 0)
+        Dim Rows() As DataRow = (From Item As ListViewItem In List.Items Select CType(Item.Tag, DataRow)).ToArray
+        Assert.Equal({"", "250", "5"}, From Row In Rows Select If(Row.IsNull("SumA"), "", CDec(Row("SumA")).ToString("0.##")))
+        Using Dlg As New RenterUI.frmCounterInput With {.BCObjectUIO = Calculation, .DateFrom = #12/1/2024#, .row = Rows(0)}
+            Open(Dlg)
+            Find(Of BCViews.BCDate)(Dlg, "dtpFrom").DateTimePicker.Value = #12/1/2024#
+            Find(Of TextBox)(Dlg, "txtValueTo").Text = "300"
+            PressSave(Dlg)
+        End Using
+        Using Dlg As New RenterUI.frmTaxValue With {.BCObjectUIO = Calculation, .row = Rows(1)}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtValue").Text = "60"
+            PressSave(Dlg)
+        End Using
+        List.Items(2).Selected = True
+        List.ContextMenuStrip.Items("mnuDeleteTaxCalculation").PerformClick()
+        Dim Values As DataTable = Calculation.Properties("GetClientTaxValues", "'O12001003'").Table
+        Assert.Equal({"Elektra 24", "Nuoma 300"}, From Row As DataRow In Values.Rows Where Not Row.IsNull("SumA") AndAlso CDate(Row("DateFrom")) = #12/1/2024#
+                                                  Select String.Format("{0} {1:0.##}", Row("TaxType"), Row("SumA")))
+    End Sub
+
+    <Fact>
+    Public Sub J88_MeterReadingsOfAMonthAreListedAndTheirActPreviewed()
+        Dim View As Control = OpenCalculation(#10/1/2024#)
+        Dim Page As TabPage = Find(Of TabPage)(View, "tbpCounters")
+        CType(Page.Parent, TabControl).SelectedTab = Page
+        Find(Of DateTimePicker)(View, "dtpCountersFrom").Value = #10/1/2024#
+        Find(Of DateTimePicker)(View, "dtpCountersTo").Value = #10/31/2024#
+        Find(Of Button)(View, "btnFillCounters").PerformClick()
+        Dim Counters As ListView = Find(Of ListView)(View, "lvwCounters")
+        Assert.Equal({"Gedimino pr. 5-1", "UAB ""Nuomininkas""", "Elektra", "100", "180", "80"},
+                     From i In {0, 1, 3, 5, 6, 7} Select Counters.Items(0).SubItems(i).Text.Replace(",0000", ""))
+        Counters.Items(0).Selected = True
+        GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Counters, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        Counters.ContextMenuStrip.Items("mnuCounterPrint").PerformClick()
+        Application.DoEvents()
+        Dim Act As String = String.Join(vbLf, Application.OpenForms.OfType(Of ReportUI.rptReport).Last.Report.Document.Pages(0))
+        Assert.Contains("Skaitiklių rodmenų aktas", Act)
+        Assert.Contains("UAB ""Nuomininkas""", Act)
+        Assert.Matches("Elektra +2024-10-01 +100 +180 +80", Act.Replace(",0000", "").Replace(" 00:00:00", ""))
+    End Sub
+
+    <Fact>
+    Public Sub J90_CalculationSettingsAndTaxGroupNamesAreSaved()
+        Dim Shown As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = CType(e.Form, Control)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        CType(LoggedIn.GetObjectUI("O1200200"), RenterUI.RenterTaxTypesUIO).ShowFormSettingsOnDesktop()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Dim View As Control = Open(Shown)
+        Assert.Equal("O10002003", Find(Of BCViews.txtSelect)(View, "txtSDocumentGroup").SelectedOIDR)
+        Find(Of CheckBox)(View, "chkNonCalculateZeroValue").Checked = True
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmTemplates Then Return False
+                       Find(Of TextBox)(Dlg, "txtTemplate").Text = "Vanduo ir šiluma"
+                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                       Return True
+                   End Function
+        Dim Templates As ListView = Find(Of ListView)(View, "lvwTemplates")
+        Templates.ContextMenuStrip.Items("mnuAdd").PerformClick()
+        Assert.Equal({"Komunaliniai mokesčiai", "Vanduo ir šiluma"}, Texts(Templates))
+        PressSave(View)
+        Assert.Equal("1", LoggedIn.Properties("DO0001800_GetGlobalSettings", "'RenterTaxCalculation','NonCalculateZeroValue'").Row("Value"))
+        Assert.Equal({"Komunaliniai mokesčiai", "Vanduo ir šiluma"},
+                     From Row As DataRow In LoggedIn.GetObjectUI("O1200600").Properties("GetTemplates").Table.Rows Select CStr(Row("Text")))
+    End Sub
+
+    <Fact>
+    Public Sub J91_NewTaxTypeGetsAGoodAndATariff()
+        ' The user's goods group for the goods of new tax types (read from the user's own settings).
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "GoodGroup", "O00002001")
+        Dim Taxes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200200")
+        Dim Group As DataRow = Taxes.GetBCObjectList("").Table.Rows(0)
+        Assert.Equal("Komunaliniai mokesčiai", Group("Preview"))
+        Assert.Equal({"Elektra", "Nuoma", "Šiukšlių išvežimas"}, Previews(Taxes.GetBCObjectList(CStr(Group("OIDR")), Group).Table))
+        Dim View As Control = Open(ClickMenu(Taxes, Group, "Naujas mokesčio tipas"))
+        Find(Of BCBaseViews.BCTextBox)(View, "txtName").Text = "Vanduo"
+        Pick(Find(Of BCViews.txtSelect)(View, "txtSMeasure"), "O00016061")
+        PressSave(View)
+        Dim TaxType As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmInputTAXTariff With {.DS = TaxType.Ds, .BCObjectUIO = TaxType}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtTariff").Text = "1,5"
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = Taxes.GetBCObject(TaxType.OIDR)
+        Assert.Equal("Vanduo", Saved.Row("Name"))
+        Assert.Equal(1, CInt(Saved.Row("ParentID")))
+        Assert.Equal(1.5D, CDec(Saved.Ds.Tables("RenterTaxTariffs").Rows(0)("Tariff")))
+        Dim Good As DataRow = LoggedIn.GetObjectUI("O0000200").GetBCObject("O0000200" & Saved.Row("GoodId").ToString).Row
+        Assert.Equal("Vanduo", Good("Name"))
+        Assert.Equal(1, CInt(Good("ParentID")))
+        Assert.Equal({"Vanduo"}, Previews(Taxes.FindObject("vand").Table))
+    End Sub
+
+    <Fact>
+    Public Sub J92_BuildingGetsAPremiseAndATaxForItsPremisesAndAMonthlyValue()
+        Dim Addresses As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200400")
+        Dim Street As DataRow = Addresses.GetBCObjectList("").Table.Select("Preview = 'Gedimino pr.'")(0)
+        Dim Params As String = CType(Addresses, DalriVan.IAsyncGetObjectListParameters).GetBCObjectListParemeters(CStr(Street("OIDR")), Street).Params
+        Dim Building As DataRow = Addresses.GetBCObjectList(Params).Table.Rows(0)
+        Assert.Equal("Gedimino pr. 5", Building("Preview"))
+        Dim View As Control = Open(ClickMenu(Addresses, Building, "Į darbalaukį"))
+        Assert.Equal({"1", "2"}, Texts(Find(Of ListView)(View, "lvwAreas")))
+        Assert.Equal({"Šiukšlių išvežimas"}, Texts(Find(Of ListView)(View, "lvwTaxes")))
+        Dim Address As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmInputArea With {.DS = Address.Ds}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtNumber").Text = "3"
+            Find(Of TextBox)(Dlg, "txtClientArea").Text = "20"
+            PressSave(Dlg)
+        End Using
+        Using Dlg As New RenterUI.frmInputAddressTax With {.DS = Address.Ds, .BCObjectUIO = Address}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSTax"), "O12002002")
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        Assert.Equal({"1", "2", "3"}, Texts(Find(Of ListView)(View, "lvwAreas")))
+        Dim Tax As DataRow = Address.Ds.Tables("RenterAddressTaxes").Select("RenterTaxTypeID = 2")(0)
+        Assert.Equal(5D, CDec(Tax("Tariff")))
+        Using Dlg As New RenterUI.frmAddressTaxSetForAreas With {.BCObjectUIO = Address, .AddressTaxId = CInt(Tax("ID")), .TaxTypeId = 2}
+            Open(Dlg)
+            Find(Of Button)(Dlg, "btnCheckAll").PerformClick()
+            PressSave(Dlg)
+        End Using
+        Dim Assigned As DataTable = Address.Properties("GetRenterAddressAreaTaxes", String.Format("'{0}',{1}", Address.OIDR, Tax("ID"))).Table
+        Assert.Equal({"1", "2", "3"}, From Row As DataRow In Assigned.Rows Where Not Row.IsNull("ID") Select CStr(Row("Number")))
+        Dim Waste As DataRow = Address.Properties("GetRenterAddressTaxesValues", Address.OIDR).Table.Select("TaxId = 4")(0)
+        Using Dlg As New RenterUI.frmInputAddresTaxValue With {.BCObjectUIO = Address, .Row = Waste, .boolNew = True}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtValue").Text = "90"
+            PressSave(Dlg)
+        End Using
+        Dim Value As DataRow = Address.Properties("GetRenterAddressTaxesValues", Address.OIDR).Table.Select("TaxId = 4")(0)
+        Assert.Equal({90D, 0.9D}, {CDec(Value("CommonValue")), CDec(Value("Value"))})
+    End Sub
+
+    <Fact>
+    Public Sub J93_PremiseGetsAClientAndATaxThatIsCanceled()
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O1200600").PrepareBCObjectForDesktop("O12006002"), Control))
+        Dim Area As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmAddClient With {.BCObjectUIO = Area}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSClient"), "O12001005")
+            Find(Of TextBox)(Dlg, "txtClientArea").Text = "25"
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        Dim Link As DataRow = Area.Ds.Tables("RenterAreaClients").Rows(0)
+        Using Dlg As New RenterUI.frmInputTaxes With {.BCObjectUIO = Area, .DS = Area.Ds}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSTax"), "O12002002")
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSClient"), Area.Properties("GetRenterAreaClients", String.Format("'{0}',1,Null,{1}", Area.OIDR, Link("ID"))).Row)
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        Using Dlg As New RenterUI.frmCancel With {.BCObjectUIO = Area, .Row = Area.Ds.Tables("RenterAreaTaxes").Select("RenterAddressTaxID IS NULL")(0)}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtReason").Text = "Sutartis nutraukta"
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006002")
+        Dim Client As DataRow = Saved.Ds.Tables("RenterAreaClients").Rows(0)
+        Assert.Equal({"UAB ""Parduotuvė""", "25"}, {CStr(Client("ClientName")), CDec(Client("ClientArea")).ToString("0")})
+        Dim Tax As DataRow = Saved.Ds.Tables("RenterAreaTaxes").Select("RenterAddressTaxID IS NULL")(0)
+        Assert.Equal({"Nuoma", "Sutartis nutraukta", Client("ID").ToString}, {CStr(Tax("TaxTypeName")), CStr(Tax("CanceledReason")), Tax("RenterAreaClientID").ToString})
+        Assert.False(Tax.IsNull("CanceledDate"))
+    End Sub
+
+    <Fact>
+    Public Sub J94_StreetDestinationAndDiscountListsAreKept()
+        Dim Streets As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200500")
+        Dim View As Control = Open(ClickMenu(Streets, Nothing, "Nauja gatvė"))
+        Find(Of BCBaseViews.BCTextBox)(View, "txtName").Text = "Vokiečių g."
+        Pick(Find(Of BCViews.txtSelect)(View, "txtRegion"), "O00016191")
+        PressSave(View)
+        Assert.Equal({"Vilnius Vokiečių g."}, Previews(Streets.FindObject("vokie").Table))
+        Dim Destinations As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200700")
+        View = Open(ClickMenu(Destinations, Nothing, "Nauja paskirtis"))
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Sandėliavimas"
+        PressSave(View)
+        Assert.Equal({"Biuras", "Prekyba", "Sandėliavimas"}, Previews(Destinations.GetBCObjectList("").Table))
+        Dim Discounts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200300")
+        Dim Discount As DataRow = Discounts.GetBCObjectList("").Table.Select("Preview = 'Pensininkams'")(0)
+        Assert.IsType(Of RenterUI.frmRenterDiscount)(Open(ClickMenu(Discounts, Discount, "Į darbalaukį")))
+        Assert.Equal(0, Discounts.DeleteBCObject(Discount, False).ErrCode)
+        Assert.Equal({"Daugiavaikėms šeimoms"}, Previews(Discounts.GetBCObjectList("").Table))
+    End Sub
+
+    <Fact>
+    Public Sub UsedTaxTypesStreetsPremisesAndFullGroupsAreKeptAndAMonthIsCalculatedOnce()
+        Dim Taxes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200200")
+        Assert.Equal(547, Taxes.DeleteBCObject(Taxes.FindObject("Elektra").Table.Rows(0), False).ErrCode)
+        Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
+        Assert.Equal(547, Clients.DeleteBCObject(Clients.GetBCObjectList("").Table.Select("Preview LIKE 'Nuomininkai*'")(0), False).ErrCode)
+        Dim Streets As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200500")
+        Assert.Equal(547, Streets.DeleteBCObject(Streets.FindObject("Pilies").Table.Rows(0), False).ErrCode)
+        Dim Premises As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200600")
+        Assert.Equal(547, Premises.DeleteBCObject(Premises.FindObject("Biuras").Table.Rows(0), False).ErrCode)
+        For Each Time As Integer In {1, 2}
+            Assert.Equal(0, Taxes.Methods("InsertRenterTaxes", "'2025-01-01','2025-01-31','O12001003','','',0,'sa','O00014011'", True).ErrCode)
+        Next
+        Dim January As DataTable = Taxes.Properties("GetTaxValuesCalculated", "'2025-01-01','2025-01-31','','O12001003','','',0").Table
+        Assert.Equal({"Nuoma 250", "Šiukšlių išvežimas 5"}, From Row As DataRow In January.Rows Select String.Format("{0} {1:0.##}", Row("TaxType"), Row("SumA")))
+    End Sub
+
+End Class

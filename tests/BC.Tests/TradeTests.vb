@@ -1,0 +1,292 @@
+Imports Xunit
+Imports System.Windows.Forms
+
+''' <summary>J97-J105: TradeUI's documents catalogue and cards, printing, document groups, properties and discounts.</summary>
+Public Class TradeTests
+
+    ''' <summary>Texts of message boxes that came up (and were closed at once) during the tests.</summary>
+    Private Shared ReadOnly Messages As New List(Of String)
+    Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
+
+    Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If Frm.GetType.Name <> "MessageBoxForm" Then Continue For
+            Messages.Add(String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                          Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
+            Console.WriteLine("MESSAGE BOX: " & Messages.Last)
+            Frm.Close()
+        Next
+    End Sub
+
+    ''' <summary>Behind the log-in, with the firm and base currency that Authorize reads.</summary>
+    Public Sub New()
+        Dim Firm As DataRow = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        With BCSystem2007.BCSystem.BCSettings.ApplicationSettings
+            .MyCompanyInfo = Firm
+            .BaseCurrency = CStr(Firm("BaseCurrency"))
+            .BaseCurrencyID = CInt(Firm("BaseCurrencyID"))
+        End With
+    End Sub
+
+    ''' <summary>Shows a view as the desktop does.</summary>
+    Private Shared Function Open(Of T As Control)(ByVal View As T) As T
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("lt-LT")
+        Dim Frm As New Form With {.Width = 1000, .Height = 700}
+        View.Dock = DockStyle.Fill
+        Frm.Controls.Add(View)
+        Frm.Show()
+        Application.DoEvents()
+        Return View
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    ''' <summary>The view's own Save button, pressed as the user does; no message box may come up meanwhile.</summary>
+    Private Shared Sub PressSave(ByVal View As Control)
+        Dim Count As Integer = Messages.Count
+        Dim Btn As Button = Find(Of Button)(View, "btnSave")
+        Assert.True(Btn.Enabled)
+        Btn.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(String.Empty, String.Join(" | ", Messages.Skip(Count)))
+    End Sub
+
+    ''' <summary>Picks a row in a selector as its pick list does.</summary>
+    Private Shared Sub Pick(ByVal Selector As BCViews.txtSelect, ByVal Row As DataRow)
+        GetType(BCViews.txtSelect).GetMethod("frmAutoComplete_AfterSelect", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Selector, {Row})
+    End Sub
+
+    ''' <summary>Clicks the tree menu item of a row as the side view does, and returns the view put on the desktop.</summary>
+    Private Shared Function ClickMenu(ByVal UIO As BCSystem2007.BCObjectUIO, ByVal Row As DataRow, ByVal Text As String, Optional ByVal SubText As String = Nothing) As Control
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Try
+            Dim Menu As New ContextMenuStrip
+            UIO.GetMenu(New BCViews.BCTreeNode With {.Row = Row}, Menu.Items)
+            Dim Item As ToolStripMenuItem = Menu.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = Text)
+            Assert.True(Item.Enabled)
+            If SubText IsNot Nothing Then Item = Item.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = SubText)
+            Item.PerformClick()
+        Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        End Try
+        Return CType(Shown, Control)
+    End Function
+
+    Private Shared Function Previews(ByVal Table As DataTable) As String()
+        Return (From Row As DataRow In Table.Rows Select CStr(Row("Preview"))).ToArray
+    End Function
+
+    Private Shared Function Groups() As BCSystem2007.BCObjectUIO
+        Return LoggedIn.GetObjectUI("O1000200")
+    End Function
+
+    ''' <summary>A row of the catalogue tree under the given path of previews (documents groups, then view nodes).</summary>
+    Private Shared Function Node(ByVal ParamArray Path() As String) As DataRow
+        Dim Row As DataRow = Nothing
+        For Each Preview As String In Path
+            Dim List As DataTable = If(Row Is Nothing, Groups.GetBCObjectList(""), Groups.GetBCObjectList(CStr(Row("OIDR")), Row)).Table
+            Row = List.Select(String.Format("Preview = '{0}'", Preview))(0)
+        Next
+        Return Row
+    End Function
+
+    Private Shared Function Today() As String
+        Return Date.Today.ToString("yyyy-MM-dd")
+    End Function
+
+    ''' <summary>A goods line added to the document as its goods dialog adds one.</summary>
+    Private Shared Function AddLine(ByVal View As Control, ByVal GoodID As Integer, ByVal Amount As Decimal, ByVal Price As Decimal) As DataRow
+        Dim Document As TradeUI.DocumentsUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO)
+        Dim Good As DataRow = LoggedIn.GetObjectUIOtemp("O0000200" & GoodID).Row
+        Dim Line As DataRow = Document.AddDocumentItem()
+        Line("GoodID") = GoodID
+        Line("GoodCode") = Good("Code")
+        Line("GoodName") = Good("Name")
+        Line("Amount") = Amount
+        Line("AmountMeasure") = Amount
+        Line("AmountFlag") = If(CBool(Good("WithRest")), 1, 0)
+        Line("Price") = Price
+        Line("LocationID") = 1
+        Return Line
+    End Function
+
+    ''' <summary>What the card does when its goods dialog closes with OK: recalculate, refresh the list and footer, validate.</summary>
+    Private Shared Sub LinesEdited(ByVal View As Control)
+        CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO).ReCalculateAdditionalValues()
+        For Each Name As String In {"RefreshGoods", "RefreshFooter", "ValidateInput"}
+            GetType(TradeUI.DocumentOrderView).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(View, Nothing)
+        Next
+    End Sub
+
+    ''' <summary>Waits, as the user does, for the purchase card's debt line: a background query on the shared connection.</summary>
+    Private Shared Function DebtShown(ByVal View As Control) As Control
+        Dim Worker As System.ComponentModel.BackgroundWorker = CType(View.GetType.GetProperty("bwAsync", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(View), System.ComponentModel.BackgroundWorker)
+        Dim Until As Date = Now.AddSeconds(30)
+        While Worker.IsBusy AndAlso Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Application.DoEvents()
+        Return View
+    End Function
+
+    <Fact>
+    Public Sub J97_NewPurchaseIsFiledUnderItsDateOpenedAndDeleted()
+        Dim Purchases As DataRow = Node("Prekyba", "Pirkimai")
+        Dim View As Control = DebtShown(Open(ClickMenu(Groups, Purchases, "Naujas dokumentas")))
+        Assert.Equal("DocumentPurchaseView", View.GetType.Name)
+        Assert.Equal("PIR-0002", Find(Of BCBaseViews.BCTextBox)(View, "txtNumber").Text)
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        DebtShown(View)
+        AddLine(View, 2, 5, 6)
+        LinesEdited(View)
+        PressSave(View)
+        Dim DateNode As DataRow = Node("Prekyba", "Pirkimai", Today)
+        Dim Saved As DataRow = Groups.GetBCObjectList(CStr(DateNode("OIDR")), DateNode).Table.Select("Preview = 'PIR-0002'")(0)
+        Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
+        Dim Card As Control = DebtShown(Open(ClickMenu(Documents, Saved, "Į darbalaukį")))
+        Assert.Equal("30.00", Find(Of Label)(Card, "lblSum").Text)
+        Assert.Equal(0, Documents.DeleteBCObject(Saved, False).ErrCode)
+        Assert.Empty(Groups.GetBCObjectList("O1000200", "'','PIR-0002','sa'").Table.Rows)
+    End Sub
+
+    ''' <summary>The user types a value into a footer box (VAT or discount) and presses Enter.</summary>
+    Private Shared Sub TypeInFooter(ByVal Box As BCBaseViews.BCTextBox, ByVal Text As String)
+        GetType(TradeUI.DocumentOrderView).GetMethod(Box.Name & "_MouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box.FindForm.Controls(0), {Box, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+        Box.Text = Text
+        GetType(TradeUI.DocumentOrderView).GetMethod(Box.Name & "_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box.FindForm.Controls(0), {Box, New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    <Fact>
+    Public Sub J98_SaleTakesGoodsFromThePurchaseWithDiscountAndProperty()
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+        Assert.Equal("DocumentSaleView", View.GetType.Name)
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        Dim Info As BCBaseViews.BCTextBox = Find(Of BCBaseViews.BCTextBox)(View, "TextBox1")
+        Assert.Equal("Pristatoma per 3 d.d.", Info.Text)
+        Info.Text = "Atsiėmimas sandėlyje"
+        AddLine(View, 2, 3, 10)
+        AddLine(View, 3, 1, 50)
+        LinesEdited(View)
+        TypeInFooter(Find(Of BCBaseViews.BCTextBox)(View, "txtDiscountPercent"), "10")
+        Assert.Equal({"27.00", "45.00"}, From Item As ListViewItem In Find(Of ListView)(View, "lvwGoods").Items Select Item.SubItems(6).Text)
+        Assert.Equal("72.00", Find(Of Label)(View, "lblSum").Text)
+        Assert.Equal("87.12", Find(Of Label)(View, "lblTotal").Text)
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
+        Assert.Equal({"3 1 10", "1  10"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format("{0:0} {1} {2:0}", Line("Amount"), Line("PurchaseID"), Line("DiscountFactor")))
+        Assert.Equal("Atsiėmimas sandėlyje", Saved.Ds.Tables("DocumentPropertyItems").Rows(0)("Info"))
+    End Sub
+
+    Private Shared Sub WaitForMessage(ByVal Count As Integer)
+        Dim Until As Date = Now.AddSeconds(5)
+        While Messages.Count = Count AndAlso Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub J101_CommonAndOfferGroupsAreMadeViewedByFirmAndDeleted()
+        Dim Common As Control = Open(ClickMenu(Groups, Nothing, "Nauja bendra grupė"))
+        Find(Of TextBox)(Common, "txtName").Text = "Didmena"
+        PressSave(Common)
+        Dim Wholesale As DataRow = Node("Didmena")
+        Assert.Equal("GroupGROUP", Wholesale("OType"))
+        Dim Card As Control = Open(ClickMenu(Groups, Wholesale, "Nauja dokumentų grupė", "Pasiūlymas"))
+        Assert.Equal("frmDocumentGroupOffer", Card.GetType.Name)
+        Find(Of TextBox)(Card, "txtName").Text = "Kainų pasiūlymai"
+        PressSave(Card)
+        Dim Offers As DataRow = Node("Didmena", "Kainų pasiūlymai")
+        Assert.Equal("OFFER", LoggedIn.GetObjectUIO(CStr(Offers("OIDR"))).Row("DocumentTypeCode"))
+        Assert.Equal("DocumentGroup", Groups.GetIconKey(Offers).Icon)
+        ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Peržiūra", "Grupav&imas pagal įmonę")
+        Dim Firm As DataRow = Node("Prekyba", "Pardavimai", "UAB ""Klientas""")
+        Assert.Equal("O0000100", Groups.GetIconKey(Firm).Icon)
+        Assert.Contains("BND PR-0001", Previews(Groups.GetBCObjectList(CStr(Firm("OIDR")), Firm).Table))
+        ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Peržiūra", "Grupavimas pagal datą")
+        Assert.NotEqual(0, Groups.DeleteBCObject(Node("Prekyba"), False).ErrCode)
+        Assert.Equal(0, Groups.DeleteBCObject(Offers, False).ErrCode)
+        Assert.Equal(0, Groups.DeleteBCObject(Wholesale, False).ErrCode)
+        Assert.Equal({"Prekyba"}, Previews(Groups.GetBCObjectList("").Table))
+    End Sub
+
+    <Fact>
+    Public Sub J104_PropertyIsAddedToItsTypeAndDeleted()
+        Dim Props As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000500")
+        Dim Types As DataTable = Props.GetBCObjectList("").Table
+        Assert.Equal({"Papildoma informacija", "Grynųjų pinigų dokumentas"}, Previews(Types))
+        Dim Info As DataRow = Types.Rows(0)
+        Dim Card As Control = Open(ClickMenu(Props, Info, "Nauja savybė"))
+        Dim Grid As BCViews.BCGrid = Find(Of BCViews.BCGrid)(Card, "BcGrid")
+        Grid.GetControl("Name").Text = "Garantija"
+        Grid.GetControl("FixedValue").Text = "12 mėn."
+        PressSave(Card)
+        Dim Added As DataRow = Props.GetBCObjectList(CStr(Info("OIDR")), Info).Table.Select("Preview = 'Garantija'")(0)
+        Assert.Equal("O1000500", Props.GetIconKey(Added).Icon)
+        Assert.Equal("12 mėn.", Props.GetBCObject(CStr(Added("OIDR"))).Row("FixedValue"))
+        Dim Used As DataRow = Props.GetBCObjectList(CStr(Info("OIDR")), Info).Table.Select("Preview = 'Pristatymo sąlygos'")(0)
+        Assert.NotEqual(0, Props.DeleteBCObject(Used, False).ErrCode)
+        Assert.Equal(0, Props.DeleteBCObject(Added, False).ErrCode)
+        Assert.Equal({"Pristatymo sąlygos"}, Previews(Props.GetBCObjectList(CStr(Info("OIDR")), Info).Table))
+    End Sub
+
+    <Fact>
+    Public Sub J105_FirmDiscountForAGoodIsMadeListedAndDeleted()
+        Dim Discounts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000600")
+        Assert.Equal({"Pastovaus kliento nuolaida 5% UAB ""Klientas"""}, Previews(Discounts.GetBCObjectList("").Table))
+        Dim Discount As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O1000600")
+        Discount.Row("FirmID") = 3
+        Dim View As Control = CType(Discount.PrepareBCObjectForDesktop(Discount), Control)
+        CType(View, BCViews.BCBaseUC).BCObjectUIO = Discount
+        Open(View)
+        Dim Selectors() As BCViews.txtSelect = View.Controls.OfType(Of BCViews.txtSelect).ToArray
+        Assert.Equal("UAB ""Klientas""", Selectors(1).textBox.Text)
+        Pick(Selectors(0), LoggedIn.GetObjectUI("O0001610").GetBCObjectList("").Table.Select("Name = 'Kiekio nuolaida'")(0))
+        Pick(Selectors(2), LoggedIn.GetObjectUIOtemp("O00002002").Row)
+        Dim Boxes() As BCBaseViews.BCTextBox = View.Controls.OfType(Of BCBaseViews.BCTextBox).ToArray
+        Assert.Equal(10D, CDec(Boxes(0).Text))
+        Boxes(1).Text = "100"
+        PressSave(View)
+        Dim Listed As DataRow = Discounts.GetBCObjectList("").Table.Select("Preview LIKE 'Kiekio nuolaida%'")(0)
+        Assert.Equal("Kiekio nuolaida 10% UAB ""Klientas"" / Kava", Listed("Preview"))
+        Dim Saved As DataRow = Discounts.GetBCObject(CStr(Listed("OIDR"))).Row
+        Assert.Equal({"2", "3", "100"}, {CStr(Saved("GoodID")), CStr(Saved("FirmID")), CDec(Saved("SumFrom")).ToString("0")})
+        Assert.Equal(0, Discounts.DeleteBCObject(Listed, False).ErrCode)
+        Assert.Single(Discounts.GetBCObjectList("").Table.Rows)
+    End Sub
+
+    ''' <summary>The plain tag of the trade document's template set with the given field.</summary>
+    Private Shared Function PlainTag(ByVal Tags As BCSystem2007.documentTags, ByVal FieldName As String) As String
+        Return CStr(Tags.PlainTagsItem("O1000100").plainTags.First(Function(t) t.FieldName = FieldName).TagValue)
+    End Function
+
+    <Fact>
+    Public Sub J100_SaleIsPrintedFromThePrintMenuAndGivesItsTemplateTags()
+        Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
+        Dim Sale As DataRow = Groups.GetBCObjectList("O1000200", "'','PR-0001','sa'").Table.Rows(0)
+        Dim View As Control = Open(CType(Documents.PrepareBCObjectForDesktop(CStr(Sale("OIDR"))), Control))
+        Dim Print As Button = Find(Of Button)(View, "btnPrint")
+        GetType(TradeUI.DocumentOrderView).GetMethod("btnPrint_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(View, {Print, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
+        Dim Item As ToolStripItem = Print.ContextMenuStrip.Items(0)
+        Assert.Equal("Sąskaita faktūra", Item.Text)
+        Print.ContextMenuStrip.Close()
+        Item.PerformClick()
+        Dim Preview As ReportUI.rptReport = Application.OpenForms.OfType(Of ReportUI.rptReport).Last
+        Dim Text As String = Find(Of DataDynamics.ActiveReports.Viewer.Viewer)(Preview, "rptViewer").ReportViewer.Text
+        Preview.Close()
+        Assert.Contains("BND PR-0001", Text)
+        Assert.Contains("UAB ""Klientas""", Text)
+        Assert.Contains("Kava", Text)
+        Assert.Contains("Iš viso: 24.20 EUR", Text.Replace(",", "."))
+        Dim Tags As BCSystem2007.documentTags = CType(View, BCViews.BCBaseUC).BCObjectUIO.PrintableDocumentTags(False)
+        Assert.Equal({"UAB ""Klientas""", "BNDPR-0001", "20.00", "24.20", "EUR"}, {"Name", "FullNumber", "Suma", "SumaWithWAT", "CurrencyCode"}.Select(Function(f) PlainTag(Tags, f).Replace(",", ".")))
+        Assert.Equal("Pristatymo sąlygos:Pristatoma per 3 d.d.", PlainTag(Tags, "Header").Trim)
+        Assert.Equal("PIR-0001 " & Date.Today.AddDays(-10).ToString("d"), CStr(Tags.TableTagsItem("{Prekių lentelė}").tableRowTags.First(Function(t) t.FieldName = "PurchaseDoc").TagValue(CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("Sales").Rows(0))))
+    End Sub
+
+End Class

@@ -25,9 +25,9 @@ Public Class HostWindow
 
     ''' <summary>
     ''' The host's start: settings, the two initialise phases, the log-in. The licence check in
-    ''' ConnectToSource stays in force.
+    ''' ConnectToSource stays in force: its answer (empty when logged in) is returned.
     ''' </summary>
-    Public Sub Start(ByVal Settings As List(Of KeyValuePair(Of String, String)))
+    Public Function Start(ByVal Settings As List(Of KeyValuePair(Of String, String))) As String
         For Each Setting In Settings
             Wrapper.SetBCSetting(Setting.Key, Setting.Value)
         Next
@@ -36,7 +36,8 @@ Public Class HostWindow
         Write("icons", Icons)
         Dim Answer As String = Wrapper.ConnectToSource()
         Write("ConnectToSource", Answer)
-    End Sub
+        Return Answer
+    End Function
 
     ''' <summary>A typed command: the entry point's name and its arguments (quoted where they hold spaces).</summary>
     Public Sub Run(ByVal Command As String)
@@ -58,6 +59,7 @@ Public Class HostWindow
 
     Private Sub Write(ByVal What As String, ByVal Answer As Object)
         Log.AppendText(String.Format("{0} -> {1}{2}", What, Answer, vbCrLf))
+        Console.WriteLine("{0} -> {1}", What, Answer)
     End Sub
 
     ''' <summary>Every object this host opens is a .NET one.</summary>

@@ -23,7 +23,8 @@ Public Module Program
         Next
         Dim Window As New HostWindow
         Window.Show()
-        Window.Start(Settings)
+        ' A refused log-in (the licence check) ends the try, as in BCHost.
+        If Window.Start(Settings).Length > 0 Then Return
         For Each Command As String In Commands
             Window.Run(Command)
         Next

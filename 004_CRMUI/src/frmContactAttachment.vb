@@ -39,7 +39,7 @@ Partial Public Class frmContactAttachment
             Row("CRMContactID") = ParentRow("ID")
             Try
                 ' A missing FilePath is swallowed here and leaves the name blank.
-                txtFileName.TextBox.Text = FilePath.Substring(FilePath.LastIndexOf("\") + 1)
+                txtFileName.TextBox.Text = IO.Path.GetFileName(FilePath)
             Catch ex As Exception
 
             End Try

@@ -464,7 +464,7 @@ Public Class BCMainUI
                     DBUpgrade.IsApplied = False
                     Exit Function
                 Else
-                    BCSystem.BCSettings.SaveBCSettings("Upgrade", "Path", .FileName.Substring(0, .FileName.LastIndexOf("\")))
+                    BCSystem.BCSettings.SaveBCSettings("Upgrade", "Path", IO.Path.GetDirectoryName(.FileName))
                 End If
                 DBToUpgrade = .FileName
             End With

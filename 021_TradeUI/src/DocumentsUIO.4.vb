@@ -212,6 +212,7 @@ Partial Public Class DocumentsUIO
         For Each vatRow In totalVATsGrouped
             ' The filter formats the rate with two digits, for example 5 becomes "VatFactor=05".
             Dim r = tblTotalVats.Select(String.Format("VatFactor={0:00}", vatRow.VatFactor)).FirstOrDefault
+            If r Is Nothing Then Continue For
             Dim deviation As Decimal = r.Item("SumABaseCurrency") - vatRow.SumABaseCurrency
 
             If deviation = 0 Then Continue For

@@ -515,11 +515,11 @@ Partial Public Class DocumentsUIO
         If FOIDR.Length < 8 Then Exit Sub
 
         ' An existing addressee is matched by FOIDR alone. When there is no match, the
-        ' FirstOrDefault result has FOIDR Nothing, and the check below relies on that.
+        ' FirstOrDefault result is Nothing, and the check below relies on that.
         Dim S As BROperTypes.structBRProperty = _AdditionalAddressee.Where(Function(X) X.FOIDR = FOIDR).Select(Function(x) x).FirstOrDefault
         ' A duplicate FOIDR with an empty ShowString leaves the stored entry unchanged. A
         ' non-empty one replaces the entry, which then moves to the end of the list.
-        If S.FOIDR IsNot Nothing Then
+        If S IsNot Nothing Then
             'ReplaceString  
             If ShowString.Length = 0 Then Exit Sub
 

@@ -21,6 +21,10 @@ Partial Public Class frmBuildingObjects
     Protected WithEvents btnRestPrint As System.Windows.Forms.Button
 
     Private iMaxPrecision As Int16
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
 #Region "Перемещение"
 
     ''' <summary>

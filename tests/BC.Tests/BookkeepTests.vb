@@ -16,6 +16,21 @@ Public Class BookkeepTests
             Console.WriteLine("MESSAGE BOX: " & Messages.Last)
             Frm.Close()
         Next
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If Answers.Count > 0 AndAlso Frm.Visible AndAlso Answers.Peek()(Frm) Then Answers.Dequeue()
+        Next
+    End Sub
+
+    ''' <summary>Answers to the modal dialogs the program opens, in turn: the first one waiting gets the next dialog of its type.</summary>
+    Private Shared ReadOnly Answers As New Queue(Of Func(Of Form, Boolean))
+
+    ''' <summary>The next modal dialog of type T is answered by Act.</summary>
+    Private Shared Sub Answer(Of T As Form)(ByVal Act As Action(Of T))
+        Answers.Enqueue(Function(f)
+                            If Not TypeOf f Is T Then Return False
+                            Act(CType(f, T))
+                            Return True
+                        End Function)
     End Sub
 
     ''' <summary>Shows a view or dialog as the desktop or its caller does (dialogs not modal here).</summary>
@@ -69,6 +84,25 @@ Public Class BookkeepTests
             Assert.True(Item.Enabled)
             Item.PerformClick()
         Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        End Try
+        Return CType(Shown, Control)
+    End Function
+
+    ''' <summary>Clicks the tree menu item of a node as the side view does (the menu shown on the node's tree, its
+    ''' SourceControl set as BCSideView sets it under Mono), and returns the view put on the desktop.</summary>
+    Private Shared Function ClickMenu(ByVal UIO As BCSystem2007.BCObjectUIO, ByVal Node As BCViews.BCTreeNode, ByVal Text As String) As Control
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Dim Menu As New ContextMenuStrip
+        Try
+            UIO.GetMenu(Node, Menu.Items)
+            Menu.Show(Node.TreeView, Drawing.Point.Empty)
+            GetType(ContextMenuStrip).GetMethod("SetSourceControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.Invoke(Menu, New Object() {Node.TreeView})
+            Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Text).PerformClick()
+        Finally
+            Menu.Close()
             RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
         End Try
         Return CType(Shown, Control)
@@ -145,6 +179,60 @@ Public Class BookkeepTests
             Open(Dlg)
             Assert.Equal(2, Find(Of ListView)(Dlg, "lvwBRLog").Items.Count)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' The pay-to date of an operation card ("Apmokėti iki"): the date set makes the final payment; the payment plan dialog
+    ''' (from the label) takes an instalment before it through the item dialog; both are saved with the operation.
+    ''' </summary>
+    <Fact>
+    Public Sub J33_PayToDateAndAnInstalmentAreSavedAsTheOperationsPaymentPlan()
+        Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
+        Dim View As Control = Open(CType(Opers.PrepareBCObjectForDesktop("O02015002", "O0201500"), Control))
+        Dim PayDate As DateTimePicker = Find(Of DateTimePicker)(View, "dtpPayDate")
+        PayDate.Checked = True
+        PayDate.Value = #12/31/2026#
+        Answer(Of BookkeepUI.frmBROperPaymentPlan)(Sub(Dlg)
+                                                       Assert.Equal({"Galutins apmokėjimas"}, From Item As ListViewItem In Find(Of ListView)(Dlg, "lvwPaymentsPlan").Items Select Item.SubItems(2).Text)
+                                                       Dlg.BeginInvoke(Sub() Find(Of ListView)(Dlg, "lvwPaymentsPlan").ContextMenuStrip.Items("mnuAdd").PerformClick())
+                                                   End Sub)
+        Answer(Of BookkeepUI.frmBROperPaymentPlanItem)(Sub(Dlg)
+                                                           Find(Of BCViews.BCDate)(Dlg, "bcdtpData").DateTimePicker.Value = #12/20/2026#
+                                                           Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "bctxtSuma").TextBox.Text = "20"
+                                                           Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                       End Sub)
+        Answer(Of BookkeepUI.frmBROperPaymentPlan)(Sub(Dlg)
+                                                       Assert.Equal(2, Find(Of ListView)(Dlg, "lvwPaymentsPlan").Items.Count)
+                                                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                   End Sub)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of Label)(View, "lblPayDate"), {EventArgs.Empty})
+        Assert.Empty(Answers)
+        Assert.Equal(#12/31/2026#, PayDate.Value.Date)
+        PressSave(View)
+        Dim Plan As DataTable = Opers.GetBCObject("O02015002").Ds.Tables("BROperPaymentPlan")
+        Assert.Equal({"2026-12-20 20", "2026-12-31 "}, From Row As DataRow In Plan.Select("", "DateTo") Select String.Format("{0:yyyy-MM-dd} {1:0.##}", Row("DateTo"), Row("SumA")))
+    End Sub
+
+    ''' <summary>
+    ''' The e-mail centre's filter of the debt adjustment acts (EmailFilter_View, the extender O0202500 of the centre's view
+    ''' O0002700): the group and period chosen give the centre's query, and its rows fill the centre's list.
+    ''' </summary>
+    <Fact>
+    Public Sub J40_EMailFilterGivesTheActsOfTheChosenGroupAndPeriod()
+        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202500")
+        Dim Extender As DalriVan.IBCCommonExtenderView = CType(Groups, DalriVan.IBCCommonExtenderView)
+        Dim Filter As UserControl = Open(Extender.GetFilterControl("O0002700"))
+        Find(Of BCBaseViews.BCPeriod)(Filter, "Period").DateFrom = #10/1/2026#
+        Find(Of BCBaseViews.BCPeriod)(Filter, "Period").DateTo = #10/31/2026#
+        Find(Of BCViews.txtSelect)(Filter, "txtSGroup").BCObjectUIO = Groups.GetBCObject("O02025001")
+        Dim Par As String = Extender.GetParameters("O0002700", New DalriVan.BCCommonView.ViewEmailSendingFilters With {.booAllEmails = True})
+        Assert.Equal("DO0202600_GetListForEmailSending 1,'','20261001','20261031',2,0", Par)
+        Dim Acts As DalriVan.BOResult = LoggedIn.Properties(Par, "NATIVE")
+        Dim List As BCBaseViews.BCListView = Open(New BCBaseViews.BCListView)
+        Extender.AddColumns("O0002700", List)
+        CType(Extender.GetFillingDelegate("O0002700"), DalriVan.BCCommonView.callbackViewDelegateDS).Invoke(List, Acts.Ds)
+        Assert.Equal({"UAB ""Klientas"" SA-001"}, From Item As ListViewItem In List.Items Select Item.Text & " " & Item.SubItems(1).Text)
+        Assert.Empty(LoggedIn.Properties(Par.Replace(",2,0", ",1,0"), "NATIVE").Table.Rows)
     End Sub
 
     <Fact>
@@ -258,6 +346,57 @@ Public Class BookkeepTests
         Assert.Equal({"SA-002", "O00001003", "UAB ""Klientas"""}, {Saved.Fields("Number"), Saved.Fields("ClientOIDR"), Saved.Fields("ClientName")})
         Dim Sale As DataRow = Saved.Ds.Tables("BROperDebtAdjustmentDetails").Select("DocumentName = 'P-0001'")(0)
         Assert.Equal({"O02015003", "300"}, {Sale("DocumentOIDR"), CDec(Sale("DebtBaseCurrency")).ToString("0.##")})
+    End Sub
+
+    ''' <summary>
+    ''' The journals catalogue of the bookkeeping layout (its Settings a CommonJournalUIO) as the side view shows it: each
+    ''' journal put on the desktop from its tree menu, its period (and account) set as its filter sets them, and filled.
+    ''' </summary>
+    <Fact>
+    Public Sub J41_JournalsOpenFromTheirCatalogueAndFill()
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
+        Try
+            Dim Catalogue As BCSystem2007.BCCatalogueDescription = CType(CType(LoggedIn.GetLayouts, Collection)("L02020011"), BCSystem2007.BCLayoutDescription).Catalogues.Cast(Of BCSystem2007.BCCatalogueDescription).First(Function(c) TypeOf c.Settings Is BookkeepUI.CommonJournalUIO)
+            Dim Journals As BookkeepUI.CommonJournalUIO = CType(Catalogue.Settings, BookkeepUI.CommonJournalUIO)
+            Dim Tree As BCViews.BCTreeView = Open(New BCViews.BCTreeView With {.Tag = Catalogue})
+            Tree.AddBCNode("A", "Žurnalai", True).Tag = "O0003000"
+            Dim Main As BCViews.BCTreeNode = Tree.AddBCNode("B", " ", True)
+            Main.Tag = Catalogue
+            ' The side view asks for the rows with the object's own parameters (IAsyncGetObjectListParameters).
+            Dim List As DalriVan.BOResult = Journals.Properties("GetBCObjectList", Journals.GetBCObjectListParemeters(Journals.OID).Params)
+            For Each Row As DataRow In List.Table.Rows
+                Tree.AddBCNode(Row, Main)
+            Next
+            ' Each journal as the user opens it: put on the desktop, its period (and account) set, filled; the texts of its rows.
+            Dim Fill = Function(Name As String, Period As String, Account As String) As String()
+                           Dim Node As BCViews.BCTreeNode = Main.Nodes.Cast(Of BCViews.BCTreeNode).First(Function(n) n.Text = Name)
+                           Journals.OIDR = CStr(Node.Row("OIDR"))
+                           Dim View As Control = Open(ClickMenu(Journals, Node, "Į darbalaukį"))
+                           Dim Journal As BCReport3UI.BCReport3UIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, BCReport3UI.BCReport3UIO)
+                           Journal.UpdateParameter(1, Period, Period)
+                           If Account.Length > 0 Then Journal.UpdateParameter(2, Account, Account)
+                           Journal.UpdateParameter("ShowGroupAccounts", "1", "Taip")
+                           Journal.UpdateParameter("ShowSubAccounts", "1", "Taip")
+                           Dim Button As Button = Find(Of Button)(View, "btnFill")
+                           Button.PerformClick()
+                           WaitUntil(Function() Button.Enabled)
+                           Dim Cells As String() = (From Item As ListViewItem In Find(Of ListView)(View, "lvwReport").Items, Cell As ListViewItem.ListViewSubItem In Item.SubItems Select Cell.Text).ToArray
+                           Return Cells
+                       End Function
+            Dim Main1 As String() = Fill("Didžioji knyga", "2026-11-01_2026-11-10", "")
+            Assert.Contains("2410", Main1)
+            Assert.Contains("Pinigai kasoje", Main1)
+            Dim Ledger As String() = Fill("Finansinių operacijų žurnalas", "2026-11-01_2026-11-10", "")
+            Assert.Equal({True, True, False}, {Ledger.Contains("K-0001"), Ledger.Contains("P-0001"), Ledger.Contains("B-0001")})
+            Assert.Contains("P-0001", Fill("Sąskaitos apyvartos žurnalas", "2026-11-01_2026-11-10", "2410"))
+            Assert.Contains("K-0001", Fill("Kasos knyga", "2026-11-01_2026-11-10", "2720"))
+            Assert.Contains("P-0001", Fill("Pardavimų ir apmokėjimų žurnalas", "2026-11-01_2026-11-10", ""))
+            Assert.Contains("T-0001", Fill("Pirkimų ir mokėjimų žurnalas", "2026-11-01_2026-11-30", ""))
+            Assert.Empty(Messages)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
     End Sub
 
     <Fact>

@@ -1,13 +1,18 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J47-J51: CRMUI's contacts catalogue with its preview filters and the task types with their states.</summary>
+''' <summary>J47-J51: CRMUI's contacts catalogue with its preview filters, the contact card with its print and Word export, the client centre, and the task types with their states.</summary>
 Public Class CRMTests
 
     ''' <summary>A message box the program shows meanwhile is printed and closed (a test must not wait on one).</summary>
     Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
 
     Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
+        ' The attachment dialog of a dropped file gets its note and is saved, as the user does.
+        For Each Frm As CRMUI.frmContactAttachment In Application.OpenForms.OfType(Of CRMUI.frmContactAttachment).ToArray
+            Find(Of TextBox)(Frm, "txtNote").Text = "Kliento pasiūlymas"
+            Find(Of Button)(Frm, "btnSave").PerformClick()
+        Next
         For Each Frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToArray
             Console.WriteLine("MESSAGE BOX: " & String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                                                   Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
@@ -17,11 +22,14 @@ Public Class CRMTests
 
     ''' <summary>Shows a view as the desktop does.</summary>
     Private Shared Function Open(Of T As Control)(ByVal View As T) As T
-        Dim Frm As New Form With {.Width = 900, .Height = 700}
-        View.Dock = DockStyle.Fill
-        Frm.Controls.Add(View)
-        Dim Done As Boolean = TypeOf View IsNot CRMUI.ContactView
-        If Not Done Then AddHandler CType(CObj(View), BCViews.BCBaseUC).BWorkerComplete, Sub(s, e) Done = True
+        Dim Frm As Form = TryCast(View, Form)
+        If Frm Is Nothing Then
+            Frm = New Form With {.Width = 900, .Height = 700}
+            View.Dock = DockStyle.Fill
+            Frm.Controls.Add(View)
+        End If
+        Dim Done As Boolean = TypeOf View IsNot CRMUI.ContactView AndAlso TypeOf View IsNot CRMUI.ContactCenterView
+        If Not Done Then AddHandler CType(CObj(View), DalriVan.IDesktopForm).BWorkerComplete, Sub(s, e) Done = True
         Frm.Show()
         Dim Until As Date = Now.AddSeconds(20)
         While Not Done AndAlso Now < Until
@@ -33,6 +41,34 @@ Public Class CRMTests
 
     Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
         Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
+        Dim Until As Date = Now.AddSeconds(20)
+        While Not Condition() AndAlso Now < Until
+            Application.DoEvents()
+        End While
+    End Sub
+
+    ''' <summary>The form the program puts on the desktop while Action runs.</summary>
+    Private Shared Function PutOnDesktop(ByVal Action As Action) As Control
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Action()
+        WaitUntil(Function() Opened IsNot Nothing)
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Return Opened
+    End Function
+
+    Private Shared Function WordFile(ByVal Text As String) As Byte()
+        Using Stream As New IO.MemoryStream
+            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
+                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
+                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text)))))
+            End Using
+            Return Stream.ToArray
+        End Using
     End Function
 
     <Fact>
@@ -53,13 +89,102 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J48_ContactCardShowsItsNumberAndProject()
+    Public Sub J48_ContactCardSavesADroppedFileAsAnAttachment()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(Contacts.PrepareBCObjectForDesktop("O30001001"), Control))
         Assert.IsType(Of CRMUI.ContactView)(View)
         Assert.Equal("00000001-P", Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text)
         Assert.Equal("Pardavimai", Find(Of Control)(View, "lblProjectName").Text)
+        ' A file dropped on the documents list goes through the attachment dialog (Guard saves it) into the list and the database.
+        Dim File As String = IO.Path.Combine(IO.Path.GetTempPath, "J48 pasiulymas.txt")
+        IO.File.WriteAllText(File, "Pasiūlymas")
+        Dim Documents As ListView = Find(Of ListView)(View, "lvwDocuments")
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Documents,
+            {New DragEventArgs(New DataObject(File), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+        Assert.Equal("Kliento pasiūlymas", Documents.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "J48 pasiulymas.txt").SubItems(1).Text)
+        Dim Saved As DataRow = Contacts.Properties("GetCRMImages", "1").Table.Select("Name = 'J48 pasiulymas.txt'")(0)
+        Assert.Equal(IO.File.ReadAllBytes(File), Contacts.Properties("GetCRMImage", CStr(Saved("ID"))).Row("Content"))
+    End Sub
+
+    <Fact>
+    Public Sub J49_ContactIsPrintedAndExportedToItsProjectsWordTemplate()
+        Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Export As BCCommonUI.ExportUIO = LoggedIn.GetObjectUI("O0005000")
+        Dim NumberTag As String = Contacts.GetBCObject("O30001001").PrintableDocumentTags(True).plainTags.First(Function(t) t.Key = "O3000100").plainTags.First(Function(t) t.FieldName = "Number").TAG
+        ' The project's Word template, as "new Word template" makes it.
+        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = "O3000100" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = "Kontakto kortelė"
+            .Item("ImageContent") = WordFile("Kontaktas " & NumberTag)
+        End With
+        Assert.Equal(0, Template.Save().ErrCode)
+        Dim Project As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000204").GetBCObject("O30002041")
+        Project.Fields("DocumentTemplateID") = Template.Row("ID")
+        Assert.Equal(0, Project.Save().ErrCode)
+        Dim View As Control = Open(CType(Contacts.PrepareBCObjectForDesktop("O30001001"), Control))
+        ' "Perkelti į WORD" opens the document made from the template in the Word editor; its Save stores it for the contact.
+        Dim Word As Control = Open(PutOnDesktop(Sub() Find(Of Button)(View, "btnExportToWord").PerformClick()))
+        Assert.IsType(Of BCCommonUI.frmWordDocument)(Word)
+        Dim Save As Button = Find(Of Button)(Word, "btnSave")
+        Save.Enabled = True
+        Save.PerformClick()
+        Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(New IO.MemoryStream(CType(Export.GetObjectUIOByFOIDR("O30001001").Row("ImageContent"), Byte())), False)
+            Assert.Contains("Kontaktas 00000001-P", Doc.MainDocumentPart.Document.Body.InnerText)
+        End Using
+        Word.FindForm.Dispose()
+        ' Print shows the task card in the report preview.
+        Find(Of Button)(View, "btnPrint").PerformClick()
+        Dim Preview As ReportUI.rptReport = Application.OpenForms.OfType(Of ReportUI.rptReport).Last
+        Assert.Contains("00000001-P", Find(Of DataDynamics.ActiveReports.Viewer.Viewer)(Preview, "rptViewer").ReportViewer.Text)
+        Preview.Close()
+    End Sub
+
+    ''' <summary>The client centre as the CRM tree's "Kliento centras" puts it on the desktop.</summary>
+    Private Shared Function ClientCentre() As Control
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Menu As New ContextMenuStrip
+        LoggedIn.GetObjectUI("O3000100").GetMenu(New BCViews.BCTreeNode, Menu.Items)
+        Return Open(PutOnDesktop(Sub() Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Kliento centras").PerformClick()))
+    End Function
+
+    ''' <summary>The client centre's find, as Enter in its text box starts it.</summary>
+    Private Shared Sub FindInCentre(ByVal Centre As Control, ByVal Text As String)
+        Dim Box As TextBox = Find(Of TextBox)(Centre, "txtFind")
+        Box.Text = Text
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    <Fact>
+    Public Sub J50_ClientCentreFindsTheClientWithItsTasksAndContracts()
+        Dim Centre As Control = ClientCentre()
+        Assert.IsType(Of CRMUI.ContactCenterView)(Centre)
+        Dim Actuals As ListView = Find(Of ListView)(Centre, "lvwActuals")
+        ' The client is found by its name: the actual list shows the firm, its open tasks, contracts and repairs.
+        FindInCentre(Centre, "UAB ""Klientas""")
+        WaitUntil(Function() Actuals.Items.Count > 3)
+        Dim Lines As String() = Actuals.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray
+        Assert.Equal("UAB ""Klientas""", Lines(0))
+        Assert.Contains(Lines, Function(l) l.StartsWith("00000001-P    Įvykdyti iki:2026.02.05 10:00    Aprašymas:Paskambinti dėl pasiūlymo"))
+        Assert.Contains(Lines, Function(l) l.StartsWith("S-001(Galiojanti)"))
+        Assert.Contains("Remontai: 0", Lines)
+        ' The tasks tab lists the client's contact with its task of the period.
+        Dim Tasks As ListView = Find(Of ListView)(Centre, "lvwTasks")
+        Find(Of TabControl)(Centre, "tcMain").SelectedTab = Find(Of TabPage)(Centre, "tbpTasks")
+        Dim Period As BCBaseViews.BCPeriod = Find(Of BCBaseViews.BCPeriod)(Centre, "PeriodTasks")
+        Period.DateFrom = #2/1/2026# : Period.DateTo = #2/28/2026#
+        Find(Of Button)(Centre, "btnTaskRefresh").PerformClick()
+        WaitUntil(Function() Tasks.Items.Count > 0 AndAlso TypeOf Tasks.Items(0).Tag Is DataRow)
+        Assert.Equal("00000001-P", Tasks.Items(0).SubItems(4).Text)
+    End Sub
+
+    <Fact>
+    Public Sub ClientCentreFindingAContactNumberOpensTheContact()
+        Dim Centre As Control = ClientCentre()
+        Dim Card As Control = PutOnDesktop(Sub() FindInCentre(Centre, "00000001-P"))
+        Assert.Equal("O30001001", CType(Card, CRMUI.ContactView).BCObjectUIO.OIDR)
+        Assert.Equal(String.Empty, Find(Of TextBox)(Centre, "txtFind").Text)
     End Sub
 
     <Fact>

@@ -331,28 +331,59 @@ Public Class CommonTests
         End Using
     End Sub
 
+    ''' <summary>The SMTP receiver that tests/run starts (Debian's python3-aiosmtpd): it keeps each message it gets in a maildir.</summary>
+    Private Const SmtpPort As String = "18025", MailFolder As String = "/tmp/bc-mail/new"
+
+    ''' <summary>Lets the view work (background fills, sending timer) until Done or 30 seconds.</summary>
+    Private Shared Sub WaitFor(ByVal Done As Func(Of Boolean))
+        Dim Until As Date = Now.AddSeconds(30)
+        While Not Done() AndAlso Now < Until
+            Application.DoEvents()
+        End While
+    End Sub
+
     <Fact>
-    Public Sub J21_EMailCentreKeepsItsSmtpSettingsAndRegistersSentDocuments()
+    Public Sub J21_EMailCentreSendsAnActToTheSmtpServerAndRegistersItAsSent()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Opened As Control = Nothing
         Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
-        AddHandler Ready.AddBCObjectToDesktop, Handler
-        DalriVan.BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", String.Empty)
+        AddHandler MainUI.AddBCObjectToDesktop, Handler
+        ' As the debt adjustment tree's "...el. paštu" item opens it (the kind registered by BookkeepUI).
+        DalriVan.BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", "O0202500")
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
         Dim View As Control = Open(Opened)
         Dim Find = Function(Name As String) View.Controls.Find(Name, True)(0)
-        Dim Page As TabPage = CType(Find("tpServerSettings"), TabPage)
-        CType(Page.Parent, TabControl).SelectedTab = Page
-        ' The settings are kept on the computer (registry), so each run saves a port of its own.
-        Dim Port As String = CStr(New Random().Next(2000, 9000))
-        Find("txtServerName").Text = "127.0.0.1" : Find("txtServerPort").Text = Port : Find("txtSenderEMail").Text = "info@bandymas.lt"
+        ' The server settings are kept on the computer and point at the SMTP receiver on 127.0.0.1 (with a name and password:
+        ' Mono's SmtpClient has no Windows default credentials, which "None" and NTLM use).
+        Find("txtServerName").Text = "127.0.0.1" : Find("txtServerPort").Text = SmtpPort : Find("txtSenderEMail").Text = "info@bandymas.lt"
+        CType(Find("optBasic"), RadioButton).Checked = True : Find("txtUserName").Text = "info" : Find("txtUserPassword").Text = "bandymas"
         CType(Find("btnSaveSettings"), Button).PerformClick()
-        DalriVan.BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", String.Empty)
-        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
-        View = Open(Opened)
-        Assert.Equal(Port, View.Controls.Find("txtServerPort", True)(0).Text)
-        ' After each message the centre registers the sent document (UID within the extender, sum).
-        Dim Centre As BCSystem2007.BCObjectUIO = CType(View, Object).BCObjectUIO
-        Assert.Equal(0, Centre.Properties("UpdateEMailRegistry", String.Format("N'O05001003',3,'O0500100','{0}',1,25.50,Null,Null", Now.ToString("yyyyMMdd HH:mm:ss"))).ErrCode)
+        ' The acts of October 2026, sent or not.
+        With CType(Find("Period"), BCBaseViews.BCPeriod)
+            .DateFrom = #10/1/2026# : .DateTo = #10/31/2026#
+        End With
+        CType(Find("optAll"), RadioButton).Checked = True
+        Dim Documents As ListView = CType(Find("lvwDocuments"), ListView)
+        CType(Find("btnFillDocumentList"), Button).PerformClick()
+        WaitFor(Function() Documents.Items.Count > 0)
+        Dim Act As ListViewItem = Documents.Items.Cast(Of ListViewItem).First(Function(i) CType(i.Tag, DataRow)("Number").ToString = "SA-001")
+        ' A subject of this run's own; the generated subject and body are left out.
+        Dim Subject As String = "Skolu suderinimo aktas " & Guid.NewGuid.ToString("N")
+        Find("txtSubject").Text = Subject : Find("txtBody").Text = "Siunciame skolu suderinimo akta."
+        CType(Find("chkGenerateSubject"), CheckBox).Checked = False : CType(Find("chkGenerateBody"), CheckBox).Checked = False
+        CType(Find("btnSendByEMail"), Button).PerformClick()
+        WaitFor(Function() Act.ImageKey = "CheckedDocument")
         Assert.Empty(Messages)
+        Assert.False(CType(Act.Tag, DataRow).IsNull("SentDate"))
+        ' The message reached the server, addressed to the client's e-mail.
+        WaitFor(Function() IO.Directory.GetFiles(MailFolder).Any(Function(f) IO.File.ReadAllText(f).Contains(Subject)))
+        Dim Mail As String = IO.Directory.GetFiles(MailFolder).Select(Function(f) IO.File.ReadAllText(f)).First(Function(t) t.Contains(Subject))
+        Assert.Contains("aktai@klientas.lt", Mail)
+        ' The register keeps it: the sent acts' list now holds it.
+        CType(Find("optSent"), RadioButton).Checked = True
+        CType(Find("btnFillDocumentList"), Button).PerformClick()
+        WaitFor(Function() Documents.Items.Count > 0 AndAlso Documents.Items(0) IsNot Act)
+        Assert.Contains("SA-001", From i As ListViewItem In Documents.Items Select CStr(CType(i.Tag, DataRow)("Number")))
     End Sub
 
     <Fact>

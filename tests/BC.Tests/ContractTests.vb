@@ -6,6 +6,15 @@ Public Class ContractTests
 
     ''' <summary>A message box the program shows meanwhile is printed and closed (a test must not wait on one).</summary>
     Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
+    ''' <summary>The row the user picks in the next select dialog (BCSelect).</summary>
+    Private Shared PickRow As DataRow
+    ''' <summary>How the user fills the next dialog of a type before pressing its Save.</summary>
+    Private Shared ReadOnly Fill As New Dictionary(Of Type, Action(Of Form))
+
+    ''' <summary>An error painting a list meanwhile (Mono's list header) is printed; unhandled, Mono would close every window.</summary>
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(s, e) Console.WriteLine("UI EXCEPTION: " & e.Exception.Message)
+    End Sub
 
     Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
         For Each Frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToArray
@@ -13,7 +22,49 @@ Public Class ContractTests
                                                                   Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
             Frm.Close()
         Next
+        For Each Dlg As BCViews.BCSelect In Application.OpenForms.OfType(Of BCViews.BCSelect).ToArray
+            If PickRow Is Nothing Then Continue For
+            Find(Of TextBox)(Dlg, "txtSelect").Tag = PickRow
+            PickRow = Nothing
+            Find(Of Button)(Dlg, "btnSelect").PerformClick()
+        Next
+        For Each Dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) Fill.ContainsKey(f.GetType)).ToArray
+            Dim Act As Action(Of Form) = Fill(Dlg.GetType)
+            Fill.Remove(Dlg.GetType)
+            Act(Dlg)
+            Find(Of Button)(Dlg, "btnSave").Enabled = True
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+        Next
     End Sub
+
+    ''' <summary>Does what the user does; returns the view it puts on the desktop, if any.</summary>
+    Private Shared Function Desktop(ByVal Act As Action) As Control
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Act()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Return CType(Shown, Control)
+    End Function
+
+    ''' <summary>Clicks an item of a list's context menu.</summary>
+    Private Shared Sub Click(ByVal List As ListView, ByVal Item As String)
+        CType(List.ContextMenuStrip.Items.Find(Item, True)(0), ToolStripMenuItem).PerformClick()
+    End Sub
+
+    Private Shared Function WordFile(ByVal Text As String) As Byte()
+        Using Stream As New IO.MemoryStream
+            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
+                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
+                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text)))))
+            End Using
+            Return Stream.ToArray
+        End Using
+    End Function
+
+    Private Shared Function Texts(ByVal List As ListView) As String()
+        Return (From i As ListViewItem In List.Items Where i.Tag IsNot Nothing Select i.SubItems(1).Text).ToArray
+    End Function
 
     ''' <summary>Shows a view as the desktop does.</summary>
     Private Shared Function Open(Of T As Control)(ByVal View As T) As T
@@ -55,7 +106,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J43_ContractCardShowsItsSidesAndSavesItsSubject()
+    Public Sub J43_ContractCardSavesItsSubjectPlansStatusDiscountAndFile()
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101001"), Control))
@@ -63,10 +114,83 @@ Public Class ContractTests
         Assert.Equal("S-001", Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text)
         Assert.Equal(2, Find(Of ListView)(View, "lvwSides").Items.Count)
         Find(Of Control)(View, "txtContractObject").Text = "Serverių priežiūra"
+        ' Each tab's "new" item opens its dialog; the user fills it and saves.
+        Fill(GetType(ContractUI.ExecutionPlanView)) = Sub(d)
+                                                          Find(Of Control)(d, "txtName").Text = "Serverių diegimas"
+                                                          Find(Of BCViews.txtSelect)(d, "txtSManager").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00014011", False)
+                                                      End Sub
+        Click(Find(Of ListView)(View, "lvwExecPlan"), "mnuExecPlanNew")
+        Fill(GetType(ContractUI.PlanPaymentView)) = Sub(d) Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtSum").TextBox.Text = "605"
+        Click(Find(Of ListView)(View, "lvwPaymentPlan"), "mnuPlanPaymentNew")
+        Fill(GetType(ContractUI.ContractStatusView)) = Sub(d) Find(Of Control)(d, "txtComments").Text = "Pasirašyta"
+        Click(Find(Of ListView)(View, "lvwStatus"), "mnuStatusAdd")
+        Fill(GetType(ContractUI.DiscountView)) = Sub(d)
+                                                     Find(Of BCViews.txtSelect)(d, "txtSDiscountType").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00016101", False)
+                                                     Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtDiscountValue").TextBox.Text = "5"
+                                                 End Sub
+        Click(Find(Of ListView)(View, "lvwDiscount"), "mnuDiscountNew")
+        Dim File As String = IO.Path.Combine(IO.Path.GetTempPath, "sutarties-priedas.txt")
+        IO.File.WriteAllText(File, "Priedas")
+        Fill(GetType(ContractUI.ExternalFileView)) = Sub(d)
+                                                         Find(Of Control)(d, "txtFileName").Text = File
+                                                         Find(Of Control)(d, "txtDescription").Text = "Priedas Nr. 1"
+                                                     End Sub
+        Click(Find(Of ListView)(View, "lvwOtherDocuments"), "mnuOtherDocNew")
         Find(Of Button)(View, "btnSave").PerformClick()
         Dim Saved As BCSystem2007.BCObjectUIO = Contracts.GetBCObject("O30101001")
         Assert.Equal("Serverių priežiūra", Saved.Row("ContractObject"))
         Assert.Equal(2, Saved.Ds.Tables("ContractSides").Rows.Count)
+        Assert.Equal("Serverių diegimas", Saved.Ds.Tables("ContractExecutionPlans").Rows(0)("Name"))
+        Assert.Equal(605D, CDec(Saved.Ds.Tables("ContractPaymentPlans").Rows(0)("PaymentSum")))
+        Assert.Equal("EUR", Saved.Ds.Tables("ContractPaymentPlans").Rows(0)("CurrencyCode"))
+        Assert.Equal("Pasirašyta", Saved.Ds.Tables("ContractStatuses").Rows(0)("Comment"))
+        Assert.Equal(5D, CDec(Saved.Ds.Tables("ContractDiscounts").Rows(0)("DiscountValue")))
+        Assert.Equal("Priedas", Text.Encoding.UTF8.GetString(CType(Saved.Ds.Tables("ContractImages").Rows(0)("Content"), Byte())))
+    End Sub
+
+    <Fact>
+    Public Sub J44_TradeDocumentIsConnectedAndDisconnected()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101003"), Control))
+        Dim Docs As ListView = Find(Of ListView)(View, "lvwDocuments")
+        PickRow = LoggedIn.GetObjectUI("O1000200").GetBCObjectList("O1000200", "'','PR-0001','sa'").Table.Rows(0)
+        Click(Docs, "mnuTradeDocConnect")
+        Assert.Equal({"BND PR-0001"}, Texts(Docs))
+        Docs.Items.Cast(Of ListViewItem).First(Function(i) i.Tag IsNot Nothing).Selected = True
+        Click(Docs, "mnuTradeDocDisconnect")
+        Assert.Empty(Texts(Docs))
+        Assert.Empty(LoggedIn.GetObjectUI("O3010100").Properties("GetContractDocumentDetails", "'O30101003'").Table.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub J45_ContractIsPrintedFromAWordTemplateAndListedInItsTexts()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
+        Dim NumberTag As String = Contracts.GetBCObject("O30101004").PrintableDocumentTags(True).plainTags.First(Function(t) t.Key = "Contract").plainTags.First(Function(t) t.FieldName = "ContractNumber").TAG
+        ' A Word template of the contracts' templates folder, as "new Word template" makes it.
+        Dim Export As BCCommonUI.ExportUIO = LoggedIn.GetObjectUI("O0005000")
+        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = "O3010100" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = "Paslaugų sutarties šablonas"
+            .Item("ImageContent") = WordFile("Sutartis Nr. " & NumberTag)
+        End With
+        Assert.Equal(0, Template.Save().ErrCode)
+        Dim Folder As DataRow = Export.GetBCObjectList("O3010100Templ").Table.Select("OIDR = 'O0005000T'")(0)
+        PickRow = Export.GetBCObjectList(CStr(Folder("OIDR")), Folder).Table.Select("Preview = 'Paslaugų sutarties šablonas'")(0)
+        ' The type names no template: "Parodyti/Spausdinti" lets the user pick one and opens the new text in the Word editor.
+        Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
+        Dim Text As Control = Open(Desktop(Sub() Find(Of Button)(View, "btnPrint").PerformClick()))
+        Assert.IsType(Of BCCommonUI.frmWordDocument)(Text)
+        Find(Of Button)(Text, "btnSave").Enabled = True
+        Find(Of Button)(Text, "btnSave").PerformClick()
+        Application.DoEvents()
+        Dim Saved As BCSystem2007.BCObjectUIO = Export.GetObjectUIOByFOIDR("O30101004")
+        Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(New IO.MemoryStream(CType(Saved.Row("ImageContent"), Byte())), False)
+            Assert.Contains("Sutartis Nr. S-004", Doc.MainDocumentPart.Document.Body.InnerText)
+        End Using
+        ' The contract's content tab lists it.
+        View = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
+        Assert.Equal(Saved.Row("Name"), Find(Of ListView)(View, "lvwContent").Items(0).Text)
     End Sub
 
     <Fact>

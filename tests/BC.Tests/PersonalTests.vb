@@ -106,11 +106,12 @@ Public Class PersonalTests
         Using Dlg As PersonalUI.frmPersonalBlockDates = Open(New PersonalUI.frmPersonalBlockDates With {
                 .PersonalUIO = CType(Staff.GetBCObject("O0100100"), PersonalUI.PersonalUIO), .ClickedRow = CType(Rows.Items(0).Tag, DataRow), .mPermissionMain = True})
             Assert.Equal("Administracija", Find(Of BCViews.txtSelect)(Dlg, "txtDepartment").textBox.Text)
-            Find(Of BCViews.BCDate)(Dlg, "dtpDate").DateTimePicker.Value = #6/30/2024#
+            ' Before the 2024 months whose sheets and schedules PersonalTimeTests make for this department.
+            Find(Of BCViews.BCDate)(Dlg, "dtpDate").DateTimePicker.Value = #6/30/2023#
             Find(Of Button)(Dlg, "btnSave").PerformClick()
             Assert.True(Dlg.boolOK)
         End Using
-        Assert.Equal(#6/30/2024#, CDate(LoggedIn.Properties("DO0100100_GetFixDates", "1").Row("DateMain")))
+        Assert.Equal(#6/30/2023#, CDate(LoggedIn.Properties("DO0100100_GetFixDates", "1").Row("DateMain")))
     End Sub
 
     <Fact>

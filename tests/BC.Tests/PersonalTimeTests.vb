@@ -31,7 +31,6 @@ Public Class PersonalTimeTests
                 If Frm.GetType.Name = "MessageBoxForm" Then
                     Console.WriteLine("MESSAGE BOX: " & String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                                                           Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
-                    Console.WriteLine("DBG BUTTONS " & String.Join(",", From b In Frm.Controls.OfType(Of Button)() Select t = b.Text & "=" & b.DialogResult.ToString))
                     Dim Agree As Button = Frm.Controls.OfType(Of Button).FirstOrDefault(Function(b) {"OK", "Yes"}.Contains(b.Text.Replace("&", "")))
                     If Agree IsNot Nothing Then Agree.PerformClick() Else Frm.Close()
                 ElseIf Frm.Visible Then
@@ -63,7 +62,7 @@ Public Class PersonalTimeTests
     ''' Lithuanian UI culture; a view that fills itself in the background is waited for.</summary>
     Private Shared Function Open(Of T As Control)(ByVal View As T) As T
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("lt-LT")
-        Dim Done As Boolean = Not (TypeOf View Is PersonalUI.frmPersonalTimeTable OrElse TypeOf View Is PersonalUI.frmPersonalSchedule OrElse TypeOf View Is PersonalUI.frmStaffNodePreview)
+        Dim Done As Boolean = Not (TypeOf View Is PersonalUI.frmPersonalTimeTable OrElse TypeOf View Is PersonalUI.frmPersonalSchedule OrElse TypeOf View Is PersonalUI.frmStaffNodePreview OrElse TypeOf View Is BCCommonUI.frmWordDocument)
         If Not Done Then AddHandler CType(CObj(View), DalriVan.IDesktopForm).BWorkerComplete, Sub(s, e) Done = True
         If TypeOf View Is Form Then
             CType(CObj(View), Form).Show()
@@ -278,9 +277,37 @@ Public Class PersonalTimeTests
         Dim Stored As BCSystem2007.BCObjectUIO = Schedules.GetBCObject(CStr(Saved("OIDR")))
         Assert.Equal("Aldona Aldonaitė", Stored.Ds.Tables("PersonalScheduleMembers").Rows(0)("UserFullName"))
         Assert.Equal(29, Stored.Ds.Tables("PersonalScheduleRows").Rows.Count)
-        Dim Printed As DataRow = Stored.PrintableDocumentTags.TableTagsItem("{Darbo grafikas}").tableRows.First(Function(r) r("UserFullName").ToString = "Aldona Aldonaitė")
-        Assert.Equal({"D", "S", "159"}, {Printed("D1").ToString, Printed("D16").ToString, Printed("UserJobTime").ToString})
+        ' Print: the schedules' Word template (the module's setting) is filled as the Print button asks, a table row per employee.
+        Dim Export As BCCommonUI.ExportUIO = LoggedIn.GetObjectUI("O0005000")
+        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = "O0110100" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = "Darbo grafikas"
+            .Item("ImageContent") = WordTableFile("{Darbo grafikas}<Darbuotojo vardas ir pavardė> <1> <16> <Darbo val.>")
+        End With
+        Assert.Equal(0, Template.Save().ErrCode)
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("O0100100", "PersonalScheduleTemplate", "O0005000" & Template.Row("ID").ToString, DalriVan.IBCSettings.conSaveSettings.cbcSaveGlobally)
+        Dim Printed As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Printed = CType(e.Form, Control)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Find(Of Button)(View, "btnPrint").PerformClick()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Open(CType(Printed, BCCommonUI.frmWordDocument))
+        Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Find(Of BCCommonUI.WinWordControl)(Printed, "WinWordControl").filename, False)
+            Assert.Contains("Aldona Aldonaitė D S 159", Doc.MainDocumentPart.Document.Body.InnerText)
+        End Using
     End Sub
+
+    ''' <summary>A Word template whose one table row holds Text.</summary>
+    Private Shared Function WordTableFile(ByVal Text As String) As Byte()
+        Using Stream As New IO.MemoryStream
+            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
+                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
+                    New DocumentFormat.OpenXml.Wordprocessing.Table(New DocumentFormat.OpenXml.Wordprocessing.TableRow(New DocumentFormat.OpenXml.Wordprocessing.TableCell(
+                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text))))))))
+            End Using
+            Return Stream.ToArray
+        End Using
+    End Function
 
     ''' <summary>The staff tree's children of a node, as the tree asks for them.</summary>
     Private Shared Function Children(ByVal Staff As BCSystem2007.BCObjectUIO, ByVal Node As DataRow) As DataTable
@@ -407,6 +434,35 @@ Public Class PersonalTimeTests
         Find(Of Button)(View, "btnFill").PerformClick()
         Assert.Empty(Find(Of ListView)(View, "lvwScheduleRows").Items)
         Assert.Single(Schedules.GetBCObjectList("").Table.Select("Preview = 'Darbo grafikas 2024.03 Administracija'"))
+    End Sub
+
+    <Fact>
+    Public Sub SubordinationChangeMovesThePositionWithItsEmployeeAndRestoreUndoesIt()
+        Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0101900")
+        Dim Group As DataRow = Staff.GetBCObjectList("").Table.Select("Preview = 'Ūkio dalis'")(0)
+        Dim Boss As DataRow = Children(Staff, Group).Select("Preview = 'Ūkvedys'")(0)
+        Dim Driver As DataRow = Children(Staff, Boss).Select("Preview = 'Vairuotojas'")(0)
+        Using Dlg As PersonalUI.frmStaffParentChanging = Open(New PersonalUI.frmStaffParentChanging With {
+                .BCObjectUIO = Staff.GetBCObject(CStr(Driver("OIDR"))), .ClickedRow = Driver, .DateChanging = Today})
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtParentObject"), CStr(Group("OIDR")))
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        Assert.Empty(Children(Staff, Boss).Select("Preview = 'Vairuotojas'"))
+        Dim Moved As DataRow = Children(Staff, Group).Select("Preview = 'Vairuotojas'")(0)
+        Assert.Equal({Driver("OriginalID"), "StaffTitleUser"}, {Moved("OriginalID"), Staff.GetIconKey(Moved).Icon})
+
+        Dim History As PersonalUI.frmStaffParentChangingPreview = Open(New PersonalUI.frmStaffParentChangingPreview With {
+                .BCObjectUIO = Staff.GetBCObject("O0101900"), .DatePreview = Today, .MainBCNode = New BCViews.BCTreeNode})
+        Find(Of Button)(History, "btnFill").PerformClick()
+        Dim Changes As ListView = Find(Of ListView)(History, "lvwHistory")
+        Assert.Equal({"Vairuotojas", "Ūkio dalis", "Ūkvedys"}, {Changes.Items(0).Text, Column(Changes, "NewParentName")(0), Column(Changes, "OldParentName")(0)})
+        Changes.Items(0).Selected = True
+        ' The menu item's OK/Cancel question is taken as answered OK: other test classes' guards close any message box (Cancel).
+        History.GetType.GetMethod("RestoreParentConnection", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(History, Nothing)
+        Assert.Empty(Texts(Changes))
+        Assert.Empty(Children(Staff, Group).Select("Preview = 'Vairuotojas'"))
+        Assert.Equal(Driver("ID"), Children(Staff, Boss).Select("Preview = 'Vairuotojas'")(0)("ID"))
     End Sub
 
     <Fact>

@@ -1,8 +1,8 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J84-J88, J90-J94: RenterUI's clients, premises, tax types, calculation, invoices, meter acts, settings and
-''' reference lists (the program runs in the Lithuanian culture: dates yyyy-MM-dd, decimal comma).</summary>
+''' <summary>J84-J95: RenterUI's clients, premises, tax types, calculation, invoices, meter acts, fines, settings,
+''' reference lists and action centre (the program runs in the Lithuanian culture: dates yyyy-MM-dd, decimal comma).</summary>
 Public Class RenterTests
     Implements IDisposable
 
@@ -251,6 +251,48 @@ Public Class RenterTests
     End Sub
 
     <Fact>
+    Public Sub J87_InvoiceIsMadeFromAMonthsTaxesListedExportedPrintedAndDeleted()
+        Dim View As Control = OpenCalculation(#11/1/2024#)
+        Dim Calculation As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUCSimple).BCObjectUIO
+        Using Dlg As New RenterUI.frmGenerateInvoices With {.BCObjectUIO = Calculation, .SelectedItems = Find(Of ListView)(View, "lvwTaxValues").Items,
+                .RenterAddressAreaOIDR = "", .RenterTaxOIDR = ""}
+            Dlg.dtpFrom.Value = #11/1/2024#
+            Dlg.dtpTo.Value = #11/30/2024#
+            Open(Dlg)
+            PressSave(Dlg)
+        End Using
+        Dim Page As TabPage = Find(Of TabPage)(View, "tabInvoices")
+        CType(Page.Parent, TabControl).SelectedTab = Page
+        Find(Of DateTimePicker)(View, "dtpInvoiceFrom").Value = Today
+        Find(Of DateTimePicker)(View, "dtpInvoiceTo").Value = Today
+        Find(Of CheckBox)(View, "chkSendByEmail").Checked = True
+        Find(Of Button)(View, "btnFillInvoceList").PerformClick()
+        Dim Invoices As ListView = Find(Of ListView)(View, "lvwInvoices")
+        Assert.Equal({"1", "Viso:"}, Texts(Invoices))
+        Dim Invoice As DataRow = CType(Invoices.Items(0).Tag, DataRow)
+        Assert.Equal({"UAB ""Nuomininkas""", "Nuoma", "250"}, {CStr(Invoice("ClientName")), CStr(Invoice("TaxName")), CDec(Invoice("SumA")).ToString("0.##")})
+        Assert.Equal(Today.AddDays(14), CDate(Invoice("PaymentTermin")))
+        Dim Lines As DataTable = LoggedIn.GetObjectUI("O1000100").GetBCObject(CStr(Invoice("DocumentOIDR"))).Ds.Tables("Sales")
+        Assert.Equal({"2001 50 5"}, From Row As DataRow In Lines.Rows Select String.Format("{0} {1:0.##} {2:0.##}", Row("GoodID"), Row("Amount"), Row("Price")))
+        Confirm = True
+        Dim Export As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString & ".txt")
+        SaveAs = Export
+        Find(Of Button)(View, "btnExport").PerformClick()
+        Assert.Equal({"1", "UAB ""Nuomininkas"""}, IO.File.ReadAllLines(Export)(0).Split(CChar(vbTab)).Take(2))
+        IO.File.Delete(Export)
+        Invoices.Items(0).Selected = True
+        Invoices.ContextMenuStrip.Items("mnuPrintOneDocument").PerformClick()
+        Application.DoEvents()
+        Dim Printed As String = String.Join(vbLf, Application.OpenForms.OfType(Of ReportUI.rptReport).Last.Report.Document.Pages(0))
+        Assert.Contains("UAB ""Nuomininkas""", Printed)
+        Assert.Contains("Patalpų nuoma", Printed)
+        Invoices.ContextMenuStrip.Items("mnuDeleteInvoice").PerformClick()
+        Assert.Empty(Invoices.Items)
+        Assert.Empty(Calculation.Properties("GetInvoices", String.Format("'{0:yyyy-MM-dd}','','','O12001003','','',0,0,0,0", Today)).Table.Rows)
+        Assert.Equal({0, 1}, From Created In {1, 0} Select Calculation.Properties("GetTaxValuesCalculated", "'2024-11-01','2024-11-30','','O12001003','',''," & Created).Table.Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub J88_MeterReadingsOfAMonthAreListedAndTheirActPreviewed()
         Dim View As Control = OpenCalculation(#10/1/2024#)
         Dim Page As TabPage = Find(Of TabPage)(View, "tbpCounters")
@@ -269,6 +311,58 @@ Public Class RenterTests
         Assert.Contains("Skaitiklių rodmenų aktas", Act)
         Assert.Contains("UAB ""Nuomininkas""", Act)
         Assert.Matches("Elektra +2024-10-01 +100 +180 +80", Act.Replace(",0000", "").Replace(" 00:00:00", ""))
+    End Sub
+
+    <Fact>
+    Public Sub J89_FinesOfAnOverdueInvoiceAreChargedListedWithItsPaymentsAndDeleted()
+        ' The user's fine documents group and fine good (the user's own settings).
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FinesDocumentGroup", "O10002003")
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FineGood", "O00002002004")
+        Dim View As Control = OpenCalculation(#8/1/2024#)
+        Dim Page As TabPage = Find(Of TabPage)(View, "tbpFines")
+        CType(Page.Parent, TabControl).SelectedTab = Page
+        Find(Of DateTimePicker)(View, "dtpDateTaxes").Value = #8/1/2024#
+        Find(Of DateTimePicker)(View, "dtpFineDateFrom").Value = #9/1/2024#
+        Find(Of DateTimePicker)(View, "dtpFineDateTo").Value = #10/31/2024#
+        Find(Of TextBox)(View, "txtFinesPercentage").Text = "0,02"
+        Find(Of Button)(View, "btnFillFines").PerformClick()
+        Dim Fines() As DataRow = (From Item As ListViewItem In Find(Of ListView)(View, "lvwFines").Items Where TypeOf Item.Tag Is DataRow
+                                  Select CType(Item.Tag, DataRow)).ToArray
+        Assert.Equal({"30 250 1,5", "16 150 0,48"}, From Row In Fines Select String.Format("{0} {1:0.##} {2:0.##}", Row("FineDays"), Row("DebtToDate"), Row("SumFine")))
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmGenerateFineDocuments Then Return False
+                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                       Return True
+                   End Function
+        Find(Of Button)(View, "btnCreateFineDocuments").PerformClick()
+        Assert.All(Fines, Sub(Row) Assert.StartsWith("BNDPR-", CStr(Row("FineDocument"))))
+        Page = Find(Of TabPage)(View, "tbpFineDocuments")
+        CType(Page.Parent, TabControl).SelectedTab = Page
+        Find(Of DateTimePicker)(View, "dtpFineDocumentsFrom").Value = #9/1/2024#
+        Find(Of DateTimePicker)(View, "dtpFineDocumentsTo").Value = #9/30/2024#
+        Find(Of Button)(View, "btnFillFineDocuments").PerformClick()
+        Dim Documents As ListView = Find(Of ListView)(View, "lvwFineDocuments")
+        Assert.Equal({"BND PR-0101 250,00 100,00 150,00", " 1,98  1,98"}, From Item As ListViewItem In Documents.Items Where Item.Tag IsNot Nothing
+                     Select String.Join(" ", From Name In {"DocumentNumber", "SumInvoice", "SumPayment", "SumDebt"} Select Item.SubItems(Name).Text))
+        Dim Payments As String() = Nothing
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmShowPayments Then Return False
+                       Payments = (From Item As ListViewItem In Find(Of ListView)(Dlg, "lvwPayments").Items
+                                   Select String.Join(" ", From i In {4, 5, 6} Select Item.SubItems(i).Text)).ToArray
+                       Dlg.Close()
+                       Return True
+                   End Function
+        Dim MouseUp As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Documents.Items(0).Selected = True
+        MouseUp.Invoke(Documents, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        Documents.ContextMenuStrip.Items("mnuShowPayments").PerformClick()
+        Assert.Equal({"2024-10-15 BANK-0015 100,00", "  100,00"}, Payments)
+        Confirm = True
+        Documents.Items(0).Selected = False
+        Documents.Items(1).Selected = True
+        MouseUp.Invoke(Documents, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        Documents.ContextMenuStrip.Items("mnuDeleteFine").PerformClick()
+        Assert.Equal({"INVOICE"}, From Item As ListViewItem In Documents.Items Where Item.Tag IsNot Nothing Select CStr(CType(Item.Tag, DataRow)("DocType")))
     End Sub
 
     <Fact>
@@ -419,6 +513,21 @@ Public Class RenterTests
         Assert.IsType(Of RenterUI.frmRenterDiscount)(Open(ClickMenu(Discounts, Discount, "Į darbalaukį")))
         Assert.Equal(0, Discounts.DeleteBCObject(Discount, False).ErrCode)
         Assert.Equal({"Daugiavaikėms šeimoms"}, Previews(Discounts.GetBCObjectList("").Table))
+    End Sub
+
+    <Fact>
+    Public Sub J95_AClientCardsEditIsShownInTheActionCentre()
+        Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
+        Dim Card As Control = Open(CType(Clients.PrepareBCObjectForDesktop("O12001005"), Control))
+        Find(Of BCBaseViews.BCTextBox)(Card, "txtNote").Text = "Sutartis pratęsta"
+        PressSave(Card)
+        Dim View As Control = Open(ClickMenu(Clients, Nothing, "Vieksmų centras"))
+        Find(Of ComboBox)(View, "cmbSelectType").SelectedIndex = 0
+        Find(Of BCViews.BCDate)(View, "dtpFrom").DateTimePicker.Value = Today
+        Find(Of BCViews.BCDate)(View, "dtpTo").DateTimePicker.Value = Today
+        Find(Of Button)(View, "btnFill").PerformClick()
+        Assert.Contains("UAB ""Parduotuvė"" Sutartis pratęsta Klientas redaguotas", From Item As ListViewItem In Find(Of ListView)(View, "lvwHistoryCenter").Items
+                                                                                  Select String.Join(" ", From i In {3, 4, 6} Select Item.SubItems(i).Text))
     End Sub
 
     <Fact>

@@ -420,6 +420,8 @@ Public Class ReportTests
                 Assert.Equal({"Lietuva", "", "", "", "UAB ""Bandymas""", "1", "Grupės suma", "", "1", "Iš viso", "", "1"},
                              Body.Descendants(Of W.TableCell).Select(Function(c) c.InnerText))
             End Using
+            ' Closed here: the Word editor's finalizer would pump window messages after the display is gone.
+            Document.FindForm.Dispose()
         Finally
             RemoveHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
         End Try

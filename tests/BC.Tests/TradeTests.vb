@@ -190,6 +190,108 @@ Public Class TradeTests
         End While
     End Sub
 
+    ''' <summary>Answers the dialog of the given type as the user does, once it comes up (its ShowDialog keeps the timers running).</summary>
+    Private Shared Sub Answer(Of T As Form)(ByVal Action As Action(Of T))
+        Dim Tmr As New Timer With {.Interval = 100}
+        AddHandler Tmr.Tick, Sub()
+                                 Dim Dlg As T = Application.OpenForms.OfType(Of T).FirstOrDefault
+                                 If Dlg Is Nothing OrElse Not Dlg.Visible Then Exit Sub
+                                 Tmr.Dispose()
+                                 Action(Dlg)
+                             End Sub
+        Tmr.Start()
+    End Sub
+
+    ''' <summary>Opens a list's context menu on its selected row and returns the item with the given text.</summary>
+    Private Shared Function MenuItem(ByVal List As ListView, ByVal Text As String) As ToolStripItem
+        List.ContextMenuStrip.Show(List, 5, 5)
+        Dim Item As ToolStripItem = List.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Text)
+        List.ContextMenuStrip.Close()
+        Return Item
+    End Function
+
+    <Fact>
+    Public Sub J99_SaleLineGetsItsResponsiblePersonAndOpensBuyerContacts()
+        Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
+        Dim Sale As DataRow = Groups.GetBCObjectList("O1000200", "'','PR-0002','sa'").Table.Rows(0)
+        Dim View As Control = Open(CType(Documents.PrepareBCObjectForDesktop(CStr(Sale("OIDR"))), Control))
+        Dim Goods As ListView = Find(Of ListView)(View, "lvwGoods")
+        Goods.Items(0).Selected = True
+        Answer(Of TradeUI.GoodPersonalView)(Sub(Dlg)
+                                                Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSPersonal"), LoggedIn.GetObjectUIOtemp("O00014011").Row)
+                                                Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                            End Sub)
+        MenuItem(Goods, "Atsakingas darbuotojas").PerformClick()
+        Assert.Equal("Atsakingas darbuotojas(...)", MenuItem(Goods, "Atsakingas darbuotojas(...)").Text)
+        PressSave(View)
+        Dim Line As DataRow = Documents.GetBCObject(CStr(Sale("OIDR")), "").Ds.Tables("Sales").Rows(0)
+        Assert.Equal(1, CInt(Line("PersonalID")))
+        Dim Listed As String = Nothing
+        Answer(Of TradeUI.GoodBuyerContactPersonsView)(Sub(Dlg)
+                                                           Listed = Find(Of ListView)(Dlg, "lvwDetails").Items(0).Text
+                                                           Find(Of Button)(Dlg, "btnCancel").PerformClick()
+                                                           If Dlg.Visible Then Dlg.Close()
+                                                       End Sub)
+        Assert.Equal("-1", New NetHosting.WrapperSyroLix2008().DocumentUIO_Methods("ShowGoodBuyerContactPersons", Line("ID").ToString & "#O00001003"))
+        Assert.Equal("Naujas įrašas", Listed)
+    End Sub
+
+    ''' <summary>The report a print button shows, as text; its preview window is closed.</summary>
+    Private Shared Function Printed(ByVal Print As Button) As String
+        Print.PerformClick()
+        Dim Preview As ReportUI.rptReport = Application.OpenForms.OfType(Of ReportUI.rptReport).Last
+        Dim Text As String = Find(Of DataDynamics.ActiveReports.Viewer.Viewer)(Preview, "rptViewer").ReportViewer.Text
+        Preview.Close()
+        Return Text.Replace(",", ".")
+    End Function
+
+    <Fact>
+    Public Sub J102_ResourceRestsAndMovementAreShownAndPrinted()
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
+        Try
+            Dim View As Control = Open(ClickMenu(Groups, Nothing, "Išteklių apskaita"))
+            Assert.Equal("frmBuildingObjects", View.GetType.Name)
+            Dim Tabs As TabControl = Find(Of TabControl)(View, "Tabs")
+            Dim Rests As ListView = Find(Of ListView)(View, "lvwRest")
+            Tabs.SelectedTab = CType(Rests.Parent, TabPage)
+            Find(Of DateTimePicker)(View, "DTPRest").Value = Date.Today.AddDays(-1)
+            Find(Of Button)(View, "btnRestFill").PerformClick()
+            Assert.Equal({"Centrinis sandėlis", "Kava", "kg", "6.00", "8", "2", "48"}, From Cell As ListViewItem.ListViewSubItem In Rests.Items(0).SubItems Select Cell.Text.Replace(",", "."))
+            Dim Report As String = Printed(Find(Of Button)(View, "btnRestPrint"))
+            Assert.Contains("Išteklių likučiai", Report)
+            Assert.Contains("Suma: 48.00", Report)
+            Dim Movement As ListView = Find(Of ListView)(View, "lvwMovement")
+            Tabs.SelectedTab = CType(Movement.Parent, TabPage)
+            Find(Of DateTimePicker)(View, "dtpDateSelect").Value = Date.Today.AddDays(-1)
+            Find(Of Button)(View, "btnMoveFill").PerformClick()
+            Dim Fields() As String = (From Column As ColumnHeader In Movement.Columns Select CStr(Column.Tag)).ToArray
+            Dim Row As ListViewItem = Movement.Items(0)
+            Assert.Equal({"Kava", Date.Today.AddDays(-10).ToString("yyyy-MM-dd"), "10", "2", "8"}, From f In {"Good", "Date", "Received", "Used", "Rest"} Select Row.SubItems(Array.IndexOf(Fields, f)).Text)
+            Assert.Equal({"60.00", "12.00", "48.00"}, From f In {"PurchaseSum", "TransferSum", "RestSum"} Select Movement.Items(Movement.Items.Count - 1).SubItems(Array.IndexOf(Fields, f)).Text.Replace(",", "."))
+            Assert.Contains("Judėjimo ataskaita", Printed(Find(Of Button)(View, "btnMovePrint")))
+            Dim Shown As BCSystem2007.BCMainUI.BCDeskTopEventArgs = Nothing
+            Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e
+            Row.Selected = True
+            AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+            MenuItem(Movement, "Parodyti pirkimo dokumentą").PerformClick()
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+            Assert.Equal("O10001001", Shown.OIDR)
+            DebtShown(CType(Shown.Form, Control))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
+    ''' <summary>J103 is blocked: without licence 0104 the overdue invoice reminders are no document type of the e-mail centre.</summary>
+    <Fact>
+    Public Sub J103_OverdueInvoiceRemindersStayBehindTheirLicence()
+        Assert.False(LoggedIn.CheckAuthorization("0104", "0000"))
+        Dim Center As Control = ClickMenu(Groups, Nothing, "Priminimai apie pradelstas sąskaitas")
+        Assert.Equal("O1000200", CallByName(Center, "ExtenderOID", CallType.Get))
+        Assert.DoesNotContain("O1000200", From Extender In DalriVan.BCCommonViews.GetBCCommonView("O0002700", "O0002700").RegisteredExtenders Select Extender.ExtenderOID)
+    End Sub
+
     <Fact>
     Public Sub J101_CommonAndOfferGroupsAreMadeViewedByFirmAndDeleted()
         Dim Common As Control = Open(ClickMenu(Groups, Nothing, "Nauja bendra grupė"))

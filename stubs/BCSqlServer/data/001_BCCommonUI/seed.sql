@@ -6,8 +6,9 @@ INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
 
 -- J16 a group of clients with one client, its address, contact and account; J20 banks.
 INSERT INTO [Firms] ([ID], [ParentID], [GroupFlag], [Name], [Active]) VALUES (2, NULL, 1, 'Klientai', 1);
-INSERT INTO [Firms] ([ID], [ParentID], [GroupFlag], [Name], [Code], [VATCode], [Street], [NameRegion], [Tel], [Active])
-VALUES (3, 2, 0, 'UAB "Klientas"', '300000002', 'LT100000000022', 'Laisvės al. 10', 'Kaunas', '+370 37 200 000', 1);
+-- (J21: the e-mail centre sends the client's documents to its e-mail.)
+INSERT INTO [Firms] ([ID], [ParentID], [GroupFlag], [Name], [Code], [VATCode], [Street], [NameRegion], [Tel], [email], [Active])
+VALUES (3, 2, 0, 'UAB "Klientas"', '300000002', 'LT100000000022', 'Laisvės al. 10', 'Kaunas', '+370 37 200 000', 'aktai@klientas.lt', 1);
 INSERT INTO [Banks] ([ID], [Name], [Code], [SWIFT], [Country], [City], [Active]) VALUES
   (1, 'AB SEB bankas', '70440', 'CBVILT2X', 'Lietuva', 'Vilnius', 1), (2, 'Swedbank, AB', '73000', 'HABALT22', 'Lietuva', 'Vilnius', 1),
   (3, 'Senasis bankas', '99999', NULL, 'Lietuva', 'Vilnius', 0);
@@ -48,6 +49,7 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
 
 -- J25 reference kinds (object headers, the catalogue's list) and their rows.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001600', 'Žinynai', 'BC_ReferenceKinds'),
+  ('O0001601', 'Destinacijos', 'BRDestinations'),
   ('O0001605', 'Sandėliai', 'Locations'), ('O0001606', 'Matavimo vienetai', 'Measures'),
   ('O0001615', 'Papildomos paskirtys', 'AdditionalDestinations'), ('O0001623', 'Pareigos', 'PersonalTitles'),
   ('O0001629', 'PVM tarifai', 'VATTariffs'), ('O0001632', 'Pakuočių kategorijos', 'GoodPackCategories'),

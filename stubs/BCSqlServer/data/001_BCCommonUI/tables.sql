@@ -33,6 +33,8 @@ CREATE TABLE [Banks] ([ID] INTEGER PRIMARY KEY, [Name] nvarchar(200) COLLATE NOC
 -- References catalogue (DO0001600_GetBCObjectList); Settings may hold ReadOnly / GroupsDisabled.
 CREATE TABLE [BC_ReferenceKinds] ([OID] nvarchar(8) NOT NULL PRIMARY KEY, [Name] nvarchar(100), [Settings] nvarchar(100),
   [SortOrder] int);
+CREATE TABLE [BRDestinations] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
+  [Name] nvarchar(100) COLLATE NOCASE);
 CREATE TABLE [Locations] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
 CREATE TABLE [Measures] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),

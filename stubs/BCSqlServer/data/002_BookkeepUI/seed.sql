@@ -69,3 +69,27 @@ INSERT INTO [BROperDebtAdjustmentGroupAccountSettings] ([BROperDebtAdjustmentGro
   (1, '2410', 1), (1, '4430', 0);
 INSERT INTO [BROperDebtAdjustments] ([ID], [BROperDebtAdjustmentGroupID], [Date], [Serija], [Number], [AutoNumber], [ClientOIDR]) VALUES
   (1, 1, '2026-10-31 00:00:00', 'SA', 'SA-001', 1, 'O00001003');
+
+-- J41 the journals (BCReport3 reports of the bookkeeping, FOID O0200500, opened by their ReportType), one of each kind.
+INSERT INTO [Reports3] ([ID], [ParentID], [GroupFlag], [GUID], [Name], [FOID], [ReportType], [FontName], [FontSize],
+  [RowNumbers], [RowNumberWidth], [RowNumbersByGroups], [OnlyGroupingRows], [OnlyTotalRow], [GroupMode], [TopMargin],
+  [LeftMargin], [RightMargin], [BottomMargin], [PageNumbering], [UserSignature], [CreationDateTime], [GridLinesVer],
+  [GridLinesHor], [ReportFooter], [CheckUserPermissions], [PrintSettings]) VALUES
+  (101, 0, 0, 'C0A80041-0000-4000-8000-000000000001', 'Didžioji knyga', 'O0200500', 'MainJournalUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0),
+  (102, 0, 0, 'C0A80041-0000-4000-8000-000000000002', 'Finansinių operacijų žurnalas', 'O0200500', 'BROperLedgerUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0),
+  (103, 0, 0, 'C0A80041-0000-4000-8000-000000000003', 'Sąskaitos apyvartos žurnalas', 'O0200500', 'AccountTurnOverLedgerUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0),
+  (104, 0, 0, 'C0A80041-0000-4000-8000-000000000004', 'Kasos knyga', 'O0200500', 'CashJournalUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0),
+  (105, 0, 0, 'C0A80041-0000-4000-8000-000000000005', 'Pardavimų ir apmokėjimų žurnalas', 'O0200500', 'SaleAndPaymentsJournalUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0),
+  (106, 0, 0, 'C0A80041-0000-4000-8000-000000000006', 'Pirkimų ir mokėjimų žurnalas', 'O0200500', 'PurchaseAndPaymentJournalUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0);
+-- J41 a purchase of goods from the same firm (it also supplies), on the suppliers' account, for the purchases journal.
+INSERT INTO [BRAccountPlan] ([ID], [ParentID], [GroupFlag], [Account], [Name], [Type], [BRAPropertyID]) VALUES
+  (13, 1, 1, '20', 'Atsargos', 'D', NULL), (14, 13, 0, '2010', 'Prekės', 'D', NULL);
+INSERT INTO [BROper] ([ID], [GUID], [LockGUID], [BROperGroupID], [FOIDR], [DateD], [Serija], [Number], [AutoNumber], [Comment],
+  [VATRegisterIndication], [CreatedByUserName], [CreatedByUserOIDR], [CreationDate]) VALUES
+  (4, 'C0000000-0000-0000-0000-000000000004', 'D0000000-0000-0000-0000-000000000004', 3, 'O0201500', '2026-11-20 00:00:00', '', 'T-0001', 0,
+   'Prekių pirkimas', 0, 'sa', 'O00014011', '2026-11-20 09:00:00');
+INSERT INTO [BR] ([ID], [GUID], [BROperGUID], [DateD], [AccountD], [AccountC], [SumA], [Info], [RestoringSign], [TradeOperationType],
+  [VATTariff], [VATReversed], [VATIndication], [VATFlag], [BRTemplateAccID], [BRTemplateOIDR]) VALUES
+  (4, 'E0000000-0000-0000-0000-000000000004', 'C0000000-0000-0000-0000-000000000004', '2026-11-20 00:00:00', '2010', '4430', 200, '', 1, 0, 0, 0, 0, 0, NULL, NULL);
+INSERT INTO [BRProperties] ([BRGUID], [FOIDR], [ShowString], [Sign]) VALUES
+  ('E0000000-0000-0000-0000-000000000004', 'O00001003', 'UAB "Klientas"', -1);

@@ -15,11 +15,12 @@ CREATE TABLE [ContractStatuses] ([ID] INTEGER PRIMARY KEY, [ContractGUID] unique
 CREATE TABLE [ContractStatusTypes] ([ID] int, [Name] nvarchar(100));
 CREATE TABLE [ContractExecutionPlans] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [Name] nvarchar(200), [Description] nvarchar(500),
   [PlanDateFrom] datetime, [PlanDateTo] datetime, [FactDateFrom] datetime, [FactDateTo] datetime, [UserID] int);
-CREATE TABLE [ContractPaymentPlans] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [PaymentDate] datetime,
+CREATE TABLE [ContractPaymentPlans] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [ContractGUID] uniqueidentifier, [PaymentDate] datetime,
   [PaymentSum] decimal(18,2), [CurrencyID] int, [PaymentDescription] nvarchar(500));
 CREATE TABLE [ContractDiscounts] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [DiscountTypeID] int,
   [DiscountValue] decimal(18,4), [DiscountDescription] nvarchar(500));
-CREATE TABLE [ContractImages] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [Name] nvarchar(260), [Description] nvarchar(500), [Image] image);
+CREATE TABLE [ContractImages] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [Name] nvarchar(260), [Description] nvarchar(500), [Content] image);
 CREATE TABLE [ContractDocuments] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [OIDR] nvarchar(30), [Date] datetime, [DocGroupName] nvarchar(100));
+-- The contract's texts are documents (ExportDocuments, FOIDR = the contract); TextDocuments only gives the save of that depended source its table.
 CREATE TABLE [TextDocuments] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [Name] nvarchar(200), [CreateDate] datetime, [Creator] nvarchar(100),
   [UpdateDate] datetime, [Editor] nvarchar(100), [TemplateID] int, [Content] image);

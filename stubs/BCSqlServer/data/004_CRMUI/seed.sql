@@ -1,4 +1,4 @@
--- Stand-in data (BCSqlServer): CRMUI's object headers, a project with a contact and a task type with two states.
+-- Stand-in data (BCSqlServer): CRMUI's object headers, a project with a contact and its open task, and a task type with two states.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O3000100', 'Kontaktai', 'CRMContacts'),
   ('O3000204', 'Projektai', 'CRMProjects'), ('O3000201', 'Kontaktų šaltiniai', 'CRMContactSources'),
   ('O3000203', 'Atmetimo priežastys', 'CRMRejectTypes'), ('O3000300', 'Kontaktų tipai', 'CRMContactTypes'),
@@ -11,3 +11,7 @@ INSERT INTO [CRMContactTypes] ([ID], [OType], [Code], [Name], [ProjectID]) VALUE
 INSERT INTO [CRMContactStatusTypes] ([TaskTypeID], [Code], [Name], [StandardStatusTypeID]) VALUES (1, '1', 'Naujas', 1), (1, '2', 'Baigtas', 3);
 INSERT INTO [CRMContactSources] ([ID], [Code], [Name]) VALUES (1, 'WEB', 'Internetas');
 INSERT INTO [CRMRejectTypes] ([ID], [Code], [Name]) VALUES (1, 'KAINA', 'Per didelė kaina');
+INSERT INTO [CRMContactTasks] ([ID], [GUID], [ContactID], [TaskTypeID], [Description], [PlanDate], [ManagerID], [TargetManagerID], [UserRead], [Date]) VALUES
+  (1, 'A0000000-0000-0000-0000-000000000001', 1, 1, 'Paskambinti dėl pasiūlymo', '2026-02-05 10:00:00', 1, 1, '_sa_', '2026-02-01 10:00:00');
+INSERT INTO [CRMContactTaskStatuses] ([TaskGUID], [StatusTypeID], [Date], [Description], [TargetManagerID]) VALUES
+  ('A0000000-0000-0000-0000-000000000001', 1, '2026-02-01 10:00:00', 'Užregistruota', 1), ('A0000000-0000-0000-0000-000000000001', 2, NULL, '', 1);

@@ -1,6 +1,6 @@
--- Stand-in data (BCSqlServer): CRMUI's tables (projects, contacts, task types and their states, tasks).
+-- Stand-in data (BCSqlServer): CRMUI's tables (projects, contacts, task types and their states, tasks with their states and supervisors).
 CREATE TABLE [CRMProjects] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0, [Code] nvarchar(20),
-  [Name] nvarchar(200) COLLATE NOCASE, [AutoFillFirmData] bit DEFAULT 1, [ContactSourceID] int, [FirmID] int);
+  [Name] nvarchar(200) COLLATE NOCASE, [AutoFillFirmData] bit DEFAULT 1, [ContactSourceID] int, [FirmID] int, [DocumentTemplateID] int);
 CREATE TABLE [CRMContacts] ([ID] INTEGER PRIMARY KEY, [ProjectID] int, [Number] nvarchar(20), [Date] datetime, [OType] nvarchar(50),
   [ContactSourceID] int, [Rejected] bit DEFAULT 0, [RejectTypeID] int, [Result] nvarchar(500), [FirmID] int, [ClientAddress] nvarchar(300),
   [ClientAddressID] int, [ClientContactPerson] nvarchar(200), [ClientContactPersonID] int, [ContractID] int, [Information] ntext,
@@ -12,8 +12,10 @@ CREATE TABLE [CRMContactStatusTypes] ([ID] INTEGER PRIMARY KEY, [TaskTypeID] int
 CREATE TABLE [CRMStandardStatusTypes] ([ID] INTEGER PRIMARY KEY, [Code] nvarchar(20), [Name] nvarchar(100));
 CREATE TABLE [CRMContactTasks] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [ContactID] int, [TaskTypeID] int, [Description] ntext,
   [PlanDate] datetime, [Priority] int DEFAULT 2, [ManagerID] int, [TargetManagerID] int, [Completed] bit DEFAULT 0, [UserRead] bit DEFAULT 0,
-  [LinkedTaskID] int, [Date] datetime);
-CREATE TABLE [CRMContactTaskStatuses] ([ID] INTEGER PRIMARY KEY, [TaskID] int, [StatusTypeID] int, [Date] datetime, [Comment] nvarchar(500));
-CREATE TABLE [CRMImages] ([ID] INTEGER PRIMARY KEY, [ContactID] int, [Name] nvarchar(260), [Description] nvarchar(500), [Image] image);
+  [LinkedTaskID] int, [Date] datetime, [CompleteDate] datetime);
+CREATE TABLE [CRMContactTaskStatuses] ([ID] INTEGER PRIMARY KEY, [TaskGUID] uniqueidentifier, [StatusTypeID] int, [Date] datetime,
+  [Description] nvarchar(500), [TargetManagerID] int);
+CREATE TABLE [CRMSupervisors] ([ID] INTEGER PRIMARY KEY, [CRMContactTaskGUID] uniqueidentifier, [ManagerID] int);
+CREATE TABLE [CRMImages] ([ID] INTEGER PRIMARY KEY, [CRMContactID] int, [Name] nvarchar(260), [Description] nvarchar(500), [Content] image);
 CREATE TABLE [CRMContactSources] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0, [Code] nvarchar(20), [Name] nvarchar(200) COLLATE NOCASE);
 CREATE TABLE [CRMRejectTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] bit DEFAULT 0, [Code] nvarchar(20), [Name] nvarchar(200) COLLATE NOCASE);

@@ -7,7 +7,7 @@ CREATE TABLE [Reports3] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [Gr
   [TopMargin] float, [LeftMargin] float, [RightMargin] float, [BottomMargin] float, [PageNumbering] int,
   [UserSignature] int, [CreationDateTime] int, [GridLinesVer] int, [GridLinesHor] int, [ReportFooter] nvarchar(500),
   [CheckUserPermissions] int, [WordTemplate] nvarchar(500), [PrintSettings] int, [DocumentExportTemplateOIDR] nvarchar(50),
-  [ActionsFOID] nvarchar(8), [ActionsMethod] nvarchar(128));
+  [ActionsFOID] nvarchar(8), [ActionsMethod] nvarchar(128), [TemplateName] nvarchar(200), [BaseClass] nvarchar(128));
 
 CREATE TABLE [ReportColumns3] ([GUID] uniqueidentifier NOT NULL PRIMARY KEY, [ReportGUID] uniqueidentifier NOT NULL,
   [Position] int, [Name] nvarchar(128), [Caption] nvarchar(200), [Caption_ru] nvarchar(200), [Width] float,

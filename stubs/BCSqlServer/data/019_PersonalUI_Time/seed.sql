@@ -79,9 +79,12 @@ INSERT INTO [PersonalStaff] ([ID], [GUID], [ParentID], [GroupFlag], [OType], [Na
   [OriginalID]) VALUES
   (1, '71900000-0000-0000-0000-000000000001', 0, 1, 'Department', 'Administracija', NULL, 0, 1, 1),
   (2, '71900000-0000-0000-0000-000000000002', 1, 1, 'TitleBoss', 'Direktorius', 1, 3000, NULL, 2),
-  (3, '71900000-0000-0000-0000-000000000003', 2, 0, 'Title', 'Buhalteris', 2, 1800, NULL, 3);
+  (3, '71900000-0000-0000-0000-000000000003', 2, 0, 'Title', 'Buhalteris', 2, 1800, NULL, 3),
+  (4, '71900000-0000-0000-0000-000000000004', 0, 1, 'Group', 'Ūkio dalis', NULL, 0, NULL, 4),
+  (5, '71900000-0000-0000-0000-000000000005', 4, 1, 'TitleBoss', 'Ūkvedys', 1, 1500, NULL, 5),
+  (6, '71900000-0000-0000-0000-000000000006', 5, 0, 'Title', 'Vairuotojas', 2, 1200, NULL, 6);
 INSERT INTO [PersonalStaffUsers] ([ID], [UserID], [PersonalStaffOriginalID], [DateFrom], [PersonalContractID]) VALUES
-  (1, 704, 3, '2023-01-02 00:00:00', 2);
+  (1, 704, 3, '2023-01-02 00:00:00', 2), (2, 703, 6, '2015-01-05 00:00:00', NULL);
 
 WITH RECURSIVE d(x) AS (SELECT '2015-01-01' UNION ALL SELECT date(x, '+1 day') FROM d WHERE x < '2035-12-31')
 INSERT INTO [PersonalCalendarDays] ([DateD]) SELECT x || ' 00:00:00' FROM d;

@@ -24,7 +24,7 @@ INSERT INTO [RenterDiscounts] ([ID], [ParentID], [GroupFlag], [Name], [Percent])
 -- Goods the tax types sell (BCCommonUI's table; group 1 "Prekės").
 INSERT INTO [Goods] ([ID], [ParentID], [GroupFlag], [Code], [Name], [Active], [MeasureID], [CurrencyID], [Price], [VAT], [WithRest], [AmountPrecision]) VALUES
   (2001, 1, 0, 'NUOMA', 'Patalpų nuoma', 1, 1, 1, 0, 21, 0, 2), (2002, 1, 0, 'ELEKTRA', 'Elektros energija', 1, 1, 1, 0, 21, 0, 0),
-  (2003, 1, 0, 'SIUK', 'Šiukšlių išvežimas', 1, 1, 1, 0, 21, 0, 2);
+  (2003, 1, 0, 'SIUK', 'Šiukšlių išvežimas', 1, 1, 1, 0, 21, 0, 2), (2004, 1, 0, 'DELSP', 'Delspinigiai', 1, 1, 1, 0, 0, 0, 2);
 INSERT INTO [RenterTaxTypes] ([ID], [ParentID], [GroupFlag], [Name], [PeriodicityByMonth], [InputType], [GoodId], [MeasureId], [MunicipalityID]) VALUES
   (1, 0, 1, 'Komunaliniai mokesčiai', 1, 1, NULL, NULL, NULL), (2, 1, 0, 'Nuoma', 1, 1, 2001, 1, 1), (3, 1, 0, 'Elektra', 1, 0, 2002, 1, 1),
   (4, 1, 0, 'Šiukšlių išvežimas', 1, 1, 2003, 1, 1);
@@ -53,3 +53,17 @@ INSERT INTO [RenterTaxValues] ([RenterAreaTaxID], [RenterClientID], [DateFrom], 
 -- The calculation settings (frmSettings): goods group for new tax types, TradeUI's sales group for the invoices.
 INSERT INTO [BC_GlobalSettings] ([Section], [Key], [Value]) VALUES ('RenterTaxCalculation', 'GoodGroup', 'O00002001'),
   ('RenterTaxCalculation', 'DocumentGroup', 'O10002003');
+
+-- The first client's August 2024 rent invoice (TradeUI's sales group), due 2024-09-15, of which 100 was paid on 2024-10-15.
+INSERT INTO [Documents] ([ID], [GUID], [DocumentGroupID], [OType], [DocumentTypeCode], [Date], [PayDate], [ManagerID], [AddresseeOIDR],
+  [CurrencyID], [VATFactor], [Serija], [Number], [Info], [RestoringSign], [CreatedByUserName]) VALUES
+  (101, '5B1A3C10-0000-4000-8000-000000001201', 3, 'SALE', 'SALE', '2024-09-01 00:00:00', '2024-09-15 00:00:00', 1, 'O00001002001', 1, 0,
+  'BND', 'PR-0101', '', 1, 'sa');
+INSERT INTO [Sales] ([ID], [GUID], [DocumentGUID], [GoodID], [MeasureID], [Amount], [AmountMeasure], [AmountFlag], [Price], [VATFactor], [VATFlag], [SumA])
+  VALUES (101, '5B1A3C10-0000-4000-8000-000000001211', '5B1A3C10-0000-4000-8000-000000001201', 2001, 1, 50, 50, 0, 5, 0, 0, 250);
+INSERT INTO [RenterTaxValues] ([RenterAreaTaxID], [RenterClientID], [DateFrom], [DateTo], [Tariff], [Value], [SumA], [CreateDate], [CreatedByUser],
+  [DocumentGUID]) VALUES (1, 3, '2024-08-01', '2024-08-31', 5, 50, 250, '2024-09-01 10:00:00', 'Sistemos Administratorius',
+  '5B1A3C10-0000-4000-8000-000000001201');
+INSERT INTO [RenterExportedInvoices] ([ID], [DocumentGUID], [RenterClientId]) VALUES (1, '5B1A3C10-0000-4000-8000-000000001201', 3);
+INSERT INTO [RenterInvoicePayments] ([RenterExportedInvoiceID], [DatePayment], [Number], [SumCover], [Comment]) VALUES
+  (1, '2024-10-15 00:00:00', 'BANK-0015', 100, 'Dalinis apmokėjimas');

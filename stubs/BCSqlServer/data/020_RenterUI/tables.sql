@@ -59,9 +59,9 @@ CREATE TABLE [RenterAreaRegisteredPersons] ([ID] INTEGER PRIMARY KEY,
   [RenterAreaClientID] int NOT NULL REFERENCES [RenterAreaClients] ([ID]) ON DELETE CASCADE, [PersonID] int, [ValidFrom] datetime,
   [ValidTo] datetime, [IncludeInCount] int DEFAULT 1, [Note] nvarchar(500), [CreateDate] datetime, [UpdateDate] datetime,
   [UpdatedByUser] nvarchar(100));
--- Taxes of a premise (RenterAreaClientID: the client who pays it; RenterAddressTaxID: taken from the building's tax).
 -- Names offered for premises' tax groups (frmSettings' templates, frmTaxGroups' list).
 CREATE TABLE [RenterGroupTemplates] ([ID] INTEGER PRIMARY KEY, [Text] nvarchar(100));
+-- Taxes of a premise (RenterAreaClientID: the client who pays it; RenterAddressTaxID: taken from the building's tax).
 CREATE TABLE [RenterAreaTaxesGroups] ([ID] INTEGER PRIMARY KEY, [RenterObjectAddressAreaID] int NOT NULL, [Name] nvarchar(100),
   [TemplateOIDR] nvarchar(20));
 CREATE TABLE [RenterAreaTaxes] ([ID] INTEGER PRIMARY KEY,
@@ -80,6 +80,12 @@ CREATE TABLE [RenterTaxValues] ([ID] INTEGER PRIMARY KEY,
 -- Invoices made from calculated taxes (frmGenerateInvoices, saved with the sale document) and their export marks.
 CREATE TABLE [RenterExportedInvoices] ([ID] INTEGER PRIMARY KEY, [DocumentGUID] uniqueidentifier, [RenterClientId] int,
   [MunicipalityID] int, [ExportDate] datetime);
+-- Payments (bank operations) that covered an invoice (frmShowPayments; the fines run between them).
+CREATE TABLE [RenterInvoicePayments] ([ID] INTEGER PRIMARY KEY, [RenterExportedInvoiceID] int NOT NULL, [DatePayment] datetime,
+  [Number] nvarchar(50), [SumCover] decimal(18,2), [Comment] nvarchar(500));
+-- Fine documents (TradeUI sale documents, frmGenerateFineDocuments): which invoice's fine period each one charges.
+CREATE TABLE [DocumentFines] ([ID] INTEGER PRIMARY KEY, [DocumentGUID] uniqueidentifier, [FineDocumentGUID] uniqueidentifier,
+  [DateFrom] datetime, [DateTo] datetime);
 -- A client's attached files.
 CREATE TABLE [RenterClientAttachments] ([ID] INTEGER PRIMARY KEY,
   [RenterClientID] int NOT NULL REFERENCES [RenterClients] ([ID]) ON DELETE CASCADE, [Name] nvarchar(200), [Note] nvarchar(500),
@@ -102,3 +108,15 @@ FROM [RenterAreaTaxes] t JOIN [RenterAreaClients] ac ON ac.[ID] = t.[RenterAreaC
   LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = c.[ClientOIDR] JOIN [RenterTaxTypes] tt ON tt.[ID] = t.[RenterTaxTypeID]
   JOIN [RenterObjectAddressAreas] a ON a.[ID] = t.[RenterAddressAreaID] JOIN [RenterObjectAddress] b ON b.[ID] = a.[RenterObjectAddressID]
   LEFT JOIN [RenterStreets] s ON s.[ID] = b.[StreetID];
+
+-- The action centre's log (frmHistoryCenter): a client card edited (Flag 1) or deleted (Flag 0, Action 0), kept by triggers.
+CREATE TABLE [RenterHistory] ([ID] INTEGER PRIMARY KEY, [RenterClientID] int, [ActionDate] datetime, [Action] int, [Flag] int,
+  [UserName] nvarchar(100), [Name] nvarchar(200), [Note] nvarchar(1000), [CardName] nvarchar(200), [CardAction] int);
+CREATE TRIGGER [RenterClients_Edited] AFTER UPDATE ON [RenterClients] WHEN NEW.[GroupFlag] = 0
+BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note], [CardName], [CardAction])
+  SELECT NEW.[ID], datetime('now', 'localtime'), 1, 1, ifnull(NEW.[UpdatedByUser], NEW.[CreatedByUser]), ifnull(f.[Name], NEW.[Name]),
+    NEW.[Note], ifnull(f.[Name], NEW.[Name]), 1 FROM (SELECT 1) LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = NEW.[ClientOIDR]; END;
+CREATE TRIGGER [RenterClients_Deleted] AFTER DELETE ON [RenterClients] WHEN OLD.[GroupFlag] = 0
+BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note], [CardName], [CardAction])
+  SELECT OLD.[ID], datetime('now', 'localtime'), 0, 0, ifnull(OLD.[UpdatedByUser], OLD.[CreatedByUser]), ifnull(f.[Name], OLD.[Name]),
+    OLD.[Note], ifnull(f.[Name], OLD.[Name]), 0 FROM (SELECT 1) LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = OLD.[ClientOIDR]; END;

@@ -44,6 +44,14 @@ INSERT INTO [Purchases] ([ID], [GUID], [DocumentGUID], [GoodID], [MeasureID], [M
 INSERT INTO [Sales] ([ID], [GUID], [DocumentGUID], [GoodID], [MeasureID], [MeasureCode], [Amount], [AmountMeasure],
   [AmountFlag], [Price], [DiscountFactor], [VATFactor], [VATFlag], [SumA], [LocationID], [PurchaseID]) VALUES
   (1, '5B1A3C10-0000-4000-8000-000000000201', '5B1A3C10-0000-4000-8000-000000000002', 2, 2, 'kg', 2, 2, 1, 10, 0, 21, 1, 20, 1, 1);
+-- J99 a consultation sold to UAB "Klientas" three days ago (its line gets a responsible person and buyer contacts).
+INSERT INTO [Documents] ([ID], [GUID], [DocumentGroupID], [OType], [DocumentTypeCode], [Date], [PayDate], [ManagerID],
+  [AddresseeOIDR], [CurrencyID], [VATFactor], [Serija], [Number], [AutoNumber], [Info], [RestoringSign], [CreatedByUserName])
+VALUES (3, '5B1A3C10-0000-4000-8000-000000000003', 3, 'SALE', 'SALE', date('now', '-3 days') || ' 00:00:00',
+  date('now', '-3 days') || ' 00:00:00', 1, 'O00001003', 1, 21, 'BND', 'PR-0002', 2, 'Konsultacijos pardavimas', 1, 'sa');
+INSERT INTO [Sales] ([ID], [GUID], [DocumentGUID], [GoodID], [MeasureID], [MeasureCode], [Amount], [AmountMeasure],
+  [AmountFlag], [Price], [DiscountFactor], [VATFactor], [VATFlag], [SumA], [LocationID]) VALUES
+  (2, '5B1A3C10-0000-4000-8000-000000000202', '5B1A3C10-0000-4000-8000-000000000003', 3, 3, 'val', 2, 2, 0, 50, 0, 21, 1, 100, 1);
 INSERT INTO [DocumentPropertyItems] ([GUID], [DocumentGUID], [DocumentPropertyID], [Info]) VALUES
   ('5B1A3C10-0000-4000-8000-000000000301', '5B1A3C10-0000-4000-8000-000000000002', 1, 'Pristatoma per 3 d.d.');
 

@@ -1,4 +1,6 @@
--- Stand-in procedure (BCSqlServer): a contract's texts (TextDocuments, a depended source of ContractUIO.Read), without their content.
+-- Stand-in procedure (BCSqlServer): a contract's texts (a depended source "TextDocuments" of ContractUIO.Read, the content tab): the
+-- documents (O0005000) made for the contract (FOIDR), without their content.
 -- params: @OIDR
-SELECT s.[ID], s.[ContractGUID], s.[Name], s.[CreateDate], s.[Creator], s.[UpdateDate], s.[Editor], s.[TemplateID]
-FROM [TextDocuments] s JOIN [Contracts] c ON c.[GUID] = s.[ContractGUID] WHERE c.[ID] = CAST(substr(@OIDR, 9) AS INTEGER) ORDER BY s.[ID];
+SELECT e.[ID], c.[GUID] AS [ContractGUID], 'O0005000' || e.[ID] AS [OIDR], e.[Name], e.[TYPE] AS [Type], e.[CreationDate] AS [CreateDate],
+  e.[CreatedByUser] AS [Creator], e.[UpdateDate], e.[UpdatedByUser] AS [Editor]
+FROM [ExportDocuments] e JOIN [Contracts] c ON 'O3010100' || c.[ID] = e.[FOIDR] WHERE c.[ID] = CAST(substr(@OIDR, 9) AS INTEGER) AND e.[GroupFlag] = 0 ORDER BY e.[ID];

@@ -1,3 +1,13 @@
--- Stand-in procedure (BCSqlServer): ContractView's GetContractDocumentDetails; trade documents and payments are not linked to contracts here: no rows.
+-- Stand-in procedure (BCSqlServer): the trade documents linked to a contract (ContractView's documents tab): sums with VAT from
+-- their lines; no payments are kept here, so the debt is the sum.
 -- params: @OIDR
-SELECT CAST(NULL AS nvarchar(30)) AS [OIDR], CAST(NULL AS nvarchar(30)) AS [OType], CAST(NULL AS nvarchar(200)) AS [Preview], CAST(NULL AS nvarchar(100)) AS [DocGroupName], CAST(NULL AS decimal) AS [DocumentSum], CAST(NULL AS decimal) AS [DocumentDebt], CAST(NULL AS int) AS [LinkID], CAST(NULL AS datetime) AS [Date] WHERE 0;
+SELECT d.[ID], l.[OIDR], d.[OType], trim(ifnull(d.[Serija], '') || ' ' || ifnull(d.[Number], '')) AS [Preview], ifnull(g.[Name], '') AS [DocGroupName],
+  d.[Date], ifnull(f.[Name], '') AS [FirmName], ifnull(s.[DocumentSum], 0) AS [DocumentSum], ifnull(s.[DocumentVAT], 0) AS [DocumentVAT],
+  ifnull(s.[DocumentSum], 0) AS [DocumentDebt], l.[ID] AS [LinkID], d.[DocumentGroupID] AS [GroupID]
+FROM [ContractDocuments] l JOIN [Contracts] c ON c.[GUID] = l.[ContractGUID] JOIN [Documents] d ON 'O1000100' || d.[ID] = l.[OIDR]
+  LEFT JOIN [DocumentGroups] g ON g.[ID] = d.[DocumentGroupID] LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = d.[AddresseeOIDR]
+  LEFT JOIN (SELECT [DocumentGUID], round(sum([SumA] * (1 + ifnull([VATFactor], 0) / 100.0)), 2) AS [DocumentSum],
+               round(sum([SumA] * ifnull([VATFactor], 0) / 100.0), 2) AS [DocumentVAT]
+             FROM (SELECT [DocumentGUID], [SumA], [VATFactor] FROM [Purchases] UNION ALL SELECT [DocumentGUID], [SumA], [VATFactor] FROM [Sales])
+             GROUP BY [DocumentGUID]) s ON s.[DocumentGUID] = d.[GUID]
+WHERE c.[ID] = CAST(substr(@OIDR, 9) AS INTEGER) ORDER BY d.[Date], l.[ID];

@@ -1,3 +1,3 @@
 -- Stand-in procedure (BCSqlServer): a contact's attachments (ContactView), by the contact's ID.
 -- params: @ContactID
-SELECT i.[ID], i.[ContactID], i.[Name], i.[Description] FROM [CRMImages] i WHERE i.[ContactID] = CAST(@ContactID AS INTEGER) ORDER BY i.[ID];
+SELECT i.[ID], i.[CRMContactID], i.[Name], i.[Description] FROM [CRMImages] i WHERE i.[CRMContactID] = CAST(@ContactID AS INTEGER) ORDER BY i.[ID];

@@ -1,7 +1,7 @@
 -- Stand-in procedure (BCSqlServer): a contact's tasks (ContactView task lists), with type, last state and managers' names.
 -- params: @OIDR
 SELECT t.*, 'O3000400' || t.[ID] AS [OIDR], 'Contact' AS [OType], ty.[Name] AS [TaskTypeName],
-  (SELECT s.[Name] FROM [CRMContactTaskStatuses] ts JOIN [CRMContactStatusTypes] s ON s.[ID] = ts.[StatusTypeID] WHERE ts.[TaskID] = t.[ID] ORDER BY ts.[Date] DESC LIMIT 1) AS [StatusTypeName],
+  (SELECT s.[Name] FROM [CRMContactTaskStatuses] ts JOIN [CRMContactStatusTypes] s ON s.[ID] = ts.[StatusTypeID] WHERE ts.[TaskGUID] = t.[GUID] AND ts.[Date] IS NOT NULL ORDER BY ts.[Date] DESC LIMIT 1) AS [StatusTypeName],
   m.[Name] AS [ManagerName], tm.[Name] AS [TargetManagerName]
 FROM [CRMContactTasks] t LEFT JOIN [CRMContactTypes] ty ON ty.[ID] = t.[TaskTypeID] LEFT JOIN [Users] m ON m.[ID] = t.[ManagerID]
   LEFT JOIN [Users] tm ON tm.[ID] = t.[TargetManagerID]

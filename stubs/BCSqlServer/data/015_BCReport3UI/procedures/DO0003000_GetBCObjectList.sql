@@ -1,6 +1,7 @@
 -- Stand-in procedure (BCSqlServer): the report catalogue (O0003000). BCReport3UIO sends '', user, the catalogue's
--- Settings (the owner module's OID) for the top level, or the group's OIDR, user, '' for a group's children.
--- params: @ParentOIDR, @UserName, @FOID
+-- Settings (the owner module's OID) for the top level, or the group's OIDR, user, '' for a group's children; BookkeepUI's
+-- journals (CommonJournalUIO) add their base class.
+-- params: @ParentOIDR, @UserName, @FOID, @BaseClass
 SELECT r.[ID], 'O0003000' || r.[ID] AS [OIDR], r.[Name] AS [Preview], r.[GroupFlag], r.[ParentID], r.[FOID] AS [Settings],
   r.[FOID], r.[ReportType], r.[OType]
 FROM [Reports3] r

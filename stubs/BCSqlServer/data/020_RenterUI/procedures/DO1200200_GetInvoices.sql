@@ -1,11 +1,12 @@
 -- Stand-in procedure (BCSqlServer): the invoices made from calculated taxes (frmCalculateRent's invoices list): one row per
--- sale document of the period (dates in the client's short format, an empty To: open) with its client, payer, sum, the
--- taxes' period and names; filtered by tax, client and premise OIDR ('' = all) and by the clients' delivery (post, e-mail,
--- none; none ticked = all).
+-- sale document of the period (dates in the client's short format, an empty To: open) with its client, payer, sum, what
+-- its payments covered, the taxes' period and names; filtered by tax, client and premise OIDR ('' = all) and by the
+-- clients' delivery (post, e-mail, none; none ticked = all).
 -- params: @DateFrom, @DateTo, @TaxOIDR, @ClientOIDR, @AddressOIDR, @Reserved, @Reserved2, @ByPost, @ByEmail, @NotSent
 SELECT e.[ID], e.[RenterClientId] AS [RenterClientID], 'O1200100' || c.[ID] AS [ClientOIDR], ifnull(c.[PayerOIDR], c.[ClientOIDR]) AS [PayerOIDR],
   c.[ClientInternalCode], ifnull(f.[Name], c.[Name]) AS [ClientName], ifnull(pf.[Name], f.[Name]) AS [PayerName], c.[InvoiceDeliveryType],
-  (SELECT sum(s.[Amount] * s.[Price]) FROM [Sales] s WHERE s.[DocumentGUID] = d.[GUID]) AS [SumA], 0 AS [SumCover],
+  (SELECT sum(s.[Amount] * s.[Price]) FROM [Sales] s WHERE s.[DocumentGUID] = d.[GUID]) AS [SumA], e.[ID] AS [InvoiceID],
+  (SELECT ifnull(sum(p.[SumCover]), 0) FROM [RenterInvoicePayments] p WHERE p.[RenterExportedInvoiceID] = e.[ID]) AS [SumCover],
   trim(ifnull(d.[Serija], '') || ' ' || ifnull(d.[Number], '')) AS [DocumentNumber], d.[Date] AS [DocumentDate], d.[PayDate] AS [PaymentTermin],
   'O1000100' || d.[ID] AS [DocumentOIDR], d.[GUID] AS [DocumentGUID],
   (SELECT group_concat(DISTINCT l.[TaxType]) FROM [RenterTaxValues] v JOIN [RenterTaxLines] l ON l.[RenterAreaTaxID] = v.[RenterAreaTaxID]

@@ -11,6 +11,11 @@ Public Class CommonTests
 
     Private ReadOnly UICulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
 
+    ''' <summary>An error painting a control meanwhile (Mono's text box) is printed; unhandled, Mono would close every window.</summary>
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(s, e) Console.WriteLine("UI EXCEPTION: " & e.Exception.Message)
+    End Sub
+
     ''' <summary>
     ''' The views run as on a Lithuanian desktop (UI culture lt-LT: the forms keep their built-in texts);
     ''' afterwards the test's forms are closed and the culture is restored.

@@ -163,6 +163,18 @@ Public Class ContractTests
     End Sub
 
     <Fact>
+    Public Sub J44_NewSaleOfTheContractIsLinkedToItWhenSaved()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101004"), Control))
+        PickRow = LoggedIn.GetObjectUIOtemp("O10002003", False).Row
+        Dim Sale As Control = Open(Desktop(Sub() Click(Find(Of ListView)(View, "lvwDocuments"), "mnuTradeDocNew")))
+        Find(Of Button)(Sale, "btnSave").Enabled = True
+        Find(Of Button)(Sale, "btnSave").PerformClick()
+        Application.DoEvents()
+        Assert.Single(LoggedIn.GetObjectUI("O3010100").Properties("GetContractDocumentDetails", "'O30101004'").Table.Rows)
+    End Sub
+
+    <Fact>
     Public Sub J45_ContractIsPrintedFromAWordTemplateAndListedInItsTexts()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
@@ -188,6 +200,8 @@ Public Class ContractTests
         Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(New IO.MemoryStream(CType(Saved.Row("ImageContent"), Byte())), False)
             Assert.Contains("Sutartis Nr. S-004", Doc.MainDocumentPart.Document.Body.InnerText)
         End Using
+        ' Closed here: the Word editor's finalizer would pump window messages after the display is gone.
+        Text.FindForm.Dispose()
         ' The contract's content tab lists it.
         View = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
         Assert.Equal(Saved.Row("Name"), Find(Of ListView)(View, "lvwContent").Items(0).Text)

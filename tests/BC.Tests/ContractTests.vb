@@ -106,7 +106,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J43_ContractCardSavesItsSubjectPlansStatusDiscountAndFile()
+    Public Sub J43_ContractCardSavesItsSubjectPlansStatusDiscountGoodAndFile()
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101001"), Control))
@@ -129,6 +129,12 @@ Public Class ContractTests
                                                      Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtDiscountValue").TextBox.Text = "5"
                                                  End Sub
         Click(Find(Of ListView)(View, "lvwDiscount"), "mnuDiscountNew")
+        Fill(GetType(ContractUI.GoodView)) = Sub(d)
+                                                 Find(Of BCViews.txtSelect)(d, "txtSGood").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00002002", False)
+                                                 Find(Of BCViews.txtSelect)(d, "txtSType").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00016111", False)
+                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtPrice").TextBox.Text = "9"
+                                             End Sub
+        Click(Find(Of ListView)(View, "lvwGoods"), "mnuGoodNew")
         Dim File As String = IO.Path.Combine(IO.Path.GetTempPath, "sutarties-priedas.txt")
         IO.File.WriteAllText(File, "Priedas")
         Fill(GetType(ContractUI.ExternalFileView)) = Sub(d)
@@ -145,6 +151,7 @@ Public Class ContractTests
         Assert.Equal("EUR", Saved.Ds.Tables("ContractPaymentPlans").Rows(0)("CurrencyCode"))
         Assert.Equal("Pasirašyta", Saved.Ds.Tables("ContractStatuses").Rows(0)("Comment"))
         Assert.Equal(5D, CDec(Saved.Ds.Tables("ContractDiscounts").Rows(0)("DiscountValue")))
+        Assert.Equal("2 1 9", String.Format("{0} {1} {2:0.##}", Saved.Ds.Tables("GoodPrices").Rows(0)("GoodID"), Saved.Ds.Tables("GoodPrices").Rows(0)("GoodPriceTypeID"), Saved.Ds.Tables("GoodPrices").Rows(0)("Price")))
         Assert.Equal("Priedas", Text.Encoding.UTF8.GetString(CType(Saved.Ds.Tables("ContractImages").Rows(0)("Content"), Byte())))
     End Sub
 

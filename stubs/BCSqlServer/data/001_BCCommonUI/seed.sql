@@ -49,7 +49,7 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
 
 -- J25 reference kinds (object headers, the catalogue's list) and their rows.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001600', 'Žinynai', 'BC_ReferenceKinds'),
-  ('O0001601', 'Destinacijos', 'BRDestinations'),
+  ('O0001601', 'Destinacijos', 'BRDestinations'), ('O0001611', 'Kainų tipai', 'GoodPriceTypes'),
   ('O0001605', 'Sandėliai', 'Locations'), ('O0001606', 'Matavimo vienetai', 'Measures'),
   ('O0001615', 'Papildomos paskirtys', 'AdditionalDestinations'), ('O0001623', 'Pareigos', 'PersonalTitles'),
   ('O0001629', 'PVM tarifai', 'VATTariffs'), ('O0001632', 'Pakuočių kategorijos', 'GoodPackCategories'),
@@ -111,3 +111,4 @@ INSERT INTO [BC_ServiceState] ([ID], [State]) VALUES (1, 1);
 -- J22 a template group for firms.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0005000', 'Dokumentai', 'ExportDocuments');
 INSERT INTO [ExportDocuments] ([ID], [ParentID], [GroupFlag], [Name], [TYPE], [FOID]) VALUES (1, 0, 1, 'Sutartys', 'TEMPL', 'O0000100');
+INSERT INTO [GoodPriceTypes] ([ID], [Code], [Name]) VALUES (1, 'SUT', 'Sutartinė kaina');

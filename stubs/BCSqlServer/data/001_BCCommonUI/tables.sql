@@ -90,7 +90,10 @@ CREATE TABLE [Goods] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [Group
 CREATE TABLE [GoodMeasures] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [MeasureID] int NOT NULL, [Price] decimal(18,6),
   [Scale] decimal(18,6) DEFAULT 1, [Scale2] decimal(18,6) DEFAULT 1);
 CREATE TABLE [GoodPrices] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [PriceTypeName] nvarchar(100), [CurrencyID] int,
-  [Price] decimal(18,6), [FirmID] int);
+  [Price] decimal(18,6), [FirmID] int, [ContractGUID] uniqueidentifier, [GoodPriceTypeID] int, [FCurrencyID] int, [WithRest] int,
+  [Code] nvarchar(50), [Description] nvarchar(200), [GUID] uniqueidentifier);
+CREATE TABLE [GoodPriceTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
+  [Name] nvarchar(100) COLLATE NOCASE);
 CREATE TABLE [GoodMinAmounts] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [MinAmount] decimal(18,6), [Location] nvarchar(100));
 CREATE TABLE [GoodPacks] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [GoodPackCategoryID] int, [GoodPackTypeID] int,
   [Weight] decimal(18,3), [ValidFrom] datetime, [ValidTo] datetime, [CreateDate] datetime);

@@ -58,10 +58,6 @@ Public Class BookkeepTests
         Application.DoEvents()
     End Sub
 
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
-        Return CType(Parent.Controls.Find(Name, True)(0), T)
-    End Function
-
     ''' <summary>The view's own Save button, pressed as the user does; no message box may come up meanwhile.</summary>
     Private Shared Sub PressSave(ByVal View As Control)
         Dim Count As Integer = Messages.Count

@@ -39,10 +39,6 @@ Public Class CRMTests
         Return View
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
-        Return CType(Parent.Controls.Find(Name, True)(0), T)
-    End Function
-
     Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
         Dim Until As Date = Now.AddSeconds(20)
         While Not Condition() AndAlso Now < Until
@@ -59,16 +55,6 @@ Public Class CRMTests
         WaitUntil(Function() Opened IsNot Nothing)
         RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
         Return Opened
-    End Function
-
-    Private Shared Function WordFile(ByVal Text As String) As Byte()
-        Using Stream As New IO.MemoryStream
-            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
-                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
-                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text)))))
-            End Using
-            Return Stream.ToArray
-        End Using
     End Function
 
     <Fact>

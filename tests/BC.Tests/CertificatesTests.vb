@@ -18,10 +18,6 @@ Public Class CertificatesTests
         Return View
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
-        Return CType(Parent.Controls.Find(Name, True)(0), T)
-    End Function
-
     Private Shared Function Texts(ByVal List As ListView) As String()
         Return (From Item As ListViewItem In List.Items Select Item.Text).ToArray
     End Function

@@ -294,17 +294,6 @@ Public Class CommonTests
         Assert.Empty(Messages)
     End Sub
 
-    ''' <summary>A Word file with one paragraph of text.</summary>
-    Private Shared Function WordFile(ByVal Text As String) As Byte()
-        Using Stream As New IO.MemoryStream
-            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
-                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
-                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text)))))
-            End Using
-            Return Stream.ToArray
-        End Using
-    End Function
-
     <Fact>
     Public Sub J22_DocumentIsMadeFromAWordTemplateAndSaved()
         Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")

@@ -52,16 +52,6 @@ Public Class ContractTests
         CType(List.ContextMenuStrip.Items.Find(Item, True)(0), ToolStripMenuItem).PerformClick()
     End Sub
 
-    Private Shared Function WordFile(ByVal Text As String) As Byte()
-        Using Stream As New IO.MemoryStream
-            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
-                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
-                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text)))))
-            End Using
-            Return Stream.ToArray
-        End Using
-    End Function
-
     Private Shared Function Texts(ByVal List As ListView) As String()
         Return (From i As ListViewItem In List.Items Where i.Tag IsNot Nothing Select i.SubItems(1).Text).ToArray
     End Function
@@ -80,10 +70,6 @@ Public Class ContractTests
         End While
         Application.DoEvents()
         Return View
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
-        Return CType(Parent.Controls.Find(Name, True)(0), T)
     End Function
 
     <Fact>

@@ -80,10 +80,6 @@ Public Class PersonalTimeTests
         Return View
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
-        Return CType(Parent.Controls.Find(Name, True)(0), T)
-    End Function
-
     ''' <summary>A menu item of a view (context menus are components, not controls).</summary>
     Private Shared Sub Click(ByVal View As Object, ByVal MenuItem As String)
         CType(View.GetType.GetProperty(MenuItem, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(View), ToolStripItem).PerformClick()

@@ -92,10 +92,6 @@ Public Class RenterTests
         Return View
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
-        Return CType(Parent.Controls.Find(Name, True)(0), T)
-    End Function
-
     ''' <summary>Presses a Save button as the user does (enabled first); no message box may come up meanwhile.</summary>
     Private Shared Sub PressSave(ByVal View As Control)
         Dim Count As Integer = Messages.Count

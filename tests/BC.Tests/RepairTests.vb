@@ -19,10 +19,6 @@ Public Class RepairTests
         Return View
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
-        Return CType(Parent.Controls.Find(Name, True)(0), T)
-    End Function
-
     Private Shared Sub Fill(ByVal Parent As Control, ByVal Name As String, ByVal Text As String)
         Find(Of BCBaseViews.BCTextBoxWithLabel)(Parent, Name).TextBox.Text = Text
     End Sub

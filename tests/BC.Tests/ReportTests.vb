@@ -79,10 +79,6 @@ Public Class ReportTests
         Return View
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal View As Control, ByVal Name As String) As T
-        Return CType(View.Controls.Find(Name, True)(0), T)
-    End Function
-
     ''' <summary>Pumps the window messages until the condition holds (asynchronous fills come back through Invoke).</summary>
     Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
         Dim Until As Date = Now.AddSeconds(20)

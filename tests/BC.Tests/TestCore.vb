@@ -33,4 +33,20 @@ Friend Module TestCore
         BCSystem2007.BCSystem.BCSettings.UserSettings.Row = _MainUI.Properties("DOMain_GetUserInfo", "'sa'").Row
         Return _MainUI
     End Function
+
+    ''' <summary>A control of a view by its name.</summary>
+    Friend Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    ''' <summary>A Word file with one paragraph of text.</summary>
+    Friend Function WordFile(ByVal Text As String) As Byte()
+        Using Stream As New IO.MemoryStream
+            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
+                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
+                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text)))))
+            End Using
+            Return Stream.ToArray
+        End Using
+    End Function
 End Module

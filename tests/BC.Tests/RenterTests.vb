@@ -9,7 +9,7 @@ Public Class RenterTests
     ''' <summary>Texts of message boxes that came up (closed at once: answered OK / Yes while Confirm is set, else Cancel / No).</summary>
     Private Shared ReadOnly Messages As New List(Of String)
     Private Shared Confirm As Boolean
-    ''' <summary>The file the user names in the next save dialog.</summary>
+    ''' <summary>The file the user names in the next save or open dialog.</summary>
     Private Shared SaveAs As String
     ''' <summary>Fills and closes the next modal dialog it is True for.</summary>
     Private Shared OnDialog As Func(Of Form, Boolean)
@@ -57,7 +57,7 @@ Public Class RenterTests
             If SaveAs Is Nothing OrElse Not Dlg.GetType.FullName.Contains("CommonDialog") Then Continue For
             All(Dlg).OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = SaveAs
             SaveAs = Nothing
-            All(Dlg).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+            All(Dlg).OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
         Next
         For Each Dlg As Form In Application.OpenForms.Cast(Of Form).ToArray
             If OnDialog IsNot Nothing AndAlso Dlg.Visible AndAlso OnDialog(Dlg) Then OnDialog = Nothing
@@ -141,6 +141,18 @@ Public Class RenterTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Clicks a list as the user does (a click or double-click on its selected item).</summary>
+    Private Shared Sub ClickList(ByVal List As ListView, ByVal Index As Integer, Optional ByVal Handler As String = "OnClick")
+        List.Items(Index).Selected = True
+        GetType(Control).GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(List, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Opens an object's card as the desktop shows it.</summary>
+    Private Shared Function OpenCard(ByVal OIDR As String) As Control
+        Return Open(CType(LoggedIn.GetObjectUI(OIDR.Substring(0, 8)).PrepareBCObjectForDesktop(OIDR), Control))
+    End Function
+
     Private Shared Function Previews(ByVal Table As DataTable) As String()
         Return (From Row As DataRow In Table.Rows Select CStr(Row("Preview"))).ToArray
     End Function
@@ -194,6 +206,58 @@ Public Class RenterTests
         PressSave(View)
         Dim Saved As DataTable = Clients.GetBCObject("O12001003").Ds.Tables("RenterAreaClients")
         Assert.Equal({"Gedimino pr. 5-1"}, From Row As DataRow In Saved.Rows Select CStr(Row("AreaAddress")))
+    End Sub
+
+    <Fact>
+    Public Sub J85_AFileIsAttachedToAClient()
+        Dim Card As Control = OpenCard("O12001006")
+        Dim Files As ListView = Find(Of ListView)(Card, "lvwAttachments")
+        ClickList(Files, 0, "OnDoubleClick")
+        Dim Path As String = IO.Path.Combine(IO.Path.GetTempPath, "nuomos-sutartis.txt")
+        IO.File.WriteAllText(Path, "Nuomos sutartis")
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmClientAttachment Then Return False
+                       OnDialog = Nothing
+                       Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtName").TextBox.Text = "Sutartis"
+                       SaveAs = Path
+                       Find(Of Button)(Dlg, "btnSelectFile").PerformClick()
+                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                       Return True
+                   End Function
+        Files.ContextMenuStrip.Items("mnuAttachmentAdd").PerformClick()
+        Assert.Equal({"Sutartis"}, Texts(Files))
+        Assert.Null(BCSystem2007.BCMainUI.GetTransaction(0))
+        Dim Client As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
+        Dim Content As DataRow = Client.Properties("GetRenterClientAttachment", CType(Files.Items(0).Tag, DataRow)("ID").ToString).Row
+        Assert.Equal("Nuomos sutartis", System.Text.Encoding.UTF8.GetString(CType(Content("DocumentImage"), Byte())))
+    End Sub
+
+    <Fact>
+    Public Sub J85_AClientsValidToClosesItsPremiseAndTaxAndStaysInItsHistory()
+        Dim Card As Control = OpenCard("O12001007")
+        With Find(Of BCViews.BCDate)(Card, "dtpValidTo").DateTimePicker
+            .Checked = True
+            .Value = #3/31/2025#
+        End With
+        PressSave(Card)
+        ' The panel pumps messages while it loads: it is answered once its premises are listed.
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmRenterClientActions OrElse Find(Of ListView)(Dlg, "lvwClosedClients").Items.Count = 0 Then Return False
+                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                       Return True
+                   End Function
+        Find(Of Button)(Card, "btnActions").PerformClick()
+        PressSave(Card)
+        Dim Saved As DataSet = LoggedIn.GetObjectUI("O1200100").GetBCObject("O12001007").Ds
+        Assert.Equal({"2025-03-31", "2025-03-31"}, From Name In {"RenterAreaClients", "RenterAreaTaxes"} From Row As DataRow In Saved.Tables(Name).Rows
+                                                    Select CDate(Row("ValidTo")).ToString("yyyy-MM-dd"))
+        Dim Groups As ListView = Find(Of ListView)(Card, "lvwGroupHistory")
+        ClickList(Groups, 0)
+        Dim Link As Integer = Array.IndexOf(Texts(Groups), "Pilies g. 12-2") + 1
+        ClickList(Groups, Link)
+        Assert.Equal("Redagavo", Groups.Items(Link).SubItems(1).Text)
+        Assert.Contains("Redagavo", From Item As ListViewItem In Find(Of ListView)(Card, "lvwHistory").Items Where Item.SubItems.Count > 1
+                                    Select Item.SubItems(1).Text)
     End Sub
 
     ''' <summary>The calculation view as the clients tree's "Apskaičiuoti" puts it on the desktop, filled with a client's taxes of a month.</summary>
@@ -492,6 +556,78 @@ Public Class RenterTests
     End Sub
 
     <Fact>
+    Public Sub J93_PremiseTaxesAreGroupedInTheTaxGroupsDialog()
+        Dim View As Control = OpenCard("O12006001")
+        Dim Area As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmTaxGroups With {.BCObjectUIO = Area, .DS = Area.Ds, .IsCanUpdate = True}
+            Open(Dlg)
+            Dim Taxes As ListView = Find(Of ListView)(Dlg, "lvwGroups")
+            Assert.Equal({"Elektra", "Nuoma", "Šiukšlių išvežimas"}, Texts(Taxes))
+            Find(Of ComboBox)(Dlg, "cmbTaxGroup").Text = "Komunaliniai mokesčiai"
+            Taxes.Items(0).Checked = True
+            Taxes.Items(2).Checked = True
+            PressSave(Dlg)
+            Assert.False(Dlg.Visible)
+        End Using
+        Dim Saved As DataTable = LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006001").Ds.Tables("RenterAreaTaxes")
+        Assert.Equal({"Elektra Komunaliniai mokesčiai", "Nuoma ", "Šiukšlių išvežimas Komunaliniai mokesčiai"},
+                     From Row As DataRow In Saved.Rows Select String.Format("{0} {1}", Row("TaxTypeName"), Row("GroupName")))
+    End Sub
+
+    <Fact>
+    Public Sub J93_APersonRegisteredAtAPremiseIsListedWithTheirCode()
+        Dim Person As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0001402").GetBCObject("O00014022")
+        Person.Fields("PersonalCode") = "38001010000"
+        Assert.Equal(0, Person.Save().ErrCode)
+        Dim View As Control = OpenCard("O12006004")
+        Dim Area As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmAddClient With {.BCObjectUIO = Area}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSClient"), "O12001005")
+            Find(Of RadioButton)(Dlg, "rdbRegistered").Checked = True
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        Dim Persons As ListView = Find(Of ListView)(View, "lvwRegistredPersons")
+        Persons.Items(Array.IndexOf(Texts(Persons), "1003")).Selected = True
+        GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Persons, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmInputRegisteredPerson Then Return False
+                       OnDialog = Nothing
+                       Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSPerson"), "O00014022")
+                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                       Return True
+                   End Function
+        Persons.ContextMenuStrip.Items("mnuNewPerson").PerformClick()
+        PressSave(View)
+        Assert.Contains("38001010000, Jonas Petrauskas", From Item As ListViewItem In Persons.Items Where Item.SubItems.Count > 2 Select Item.SubItems(2).Text)
+        Dim Saved As DataTable = LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006004").Ds.Tables("RenterAreaRegisteredPersons")
+        Assert.Equal({2}, From Row As DataRow In Saved.Rows Select CInt(Row("PersonID")))
+    End Sub
+
+    <Fact>
+    Public Sub J93_AClientIsReplacedFromTheNextMonthAndThePremiseKeepsItsHistory()
+        Dim View As Control = OpenCard("O12006003")
+        Dim Area As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmAddClientWithClose With {.BCObjectUIO = Area, .OldRow = Area.Ds.Tables("RenterAreaClients").Select("RenterClientID = 6")(0)}
+            Open(Dlg)
+            Find(Of BCViews.BCDate)(Dlg, "dtpToClosedClent").DateTimePicker.Value = #1/31/2025#
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSClient"), "O12001005")
+            Find(Of TextBox)(Dlg, "txtClientArea").Text = "40"
+            PressSave(Dlg)
+        End Using
+        Dim Saved As DataSet = LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006003").Ds
+        Assert.Equal({"UAB ""Dažai"" 2024-01-01 2025-01-31", "UAB ""Parduotuvė"" 2025-02-01 "},
+                     From Name In {"RenterAreaClients", "RenterAreaTaxes"} From Row In Saved.Tables(Name).Select("RenterClientID IN (5, 6)", "ValidFrom")
+                     Select String.Format("{0} {1:yyyy-MM-dd} {2:yyyy-MM-dd}", Row("ClientName"), Row("ValidFrom"), Row("ValidTo")) Distinct)
+        Dim Groups As ListView = Find(Of ListView)(View, "lvwGroupHistory")
+        ClickList(Groups, 0)
+        For Each Header As String In {"Nuoma", "UAB ""Dažai"""}
+            Assert.Equal("Redaguota", Groups.Items(Array.LastIndexOf(Texts(Groups), Header) + 1).SubItems(1).Text)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub J94_StreetDestinationAndDiscountListsAreKept()
         Dim Streets As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200500")
         Dim View As Control = Open(ClickMenu(Streets, Nothing, "Nauja gatvė"))
@@ -524,6 +660,25 @@ Public Class RenterTests
         Find(Of Button)(View, "btnFill").PerformClick()
         Assert.Contains("UAB ""Parduotuvė"" Sutartis pratęsta Klientas redaguotas", From Item As ListViewItem In Find(Of ListView)(View, "lvwHistoryCenter").Items
                                                                                   Select String.Join(" ", From i In {3, 4, 6} Select Item.SubItems(i).Text))
+    End Sub
+
+    <Fact>
+    Public Sub J95_APremisesEditIsShownInTheActionCentreAndInItsHistory()
+        Dim View As Control = OpenCard("O12006004")
+        Find(Of BCBaseViews.BCTextBox)(View, "txtValidToDescription").Text = "Remontas baigtas"
+        PressSave(View)
+        Dim Groups As ListView = Find(Of ListView)(View, "lvwGroupHistory")
+        ClickList(Groups, 0)
+        ClickList(Groups, 0)
+        Dim Newest As ListViewItem = Find(Of ListView)(View, "lvwHistory").Items(1)
+        Assert.Equal({"Redaguota", ""}, {Newest.SubItems(1).Text, Newest.SubItems(10).Text})
+        Dim Centre As Control = Open(ClickMenu(LoggedIn.GetObjectUI("O1200100"), Nothing, "Vieksmų centras"))
+        Find(Of ComboBox)(Centre, "cmbSelectType").SelectedIndex = 2
+        Find(Of BCViews.BCDate)(Centre, "dtpFrom").DateTimePicker.Value = Today
+        Find(Of BCViews.BCDate)(Centre, "dtpTo").DateTimePicker.Value = Today
+        Find(Of Button)(Centre, "btnFill").PerformClick()
+        Assert.Contains("Pilies g. 12-2 Remontas baigtas Pilies g. 12-2 Patalpa redaguota", From Item As ListViewItem In Find(Of ListView)(Centre, "lvwHistoryCenter").Items
+                                                                                         Select String.Join(" ", From i In {3, 4, 5, 6} Select Item.SubItems(i).Text))
     End Sub
 
     <Fact>

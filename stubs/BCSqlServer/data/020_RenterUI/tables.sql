@@ -19,7 +19,7 @@ CREATE TABLE [RenterObjectAddress] ([ID] INTEGER PRIMARY KEY, [StreetID] int REF
 CREATE TABLE [RenterObjectAddressAreas] ([ID] INTEGER PRIMARY KEY,
   [RenterObjectAddressID] int NOT NULL REFERENCES [RenterObjectAddress] ([ID]) ON DELETE CASCADE, [Number] nvarchar(20) COLLATE NOCASE,
   [ClientArea] decimal(18,2), [CommonArea] decimal(18,2), [Description] nvarchar(200), [ValidToDescription] nvarchar(200),
-  [ValidFrom] datetime, [ValidTo] datetime, [DestinationID] int);
+  [ValidFrom] datetime, [ValidTo] datetime, [DestinationID] int, [UpdatedByUser] nvarchar(100));
 
 -- Destinations of premises (O1200700) and discounts (O1200300).
 CREATE TABLE [RenterDestinations] ([ID] INTEGER PRIMARY KEY, [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE);
@@ -53,7 +53,8 @@ CREATE TABLE [RenterAreaClients] ([ID] INTEGER PRIMARY KEY,
   [RenterClientID] int NOT NULL REFERENCES [RenterClients] ([ID]) ON DELETE CASCADE, [ClientArea] decimal(18,2),
   [IncludeInCount] int DEFAULT 0, [PersonCount] int, [ValidFrom] datetime, [ValidTo] datetime, [Note] nvarchar(500), [RegionID] int,
   [PostCode] nvarchar(20), [Street] nvarchar(200), [Building] nvarchar(20), [Room] nvarchar(20), [EMail] nvarchar(100),
-  [CanceledDate] datetime, [CanceledReason] nvarchar(200), [CanceledbyUser] nvarchar(100), [CanceledByOIDR] nvarchar(20));
+  [CanceledDate] datetime, [CanceledReason] nvarchar(200), [CanceledbyUser] nvarchar(100), [CanceledByOIDR] nvarchar(20),
+  [GUID] uniqueidentifier, [UpdatedByUser] nvarchar(100));
 -- Persons registered at a premise through a client.
 CREATE TABLE [RenterAreaRegisteredPersons] ([ID] INTEGER PRIMARY KEY,
   [RenterAreaClientID] int NOT NULL REFERENCES [RenterAreaClients] ([ID]) ON DELETE CASCADE, [PersonID] int, [ValidFrom] datetime,
@@ -69,7 +70,8 @@ CREATE TABLE [RenterAreaTaxes] ([ID] INTEGER PRIMARY KEY,
   [RenterAreaClientID] int REFERENCES [RenterAreaClients] ([ID]) ON DELETE CASCADE, [RenterTaxTypeID] int REFERENCES [RenterTaxTypes] ([ID]),
   [RenterAddressTaxID] int, [RenterAreaTaxesGroupID] int, [ValidFrom] datetime, [ValidTo] datetime, [IndividualTariff] decimal(18,6),
   [IndividualValue] decimal(18,4), [Factor] decimal(18,6), [SumValueInInvoice] int, [Note] nvarchar(500), [CanceledDate] datetime,
-  [CanceledReason] nvarchar(200), [CanceledbyUser] nvarchar(100), [CanceledByOIDR] nvarchar(20), [CreateDate] datetime, [UpdateDate] datetime);
+  [CanceledReason] nvarchar(200), [CanceledbyUser] nvarchar(100), [CanceledByOIDR] nvarchar(20), [CreateDate] datetime, [UpdateDate] datetime,
+  [UpdatedByUser] nvarchar(100));
 
 -- Calculated taxes: one row per premise tax and month (Value = the quantity, SumA = Tariff x Value); DocumentGUID is the
 -- invoice (TradeUI sale document) the row went into.
@@ -86,10 +88,12 @@ CREATE TABLE [RenterInvoicePayments] ([ID] INTEGER PRIMARY KEY, [RenterExportedI
 -- Fine documents (TradeUI sale documents, frmGenerateFineDocuments): which invoice's fine period each one charges.
 CREATE TABLE [DocumentFines] ([ID] INTEGER PRIMARY KEY, [DocumentGUID] uniqueidentifier, [FineDocumentGUID] uniqueidentifier,
   [DateFrom] datetime, [DateTo] datetime);
--- A client's attached files.
+-- A client's attached files, and each file's content (frmClientAttachment saves the file row, then its content row).
 CREATE TABLE [RenterClientAttachments] ([ID] INTEGER PRIMARY KEY,
   [RenterClientID] int NOT NULL REFERENCES [RenterClients] ([ID]) ON DELETE CASCADE, [Name] nvarchar(200), [Note] nvarchar(500),
-  [FileName] nvarchar(260), [DocumentImage] image);
+  [FileName] nvarchar(260));
+CREATE TABLE [RenterClientAttachmentImages] ([ID] INTEGER PRIMARY KEY,
+  [RenterClientAttachmentID] int NOT NULL REFERENCES [RenterClientAttachments] ([ID]) ON DELETE CASCADE, [DocumentImage] image);
 
 -- The taxes of premises as the calculation lists them: one row per premise tax with its client, premise and tariff
 -- (LineTariff: the individual tariff, else the newest tariff; LineValue: the individual value, else the client's area;
@@ -109,9 +113,74 @@ FROM [RenterAreaTaxes] t JOIN [RenterAreaClients] ac ON ac.[ID] = t.[RenterAreaC
   JOIN [RenterObjectAddressAreas] a ON a.[ID] = t.[RenterAddressAreaID] JOIN [RenterObjectAddress] b ON b.[ID] = a.[RenterObjectAddressID]
   LEFT JOIN [RenterStreets] s ON s.[ID] = b.[StreetID];
 
--- The action centre's log (frmHistoryCenter): a client card edited (Flag 1) or deleted (Flag 0, Action 0), kept by triggers.
+-- Names the logs show: a premise as "street number-premise", a renter client as its firm's name.
+CREATE VIEW [RenterAreaNames] AS
+SELECT a.[ID], ifnull(s.[Name] || ' ', '') || b.[BuildingNumber] || '-' || a.[Number] AS [Name]
+FROM [RenterObjectAddressAreas] a JOIN [RenterObjectAddress] b ON b.[ID] = a.[RenterObjectAddressID] LEFT JOIN [RenterStreets] s ON s.[ID] = b.[StreetID];
+CREATE VIEW [RenterClientNames] AS
+SELECT c.[ID], ifnull(f.[Name], c.[Name]) AS [Name] FROM [RenterClients] c LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = c.[ClientOIDR];
+
+-- The cards' histories (the client and premise cards' "Istorija", the action centre's details), kept by the triggers below
+-- as SQL Server's would: each row is a version of a client, premise, premise client or premise tax that an edit (Action 1)
+-- replaced or a deletion (Action 0) removed, with who did it (the user the client writes into UpdatedByUser; a deletion
+-- carries the row's last editor) and when. OriginalID is the row's ID; the other columns follow the table's.
+CREATE TABLE [RenterClientsHistory] ([ID] INTEGER PRIMARY KEY, [OriginalID] int, [ParentID] int, [GroupFlag] int, [Name] nvarchar(200),
+  [ClientOIDR] nvarchar(20), [PayerOIDR] nvarchar(20), [ClientInternalCode] int, [ValidFrom] datetime, [ValidTo] datetime,
+  [Description] nvarchar(500), [Note] nvarchar(1000), [InvoiceDeliveryType] int, [InvoiceDeliveryEMail] nvarchar(100),
+  [CreatedByUser] nvarchar(100), [CreationDate] datetime, [UpdatedByUser] nvarchar(100), [UpdateDate] datetime,
+  [ActionDate] datetime, [Action] int, [UserName] nvarchar(100));
+CREATE TABLE [RenterObjectAddressAreasHistory] ([ID] INTEGER PRIMARY KEY, [OriginalID] int, [RenterObjectAddressID] int,
+  [Number] nvarchar(20), [ClientArea] decimal(18,2), [CommonArea] decimal(18,2), [Description] nvarchar(200),
+  [ValidToDescription] nvarchar(200), [ValidFrom] datetime, [ValidTo] datetime, [DestinationID] int, [UpdatedByUser] nvarchar(100),
+  [ActionDate] datetime, [Action] int, [UserName] nvarchar(100));
+CREATE TABLE [RenterAreaClientsHistory] ([ID] INTEGER PRIMARY KEY, [OriginalID] int, [RenterAddressAreaID] int, [RenterClientID] int,
+  [ClientArea] decimal(18,2), [IncludeInCount] int, [PersonCount] int, [ValidFrom] datetime, [ValidTo] datetime, [Note] nvarchar(500),
+  [RegionID] int, [PostCode] nvarchar(20), [Street] nvarchar(200), [Building] nvarchar(20), [Room] nvarchar(20), [EMail] nvarchar(100),
+  [CanceledDate] datetime, [CanceledReason] nvarchar(200), [CanceledbyUser] nvarchar(100), [CanceledByOIDR] nvarchar(20),
+  [GUID] uniqueidentifier, [UpdatedByUser] nvarchar(100), [ActionDate] datetime, [Action] int, [UserName] nvarchar(100));
+-- (SumValueInInvoice keeps 0 where the tax had none, ON CONFLICT REPLACE putting the default for NULL: the lists compare it with 1.)
+CREATE TABLE [RenterAreaTaxesHistory] ([ID] INTEGER PRIMARY KEY, [OriginalID] int, [RenterAddressAreaID] int, [RenterAreaClientID] int,
+  [RenterTaxTypeID] int, [RenterAddressTaxID] int, [RenterAreaTaxesGroupID] int, [ValidFrom] datetime, [ValidTo] datetime,
+  [IndividualTariff] decimal(18,6), [IndividualValue] decimal(18,4), [Factor] decimal(18,6),
+  [SumValueInInvoice] int NOT NULL ON CONFLICT REPLACE DEFAULT 0, [Note] nvarchar(500), [CanceledDate] datetime,
+  [CanceledReason] nvarchar(200), [CanceledbyUser] nvarchar(100), [CanceledByOIDR] nvarchar(20), [CreateDate] datetime,
+  [UpdateDate] datetime, [UpdatedByUser] nvarchar(100), [ActionDate] datetime, [Action] int, [UserName] nvarchar(100));
+
+-- The action centre's log (frmHistoryCenter), kept by the triggers below: a client card edited or deleted (Flag 1 / 0), a
+-- premise (4 / 5), a premise's tax (6 / 7) or a premise's client (8 / 9) edited or deleted; Action 1 an edit, 0 a deletion;
+-- CardAction 0 once the card (the client, or the premise of rows 4-9) is deleted.
 CREATE TABLE [RenterHistory] ([ID] INTEGER PRIMARY KEY, [RenterClientID] int, [ActionDate] datetime, [Action] int, [Flag] int,
-  [UserName] nvarchar(100), [Name] nvarchar(200), [Note] nvarchar(1000), [CardName] nvarchar(200), [CardAction] int);
+  [UserName] nvarchar(100), [Name] nvarchar(200), [Note] nvarchar(1000), [CardName] nvarchar(200), [CardAction] int,
+  [RenterAddressAreaID] int);
+
+-- The versions: before a row changes or goes, the row as it stands.
+CREATE TRIGGER [RenterClients_Versioned] BEFORE UPDATE ON [RenterClients] WHEN OLD.[GroupFlag] = 0
+BEGIN INSERT INTO [RenterClientsHistory] SELECT NULL, t.*, datetime('now', 'localtime'), 1, ifnull(NEW.[UpdatedByUser], NEW.[CreatedByUser])
+  FROM [RenterClients] t WHERE t.[ID] = OLD.[ID]; END;
+CREATE TRIGGER [RenterClients_Removed] BEFORE DELETE ON [RenterClients] WHEN OLD.[GroupFlag] = 0
+BEGIN INSERT INTO [RenterClientsHistory] SELECT NULL, t.*, datetime('now', 'localtime'), 0, ifnull(OLD.[UpdatedByUser], OLD.[CreatedByUser])
+  FROM [RenterClients] t WHERE t.[ID] = OLD.[ID]; END;
+CREATE TRIGGER [RenterObjectAddressAreas_Versioned] BEFORE UPDATE ON [RenterObjectAddressAreas]
+BEGIN INSERT INTO [RenterObjectAddressAreasHistory] SELECT NULL, t.*, datetime('now', 'localtime'), 1, NEW.[UpdatedByUser]
+  FROM [RenterObjectAddressAreas] t WHERE t.[ID] = OLD.[ID]; END;
+CREATE TRIGGER [RenterObjectAddressAreas_Removed] BEFORE DELETE ON [RenterObjectAddressAreas]
+BEGIN INSERT INTO [RenterObjectAddressAreasHistory] SELECT NULL, t.*, datetime('now', 'localtime'), 0, OLD.[UpdatedByUser]
+  FROM [RenterObjectAddressAreas] t WHERE t.[ID] = OLD.[ID];
+  UPDATE [RenterHistory] SET [CardAction] = 0 WHERE [RenterAddressAreaID] = OLD.[ID]; END;
+CREATE TRIGGER [RenterAreaClients_Versioned] BEFORE UPDATE ON [RenterAreaClients]
+BEGIN INSERT INTO [RenterAreaClientsHistory] SELECT NULL, t.*, datetime('now', 'localtime'), 1, NEW.[UpdatedByUser]
+  FROM [RenterAreaClients] t WHERE t.[ID] = OLD.[ID]; END;
+CREATE TRIGGER [RenterAreaClients_Removed] BEFORE DELETE ON [RenterAreaClients]
+BEGIN INSERT INTO [RenterAreaClientsHistory] SELECT NULL, t.*, datetime('now', 'localtime'), 0, OLD.[UpdatedByUser]
+  FROM [RenterAreaClients] t WHERE t.[ID] = OLD.[ID]; END;
+CREATE TRIGGER [RenterAreaTaxes_Versioned] BEFORE UPDATE ON [RenterAreaTaxes]
+BEGIN INSERT INTO [RenterAreaTaxesHistory] SELECT NULL, t.*, datetime('now', 'localtime'), 1, NEW.[UpdatedByUser]
+  FROM [RenterAreaTaxes] t WHERE t.[ID] = OLD.[ID]; END;
+CREATE TRIGGER [RenterAreaTaxes_Removed] BEFORE DELETE ON [RenterAreaTaxes]
+BEGIN INSERT INTO [RenterAreaTaxesHistory] SELECT NULL, t.*, datetime('now', 'localtime'), 0, OLD.[UpdatedByUser]
+  FROM [RenterAreaTaxes] t WHERE t.[ID] = OLD.[ID]; END;
+
+-- The log: after a row changed, its new values; after it went, its last ones.
 CREATE TRIGGER [RenterClients_Edited] AFTER UPDATE ON [RenterClients] WHEN NEW.[GroupFlag] = 0
 BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note], [CardName], [CardAction])
   SELECT NEW.[ID], datetime('now', 'localtime'), 1, 1, ifnull(NEW.[UpdatedByUser], NEW.[CreatedByUser]), ifnull(f.[Name], NEW.[Name]),
@@ -120,3 +189,44 @@ CREATE TRIGGER [RenterClients_Deleted] AFTER DELETE ON [RenterClients] WHEN OLD.
 BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note], [CardName], [CardAction])
   SELECT OLD.[ID], datetime('now', 'localtime'), 0, 0, ifnull(OLD.[UpdatedByUser], OLD.[CreatedByUser]), ifnull(f.[Name], OLD.[Name]),
     OLD.[Note], ifnull(f.[Name], OLD.[Name]), 0 FROM (SELECT 1) LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = OLD.[ClientOIDR]; END;
+CREATE TRIGGER [RenterObjectAddressAreas_Edited] AFTER UPDATE ON [RenterObjectAddressAreas]
+BEGIN INSERT INTO [RenterHistory] ([RenterAddressAreaID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note], [CardName], [CardAction])
+  SELECT NEW.[ID], datetime('now', 'localtime'), 1, 4, NEW.[UpdatedByUser], n.[Name], NEW.[ValidToDescription], n.[Name], 1
+  FROM [RenterAreaNames] n WHERE n.[ID] = NEW.[ID]; END;
+CREATE TRIGGER [RenterObjectAddressAreas_Deleted] BEFORE DELETE ON [RenterObjectAddressAreas]
+BEGIN INSERT INTO [RenterHistory] ([RenterAddressAreaID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note], [CardName], [CardAction])
+  SELECT OLD.[ID], datetime('now', 'localtime'), 0, 5, OLD.[UpdatedByUser], n.[Name], OLD.[ValidToDescription], n.[Name], 0
+  FROM [RenterAreaNames] n WHERE n.[ID] = OLD.[ID]; END;
+CREATE TRIGGER [RenterAreaClients_Edited] AFTER UPDATE ON [RenterAreaClients]
+BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [RenterAddressAreaID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note],
+    [CardName], [CardAction])
+  VALUES (NEW.[RenterClientID], NEW.[RenterAddressAreaID], datetime('now', 'localtime'), 1, 8, NEW.[UpdatedByUser],
+    (SELECT k.[Name] FROM [RenterClientNames] k WHERE k.[ID] = NEW.[RenterClientID]), NEW.[Note],
+    (SELECT n.[Name] FROM [RenterAreaNames] n WHERE n.[ID] = NEW.[RenterAddressAreaID]), 1); END;
+CREATE TRIGGER [RenterAreaClients_Deleted] AFTER DELETE ON [RenterAreaClients]
+BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [RenterAddressAreaID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note],
+    [CardName], [CardAction])
+  SELECT OLD.[RenterClientID], OLD.[RenterAddressAreaID], datetime('now', 'localtime'), 0, 9, OLD.[UpdatedByUser],
+    (SELECT k.[Name] FROM [RenterClientNames] k WHERE k.[ID] = OLD.[RenterClientID]), OLD.[Note], n.[Name], n.[ID] IS NOT NULL
+  FROM (SELECT 1) LEFT JOIN [RenterAreaNames] n ON n.[ID] = OLD.[RenterAddressAreaID]; END;
+CREATE TRIGGER [RenterAreaTaxes_Edited] AFTER UPDATE ON [RenterAreaTaxes]
+BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [RenterAddressAreaID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note],
+    [CardName], [CardAction])
+  SELECT ac.[RenterClientID], NEW.[RenterAddressAreaID], datetime('now', 'localtime'), 1, 6, NEW.[UpdatedByUser], tt.[Name], NEW.[Note],
+    (SELECT n.[Name] FROM [RenterAreaNames] n WHERE n.[ID] = NEW.[RenterAddressAreaID]), 1
+  FROM [RenterTaxTypes] tt LEFT JOIN [RenterAreaClients] ac ON ac.[ID] = NEW.[RenterAreaClientID] WHERE tt.[ID] = NEW.[RenterTaxTypeID]; END;
+CREATE TRIGGER [RenterAreaTaxes_Deleted] BEFORE DELETE ON [RenterAreaTaxes]
+BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [RenterAddressAreaID], [ActionDate], [Action], [Flag], [UserName], [Name], [Note],
+    [CardName], [CardAction])
+  SELECT ac.[RenterClientID], OLD.[RenterAddressAreaID], datetime('now', 'localtime'), 0, 7, OLD.[UpdatedByUser], tt.[Name], OLD.[Note],
+    n.[Name], n.[ID] IS NOT NULL
+  FROM [RenterTaxTypes] tt LEFT JOIN [RenterAreaClients] ac ON ac.[ID] = OLD.[RenterAreaClientID] LEFT JOIN [RenterAreaNames] n ON n.[ID] = OLD.[RenterAddressAreaID]
+  WHERE tt.[ID] = OLD.[RenterTaxTypeID]; END;
+
+-- The person's code as RenterUI's premise card reads it (persons registered at a premise: RP.Fields("PersCode")); BCCommonUI's
+-- persons keep it as PersonalCode (their card's field), so the triggers keep PersCode equal to it.
+ALTER TABLE [Persons] ADD COLUMN [PersCode] nvarchar(20);
+CREATE TRIGGER [Persons_PersCode_Inserted] AFTER INSERT ON [Persons]
+BEGIN UPDATE [Persons] SET [PersCode] = NEW.[PersonalCode] WHERE [ID] = NEW.[ID]; END;
+CREATE TRIGGER [Persons_PersCode_Edited] AFTER UPDATE OF [PersonalCode], [PersCode] ON [Persons]
+BEGIN UPDATE [Persons] SET [PersCode] = NEW.[PersonalCode] WHERE [ID] = NEW.[ID] AND [PersCode] IS NOT NEW.[PersonalCode]; END;

@@ -1,3 +1,4 @@
--- Stand-in procedure (BCSqlServer): the last calculated month's end of a premise tax (frmRenterClientActions).
+-- Stand-in procedure (BCSqlServer): the last calculated month's end of a premise tax, as DO1200600_GetCalculatedTaxDate (a date
+-- column); no row when none was calculated.
 -- params: @RenterAreaTaxID
-SELECT max(v.[DateTo]) AS [ValueDateTo] FROM [RenterTaxValues] v WHERE v.[RenterAreaTaxID] = @RenterAreaTaxID;
+SELECT v.[DateTo] AS [ValueDateTo] FROM [RenterTaxValues] v WHERE v.[RenterAreaTaxID] = @RenterAreaTaxID ORDER BY date(v.[DateTo]) DESC LIMIT 1;

@@ -1,4 +1,4 @@
--- Stand-in procedure (BCSqlServer): the empty invoices table that frmGenerateInvoices fills (a row per new invoice, saved
--- with the sale document).
+-- Stand-in procedure (BCSqlServer): the invoices made from calculated taxes (RenterExportedInvoices): frmGenerateInvoices adds the
+-- new invoice's row to this table and saves it with the sale document (the rows already there stay as they are).
 -- params: 
-SELECT * FROM [RenterExportedInvoices] WHERE 0;
+SELECT e.* FROM [RenterExportedInvoices] e ORDER BY e.[ID];

@@ -1,3 +1,6 @@
--- Stand-in procedure (BCSqlServer): the history of a premise's card; no history is kept here.
+-- Stand-in procedure (BCSqlServer): the history of a premise's card (its "Istorija"): the versions its edits replaced and its
+-- deletion removed (RenterObjectAddressAreasHistory, kept by triggers), newest first, with the destination's name.
 -- params: @OIDR
-SELECT a.*, 0 AS [OriginalID], NULL AS [ActionDate], 0 AS [Action], '' AS [UserName], '' AS [DestinationName] FROM [RenterObjectAddressAreas] a WHERE 0;
+SELECT h.*, d.[Name] AS [DestinationName]
+FROM [RenterObjectAddressAreasHistory] h LEFT JOIN [RenterDestinations] d ON d.[ID] = h.[DestinationID]
+WHERE h.[OriginalID] = CAST(substr(@OIDR, 9) AS INTEGER) ORDER BY h.[ActionDate] DESC, h.[ID] DESC;

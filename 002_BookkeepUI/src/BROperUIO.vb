@@ -551,6 +551,10 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
         PrepareForSavePaymentPlan()
     End Sub
 
+	Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
+		Return PrepareBCObjectForDesktop(OIDR, OIDR)
+	End Function
+
 	Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String, ByVal FOIDR As String) As Object
 		Dim mvar As Object = Nothing
 		Dim mBROperUIO As BROperUIO = GetBCObject(OIDR, FOIDR)
@@ -988,7 +992,8 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
     ''' Before saving, fills in addressees for BR lines that came from a template. BRTemplateAccID,
     ''' set in AddBRRecordsViaTemplate, ties a line to its RequiredAddr rows through AccID. A
     ''' property is added only when the line has none yet for that sign and type. The value is the
-    ''' first store entry of that type, and nothing is added when the store has none.
+    ''' first store entry of that type, and nothing is added when the store has none. A template line that requires no
+    ''' addressee (its RequiredAddr row has no FOID) is skipped.
     ''' </summary>
     Private Sub AddRequiredAddresseeFromStore()
         Dim dtRequiredAddr = Ds.Tables("RequiredAddr")
@@ -1003,7 +1008,7 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
         For Each dRowBR In mRowsBR.Select
             If dRowBR.IsNull("BRTemplateAccID") = False Then
                 'Surandame kokia buvo reikalujama additional Addressee proterty "statoma" "paspausta" sąskaita-šablonas
-                dRowReqAddr = dtRequiredAddr.Select(String.Format("AccID={0}", dRowBR.Item("BRTemplateAccID")))
+                dRowReqAddr = dtRequiredAddr.Select(String.Format("AccID={0} AND FOID IS NOT NULL", dRowBR.Item("BRTemplateAccID")))
 
                 For Each dRowReqAddrRequired In dRowReqAddr
                     'Check jeigu yra kazkokie contekse duomenys

@@ -143,7 +143,7 @@ Public Class BookkeepTests
     <Fact>
     Public Sub J32_OperationCardTakesLinesByTemplateAndWithoutAndDropsOne()
         Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
-        Dim View As Control = Open(CType(Opers.PrepareBCObjectForDesktop("O02015001", "O0201500"), Control))
+        Dim View As Control = Open(ClickMenu(Opers, Opers.FindObject("B-0001").Table.Rows(0), "Į darbalaukį"))
         Dim Lines As ListView = Find(Of ListView)(View, "lvwBRRecord")
         Assert.Equal({"2710"}, From Item As ListViewItem In Lines.Items Select Item.SubItems(1).Text)
         Dim Oper As BookkeepUI.BROperUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, BookkeepUI.BROperUIO)
@@ -175,6 +175,27 @@ Public Class BookkeepTests
             Open(Dlg)
             Assert.Equal(2, Find(Of ListView)(Dlg, "lvwBRLog").Items.Count)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' An operation opened by a double-click on its node (BCMainUI.PutBCObjectToDesktop) takes another template for its
+    ''' lines ("Pakeisti šabloną": a line that requires no addressee) and is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub J32_OperationOpenedByDoubleClickChangesItsTemplateAndIsSaved()
+        Dim View As Control = Open(CType(LoggedIn.PutBCObjectToDesktop("O02015002", True), Control))
+        Dim Lines As ListView = Find(Of ListView)(View, "lvwBRRecord")
+        Lines.Items(0).Selected = True
+        Answer(Of BookkeepUI.frmTemplateSelect)(Sub(Dlg)
+                                                    Assert.Equal("Kasos pajamos", Find(Of TextBox)(Dlg, "txtSelectedTemplate").Text)
+                                                    Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtSum").TextBox.Text = "70"
+                                                    Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                End Sub)
+        Lines.ContextMenuStrip.Items("mnuChangeTemplate").PerformClick()
+        Assert.Empty(Answers)
+        PressSave(View)
+        Dim Saved As DataTable = LoggedIn.GetObjectUI("O0201500").GetBCObject("O02015002").Ds.Tables("BR")
+        Assert.Equal("2720 5000 70 O02016004", String.Format("{0} {1} {2:0.##} {3}", Saved.Rows(0)("AccountD"), Saved.Rows(0)("AccountC"), Saved.Rows(0)("SumA"), Saved.Rows(0)("BRTemplateOIDR")))
     End Sub
 
     ''' <summary>
@@ -325,11 +346,55 @@ Public Class BookkeepTests
         Assert.Equal({"O0000100", "1", Lines.Rows(1)("GUID").ToString}, {Addressee("FOID"), Addressee("Sign").ToString, Addressee("BRTemplateAccGUID").ToString})
     End Sub
 
+    ''' <summary>J38: the catalogue's "Šablonų sąrašas" lists each group with its templates (indented) and their lines.</summary>
+    <Fact>
+    Public Sub J38_TemplateListShowsTheGroupsTemplatesAndTheirLines()
+        Dim View As Control = Open(ClickMenu(LoggedIn.GetObjectUI("O0201600"), CType(Nothing, DataRow), "Šablonų sąrašas"))
+        Dim Rows As String() = (From Item As ListViewItem In Find(Of ListView)(View, "lvwList").Items Select String.Join("|", Item.Text, Item.SubItems(1).Text, Item.SubItems(2).Text)).ToArray
+        Assert.Equal({"Banko šablonai||", "     Pirkėjo apmokėjimas|2710|2410", "Kasos šablonai||", "     Kasos pajamos|2720|5000"}, Rows.Take(4))
+    End Sub
+
+    ''' <summary>J69: the social-fund settings' account selector (the chart of accounts) takes a sub-account, not a class.</summary>
+    <Fact>
+    Public Sub J69_SocialFundAccountIsASubAccountOfTheChart()
+        Dim SF As Control = Open(New PersonalUI.frmPersonalSFSettings With {.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")})
+        Dim Account As BCViews.txtSelect = Find(Of BCViews.txtSelect)(SF, "txtAccount")
+        Dim ClassTaken As Boolean = True, Found As Boolean
+        Answer(Of BCViews.BCSelect)(Sub(Dlg)
+                                        Dim Tree As TreeView = Find(Of TreeView)(Dlg, "trvMain")
+                                        Dim SelectButton As Button = Find(Of Button)(Dlg, "btnSelect")
+                                        Dim Node As TreeNode = Nothing
+                                        For Each Text As String In {"2 Trumpalaikis turtas", "27 Pinigai ir pinigų ekvivalentai", "2720 Pinigai kasoje"}
+                                            Node = NodeByText(Tree.Nodes, Text)
+                                            If Node Is Nothing Then Exit For
+                                            Tree.SelectedNode = Node
+                                            If Text.StartsWith("2 ") Then ClassTaken = SelectButton.Enabled
+                                            ' As a double-click on the node does: its children are listed.
+                                            CType(Dlg.BCSideView, BCViews.BCSideView).RefreshNode(CType(Node, BCViews.BCTreeNode))
+                                        Next
+                                        Found = Node IsNot Nothing
+                                        If Found Then SelectButton.PerformClick() Else Dlg.Close()
+                                    End Sub)
+        Find(Of Button)(Account, "btnSelect").PerformClick()
+        Assert.Empty(Answers)
+        Assert.Equal({False, True}, {ClassTaken, Found})
+        Assert.Equal("O02004008", Account.SelectedOIDR)
+    End Sub
+
+    Private Shared Function NodeByText(ByVal Nodes As TreeNodeCollection, ByVal Text As String) As TreeNode
+        For Each Node As TreeNode In Nodes
+            If Node.Text = Text Then Return Node
+            Dim Child As TreeNode = NodeByText(Node.Nodes, Text)
+            If Child IsNot Nothing Then Return Child
+        Next
+        Return Nothing
+    End Function
+
     <Fact>
     Public Sub J39_NewActTakesTheClientsDocumentsAndIsSaved()
         Dim Adjustments As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202500")
         Dim Group As DataRow = Adjustments.GetBCObjectList("").Table.Rows(0)
-        Assert.Equal({"SA SA-001 UAB ""Klientas"""}, Previews(Adjustments.GetBCObjectList(CStr(Group("OIDR"))).Table))
+        Assert.Equal({"SA-001 UAB ""Klientas"""}, Previews(Adjustments.GetBCObjectList(CStr(Group("OIDR"))).Table))
         Dim View As Control = Open(ClickMenu(Adjustments, Group, "Naujas skolų suderinimo aktas"))
         Assert.Equal("SA-002", Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text)
         Dim Act As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
@@ -344,31 +409,46 @@ Public Class BookkeepTests
         Assert.Equal({"O02015003", "300"}, {Sale("DocumentOIDR"), CDec(Sale("DebtBaseCurrency")).ToString("0.##")})
     End Sub
 
+    ''' <summary>J108: a debt adjustment act's printed number (its series and number, as the act's card shows them).</summary>
+    <Fact>
+    Public Sub J108_ActsPrintedNumberIsItsSeriesAndNumber()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0202600").PrepareBCObjectForDesktop("O02026001"), Control))
+        Dim Tags As BCSystem2007.documentTags = CType(View, BCViews.BCBaseUC).BCObjectUIO.PrintableDocumentTags(False)
+        Dim Shown As String = (Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtSerija").TextBox.Text & Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text)
+        Assert.Equal({"SA-001", "SA-001"}, {Shown, CStr(Tags.plainTags.First(Function(t) t.Key = "O1000100").plainTags.First(Function(t) t.FieldName = "Number").TagValue())})
+    End Sub
+
     ''' <summary>
-    ''' The journals catalogue of the bookkeeping layout (its Settings a CommonJournalUIO) as the side view shows it: each
-    ''' journal put on the desktop from its tree menu, its period (and account) set as its filter sets them, and filled.
+    ''' A journal of the bookkeeping layout's journals catalogue (its Settings a CommonJournalUIO) as the side view shows it:
+    ''' the catalogue's rows as tree nodes, the journal put on the desktop from its node's tree menu.
     ''' </summary>
+    Private Shared Function OpenJournal(ByVal Name As String) As Control
+        Dim Catalogue As BCSystem2007.BCCatalogueDescription = CType(CType(LoggedIn.GetLayouts, Collection)("L02020011"), BCSystem2007.BCLayoutDescription).Catalogues.Cast(Of BCSystem2007.BCCatalogueDescription).First(Function(c) TypeOf c.Settings Is BookkeepUI.CommonJournalUIO)
+        Dim Journals As BookkeepUI.CommonJournalUIO = CType(Catalogue.Settings, BookkeepUI.CommonJournalUIO)
+        Dim Tree As BCViews.BCTreeView = Open(New BCViews.BCTreeView With {.Tag = Catalogue})
+        Tree.AddBCNode("A", "Žurnalai", True).Tag = "O0003000"
+        Dim Main As BCViews.BCTreeNode = Tree.AddBCNode("B", " ", True)
+        Main.Tag = Catalogue
+        ' The side view asks for the rows with the object's own parameters (IAsyncGetObjectListParameters).
+        Dim List As DalriVan.BOResult = Journals.Properties("GetBCObjectList", Journals.GetBCObjectListParemeters(Journals.OID).Params)
+        For Each Row As DataRow In List.Table.Rows
+            Tree.AddBCNode(Row, Main)
+        Next
+        Dim Node As BCViews.BCTreeNode = Main.Nodes.Cast(Of BCViews.BCTreeNode).First(Function(n) n.Text = Name)
+        Journals.OIDR = CStr(Node.Row("OIDR"))
+        Return Open(ClickMenu(Journals, Node, "Į darbalaukį"))
+    End Function
+
+    ''' <summary>J41: each journal opened from its catalogue, its period (and account) set as its filter sets them, and filled.</summary>
     <Fact>
     Public Sub J41_JournalsOpenFromTheirCatalogueAndFill()
         Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
         Try
-            Dim Catalogue As BCSystem2007.BCCatalogueDescription = CType(CType(LoggedIn.GetLayouts, Collection)("L02020011"), BCSystem2007.BCLayoutDescription).Catalogues.Cast(Of BCSystem2007.BCCatalogueDescription).First(Function(c) TypeOf c.Settings Is BookkeepUI.CommonJournalUIO)
-            Dim Journals As BookkeepUI.CommonJournalUIO = CType(Catalogue.Settings, BookkeepUI.CommonJournalUIO)
-            Dim Tree As BCViews.BCTreeView = Open(New BCViews.BCTreeView With {.Tag = Catalogue})
-            Tree.AddBCNode("A", "Žurnalai", True).Tag = "O0003000"
-            Dim Main As BCViews.BCTreeNode = Tree.AddBCNode("B", " ", True)
-            Main.Tag = Catalogue
-            ' The side view asks for the rows with the object's own parameters (IAsyncGetObjectListParameters).
-            Dim List As DalriVan.BOResult = Journals.Properties("GetBCObjectList", Journals.GetBCObjectListParemeters(Journals.OID).Params)
-            For Each Row As DataRow In List.Table.Rows
-                Tree.AddBCNode(Row, Main)
-            Next
-            ' Each journal as the user opens it: put on the desktop, its period (and account) set, filled; the texts of its rows.
+            ' The texts of the journal's rows.
             Dim Fill = Function(Name As String, Period As String, Account As String) As String()
-                           Dim Node As BCViews.BCTreeNode = Main.Nodes.Cast(Of BCViews.BCTreeNode).First(Function(n) n.Text = Name)
-                           Journals.OIDR = CStr(Node.Row("OIDR"))
-                           Dim View As Control = Open(ClickMenu(Journals, Node, "Į darbalaukį"))
+                           Dim View As Control = OpenJournal(Name)
                            Dim Journal As BCReport3UI.BCReport3UIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, BCReport3UI.BCReport3UIO)
                            Journal.UpdateParameter(1, Period, Period)
                            If Account.Length > 0 Then Journal.UpdateParameter(2, Account, Account)
@@ -393,6 +473,21 @@ Public Class BookkeepTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Culture
         End Try
+    End Sub
+
+    ''' <summary>J64: a journal's settings button opens its settings with the kinds of addressee to filter by.</summary>
+    <Fact>
+    Public Sub J64_JournalSettingsOfferTheKindsOfAddressee()
+        Dim View As Control = OpenJournal("Didžioji knyga")
+        Dim Count As Integer = Messages.Count
+        Dim Kinds As String() = Nothing
+        Answer(Of BCReport3UI.frmReport3Settings)(Sub(Dlg)
+                                                      Kinds = (From Kind As BCViews.BCMultiObject In Find(Of BCViews.txtSelect)(Dlg, "txtSAddressee").Objects Select Kind.Caption).ToArray
+                                                      Dlg.Close()
+                                                  End Sub)
+        Find(Of Button)(View, "btnFilter").PerformClick()
+        Assert.Empty(Messages.Skip(Count))
+        Assert.Contains("Įmonė", Kinds)
     End Sub
 
     <Fact>

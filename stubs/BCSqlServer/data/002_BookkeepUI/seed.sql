@@ -61,14 +61,15 @@ INSERT INTO [BRProperties] ([BRGUID], [FOIDR], [ShowString], [Sign]) VALUES
   ('E0000000-0000-0000-0000-000000000003', 'O00001003', 'UAB "Klientas"', 1);
 INSERT INTO [BRComments] ([OID], [Name]) VALUES ('O0201500', 'Apmokėjimas už prekes'), ('O0201500', 'Avansas');
 
--- J39 buyers' debts are reconciled in "Pirkėjų skolų suderinimas", numbered "SA-001".
+-- J39 buyers' debts are reconciled in "Pirkėjų skolų suderinimas", numbered "SA-001": the prefix is in the number, so the
+-- group has no series of its own (the card and the printed number put the series before the number).
 INSERT INTO [BROperDebtAdjustmentGroups] ([ID], [ParentID], [GroupFlag], [Name], [Serija], [IsFirms], [ClientGroupOIDR], [ANMask],
   [ANPrefix], [ANGroupBy], [ANCycle], [ANMinimal], [ANTemplate], [ANDateFormat]) VALUES
-  (1, 0, 0, 'Pirkėjų skolų suderinimas', 'SA', 1, '', 'Prefix_AutoNumber', 'SA', 0, 0, 0, '000', '');
+  (1, 0, 0, 'Pirkėjų skolų suderinimas', '', 1, '', 'Prefix_AutoNumber', 'SA', 0, 0, 0, '000', '');
 INSERT INTO [BROperDebtAdjustmentGroupAccountSettings] ([BROperDebtAdjustmentGroupID], [Account], [IsDebt]) VALUES
   (1, '2410', 1), (1, '4430', 0);
 INSERT INTO [BROperDebtAdjustments] ([ID], [BROperDebtAdjustmentGroupID], [Date], [Serija], [Number], [AutoNumber], [ClientOIDR]) VALUES
-  (1, 1, '2026-10-31 00:00:00', 'SA', 'SA-001', 1, 'O00001003');
+  (1, 1, '2026-10-31 00:00:00', '', 'SA-001', 1, 'O00001003');
 
 -- J41 the journals (BCReport3 reports of the bookkeeping, FOID O0200500, opened by their ReportType), one of each kind.
 INSERT INTO [Reports3] ([ID], [ParentID], [GroupFlag], [GUID], [Name], [FOID], [ReportType], [FontName], [FontSize],

@@ -41,6 +41,10 @@ CREATE TABLE [BRComments] ([ID] INTEGER PRIMARY KEY, [OID] nvarchar(8), [Name] n
 -- account has (BRAProperties: cash, bank, buyers ...).
 CREATE TABLE [BRAccountPlan] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 1, [OType] nvarchar(20),
   [Account] nvarchar(20) COLLATE NOCASE, [Name] nvarchar(200) COLLATE NOCASE, [Type] nvarchar(1), [BRAPropertyID] int);
+-- OType as the account pickers read it (frmConvert, Converting_AccountAccordanceView, frmPersonalSFSettings): 'Item' for a
+-- sub-account (GroupFlag 0), the only kind they take, 'Group' for classes and accounts; the client saves none of its own.
+CREATE TRIGGER [BRAccountPlan_OType] AFTER INSERT ON [BRAccountPlan] WHEN NEW.[OType] IS NULL
+BEGIN UPDATE [BRAccountPlan] SET [OType] = CASE WHEN NEW.[GroupFlag] = 0 THEN 'Item' ELSE 'Group' END WHERE [ID] = NEW.[ID]; END;
 CREATE TABLE [BRAProperties] ([ID] INTEGER PRIMARY KEY, [Code] nvarchar(20), [Name] nvarchar(100));
 
 -- J38 Operation templates (O0201600): groups and templates; a template's lines (BRTemplateAcc) with the addressees

@@ -54,8 +54,8 @@ Public Class SalaryPersonalUIO
     End Function
 
     ''' <summary>
-    ''' Returns BCProperty True only when the dialog closes with OK. ErrCode stays 0 either way,
-    ''' so a cancel is not reported as an error.
+    ''' Returns BCProperty True only when the dialog closes with OK and the charges are saved; a
+    ''' cancel leaves ErrCode 0, a failed save reports its error.
     ''' </summary>
     Public Function PersonalExtraCharge(Optional ByVal PersonalExtraChargeGUID As String = "") As DalriVan.BOResultCommon Implements DalriVan.ISalaryPersonal.PersonalExtraCharge
         Dim objBOResultCommon As BOResultCommon = New BOResultCommon()
@@ -80,7 +80,11 @@ Public Class SalaryPersonalUIO
         objForm.TableSource = Ds.Tables("SalaryPersonalExtraCharges")
         objForm.BCObjectUIO = Me
         If objForm.ShowDialog(MDIParent.ActiveForm) = Windows.Forms.DialogResult.OK Then
-            objBOResultCommon.BCProperty = True
+            ' The accepted row is saved here: the card reads its list back from the database.
+            Dim objSaved As BOResult = Save()
+            objBOResultCommon.ErrCode = objSaved.ErrCode
+            objBOResultCommon.ErrDescription = objSaved.ErrDescription
+            objBOResultCommon.BCProperty = (objSaved.ErrCode = 0)
         End If
         Return objBOResultCommon
     End Function

@@ -196,6 +196,8 @@ Public Class PersonalHolidaysUIO
         With frmPersonalHolidaysinstance
             .BCObjectUIO = BCObjectUIO
             If .BCObjectUIO Is Nothing Then Return Nothing
+            ' The object's Preview is its year, as mnuToDeskTop sets both; empty for a new year.
+            .HolidaysYear = BCObjectUIO.Preview
         End With
 
 

@@ -50,6 +50,30 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
+    Public Sub J61_TrainingDocumentIsSavedWithTheFirmPickedAsItsIssuer()
+        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000").GetBCObject("O0601000701")
+        Using Dlg As New PersonalCertificatesUI.frmTrainingDocument With {.BCObjectUIO = Employee}
+            Open(Dlg)
+            ' The user clicks the firm's node in the issuer's selection tree.
+            Dim Issuer As BCViews.txtSelect = Find(Of BCViews.txtSelect)(Dlg, "txtSDocumentDrawer")
+            Dim Click As New BCViews.ViewEventNodeArgs With {.Row = LoggedIn.GetObjectUI("O0000100").GetBCObjectList("O00001002").Table.Select("ID = 3")(0)}
+            CType(GetType(BCViews.txtSelect).GetField("BCTreeViewNodeClickEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Issuer), [Delegate]).DynamicInvoke(Issuer, Click)
+            Assert.False(Click.Cancel)
+            Issuer.BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00001003")
+            Find(Of BCViews.txtSelect)(Dlg, "txtSTrainingMethods").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O06016051")
+            Find(Of BCViews.txtSelect)(Dlg, "txtSTrainingDocumentTypes").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O06016041")
+            Find(Of Control)(Dlg, "txtDocumentNumber").Text = "M-6"
+            Find(Of Control)(Dlg, "txtTrainingName").Text = "Darbų sauga"
+            Dim Save As Button = Find(Of Button)(Dlg, "btnSave")
+            Save.Enabled = True
+            Save.PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        Dim Saved As DataRow = LoggedIn.Properties("DO0600400_GetTrainings", "701").Table.Select("DocumentNumber = 'M-6'")(0)
+        Assert.Equal("UAB ""Klientas""", Saved("FirmName"))
+    End Sub
+
+    <Fact>
     Public Sub PreviewSettingsHideTheEmployeesDismissedOutsideTheDates()
         Dim Employees As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000")
         Dim Gamyba As DataRow = List(Employees, "").Select("Preview = 'Gamyba'")(0)
@@ -117,7 +141,7 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
-    Public Sub ReferenceInUseIsNotDeletedAndTheReferenceMenuOffersNewGroupAndItem()
+    Public Sub ReferenceInUseIsNotDeletedAndANewItemFromTheReferenceMenuIsSavedAtItsTop()
         Dim Qualifications As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601603")
         Assert.Equal(547, Qualifications.DeleteBCObject(List(Qualifications, "O06016031").Select("ID = 2")(0), False).ErrCode)
         Dim References As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601600")
@@ -125,7 +149,18 @@ Public Class CertificatesTests
         Dim Menu As New ContextMenuStrip
         Qualifications.GetMenu(Node, Menu.Items)
         Assert.Equal(5, Menu.Items.Count)
-        Assert.True(Menu.Items(2).Enabled)
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Menu.Items(2).PerformClick()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Dim View As PersonalCertificatesUI.frmPersonalSReference = Open(CType(Shown, PersonalCertificatesUI.frmPersonalSReference))
+        View.BCObjectUIO.Fields("Name") = "Montuotojas"
+        View.BCObjectUIO.Fields("Code") = "M"
+        Find(Of Button)(View, "btnSave").Enabled = True
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Dim Added As DataRow = List(Qualifications, "O0601603").Select("Name = 'Montuotojas'")(0)
+        Assert.Equal(0, Qualifications.DeleteBCObject(Added, False).ErrCode)
     End Sub
 
 End Class

@@ -1,12 +1,33 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J68-J75: PersonalUI's staff list, settings, block updating, employee card, contracts, card printing, orders and
-''' order types, through its UIOs and forms.</summary>
+''' <summary>J68-J75: PersonalUI's staff list, settings, block updating, employee card (with J53's extra charges), contracts,
+''' card printing, orders and order types, through its UIOs and forms.</summary>
 Public Class PersonalTests
+    Implements IDisposable
 
-    ''' <summary>A message box the program shows meanwhile is printed and closed (a test must not wait on one).</summary>
+    ''' <summary>A message box the program shows meanwhile is printed and closed (a test must not wait on one); the modal
+    ''' dialog a test waits for (AnswerNext) gets its answer once it is shown.</summary>
     Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
+    Private Shared Answer As Action(Of Form)
+    Private Shared AnswerType As Type
+
+    ''' <summary>An exception while Mono paints or dispatches a message (a list header painted while the card adds its
+    ''' columns) is printed: unhandled, Mono's WinForms would leave the message loop and dispose every open window, the
+    ''' card under test among them.</summary>
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(s, e) Console.WriteLine("UI EXCEPTION: " & e.Exception.Message)
+    End Sub
+
+    ''' <summary>The windows a test opened are closed after it, and an answer it left unused is dropped, so the next
+    ''' test starts with none.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answer = Nothing : AnswerType = Nothing
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
+            Frm.Close()
+        Next
+        Application.DoEvents()
+    End Sub
 
     Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
         For Each Frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToArray
@@ -14,6 +35,17 @@ Public Class PersonalTests
                                                                   Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
             Frm.Close()
         Next
+        Dim Dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType Is AnswerType)
+        If Dialog Is Nothing Then Exit Sub
+        Dim Act As Action(Of Form) = Answer
+        Answer = Nothing : AnswerType = Nothing
+        Act(Dialog)
+    End Sub
+
+    ''' <summary>The next modal dialog of type T the program shows is answered by Act.</summary>
+    Private Shared Sub AnswerNext(Of T As Form)(ByVal Act As Action(Of T))
+        Answer = Sub(f) Act(CType(f, T))
+        AnswerType = GetType(T)
     End Sub
 
     ''' <summary>Shows a view or dialog as the desktop or its caller does (dialogs not modal here), in the program's
@@ -36,6 +68,19 @@ Public Class PersonalTests
         End While
         Application.DoEvents()
         Return View
+    End Function
+
+    ''' <summary>Clicks an item of a tree node's menu as the side view shows it (the menu of the object its OIDR names)
+    ''' and returns the view the click puts on the desktop.</summary>
+    Private Shared Function MenuView(ByVal Node As BCViews.BCTreeNode, ByVal Item As String) As Control
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Dim Menu As New ContextMenuStrip
+        LoggedIn.GetObjectUI(CStr(Node.Row("OIDR")).Substring(0, 8)).GetMenu(Node, Menu.Items)
+        Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Item).PerformClick()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Return CType(Shown, Control)
     End Function
 
     Private Shared Function Texts(ByVal List As ListView) As String()
@@ -118,6 +163,7 @@ Public Class PersonalTests
         Assert.Equal("Vadovai", Find(Of Control)(Card, "txtPersonalGroup").Text)
         Assert.True(Find(Of RadioButton)(Card, "optMen").Checked)
         Assert.Equal("Aukštasis", Find(Of BCViews.txtSelect)(Card, "txtEducation").textBox.Text)
+        Assert.Equal("Lietuva", Find(Of BCViews.txtSelect)(Card, "txtCitizenship").textBox.Text)
         Assert.Equal({"DS-7"}, Texts(Find(Of ListView)(Card, "lvwContracts")))
         Assert.Equal({"Vilniaus universitetas"}, From Item As ListViewItem In Find(Of ListView)(Card, "lvwEducation").Items Select Item.SubItems(2).Text)
         Assert.Equal({"2024.01.01"}, Texts(Find(Of ListView)(Card, "lvwExtraCharges")))
@@ -138,6 +184,40 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
+    Public Sub J53_ExtraChargeAddedOnTheCardIsSavedAndListedAgain()
+        Dim Card As Control = Open(CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100701"), Control))
+        AnswerNext(Of SalaryUI.SalaryPersonalExtraChargeRowView)(Sub(Dlg)
+                                                                     Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtValue").TextBox.Text = "1.25"
+                                                                     Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                                 End Sub)
+        Dim Charges As ListView = Find(Of ListView)(Card, "lvwExtraCharges")
+        Charges.ContextMenuStrip.Items("mnuPersonalSettingsAdd").PerformClick()
+        Dim FirstDay As Date = DalriVan.Extensions.ToFirstDateOfMounth(Today)
+        Assert.Equal({"2024.01.01", FirstDay.ToString("yyyy.MM.dd")}, Texts(Charges))
+        Dim Added As DataRow = LoggedIn.Properties("DO0100100_GetPersonalExtraCharges", "701").Table.Select("Factor = 1.25")(0)
+        Assert.Equal(FirstDay, CDate(Added("DateFrom")).Date)
+        Assert.Equal(0, LoggedIn.GetObjectUIOtemp("O0400100701", False).Methods("DeletePersonalExtraCharge", Added("GUID").ToString).ErrCode)
+    End Sub
+
+    <Fact>
+    Public Sub J73_DocumentPrintedFromTheCardIsListedOnIt()
+        ' The document as the Word editor saves one made from the card: FOID the card's kind, FOIDR the card's object.
+        Dim Document As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0005000").GetBCObject("O0005000")
+        With Document.Fields
+            .Item("Name") = "Asmens kortelė (Petras Petraitis)"
+            .Item("TYPE") = "DOCWORD"
+            .Item("FOID") = "O0100100"
+            .Item("FOIDR") = "O0001401701"
+            .Item("ImageContent") = WordFile("Petras Petraitis")
+        End With
+        Assert.Equal(0, Document.Save().ErrCode)
+        Dim Card As Control = Open(CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100701"), Control))
+        Dim Printed As ListView = Find(Of ListView)(Card, "lvwPrintableDocuments")
+        Assert.Equal({"Asmens duomenys"}, Texts(Printed))
+        Assert.Equal("Asmens kortelė (Petras Petraitis)", Printed.Items(0).SubItems(1).Text)
+    End Sub
+
+    <Fact>
     Public Sub J72_FirstContractIsSavedWithItsHolidayNormAndHolidayDaysAreCounted()
         Dim Employee As PersonalUI.PersonalUIO = CType(LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100702"), PersonalUI.PersonalUIO)
         Using Dlg As PersonalUI.frmPersonalContract = Open(New PersonalUI.frmPersonalContract With {.PersonalUIO = Employee,
@@ -145,6 +225,11 @@ Public Class PersonalTests
             Assert.Equal({"28"}, From Item As ListViewItem In Find(Of ListView)(Dlg, "lvwHolidaysNorm").Items Select Item.SubItems(1).Text)
             Find(Of Control)(Dlg, "txtNumber").Text = "DS-8"
             Find(Of BCViews.txtSelect)(Dlg, "txtContractType").BCObjectUIO = LoggedIn.GetObjectUIO("O00016351")
+            Dim Title As BCViews.txtSelect = Find(Of BCViews.txtSelect)(Dlg, "txtSTitle")
+            Dim Click As New BCViews.ViewEventNodeArgs With {.Row = LoggedIn.GetObjectUI("O0001623").GetBCObjectList("O0001623").Table.Select("Name = 'Direktorius'")(0)}
+            CType(GetType(BCViews.txtSelect).GetField("BCTreeViewNodeClickEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Title), [Delegate]).DynamicInvoke(Title, Click)
+            Assert.False(Click.Cancel)
+            Title.BCObjectUIO = LoggedIn.GetObjectUIO(CStr(Click.Row("OIDR")))
             Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtWorkDuration").TextBox.Text = "40 val. per savaitę"
             Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtTariff").TextBox.Text = "1200"
             Find(Of Button)(Dlg, "btnSave").PerformClick()
@@ -153,6 +238,7 @@ Public Class PersonalTests
         Dim Contract As DataRow = LoggedIn.Properties("DO0100100_GetContracts", "'O0100100702'").Row
         Assert.Equal("DS-8", Contract("Number"))
         Assert.Equal(#9/1/2021#, CDate(Contract("WorkFromDate")))
+        Assert.Equal(1, CInt(Contract("TitleID")))
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO(CStr(Contract("OIDR")))
         Assert.Equal(28, CInt(Saved.Ds.Tables("PersonalContractHolidays").Rows(0)("HolidaysNorm")))
         Dim Petras As PersonalUI.PersonalUIO = CType(LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100701"), PersonalUI.PersonalUIO)
@@ -176,18 +262,16 @@ Public Class PersonalTests
     <Fact>
     Public Sub J74_OrderForAnEmployeeIsSavedWithItsMemberAndListedUnderItsType()
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
-        Dim View As PersonalUI.frmPersonalOrder = CType(Orders.PrepareBCObjectForDesktop("O0100700"), PersonalUI.frmPersonalOrder)
-        View.BCObjectUIO.OType = "Order"
-        View.BCObjectUIO.Fields("OType") = "Order"
-        View.BCObjectUIO.Fields("OrderTypeID") = 4
+        Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
+        Dim TypeNode As New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Kvalifikacijos kėlimas'")(0)}
+        Dim View As PersonalUI.frmPersonalOrder = CType(MenuView(TypeNode, "Naujas įsakymas"), PersonalUI.frmPersonalOrder)
         View.mUserID = 701
         Open(View)
         Assert.Equal("K-1", Find(Of Control)(View, "txtNumber").Text)
         Assert.Equal({"Petras Petraitis"}, Texts(Find(Of ListView)(View, "lvwMembers")))
         Find(Of Control)(View, "txtDays").Text = "3"
         Find(Of Button)(View, "btnSave").PerformClick()
-        Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
-        Dim Saved As DataRow = Orders.GetBCObjectList("", Types.Select("Preview = 'Kvalifikacijos kėlimas'")(0)).Table.Rows(0)
+        Dim Saved As DataRow = Orders.GetBCObjectList("", TypeNode.Row).Table.Rows(0)
         Assert.Equal("Order", Saved("OType"))
         Assert.Equal("PersonalOrder", Orders.GetIconKey(Saved).Icon)
         Dim Member As DataRow = Orders.GetBCObject(CStr(Saved("OIDR"))).Ds.Tables("PersonalOrderMembers").Rows(0)

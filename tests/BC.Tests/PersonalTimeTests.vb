@@ -209,6 +209,36 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
+    Public Sub J79_AYearOfTheTreeOpensItsOwnCalendar()
+        Dim Year2024 As DataRow = LoggedIn.GetObjectUI("O0100300").GetBCObjectList("").Table.Select("Preview = '2024'")(0)
+        ' The desktop opens a node's object by its OIDR (BCHost's double click, a node dropped on the desktop).
+        Dim View As PersonalUI.frmPersonalHolidays = Open(CType(LoggedIn.PutBCObjectToDesktop(CStr(Year2024("OIDR")), True), PersonalUI.frmPersonalHolidays))
+        Assert.Equal("2024", Find(Of Control)(View, "txtHolidaysYear").Text)
+        Assert.Contains("Joninės", Column(Find(Of ListView)(View, "lvwHolidays"), "Name"))
+    End Sub
+
+    <Fact>
+    Public Sub J76_IllnessCertificateFromTheCardMarksItsDaysOnTheMonthsSheet()
+        Dim Aldona As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100704")
+        Using Dlg As PersonalUI.frmPersonalIllness = Open(New PersonalUI.frmPersonalIllness With {.BCObjectUIO = Aldona})
+            Find(Of Control)(Dlg, "txtNumber").Text = "NP-15"
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtIllnessTypes"), "O00016261")
+            Find(Of DateTimePicker)(Dlg, "dtpDateFrom").Value = #1/15/2024#
+            Find(Of DateTimePicker)(Dlg, "dtpDateTo").Value = #1/17/2024#
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        Dim Certificate As DataRow = LoggedIn.Properties("DO0100100_GetIllness", "'O0100100704'").Row
+        Try
+            Dim View As PersonalUI.frmPersonalTimeTable = Open(CType(LoggedIn.GetObjectUI("O0100200").PrepareBCObjectForDesktop("O01002001"), PersonalUI.frmPersonalTimeTable))
+            Dim Days As DataRow = CType(View.BCObjectUIO, PersonalUI.PersonalTimeTableUIO).GetDataTable().Select("UserPreview = 'Aldona Aldonaitė'")(0)
+            Assert.Equal({"8", "L", "L", "L", "8"}, From Day In {12, 15, 16, 17, 18} Select Cell = Days("D" & Day).ToString)
+        Finally
+            LoggedIn.GetObjectUI("O0101500").DeleteBCObject("O0101500" & Certificate("ID").ToString, False)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J80_DayRegimeWithABreakAndAWeekTemplateOfItAreSaved()
         Dim Regimes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110200")
         Dim Regime As PersonalUI.frmPersonalScheduleRowType = Open(CType(Regimes.PrepareBCObjectForDesktop("O0110200"), PersonalUI.frmPersonalScheduleRowType))

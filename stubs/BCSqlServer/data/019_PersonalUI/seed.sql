@@ -9,13 +9,15 @@ INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
   ('O0101400', 'Nedarbingumo grupė', 'PersonalInvalidity'), ('O0101500', 'Nedarbingumo pažymėjimai', 'PersonalIllness'),
   ('O0101600', 'Investicinis draudimas', 'PersonalInsurance'), ('O0101700', 'Nepagrindinė darbovietė', 'PersonalNotMainWorkPlace'),
   ('O0101800', 'Socialinės lėšos', 'SocialFundUsers'), ('O0101200', 'Darbo sutartys', 'PersonalContracts'),
-  ('O0100600', 'Įsakymų tipai', 'PersonalOrderTypes'), ('O0100700', 'Įsakymai', 'PersonalOrders');
+  ('O0100600', 'Įsakymų tipai', 'PersonalOrderTypes'), ('O0100700', 'Įsakymai', 'PersonalOrders'),
+  ('O0001618', 'Valstybės', 'Countries');
 
 INSERT INTO [PersonalDepartments] ([ID], [ParentID], [GroupFlag], [OType], [Code], [Name], [DateMain], [DatePrimary]) VALUES
   (1, 0, 0, 'T', 'ADM', 'Administracija', NULL, NULL), (2, 0, 0, 'T', 'GAM', 'Gamyba', '2020-12-31 00:00:00', '2021-03-31 00:00:00');
 INSERT INTO [PersonalContractTypes] ([ID], [ParentID], [GroupFlag], [OType], [Code], [Name]) VALUES
   (1, 0, 0, 'T', 'N', 'Neterminuota'), (2, 0, 0, 'T', 'T', 'Terminuota');
 INSERT INTO [PersonalWorkDurations] ([ID], [ParentID], [GroupFlag], [OType], [Code], [Name]) VALUES (1, 0, 0, 'T', '40', '40 val. per savaitę');
+INSERT INTO [Countries] ([ID], [Code], [Name]) VALUES (1, 'LT', 'Lietuva'), (2, 'LV', 'Latvija');
 INSERT INTO [PersonalNationalities] ([ID], [Code], [Name], [NameForWomens]) VALUES (1, 'LT', 'lietuvis', 'lietuvė'), (2, 'LV', 'latvis', 'latvė');
 INSERT INTO [PersonalInvalidityTypes] ([ID], [Code], [Name]) VALUES (1, '1', 'I grupė'), (2, '2', 'II grupė');
 INSERT INTO [PersonalIllnessTypes] ([ID], [Code], [Name]) VALUES (1, '01', 'Liga'), (2, '02', 'Buitinė trauma');
@@ -24,13 +26,14 @@ INSERT INTO [PersonalEducationTypes] ([ID], [Code], [Name]) VALUES (1, 'A', 'Auk
 -- A staff group (a user with GroupFlag 1) that the first employee belongs to.
 INSERT INTO [Users] ([ID], [LoginName], [Name], [LastName], [GroupFlag], [OType]) VALUES (700, 'grupe.vadovai', 'Vadovai', '', 1, 'UserGroup');
 INSERT INTO [Users] ([ID], [LoginName], [Name], [LastName], [UsrTitle], [GUID], [DepartmentID], [TitleID], [PersonalNumber],
-  [UsrAccDate], [UsrRelDate], [GimimoData], [UsrPersCode], [Sex], [FamilyStatus], [Telephone], [OType], [ParentID], [EducationID], [NationalityID]) VALUES
+  [UsrAccDate], [UsrRelDate], [GimimoData], [UsrPersCode], [Sex], [FamilyStatus], [Telephone], [OType], [ParentID], [EducationID], [NationalityID],
+  [CitizenshipID]) VALUES
   (701, 'petras.p', 'Petras', 'Petraitis', 'Direktorius', '70100000-0000-0000-0000-000000000701', 2, 1, '0007',
-   '2019-02-01 00:00:00', NULL, '1980-05-17 00:00:00', '38005170000', 0, 2, '+370 600 11111', 'User', 700, 1, 1),
+   '2019-02-01 00:00:00', NULL, '1980-05-17 00:00:00', '38005170000', 0, 2, '+370 600 11111', 'User', 700, 1, 1, 1),
   (702, 'ona.o', 'Ona', 'Onaitė', 'Buhalterė', NULL, 1, 2, '0008', '2021-09-01 00:00:00', NULL, '1990-11-02 00:00:00',
-   '', 1, 0, NULL, 'User', 0, 2, 1),
+   '', 1, 0, NULL, 'User', 0, 2, 1, NULL),
   (703, 'jurgis.j', 'Jurgis', 'Jurgaitis', 'Meistras', NULL, 2, NULL, '0003', '2015-01-05 00:00:00', '2022-06-30 00:00:00',
-   '1975-01-20 00:00:00', '37501200000', 0, 0, NULL, 'User', 0, NULL, NULL);
+   '1975-01-20 00:00:00', '37501200000', 0, 0, NULL, 'User', 0, NULL, NULL, NULL);
 INSERT INTO [PersonalFamily] ([ID], [UserID], [Name], [LastName], [BirthDay], [RelationshipMode], [Comment]) VALUES
   (1, 701, 'Lukas', 'Petraitis', '2010-04-12 00:00:00', 0, NULL);
 INSERT INTO [PersonalEducation] ([ID], [UserID], [DateFrom], [DateTo], [Institution], [Speciality], [Document]) VALUES

@@ -52,10 +52,12 @@ ALTER TABLE [Users] ADD COLUMN [Clothes_CasqueSize] nvarchar(10);
 CREATE TABLE [UserFotos] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE, [Foto] varbinary);
 
 -- References the card and contracts pick from: departments (O0001604) with their locking dates (block updating, J70),
--- contract types (O0001635), work durations (O0001636). Items have OType 'T', groups 'Group'. (Municipalities O0001617 and
--- countries O0001618, which RenterUI shares, are not here.)
+-- contract types (O0001635), work durations (O0001636), countries (O0001618: the card's citizenship and state of residence).
+-- Items have OType 'T', groups 'Group'. (Municipalities O0001617 are RenterUI's.)
 CREATE TABLE [PersonalDepartments] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200) COLLATE NOCASE, [DateMain] datetime, [DatePrimary] datetime);
+CREATE TABLE [Countries] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
+  [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200) COLLATE NOCASE);
 CREATE TABLE [PersonalContractTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200));
 CREATE TABLE [PersonalWorkDurations] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
@@ -67,7 +69,7 @@ CREATE TABLE [PersonalNationalities] ([ID] INTEGER PRIMARY KEY, [ParentID] int D
 CREATE TABLE [PersonalInvalidityTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200));
 CREATE TABLE [PersonalIllnessTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
-  [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200));
+  [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200), [EmployerPayIndication] int DEFAULT 1);
 CREATE TABLE [PersonalEducationTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200));
 
@@ -81,7 +83,8 @@ CREATE TABLE [PersonalInvalidity] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NU
   [DateFrom] datetime, [DateTo] datetime, [InvalidityTypeID] int);
 CREATE TABLE [PersonalIllness] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE,
   [DateFrom] datetime, [DateTo] datetime, [Serija] nvarchar(10), [Number] nvarchar(20), [IllnessTypeID] int, [DocType] int DEFAULT 0,
-  [Diagnosis] nvarchar(50), [IllnessDateFrom] datetime, [Comment] nvarchar(500), [DateCard] datetime);
+  [Diagnosis] nvarchar(50), [IllnessDateFrom] datetime, [Comment] nvarchar(500), [DateCard] datetime, [DaysForPayment] int,
+  [StopCalculation] int DEFAULT 0);
 CREATE TABLE [PersonalInsurance] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE,
   [DateFrom] datetime, [DateTo] datetime, [SumInsurance] decimal(18,2), [Tariff] decimal(18,2), [SalaryCodeID] int, [Comment] nvarchar(500));
 CREATE TABLE [PersonalNotMainWorkPlace] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE,

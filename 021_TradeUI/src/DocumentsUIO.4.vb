@@ -206,7 +206,7 @@ Partial Public Class DocumentsUIO
             Function(r1) r1.Item("VATFactor"),
             Function(r1) r1
            ).Select(
-            Function(g) New With {.VatFactor = g.Key, .SumABaseCurrency = CDec(g.Sum(Function(r1) r1.Item("SumABaseCurrency")))}
+            Function(g) New With {.VatFactor = g.Key, .SumABaseCurrency = CDec(g.Sum(Function(r1) CDec(r1.Item("SumABaseCurrency"))))}
            ).ToArray
 
         For Each vatRow In totalVATsGrouped
@@ -295,9 +295,9 @@ Partial Public Class DocumentsUIO
                 Function(g) New With {
                         .VatFactor = g.Key.VatFactor,
                         .VATFlag = g.Key.VATFlag,
-                        .Sum = CDec(g.Sum(Function(r1) r1.Item("SumA"))),
-                        .SumABaseCurrency = CDec(g.Sum(Function(r1) r1.Item("SumABaseCurrency"))),
-                        .SumWithVAT = CDec(g.Sum(Function(r1) r1.Item("SumAWithVAT")))}
+                        .Sum = CDec(g.Sum(Function(r1) CDec(r1.Item("SumA")))),
+                        .SumABaseCurrency = CDec(g.Sum(Function(r1) CDec(r1.Item("SumABaseCurrency")))),
+                        .SumWithVAT = CDec(g.Sum(Function(r1) CDec(r1.Item("SumAWithVAT"))))}
             ).ToArray
 
         Dim newRow As DataRow

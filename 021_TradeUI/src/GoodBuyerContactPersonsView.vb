@@ -71,7 +71,6 @@ Public Class GoodBuyerContactPersonsView
         BindingContext(Row.Table).Position = Row.Table.Rows.IndexOf(Row)
         txtSContactPerson.BindingObjectOID = "O0002100"
         BindControl(Row.Table, txtSContactPerson, "FirmContactID", AddressOf InputValidation)
-        AddHandler BindingContext(Row.Table).BindingComplete, AddressOf BindingComplete
     End Sub
 
     Private Sub AddNewRecord()
@@ -142,6 +141,16 @@ Public Class GoodBuyerContactPersonsView
             BindingContext(Row.Table).Position = lvwDetails.Items.IndexOf(lvwDetails.SelectedItems(0))
             Row.BeginEdit()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' A pick of the selector, which its binding has just written into the row, updates the list and offers Save. Mono's
+    ''' bindings raise no BindingComplete, and the placeholder's empty value keeps the binding out of the selector's
+    ''' bindings, so its Parse (InputValidation) does not run either.
+    ''' </summary>
+    Private Sub txtSContactPerson_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSContactPerson.AfterSelect
+        InputValidation(sender, Nothing)
+        BindingComplete(sender, New BindingCompleteEventArgs(Nothing, BindingCompleteState.Success, BindingCompleteContext.DataSourceUpdate))
     End Sub
 
     Private Sub BindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.BindingCompleteEventArgs)

@@ -75,9 +75,9 @@ Public Class frmDocumentGroup
         End With
 
         If Not boolGroup Then
-            If Not boolNew Then
-                ' Loaded only for existing, non-group records. For new ones it is set from the
-                ' grid when DocumentTypeID changes.
+            If Not BCObjectUIO.Fields.IsNull("DocumentTypeID") Then
+                ' Loaded for non-group records whose type is known (a new one gets it from the
+                ' type card it is made with); otherwise it is set from the grid when DocumentTypeID changes.
                 DocumentType = BCMainUI.GetObjectUIO("O0001602" & BCObjectUIO.Fields("DocumentTypeID").ToString, "", False)
             End If
         End If
@@ -337,10 +337,12 @@ Public Class frmDocumentGroup
         ValidateInput()
     End Sub
 
-    Private Sub ValidateInput(Optional ByVal boolEnabled As Boolean = True)
+    ''' <summary>Offers Save when the group can be saved; the type cards (frmDocumentGroupBase) add their own checks.</summary>
+    Protected Overridable Function ValidateInput() As Boolean
+        Dim boolEnabled As Boolean = True
         ' Skipped while controls are being filled, so the button state is set only once filling
         ' ends.
-        If boolChanging Then Exit Sub
+        If boolChanging Then Return False
 
         If boolEnabled Then
             With BcGrid.BCObjectUIO
@@ -362,7 +364,8 @@ Public Class frmDocumentGroup
 
         boolEnabled = boolEnabled And boolIsUpdate
         ShowButtons(boolEnabled)
-    End Sub
+        Return boolEnabled
+    End Function
 
     Private Function FinallyValidateInput() As Boolean
 
@@ -408,6 +411,10 @@ Public Class frmDocumentGroup
         ShowButtons(False)
     End Sub
 
+
+    ''' <summary>Writes a type card's own controls (frmDocumentGroupBase) into the group's fields before it is saved.</summary>
+    Public Overridable Sub SaveControls()
+    End Sub
 
     Private Function SaveAutoNumber() As Boolean
         Dim autoNumber As String = String.Empty
@@ -472,6 +479,7 @@ Public Class frmDocumentGroup
 
         End If
 
+        SaveControls()
         ' Saving a new record changes the OIDR below. The old value is kept so the desktop entry
         ' shown under it can be refreshed.
         oldOIDR = BCObjectUIO.OIDR

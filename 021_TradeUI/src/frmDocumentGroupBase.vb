@@ -1,10 +1,12 @@
 ''' <summary>
-''' Settings card of a document group, the base of frmDocumentGroup{Offer,Purchase,Transfer,WriteOff,
-''' Sale,Production}: the tabs and header controls their designers place their own controls in,
-''' the document type, finance group and goods sort order, the BR templates, and the save.
+''' Settings card of a document group, the base of frmDocumentGroup{Offer,Purchase,Transfer,WriteOff,Sale,Production}:
+''' frmDocumentGroup, the full group card, with its numbering, properties (the group's fields and document properties),
+''' settings and operation templates put on the tabs the type cards' designers place their own controls in, and the
+''' header controls they fill: the document type, finance group and goods sort order, and the BR templates by kind.
+''' frmDocumentGroup's save and checks serve the type cards, which add theirs through SaveControls and ValidateInput.
 ''' </summary>
 Public Class frmDocumentGroupBase
-    Inherits BCViews.BCBaseUC
+    Inherits frmDocumentGroup
 
     Protected Friend WithEvents tabMain As New TabControl
     Protected Friend WithEvents tbpCommon As New TabPage("Bendri")
@@ -15,10 +17,9 @@ Public Class frmDocumentGroupBase
     Protected Friend WithEvents grbHeader As New GroupBox
     Protected Friend WithEvents grbSerija As New GroupBox
     Protected Friend WithEvents grbSort As New GroupBox
-    Protected Friend WithEvents txtSDocumentType As New BCViews.txtSelect
-    Protected Friend WithEvents txtSFinaceGroup As New BCViews.txtSelect
+    Protected Friend WithEvents txtSDocumentType As New BCViews.txtSelect With {.Name = "txtSDocumentType"}
+    Protected Friend WithEvents txtSFinaceGroup As New BCViews.txtSelect With {.Name = "txtSFinaceGroup"}
     Protected Friend WithEvents chkSort As New CheckBox
-    Protected Friend WithEvents txtName As New TextBox With {.Name = "txtName"}
     Protected Friend WithEvents BRTemplates As New BookkeepUI.ucBRTemplates
 
     Public Sub New()
@@ -32,12 +33,21 @@ Public Class frmDocumentGroupBase
         tbpCommon.Controls.AddRange(New Control() {grbSort, grbSerija, grbHeader})
         txtSDocumentType.LabelText = "Dokumento tipas" : txtSDocumentType.SetBounds(6, 19, 460, 20)
         txtSFinaceGroup.LabelText = "Finansinė grupė" : txtSFinaceGroup.SetBounds(6, 45, 460, 20)
-        txtName.SetBounds(110, 71, 356, 20)
-        grbHeader.Controls.AddRange(New Control() {txtSDocumentType, txtSFinaceGroup, New Label With {.Text = "Pavadinimas", .Left = 6, .Top = 74, .Width = 100}, txtName})
+        grbHeader.Controls.AddRange(New Control() {txtSDocumentType, txtSFinaceGroup})
         chkSort.Text = "Prekes rikiuoti pagal pavadinimą" : chkSort.SetBounds(6, 19, 400, 20)
         grbSort.Controls.Add(chkSort)
         BRTemplates.Dock = DockStyle.Fill
         tbpBROperTemplates.Controls.Add(BRTemplates)
+        ' frmDocumentGroup's parts on their tabs: the numbering, the grid of the group's fields with its properties list,
+        ' and the settings (rounding, VAT register, returns) with the operation templates.
+        TabControl1.TabPages.Remove(TabPage2)
+        tbpAutoNumber.Controls.Add(TableLayoutPanel2)
+        BcGrid.Dock = DockStyle.Fill
+        tbpGroupProperties.Controls.Add(BcGrid)
+        gbParameters.Dock = DockStyle.Fill : chbRoundSum.Dock = DockStyle.Top
+        tbpGroupSetting.Controls.AddRange(New Control() {gbParameters, chbRoundSum})
+        ' Shown first, so that the grid is made (its Load) before frmDocumentGroup's Load fills it, as on frmDocumentGroup.
+        tabMain.SelectedTab = tbpGroupProperties
         Controls.Add(tabMain)
     End Sub
 
@@ -45,7 +55,6 @@ Public Class frmDocumentGroupBase
         If DesignMode Then Exit Sub
         boolChanging = True
         With BCObjectUIO
-            boolNew = .Fields.IsNull("ID")
             txtSDocumentType.BCObjectUIO = .BCMainUI.GetObjectUIOtemp("O0001602" & .Fields("DocumentTypeID").ToString, False)
             txtSDocumentType.Fields = .Fields
             txtSDocumentType.Refresh()
@@ -55,38 +64,23 @@ Public Class frmDocumentGroupBase
             txtSFinaceGroup.Refresh()
             txtSFinaceGroup.ColumnName = "BROperGroupID"
             chkSort.Checked = Not .Fields.IsNull("GoodsSortOrder") AndAlso .Fields("GoodsSortOrder")
-            txtName.Text = .Fields("Name").ToString
             BRTemplates.TemplateSection = .OIDR
             BRTemplates.BCObjectUIO = BCObjectUIO
         End With
+        tabMain.SelectedTab = tbpCommon
         boolChanging = False
     End Sub
 
-    ''' <summary>Writes the controls into the group's fields before it is saved.</summary>
-    Public Overridable Sub SaveControls()
+    Public Overrides Sub SaveControls()
         BCObjectUIO.Fields("GoodsSortOrder") = chkSort.Checked
-        BCObjectUIO.Fields("Name") = txtName.Text
     End Sub
 
-    ''' <summary>False while the controls are being filled or the group has no name; the forms add their own checks.</summary>
-    Protected Overridable Function ValidateInput() As Boolean
-        If boolChanging Then Return False
-        ShowButtons(txtName.TextLength > 0)
-        Return txtName.TextLength > 0
-    End Function
-
-    Private Sub Control_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSFinaceGroup.AfterSelect, chkSort.CheckedChanged, txtName.TextChanged
+    Private Sub Control_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSFinaceGroup.AfterSelect, chkSort.CheckedChanged
         ValidateInput()
     End Sub
 
-    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        SaveControls()
-        If Save(BCObjectUIO.Fields("Name").ToString) Then ShowButtons(False)
-    End Sub
-
+    ''' <summary>After frmDocumentGroup's cancel has read the group again, the type card's own controls are filled anew.</summary>
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        BCObjectUIO.Read(False)
         OnLoad(EventArgs.Empty)
-        ShowButtons(False)
     End Sub
 End Class

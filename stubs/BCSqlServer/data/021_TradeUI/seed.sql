@@ -21,6 +21,12 @@ INSERT INTO [DocumentGroups] ([ID], [ParentID], [GroupFlag], [OType], [Name], [D
   (4, 1, 0, 'Group', 'Užsakymai', 2, 1, 21, 1, 'Prefix_AutoNumber', 'U', '0000', 0, '', 1),
   (5, 1, 0, 'Group', 'Pasiūlymai', 1, 1, 21, 1, 'Prefix_AutoNumber', 'PAS', '0000', 0, '', 1);
 
+-- J101 the fields of a document group that its card's grid (frmDocumentGroup.BcGrid, tab "Savybės") edits: those no
+-- type card has a control of: its name, series (used when SerijaIndication is set) and print template (an O0005000 OIDR).
+INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [GroupCaption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [Length]) VALUES
+  ('O1000200', 'Name', 'Pavadinimas', 'Pavadinimas', 1, 1, 1, 1, 100), ('O1000200', 'SerijaIndication', 'Naudoti seriją', NULL, 1, 2, 1, 0, 0),
+  ('O1000200', 'Serija', 'Serija', NULL, 1, 3, 1, 0, 20), ('O1000200', 'DocumentExportTemplateOIDR', 'Spausdinimo šablonas', NULL, 1, 4, 1, 0, 20);
+
 -- J104 property types, one text property shown on the sales group's documents.
 INSERT INTO [DocumentPropertyTypes] ([ID], [Code], [Name]) VALUES (1, 'INFO', 'Papildoma informacija'),
   (2, 'PAYCASH', 'Grynųjų pinigų dokumentas');

@@ -3,19 +3,43 @@ Imports System.Windows.Forms
 
 ''' <summary>J97-J105: TradeUI's documents catalogue and cards, printing, document groups, properties and discounts.</summary>
 Public Class TradeTests
+    Implements IDisposable
 
     ''' <summary>Texts of message boxes that came up (and were closed at once) during the tests.</summary>
     Private Shared ReadOnly Messages As New List(Of String)
-    Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
 
-    Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
+    ''' <summary>
+    ''' Dialogs are answered on Application.Idle: it comes only from a modal dialog's own message loop, which waits for the
+    ''' user once the dialog's Load and Shown are over (Application.DoEvents, which a Load may call, raises none). An error
+    ''' of a window meanwhile is printed; unhandled, Mono would close every window.
+    ''' </summary>
+    Shared Sub New()
+        AddHandler Application.Idle, AddressOf CloseMessageBoxes
+        AddHandler Application.ThreadException, Sub(s, e) Console.WriteLine("UI EXCEPTION: " & e.Exception.ToString)
+    End Sub
+
+    Private Shared Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
-            If Frm.GetType.Name <> "MessageBoxForm" Then Continue For
+            If Frm.GetType.Name <> "MessageBoxForm" OrElse Not Frm.Visible Then Continue For
             Messages.Add(String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                           Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
             Console.WriteLine("MESSAGE BOX: " & Messages.Last)
             Frm.Close()
         Next
+    End Sub
+
+    ''' <summary>The answers (Idle handlers) of a test that no dialog has taken yet.</summary>
+    Private ReadOnly Answers As New List(Of EventHandler)
+
+    ''' <summary>What a test opened is closed when it ends: its windows, and the answers no dialog took.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each Handler As EventHandler In Answers
+            RemoveHandler Application.Idle, Handler
+        Next
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
+            Frm.Dispose()
+        Next
+        Application.DoEvents()
     End Sub
 
     ''' <summary>Behind the log-in, with the firm and base currency that Authorize reads.</summary>
@@ -28,12 +52,15 @@ Public Class TradeTests
         End With
     End Sub
 
-    ''' <summary>Shows a view as the desktop does.</summary>
+    ''' <summary>Shows a view as the desktop does (a dialog not modal here).</summary>
     Private Shared Function Open(Of T As Control)(ByVal View As T) As T
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("lt-LT")
-        Dim Frm As New Form With {.Width = 1000, .Height = 700}
-        View.Dock = DockStyle.Fill
-        Frm.Controls.Add(View)
+        Dim Frm As Form = TryCast(View, Form)
+        If Frm Is Nothing Then
+            Frm = New Form With {.Width = 1000, .Height = 700}
+            View.Dock = DockStyle.Fill
+            Frm.Controls.Add(View)
+        End If
         Frm.Show()
         Application.DoEvents()
         Return View
@@ -54,22 +81,29 @@ Public Class TradeTests
         GetType(BCViews.txtSelect).GetMethod("frmAutoComplete_AfterSelect", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Selector, {Row})
     End Sub
 
-    ''' <summary>Clicks the tree menu item of a row as the side view does, and returns the view put on the desktop.</summary>
-    Private Shared Function ClickMenu(ByVal UIO As BCSystem2007.BCObjectUIO, ByVal Row As DataRow, ByVal Text As String, Optional ByVal SubText As String = Nothing) As Control
+    ''' <summary>Runs what the user does and returns the view it put on the desktop.</summary>
+    Private Shared Function Desktop(ByVal Act As Action) As Control
         Dim Shown As Object = Nothing
         Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
         AddHandler LoggedIn.AddBCObjectToDesktop, Handler
         Try
-            Dim Menu As New ContextMenuStrip
-            UIO.GetMenu(New BCViews.BCTreeNode With {.Row = Row}, Menu.Items)
-            Dim Item As ToolStripMenuItem = Menu.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = Text)
-            Assert.True(Item.Enabled)
-            If SubText IsNot Nothing Then Item = Item.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = SubText)
-            Item.PerformClick()
+            Act()
         Finally
             RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
         End Try
         Return CType(Shown, Control)
+    End Function
+
+    ''' <summary>Clicks the tree menu item of a row as the side view does, and returns the view put on the desktop.</summary>
+    Private Shared Function ClickMenu(ByVal UIO As BCSystem2007.BCObjectUIO, ByVal Row As DataRow, ByVal Text As String, Optional ByVal SubText As String = Nothing) As Control
+        Return Desktop(Sub()
+                           Dim Menu As New ContextMenuStrip
+                           UIO.GetMenu(New BCViews.BCTreeNode With {.Row = Row}, Menu.Items)
+                           Dim Item As ToolStripMenuItem = Menu.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = Text)
+                           Assert.True(Item.Enabled)
+                           If SubText IsNot Nothing Then Item = Item.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = SubText)
+                           Item.PerformClick()
+                       End Sub)
     End Function
 
     Private Shared Function Previews(ByVal Table As DataTable) As String()
@@ -138,14 +172,14 @@ Public Class TradeTests
         Assert.Equal("PIR-0002", Find(Of BCBaseViews.BCTextBox)(View, "txtNumber").Text)
         Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
         DebtShown(View)
-        AddLine(View, 2, 5, 6)
+        AddLine(View, 2, 5, 6.3D)
         LinesEdited(View)
         PressSave(View)
         Dim DateNode As DataRow = Node("Prekyba", "Pirkimai", Today)
         Dim Saved As DataRow = Groups.GetBCObjectList(CStr(DateNode("OIDR")), DateNode).Table.Select("Preview = 'PIR-0002'")(0)
         Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
         Dim Card As Control = DebtShown(Open(ClickMenu(Documents, Saved, "Į darbalaukį")))
-        Assert.Equal("30.00", Find(Of Label)(Card, "lblSum").Text)
+        Assert.Equal("31.50", Find(Of Label)(Card, "lblSum").Text)
         Assert.Equal(0, Documents.DeleteBCObject(Saved, False).ErrCode)
         Assert.Empty(Groups.GetBCObjectList("O1000200", "'','PIR-0002','sa'").Table.Rows)
     End Sub
@@ -165,17 +199,50 @@ Public Class TradeTests
         Dim Info As BCBaseViews.BCTextBox = Find(Of BCBaseViews.BCTextBox)(View, "TextBox1")
         Assert.Equal("Pristatoma per 3 d.d.", Info.Text)
         Info.Text = "Atsiėmimas sandėlyje"
-        AddLine(View, 2, 3, 10)
+        AddLine(View, 2, 3, 10.5D)
         AddLine(View, 3, 1, 50)
         LinesEdited(View)
         TypeInFooter(Find(Of BCBaseViews.BCTextBox)(View, "txtDiscountPercent"), "10")
-        Assert.Equal({"27.00", "45.00"}, From Item As ListViewItem In Find(Of ListView)(View, "lvwGoods").Items Select Item.SubItems(6).Text)
-        Assert.Equal("72.00", Find(Of Label)(View, "lblSum").Text)
-        Assert.Equal("87.12", Find(Of Label)(View, "lblTotal").Text)
+        Assert.Equal({"28.35", "45.00"}, From Item As ListViewItem In Find(Of ListView)(View, "lvwGoods").Items Select Item.SubItems(6).Text)
+        Assert.Equal("73.35", Find(Of Label)(View, "lblSum").Text)
+        Assert.Equal("88.75", Find(Of Label)(View, "lblTotal").Text)
         PressSave(View)
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
         Assert.Equal({"3 1 10", "1  10"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format("{0:0} {1} {2:0}", Line("Amount"), Line("PurchaseID"), Line("DiscountFactor")))
         Assert.Equal("Atsiėmimas sandėlyje", Saved.Ds.Tables("DocumentPropertyItems").Rows(0)("Info"))
+    End Sub
+
+    <Fact>
+    Public Sub J98_SalePaymentsListTheBankOperationThatPaysIt()
+        ' A bank operation paying 24 of the sale BND PR-0001, made on the operation card: its line names the sale as the debt.
+        Dim OperGroups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
+        Dim Card As Control = Open(ClickMenu(OperGroups, OperGroups.GetBCObjectList("O02014001").Table.Select("Preview = 'Banko operacijos'")(0), "Nauja operacija"))
+        Dim Oper As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
+        Dim Number As String = Find(Of BCBaseViews.BCTextBoxWithLabel)(Card, "txtNumber").TextBox.Text
+        Dim Dlg As Form = Open(New BookkeepUI.frmBROperRecord With {.BCObjectUIO = Oper})
+        Find(Of TextBox)(Dlg, "txtSum").Text = "24"
+        Dim Debit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountD"), Credit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountC")
+        Debit.SelectedIndex = Debit.FindString("2710")
+        Credit.SelectedIndex = Credit.FindString("2410")
+        Find(Of Button)(Dlg, "btnSave").PerformClick()
+        Dim Paid As DataRow = Oper.Ds.Tables("BRProperties").NewRow
+        Paid("BRGUID") = Oper.Ds.Tables("BR").Rows(0)("GUID") : Paid("FOIDR") = "O10001002" : Paid("ShowString") = "BND PR-0001" : Paid("Sign") = -1
+        Oper.Ds.Tables("BRProperties").Rows.Add(Paid)
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(Card, "txtComment").TextBox.Text = "Už BND PR-0001"
+        Find(Of Button)(Card, "btnSave").Enabled = True
+        PressSave(Card)
+        ' The sale's "Mokėjimai" lists it.
+        Dim Listed As String = Nothing
+        Answer(Of TradeUI.PaymentsSaleView)(Sub(Payments)
+                                                Listed = String.Join(" ", From Cell As ListViewItem.ListViewSubItem In Find(Of ListView)(Payments, "lvwPayment").Items(0).SubItems Select Cell.Text) &
+                                                         " / " & Find(Of Label)(Payments, "lblTotal").Text
+                                                Payments.Close()
+                                            End Sub)
+        Dim Sale As Control = Open(CType(LoggedIn.GetObjectUI("O1000100").PrepareBCObjectForDesktop("O10001002"), Control))
+        Sale.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Mokėjimai").PerformClick()
+        Assert.Equal(String.Format("{0} {1} 24.00 Už BND PR-0001 / 24.00", Date.Today.ToString("d"), Number), Listed.Replace(",", "."))
+        Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
+        Assert.Equal(0, Opers.DeleteBCObject(Opers.FindObject(Number).Table.Rows(0), False).ErrCode)
     End Sub
 
     Private Shared Sub WaitForMessage(ByVal Count As Integer)
@@ -186,16 +253,24 @@ Public Class TradeTests
         End While
     End Sub
 
-    ''' <summary>Answers the dialog of the given type as the user does, once it comes up (its ShowDialog keeps the timers running).</summary>
-    Private Shared Sub Answer(Of T As Form)(ByVal Action As Action(Of T))
-        Dim Tmr As New Timer With {.Interval = 100}
-        AddHandler Tmr.Tick, Sub()
-                                 Dim Dlg As T = Application.OpenForms.OfType(Of T).FirstOrDefault
-                                 If Dlg Is Nothing OrElse Not Dlg.Visible Then Exit Sub
-                                 Tmr.Dispose()
-                                 Action(Dlg)
-                             End Sub
-        Tmr.Start()
+    ''' <summary>Answers the next dialog of the given type as the user does, once it waits for the user (see Shared Sub New).
+    ''' An error of the answer is printed and closes the dialog, so that the test goes on to fail on what it reads back.</summary>
+    Private Sub Answer(Of T As Form)(ByVal Action As Action(Of T))
+        Dim Handler As EventHandler = Nothing
+        Handler = Sub()
+                      Dim Dlg As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
+                      If Dlg Is Nothing Then Exit Sub
+                      RemoveHandler Application.Idle, Handler
+                      Answers.Remove(Handler)
+                      Try
+                          Action(Dlg)
+                      Catch ex As Exception
+                          Console.WriteLine("ANSWER FAILED: " & ex.ToString)
+                          Dlg.Close()
+                      End Try
+                  End Sub
+        Answers.Add(Handler)
+        AddHandler Application.Idle, Handler
     End Sub
 
     ''' <summary>Opens a list's context menu on its selected row and returns the item with the given text.</summary>
@@ -222,14 +297,18 @@ Public Class TradeTests
         PressSave(View)
         Dim Line As DataRow = Documents.GetBCObject(CStr(Sale("OIDR")), "").Ds.Tables("Sales").Rows(0)
         Assert.Equal(1, CInt(Line("PersonalID")))
+        ' The buyer's contact person picked in the list is kept: the list shows it (and a new placeholder) and Save stores it.
         Dim Listed As String = Nothing
         Answer(Of TradeUI.GoodBuyerContactPersonsView)(Sub(Dlg)
-                                                           Listed = Find(Of ListView)(Dlg, "lvwDetails").Items(0).Text
-                                                           Find(Of Button)(Dlg, "btnCancel").PerformClick()
-                                                           If Dlg.Visible Then Dlg.Close()
+                                                           Dim Items As ListView = Find(Of ListView)(Dlg, "lvwDetails")
+                                                           Listed = Items.Items(0).Text
+                                                           Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSContactPerson"), LoggedIn.GetObjectUIOtemp("O00021001").Row)
+                                                           Listed &= " > " & String.Join(", ", From Item As ListViewItem In Items.Items Select Item.Text)
+                                                           Find(Of Button)(Dlg, If(Find(Of Button)(Dlg, "btnSave").Enabled, "btnSave", "btnCancel")).PerformClick()
                                                        End Sub)
-        Assert.Equal("-1", New NetHosting.WrapperSyroLix2008().DocumentUIO_Methods("ShowGoodBuyerContactPersons", Line("ID").ToString & "#O00001003"))
-        Assert.Equal("Naujas įrašas", Listed)
+        Assert.Equal("0", New NetHosting.WrapperSyroLix2008().DocumentUIO_Methods("ShowGoodBuyerContactPersons", Line("ID").ToString & "#O00001003"))
+        Assert.Equal("Naujas įrašas > Petras Petraitis, Naujas įrašas", Listed)
+        Assert.Equal("1", CStr(Documents.Properties("GetSaleContacts", Line("ID").ToString).Table.Rows(0)("FirmContactID")))
     End Sub
 
     ''' <summary>The report a print button shows, as text; its preview window is closed.</summary>
@@ -289,28 +368,88 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J101_CommonAndOfferGroupsAreMadeViewedByFirmAndDeleted()
+    Public Sub J101_CommonGroupIsMadeViewedByFirmAndDeletedAndOfferGroupsNeedTheLicence()
         Dim Common As Control = Open(ClickMenu(Groups, Nothing, "Nauja bendra grupė"))
         Find(Of TextBox)(Common, "txtName").Text = "Didmena"
         PressSave(Common)
         Dim Wholesale As DataRow = Node("Didmena")
         Assert.Equal("GroupGROUP", Wholesale("OType"))
+        ' Groups of other documents than sales are the trade module's (its licence check, which the stand-in refuses).
         Dim Card As Control = Open(ClickMenu(Groups, Wholesale, "Nauja dokumentų grupė", "Pasiūlymas"))
         Assert.Equal("frmDocumentGroupOffer", Card.GetType.Name)
-        Find(Of TextBox)(Card, "txtName").Text = "Kainų pasiūlymai"
-        PressSave(Card)
-        Dim Offers As DataRow = Node("Didmena", "Kainų pasiūlymai")
-        Assert.Equal("OFFER", LoggedIn.GetObjectUIO(CStr(Offers("OIDR"))).Row("DocumentTypeCode"))
-        Assert.Equal("DocumentGroup", Groups.GetIconKey(Offers).Icon)
+        Find(Of BCViews.BCGrid)(Card, "BcGrid").GetControl("Name").Text = "Kainų pasiūlymai"
+        Dim Count As Integer = Messages.Count
+        Find(Of Button)(Card, "btnSave").PerformClick()
+        Assert.Contains("Dokumentų grupės sukurti negalima!", String.Join(" ", Messages.Skip(Count)))
+        Assert.Empty(Groups.GetBCObjectList(CStr(Wholesale("OIDR")), Wholesale).Table.Rows)
         ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Peržiūra", "Grupav&imas pagal įmonę")
         Dim Firm As DataRow = Node("Prekyba", "Pardavimai", "UAB ""Klientas""")
         Assert.Equal("O0000100", Groups.GetIconKey(Firm).Icon)
         Assert.Contains("BND PR-0001", Previews(Groups.GetBCObjectList(CStr(Firm("OIDR")), Firm).Table))
         ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Peržiūra", "Grupavimas pagal datą")
         Assert.NotEqual(0, Groups.DeleteBCObject(Node("Prekyba"), False).ErrCode)
-        Assert.Equal(0, Groups.DeleteBCObject(Offers, False).ErrCode)
         Assert.Equal(0, Groups.DeleteBCObject(Wholesale, False).ErrCode)
         Assert.Equal({"Prekyba"}, Previews(Groups.GetBCObjectList("").Table))
+    End Sub
+
+    ''' <summary>Clicks a check box as the user does.</summary>
+    Private Shared Sub Click(ByVal Box As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub J101_SaleGroupGetsNumberingSeriesAndPrintTemplateThatItsSaleTakes()
+        ' A Word template of the trade documents that prints a document's series and number.
+        Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
+        Dim NumberTag As String = Documents.GetBCObject("O10001002", "").PrintableDocumentTags(True).PlainTagsItem("O1000100").plainTags.First(Function(t) t.FieldName = "FullNumber").TAG
+        Dim Template As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0005000").GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = "O1000100" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = "Sąskaita"
+            .Item("ImageContent") = WordFile("Sąskaita " & NumberTag)
+        End With
+        Assert.Equal(0, Template.Save().ErrCode)
+        Dim TemplateOIDR As String = "O0005000" & Template.Row("ID").ToString
+        Dim Count As Integer = Messages.Count
+        ' A new sale group with its warehouse, finance group, numbering (the example follows what is typed), a property (the
+        ' series of its sales) and the print template.
+        Dim Card As Control = Open(ClickMenu(Groups, Node("Prekyba"), "Nauja dokumentų grupė", "Pardavimas"))
+        Dim Grid As BCViews.BCGrid = Find(Of BCViews.BCGrid)(Card, "BcGrid")
+        Grid.GetControl("Name").Text = "Didmeninė prekyba"
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSLocation"), LoggedIn.GetObjectUIOtemp("O00016051").Row)
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSFinaceGroup"), LoggedIn.GetObjectUIOtemp("O02014003").Row)
+        Dim Mask As CheckedListBox = Find(Of CheckedListBox)(Card, "CheckedListBox")
+        Mask.SetItemChecked(2, True)
+        Mask.SetItemChecked(3, True)
+        Find(Of TextBox)(Card, "txtPrefix").Text = "DG"
+        Find(Of TextBox)(Card, "txtANTemplate").Text = "3"
+        Find(Of CheckBox)(Card, "chbUserPrefInSN").Checked = True
+        Assert.Equal("000-DG", Find(Of TextBox)(Card, "txtExample").Text)
+        Click(Grid.GetControl("SerijaIndication"))
+        Grid.GetControl("Serija").Text = "A"
+        Grid.GetControl("DocumentExportTemplateOIDR").Text = TemplateOIDR
+        PressSave(Card)
+        ' Saved, it is a sale group and a security component; reopened, it reads them back.
+        Dim Group As DataRow = Node("Prekyba", "Didmeninė prekyba")
+        Dim Components As BCCommonUI.ComponentUIO = LoggedIn.GetObjectUI("O0000900")
+        Assert.Single(Components.GetBCObjectList("").Table.Select(String.Format("ComponentID = 'CDocumentGroupLock{0}' AND Preview = 'Didmeninė prekyba'", Group("ID"))))
+        Assert.Equal({"SALE", "DocumentGroup"}, {CStr(LoggedIn.GetObjectUIO(CStr(Group("OIDR"))).Row("DocumentTypeCode")), Groups.GetIconKey(Group).Icon})
+        Card = Open(ClickMenu(Groups, Group, "Į darbalaukį"))
+        Grid = Find(Of BCViews.BCGrid)(Card, "BcGrid")
+        Assert.Equal({"DG", "3", "000-DG", "True", "True", "A", TemplateOIDR},
+                     {Find(Of TextBox)(Card, "txtPrefix").Text, Find(Of TextBox)(Card, "txtANTemplate").Text, Find(Of TextBox)(Card, "txtExample").Text,
+                      CStr(Find(Of CheckBox)(Card, "chbUserPrefInSN").Checked), CStr(CType(Grid.GetControl("SerijaIndication"), CheckBox).Checked),
+                      Grid.GetControl("Serija").Text, Grid.GetControl("DocumentExportTemplateOIDR").Text})
+        ' A new sale of the group takes its numbering and series; its Print writes the document of the group's template.
+        Dim Sale As Control = Open(ClickMenu(Groups, Group, "Naujas dokumentas"))
+        Assert.Equal("001-DG", Find(Of BCBaseViews.BCTextBox)(Sale, "txtNumber").Text)
+        Pick(Find(Of BCViews.txtSelect)(Sale, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        Dim Text As Control = Open(Desktop(Sub() Find(Of Button)(Sale, "btnPrint").PerformClick()))
+        Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Find(Of BCCommonUI.WinWordControl)(Text, "WinWordControl").filename, False)
+            Assert.Equal("Sąskaita A001-DG", Doc.MainDocumentPart.Document.Body.InnerText)
+        End Using
+        Assert.Equal(String.Empty, String.Join(" | ", Messages.Skip(Count)))
+        Assert.Equal(0, Groups.DeleteBCObject(Group, False).ErrCode)
+        Assert.DoesNotContain("Didmeninė prekyba", Previews(Groups.GetBCObjectList(CStr(Node("Prekyba")("OIDR")), Node("Prekyba")).Table))
     End Sub
 
     <Fact>
@@ -368,6 +507,8 @@ Public Class TradeTests
         Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
         Dim Sale As DataRow = Groups.GetBCObjectList("O1000200", "'','PR-0001','sa'").Table.Rows(0)
         Dim View As Control = Open(CType(Documents.PrepareBCObjectForDesktop(CStr(Sale("OIDR"))), Control))
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("Sales").Rows(0)("Price") = 10.38D
+        LinesEdited(View)
         Dim Print As Button = Find(Of Button)(View, "btnPrint")
         GetType(TradeUI.DocumentOrderView).GetMethod("btnPrint_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(View, {Print, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
         Dim Item As ToolStripItem = Print.ContextMenuStrip.Items(0)
@@ -380,9 +521,10 @@ Public Class TradeTests
         Assert.Contains("BND PR-0001", Text)
         Assert.Contains("UAB ""Klientas""", Text)
         Assert.Contains("Kava", Text)
-        Assert.Contains("Iš viso: 24.20 EUR", Text.Replace(",", "."))
+        Assert.Contains("Suma: 20.76", Text.Replace(",", "."))
+        Assert.Contains("Iš viso: 25.12 EUR", Text.Replace(",", "."))
         Dim Tags As BCSystem2007.documentTags = CType(View, BCViews.BCBaseUC).BCObjectUIO.PrintableDocumentTags(False)
-        Assert.Equal({"UAB ""Klientas""", "BNDPR-0001", "20.00", "24.20", "EUR"}, {"Name", "FullNumber", "Suma", "SumaWithWAT", "CurrencyCode"}.Select(Function(f) PlainTag(Tags, f).Replace(",", ".")))
+        Assert.Equal({"UAB ""Klientas""", "BNDPR-0001", "20.76", "25.12", "EUR"}, {"Name", "FullNumber", "Suma", "SumaWithWAT", "CurrencyCode"}.Select(Function(f) PlainTag(Tags, f).Replace(",", ".")))
         Assert.Equal("Pristatymo sąlygos:Pristatoma per 3 d.d.", PlainTag(Tags, "Header").Trim)
         Assert.Equal("PIR-0001 " & Date.Today.AddDays(-10).ToString("d"), CStr(Tags.TableTagsItem("{Prekių lentelė}").tableRowTags.First(Function(t) t.FieldName = "PurchaseDoc").TagValue(CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("Sales").Rows(0))))
     End Sub

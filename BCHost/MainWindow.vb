@@ -25,6 +25,10 @@ Public Class MainWindow
         SideView.imgListExt32 = MainUI.ImageList32
         SideView.BCMainUI = MainUI
         Desktop.MainUI = MainUI
+        ' The host's main form, which the modules show their dialogs and wait cursor on.
+        BCMainUI.BCInterface = Me
+        ' The layouts in the order the user saved (the desktop's "layout order" dialog).
+        MainUI.ReorderLayoutsByUserOrder()
         SideView.Inicialize()
     End Sub
 
@@ -52,9 +56,14 @@ Public Class MainWindow
         Desktop.RefreshObject(OIDR)
     End Sub
 
+    Private Sub MainUI_RefreshNode(ByVal Node As Object, ByVal TableFind As DataTable, ByVal FindString As String) Handles MainUI.RefreshNode
+        SideView.RefreshNode(Node, TableFind, FindString)
+    End Sub
+
+    ''' <summary>An object's node (OIDR longer than its 8-character OID, as the desktop's drop takes); not a catalogue's folder.</summary>
     Private Sub SideView_BCTreeViewNodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles SideView.BCTreeViewNodeMouseDoubleClick
         Dim Node As BCTreeNode = TryCast(e.Node, BCTreeNode)
-        If Node IsNot Nothing AndAlso Node.Row IsNot Nothing Then MainUI.PutBCObjectToDesktop(Node.Row("OIDR").ToString, False)
+        If Node IsNot Nothing AndAlso Node.Row IsNot Nothing AndAlso Node.Row("OIDR").ToString.Length > 8 Then MainUI.PutBCObjectToDesktop(Node.Row("OIDR").ToString, False)
     End Sub
 
     Private Sub Desktop_UpdateDB() Handles Desktop.UpdateDB
@@ -72,9 +81,13 @@ Public Class MainWindow
         MainUI.RaiseEventAddBCObjectToDesktop(Nothing, New BCMainUI.BCDeskTopEventArgs With {.Form = New frmSystemAuthorization})
     End Sub
 
+    ''' <summary>The window itself has no designer resources: the desktop, the side view and the views on the desktop that have theirs.</summary>
     Private Sub Desktop_CultureChange(ByVal cultureName As String) Handles Desktop.CultureChange
         BCSystem.BCSettings.ApplicationSettings.CultureName = cultureName
-        DalriVan.BCGlobalization.ChangeFormLanguage(Me, cultureName)
+        Dim Views = From Page As BCTabPage In CType(Desktop.Controls("DTtab"), TabControl).TabPages Select Page.GetBCControl
+        For Each View As Control In New Control() {Desktop, SideView}.Concat(Views)
+            If View.GetType.Assembly.GetManifestResourceInfo(View.GetType.FullName & ".resources") IsNot Nothing Then DalriVan.BCGlobalization.ChangeFormLanguage(View, cultureName)
+        Next
     End Sub
 
 End Class

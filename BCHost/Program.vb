@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The start: creates the core from the command line (/S&lt;server&gt; /M&lt;modules folder&gt; &lt;database&gt;,
-''' plus /U&lt;user&gt; /P&lt;password&gt; for the log-in), loads the modules, logs in and shows the desktop.
+''' plus /U&lt;user&gt; /P&lt;password&gt; for the log-in), logs in, loads the modules and shows the desktop.
 ''' </summary>
 Public Module Program
 
@@ -28,12 +28,14 @@ Public Module Program
             MessageBox.Show(Result.ErrDescription, "BC", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End If
+        ' The modules' DllHeaders, behind the log-in: their registrations check the user's permissions.
+        MainUI.Inicialize()
         Application.Run(New MainWindow(MainUI))
     End Sub
 
     ''' <summary>
-    ''' Creates the core from the command line, gives it the image lists that the modules' icons go to
-    ''' and loads the modules' DllHeaders.
+    ''' Creates the core from the command line and gives it the image lists that the modules' icons go to
+    ''' (Inicialize, after the log-in, loads the modules' DllHeaders).
     ''' </summary>
     Public Function StartCore(ByVal args() As String) As BCSystem2007.BCMainUI
         Dim BCSystem As New BCSystem2007.BCSystem(args)
@@ -41,7 +43,6 @@ Public Module Program
         MainUI.ImageList16 = New ImageList With {.ColorDepth = ColorDepth.Depth32Bit}
         MainUI.ImageList32 = New ImageList With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(32, 32)}
         AddHandler MainUI.AddImageToContainer, AddressOf MainUI_AddImageToContainer
-        MainUI.Inicialize()
         Return MainUI
     End Function
 

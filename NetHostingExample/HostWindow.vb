@@ -21,6 +21,8 @@ Public Class HostWindow
         Controls.Add(Desktop)
         Controls.Add(CommandLine)
         Controls.Add(Log)
+        ' The host's main form, which the modules show their dialogs and wait cursor on.
+        BCSystem2007.BCMainUI.BCInterface = Me
     End Sub
 
     ''' <summary>

@@ -129,6 +129,7 @@ Public Class ContractTypeView
             Else
                 ' On error the buttons stay visible so the user can try again.
                 ShowButtons(False)
+                RaiseEventRefreshObjectOnDesktop(OIDR, BCObjectUIO.OIDR)
             End If
         End With
     End Sub

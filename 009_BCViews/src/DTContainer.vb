@@ -193,7 +193,7 @@ Public Class DTContainer
     ''' is selected first so any prompt from QueryRemove belongs to the visible tab.
     ''' </summary>
     Public Function RemoveAll() As Boolean
-        For Each TabPg As TabPage In DTtab.TabPages
+        For Each TabPg As TabPage In DTtab.TabPages.Cast(Of TabPage).ToArray
             DTtab.SelectedTab = TabPg
             If Not RemoveObject(TabPg) Then Return False
         Next TabPg
@@ -442,7 +442,7 @@ Public Class DTContainer
     Private Sub mnuCloseAllButNotThis_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCloseAllButNotThis.Click
         Try
             Dim OIDRThis As String = GetBCObjectOIDR(mnuCloseAllButNotThis.Tag)
-            For Each TabPg As TabPage In DTtab.TabPages
+            For Each TabPg As TabPage In DTtab.TabPages.Cast(Of TabPage).ToArray
                 If OIDRThis <> GetBCObjectOIDR(TabPg) Then
                     DTtab.SelectedTab = TabPg
                     If Not RemoveObject(TabPg) Then Exit For

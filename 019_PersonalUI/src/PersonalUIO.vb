@@ -416,7 +416,7 @@ Public Class PersonalUIO
         _PersonalUIO.Preview = "Socialinių lėšų apskaitos nustaymai"
         Dim _mvarBCForm As frmPersonalSFSettings = New frmPersonalSFSettings With {.BCObjectUIO = _PersonalUIO}
 
-        BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.OIDR = "O0100100", .Form = _mvarBCForm})
+        BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.OIDR = "O0100100SFSettings", .Form = _mvarBCForm})
 
     End Sub
 
@@ -427,7 +427,7 @@ Public Class PersonalUIO
         _PersonalUIO.Preview = "Pakeitimų blokavimas"
         Dim _mvarBCForm As frmPersonalBlockUpdating = New frmPersonalBlockUpdating With {.BCObjectUIO = _PersonalUIO}
 
-        BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.OIDR = "O0100100", .Form = _mvarBCForm})
+        BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.OIDR = "O0100100BlockUpdating", .Form = _mvarBCForm})
     End Sub
 
 #End Region

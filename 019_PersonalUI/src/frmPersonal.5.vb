@@ -396,9 +396,9 @@ Partial Public Class frmPersonal
 
         UpdateBCObjectUIO()
 
-        ' The old OIDR is kept so the desktop entry can be replaced. A new employee gets its OIDR
+        ' The desktop key is kept so the desktop entry can be replaced. A new employee gets its OIDR
         ' only from the ID assigned by the save.
-        Dim OldOIDR As String = BCObjectUIO.OIDR
+        Dim OldOIDR As String = FormID_OnDeskTop
         Dim objR As BOResult = BCObjectUIO.Save
         If objR.ErrCode <> 0 Then
             BCMainUI.MessageError(objR.ErrDescription)

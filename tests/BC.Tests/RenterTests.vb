@@ -20,6 +20,7 @@ Public Class RenterTests
 
     ''' <summary>While a test of this class runs its guard answers first: on every idle pass of the message loop, not only on the timer.</summary>
     Private Shared Active As Boolean
+    Private Shared Window As BCHost.MainWindow
 
     Shared Sub New()
         AddHandler Application.Idle, AddressOf Guard_Tick
@@ -30,8 +31,8 @@ Public Class RenterTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("lt-LT")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
-        ' The main window the core shows its progress dialogs and wait cursor on (BCHost sets none).
-        If BCSystem2007.BCMainUI.BCInterface Is Nothing Then BCSystem2007.BCMainUI.BCInterface = New Form
+        ' The program's main window, which the core shows its progress dialogs and wait cursor on.
+        If BCSystem2007.BCMainUI.BCInterface Is Nothing Then Window = New BCHost.MainWindow(LoggedIn)
         Messages.Clear()
     End Sub
 

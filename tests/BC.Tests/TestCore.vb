@@ -1,6 +1,6 @@
 ''' <summary>
-''' Starts the core once per test run as BCHost does. The arguments parser drops every "/", so the
-''' modules folder is given as "." with the test assemblies' folder as the current directory.
+''' Starts the core once per test run as BCHost does (core, log-in, modules). The arguments parser drops every
+''' "/", so the modules folder is given as "." with the test assemblies' folder as the current directory.
 ''' </summary>
 Friend Module TestCore
     ''' <summary>The database stand-in (stubs/BCSqlServer) with its settings' log-in.</summary>
@@ -14,7 +14,16 @@ Friend Module TestCore
             Globalization.CultureInfo.DefaultThreadCurrentUICulture = New Globalization.CultureInfo("lt-LT")
             Environment.CurrentDirectory = IO.Path.GetDirectoryName(GetType(TestCore).Assembly.Location)
             _MainUI = BCHost.Program.StartCore({"/S127.0.0.1", "/M.", "BC"})
+            ' As BCHost: the modules' DllHeaders after the log-in, as their registrations check the user's permissions.
+            LogIn()
+            _MainUI.Inicialize()
         End If
+        Return _MainUI
+    End Function
+
+    Friend Function LoggedIn() As BCSystem2007.BCMainUI
+        MainUI()
+        LogIn()
         Return _MainUI
     End Function
 
@@ -22,8 +31,7 @@ Friend Module TestCore
     ''' Behind the log-in, which the licence check refuses on the stand-in: the main connection that
     ''' Authorize would open, and the user's row that it reads.
     ''' </summary>
-    Friend Function LoggedIn() As BCSystem2007.BCMainUI
-        MainUI()
+    Private Sub LogIn()
         If _Connection Is Nothing Then
             _Connection = New SqlClient.SqlConnection(ConnectionString)
             _Connection.Open()
@@ -31,8 +39,17 @@ Friend Module TestCore
         BCSystem2007.BCSystem.BCSettings.UserSettings.Name = "sa"
         BCSystem2007.BCMainUI.SetSQLConnection(_Connection, ConnectionString)
         BCSystem2007.BCSystem.BCSettings.UserSettings.Row = _MainUI.Properties("DOMain_GetUserInfo", "'sa'").Row
-        Return _MainUI
-    End Function
+    End Sub
+
+    ''' <summary>Pumps the window messages until the condition holds (background fills come back through Invoke).</summary>
+    Friend Sub WaitUntil(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 20)
+        Dim Until As Date = Now.AddSeconds(Seconds)
+        While Not Condition() AndAlso Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        End While
+        Application.DoEvents()
+    End Sub
 
     ''' <summary>A control of a view by its name.</summary>
     Friend Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T

@@ -145,6 +145,7 @@ Public Class frmSecurity
             ' On failure the form stays in its new-record state.
             If rc.ErrCode <> 0 Then BCMainUI.MessageError(rc.ErrDescription) : Exit Sub
             RefreshComponents(True)
+            If PermissionFrame IsNot Nothing Then PermissionFrame.SecUser = txtUser.Text
             .Fields("ID") = rc.Row("ID")
             ' Capture the unsaved 8-character key before OIDR changes, so the desktop entry for
             ' the new record is refreshed. Afterwards OIDR is OID plus the ID, so an ID of 42

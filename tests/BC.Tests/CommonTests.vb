@@ -10,6 +10,7 @@ Public Class CommonTests
     Private Shared WithEvents Guard As New Timer With {.Interval = 300}
 
     Private ReadOnly UICulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
+    Private ReadOnly Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
 
     ''' <summary>An error painting a control meanwhile (Mono's text box) is printed; unhandled, Mono would close every window.</summary>
     Shared Sub New()
@@ -18,7 +19,7 @@ Public Class CommonTests
 
     ''' <summary>
     ''' The views run as on a Lithuanian desktop (UI culture lt-LT: the forms keep their built-in texts);
-    ''' afterwards the test's forms are closed and the culture is restored.
+    ''' afterwards the test's forms are closed and the cultures are restored.
     ''' </summary>
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("lt-LT")
@@ -32,9 +33,18 @@ Public Class CommonTests
         Shown.Clear()
         Guard.Stop()
         Threading.Thread.CurrentThread.CurrentUICulture = UICulture
+        Threading.Thread.CurrentThread.CurrentCulture = Culture
     End Sub
 
+    ''' <summary>How the user answers the next modal dialog of a type, once it is shown.</summary>
+    Private Shared ReadOnly Answers As New Dictionary(Of Type, Action(Of Form))
+
     Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
+        Dim Dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Answers.ContainsKey(f.GetType))
+        If Dialog IsNot Nothing Then
+            Dim Answer As Action(Of Form) = Answers(Dialog.GetType)
+            Answers.Remove(Dialog.GetType) : Answer(Dialog)
+        End If
         For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
             If Frm.GetType.Name <> "MessageBoxForm" Then Continue For
             Messages.Add(String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -86,6 +96,18 @@ Public Class CommonTests
         BCSystem2007.BCSystem.BCSettings.UserSettings.Name = "sa"
         Return LoggedIn()
     End Function
+
+    ''' <summary>Dates and numbers written as on a Lithuanian desktop (LANG=lt_LT), as the cards' lists send their periods.</summary>
+    Private Shared Sub LithuanianDesktop()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
+    End Sub
+
+    ''' <summary>A double-click on a list's item, as the user reloads a list through its "More" row.</summary>
+    Private Shared Sub DoubleClick(ByVal Lvw As ListView, ByVal Item As ListViewItem)
+        Item.Selected = True
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Lvw, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
 
     ''' <summary>The list (tab) named Key that a view filled.</summary>
     Private Shared Function List(ByVal View As Control, ByVal Key As String) As ListView
@@ -140,15 +162,16 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J19_PriceChangeRaisesTheGroupsPricesByPercent()
+    Public Sub J19_PriceChangeLowersTheGroupsPricesByPercent()
         Dim Goods As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000200")
         Dim Group As DataRow = Goods.GetBCObjectList("").Table.Select("Preview = 'Prekės'")(0)
         Dim Before As Decimal = CDec(Goods.GetBCObject("O00002003").Fields("Price"))
         Dim Dialog As Form = Open(New BCCommonUI.frmPriceChange With {.BCObjectUIO = Goods.GetBCObject(Group("OIDR").ToString)})
-        Dialog.Controls.Find("txtPrice", True)(0).Text = "10"
+        CType(Dialog.Controls.Find("rbtDown", True)(0), RadioButton).Checked = True
+        Dialog.Controls.Find("txtPrice", True)(0).Text = "7"
         PressSave(Dialog)
         Assert.Empty(Messages)
-        Assert.Equal(Math.Round(Before * 1.1D, 2), CDec(Goods.GetBCObject("O00002003").Fields("Price")))
+        Assert.Equal(Math.Round(Before * 0.93D, 2), CDec(Goods.GetBCObject("O00002003").Fields("Price")))
     End Sub
 
     <Fact>
@@ -242,11 +265,13 @@ Public Class CommonTests
 
     <Fact>
     Public Sub J27_PeriodicProcedureIsSwitchedOnAndScheduled()
-        Dim Administration As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001800")
+        ' The tree hands the menu of the system settings node to the object of its OIDR (O0001801).
+        Dim Administration As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001801")
         Dim View As New BCCommonUI.PeriodicalActionsView With {.BCObjectUIO = Administration.GetBCObject("O0001801")}
         Open(View)
         Dim Jobs As ListView = List(View, "lvwPeriodicalActions")
         Assert.Equal(2, Jobs.Items.Count)
+        Assert.Equal("Periodinių procedūrų tarnyba įjungta", View.Controls.Find("lblState", True)(0).Text)
         Dim Job As DataRow = Jobs.Items.Cast(Of ListViewItem).Select(Function(i) CType(i.Tag, DataRow)).First(Function(r) Not CBool(r("IsEnabled")))
         Dim Item As Form = Open(New BCCommonUI.PeriodicalActionItemView With {.Row = Job, .BCObjectUIO = View.BCObjectUIO})
         CType(Item.Controls.Find("chkIsEnabled", True)(0), CheckBox).Checked = True
@@ -268,16 +293,22 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J29_BackupIsMadeAndListedRestoreIsRefused()
+    Public Sub J29_DatabaseIsRestoredFromABackupItMade()
         Dim Runner As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001300")
         Dim Backup As DalriVan.BOResult = MainUI.Properties("BackUpDB", "NONE", String.Empty, False)
         Assert.Equal(0, Backup.ErrCode)
         Assert.True(IO.File.Exists(Backup.Row(0).ToString))
+        ' A firm saved after the backup is gone once the database is restored from it; the backup stays listed.
+        Dim Firms As BCSystem2007.BCObjectUIO = MainUI.GetObjectUI("O0000100")
+        Dim Firm As BCSystem2007.BCObjectUIO = Firms.GetBCObject(String.Empty)
+        Firm.Fields("Name") = "UAB ""Po kopijos""" : Firm.Fields("Code") = "300000099"
+        Assert.Equal(0, Firm.Save().ErrCode)
         Dim Listed As DataRow = Runner.GetBCObjectList("O00013001").Table.Select("Preview = '" & Backup.Row(0).ToString & "'")(0)
-        ' Restoring needs master.dbo.RestoreDB, which the stand-in, like a server without it, does not have.
-        Dim Restore As DalriVan.BOResult = MainUI.Properties(String.Format("Use Master; exec master.dbo.RestoreDB '{0}';", Listed("OIDR")), "NATIVE", String.Empty, False)
-        Assert.NotEqual(0, Restore.ErrCode)
-        MainUI.Properties("Use BC;", "NATIVE", String.Empty, False)
+        Dim Menu As New ContextMenuStrip
+        Runner.GetMenu(New BCViews.BCTreeNode With {.Row = Listed}, Menu.Items)
+        Menu.Items(0).PerformClick()
+        Assert.Empty(Firms.FindObject("Po kopijos").Table.Rows)
+        Assert.Single(Runner.GetBCObjectList("O00013001").Table.Select("Preview = '" & Backup.Row(0).ToString & "'"))
         IO.File.Delete(Backup.Row(0).ToString)
     End Sub
 
@@ -292,6 +323,122 @@ Public Class CommonTests
         ' No module of this repository registers a history kind (an O0002800 view extender), so the list stays empty.
         Assert.Empty(CType(Opened.Controls.Find("cmbHistoryType", True)(0), ComboBox).Items)
         Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub J17_BankRatesOfADayAreListedAndWrittenAsDayRates()
+        Dim Currencies As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0002200")
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency = "EUR"
+        ' As the catalogue's "rates from the bank" item opens it; the rates come from the bank's service (its stand-in).
+        Dim View As Control = Open(New BCCommonUI.CurrencyInternetRatesView With {.BCObjectUIO = Currencies.GetBCObject(String.Empty)})
+        Find(Of BCBaseViews.BCDate)(View, "dtpDate").Value = #1/3/2025#
+        Find(Of Button)(View, "btnFill").PerformClick()
+        Dim Rates As ListView = List(View, "lvwRates")
+        Dim Usd As ListViewItem = Rates.Items.Cast(Of ListViewItem).First(Function(i) CType(i.Tag, DataRow)("FCurrencyCode").ToString = "USD")
+        Assert.Equal(1.0299D, CDec(CType(Usd.Tag, DataRow)("RateService")))
+        Usd.Selected = True
+        Rates.ContextMenuStrip.Items("mnuWriteRate").PerformClick()
+        Assert.Empty(Messages)
+        Dim Usd1 As DataRow = Currencies.GetBCObjectList("").Table.Select("Code = 'USD'")(0)
+        Assert.Equal(1.0299D, CDec(Currencies.Properties("GetCurrencyRates", String.Format("'{0}','20250103','20250103'", Usd1("OIDR"))).Row("currencyRate")))
+    End Sub
+
+    <Fact>
+    Public Sub J18_GoodCardBuildsItsEditorsAndSavesWhatIsTyped()
+        Dim Goods As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000200")
+        Dim View As Control = Open(Goods.PrepareBCObjectForDesktop("O00002003"))
+        Dim Grid As BCViews.BCGrid = Find(Of BCViews.BCGrid)(View, "BcGrid")
+        Assert.NotNull(Grid.GetControl("Price"))
+        Grid.GetControl("Comment").Text = "Valandinis įkainis"
+        PressSave(View)
+        Assert.Empty(Messages)
+        Assert.Equal("Valandinis įkainis", Goods.GetBCObject("O00002003").Fields("Comment"))
+    End Sub
+
+    <Fact>
+    Public Sub J18_GoodCardListsItsRestAndMovement()
+        LithuanianDesktop()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
+        ' Kava: 10 kg bought, 2 kg of them sold.
+        Dim Rests As ListView = List(View, "Rests")
+        DoubleClick(Rests, Rests.Items(0))
+        Assert.Equal({"8", "8"}, From i As ListViewItem In Rests.Items Select i.SubItems(8).Text)
+        Dim Traffic As ListView = List(View, "Traffic")
+        DoubleClick(Traffic, Traffic.Items(0))
+        Dim Numbers As String() = (From i As ListViewItem In Traffic.Items Select i.SubItems("Number").Text).ToArray
+        Assert.Contains("PIR-0001", Numbers) : Assert.Contains("PR-0001", Numbers)
+    End Sub
+
+    <Fact>
+    Public Sub J16_FirmCardListsItsDocumentsContractsAndDiscounts()
+        LithuanianDesktop()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
+        Dim Documents As ListView = List(View, "Traffic")
+        DoubleClick(Documents, Documents.Items(0))
+        Dim Numbers As String() = (From i As ListViewItem In Documents.Items Select i.SubItems(1).Text).ToArray
+        Assert.Contains("PR-0002", Numbers) : Assert.Contains("PIR-0001", Numbers)
+        Dim Contracts As ListView = List(View, "FIRM_Contracts")
+        DoubleClick(Contracts, Contracts.Items(0))
+        Assert.Contains("S-001", From i As ListViewItem In Contracts.Items Select i.Text)
+        Assert.Equal("Pastovaus kliento nuolaida", List(View, "Discounts").Items(0).Text)
+        Assert.Equal("", List(View, "Discounts").Items(0).SubItems(3).Text)
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub J45_ContractSidesPrintTheFirmsDataAndBanks()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Tags As BCSystem2007.documentTags = MainUI.GetObjectUI("O3010100").GetBCObject("O30101001").PrintableDocumentTags(False)
+        Dim Tag = Function(Field As String) Tags.plainTags.First(Function(t) t.Key = "Contract").plainTags.First(Function(t) t.FieldName = Field).TagValue()
+        Assert.Equal("UAB ""Klientas""", Tag("CustomerOriginalName"))
+        Assert.Equal("73000", Tag("CustomerBankCode"))
+        Assert.Equal("300000001", Tag("ExecutorOriginalCode"))
+    End Sub
+
+    <Fact>
+    Public Sub J12_RegistrationListsTheModulesAndTheServiceHasNoCodeForThem()
+        Dim Administration As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001800")
+        Dim None As Object() = Nothing
+        Dim View As Control = Open(CType(Administration.Properties("GetFirmAithorizationView", None).BCProperty, Control))
+        Dim Components As ListView = List(View, "lvwComponents")
+        Assert.Equal("  Personalas", Components.Items(0).Text)
+        ' Online registration asks the registration service (its stand-in, which refuses) for the firm's codes.
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+            Find(Of Button)(View, "btnOnlineRegistration"), {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Assert.All(Components.Items.Cast(Of ListViewItem), Sub(i) Assert.NotEqual(String.Empty, i.SubItems(4).Text))
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub J24_NewUsersPermissionsAndPasswordAreItsOwn()
+        Dim Security As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001500")
+        Dim Role As DataRow = Security.GetBCObjectList("").Table.Select("Preview = 'Buhalteriai'")(0)
+        ' As the role's "new user" item opens the card.
+        Dim Card As BCCommonUI.frmSecurity = CType(Security.PrepareBCObjectForDesktop(String.Empty), BCCommonUI.frmSecurity)
+        Card.BCObjectUIO.Row("ParentID") = Role("ID")
+        Open(Card)
+        WaitFor(Function() Card.Controls.Find("chkUpdate", True).Any)
+        Find(Of BCViews.txtSelect)(Card, "txtSelectWorker").SelectedRow = MainUI.GetObjectUI("O0001401").GetBCObject("O00014011").Row
+        Find(Of TextBox)(Card, "txtUser").Text = "vadybininkas"
+        PressSave(Card)
+        ' A folder of the permissions tree (a layout) is allowed to the new user.
+        Dim Tree As TreeView = Find(Of TreeView)(Card, "trvMain")
+        Dim Folder As Func(Of TreeNode) = Function() Tree.Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(n.Nodes.Cast(Of TreeNode))).FirstOrDefault(Function(n) n.Text = "Bendrieji duomenys")
+        WaitFor(Function() Folder() IsNot Nothing AndAlso Card.Controls.Find("chkUpdate", True).Any)
+        Tree.SelectedNode = Folder()
+        Find(Of CheckBox)(Card, "chkUpdate").Checked = True
+        Assert.NotEqual(0, CInt(MainUI.Properties("DO_Security_GetPermission", "'COMLayout','vadybininkas'").Row("AccessDeny")))
+        Assert.Equal(0, CInt(MainUI.Properties("DO_Security_GetPermission", "'COMLayout','sa'").Row("AccessDeny")))
+        ' Its password is set, and it logs in with it.
+        Answers(GetType(BCViews.Password)) = Sub(Dialog)
+                                                 Find(Of TextBox)(Dialog, "txtNewPassword").Text = "Slaptas1"
+                                                 Find(Of Button)(Dialog, "btnSave").PerformClick()
+                                             End Sub
+        Find(Of Button)(Card, "btnChangePassword").PerformClick()
+        Assert.Empty(Messages)
+        Using Connection As New SqlClient.SqlConnection("Data Source=127.0.0.1;Initial Catalog=BC;User ID=vadybininkas;Password=Slaptas1")
+            Connection.Open()
+        End Using
     End Sub
 
     <Fact>

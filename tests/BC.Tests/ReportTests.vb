@@ -361,6 +361,22 @@ Public Class ReportTests
         Assert.Empty(Uio.GetBCObjectList(CStr(Group1("OIDR")), Group1).Table.Select("Preview = 'Įmonės pagal šalis (kopija)'"))
     End Sub
 
+    ''' <summary>The additional bookkeeping reports (Settings O0200500): a new report of the type offered there, saved and filled.</summary>
+    <Fact>
+    Public Sub J63_AdditionalBookkeepingReportIsMadeFromItsType()
+        Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0003000")
+        Dim Tree As BCViews.BCTreeView = Catalogue3(Uio, "O0200500")
+        AddHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
+        ClickMenu(Uio, Tree.Nodes(0), "Nauja ataskaita")
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
+        Dim Report As Control = Open(Desktop.Last)
+        Rename(Report, "Apyvartos") : PressSave(Report)
+        Dim Made As DataRow = Uio.GetBCObjectList("O0200500").Table.Select("Preview = 'Apyvartos'")(0)
+        Assert.Equal("Report_AccountTurnover", Made("ReportType"))
+        Dim Rows As ListView = Find(Of ListView)(Filled3(CStr(Made("OIDR"))), "lvwReport")
+        Assert.Contains("Pirkėjų įsiskolinimas", Column(Rows, "Name"))
+    End Sub
+
     ''' <summary>A report filled through its procedure with its filter value (firm 1), grouped by country with sums; a report renamed and saved.</summary>
     <Fact>
     Public Sub J64_ReportIsFilledGroupedAndSaved()

@@ -97,12 +97,14 @@ Partial Public Class Session
                             11, 0, &HC, &H38, 0, 0, 2, 0, 0})
     End Sub
 
-    ''' <summary>LOGIN7: user and password against the settings (else error 18456), then LOGINACK 7.4.</summary>
+    ''' <summary>LOGIN7: user and password against the settings or a user's log-in (else error 18456), then LOGINACK 7.4.</summary>
     Private Function Login(msg As Byte(), w As TokenWriter) As Boolean
         Dim field = Function(off As Integer) Encoding.Unicode.GetString(msg, BitConverter.ToUInt16(msg, off), BitConverter.ToUInt16(msg, off + 2) * 2)
         Dim user = field(40), db = field(68)
         Dim pwd = msg.Skip(BitConverter.ToUInt16(msg, 44)).Take(BitConverter.ToUInt16(msg, 46) * 2).Select(Function(b) CByte((((b Xor &HA5) And &HF) << 4) Or ((b Xor &HA5) >> 4))).ToArray()
-        If Not user.Equals(Settings("User"), StringComparison.OrdinalIgnoreCase) OrElse Encoding.Unicode.GetString(pwd) <> Settings("Password") Then
+        Conn = Engine.Open()
+        If Not (user.Equals(Settings("User"), StringComparison.OrdinalIgnoreCase) AndAlso Encoding.Unicode.GetString(pwd) = Settings("Password") OrElse
+                Equals(Engine.LoginPassword(Conn, user), Encoding.Unicode.GetString(pwd))) Then
             Program.Log("login refused: " & user)
             w.ErrorToken(18456, 14, String.Format("Login failed for user '{0}'.", user))
             w.Done(&HFD, 2, 0, 0)
@@ -114,7 +116,6 @@ Partial Public Class Session
             w.Done(&HFD, 2, 0, 0)
             Return False
         End If
-        Conn = Engine.Open()
         Database = db : LoginDatabase = db
         w.EnvStr(1, db, "master")
         w.EnvBin(7, Column.Collation, {})

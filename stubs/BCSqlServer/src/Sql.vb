@@ -119,6 +119,15 @@ Public Class Engine
         End SyncLock
     End Function
 
+    ''' <summary>A user's log-in (BC_Logins): its password, DBNull before one is set, Nothing where there is no such log-in.</summary>
+    Public Shared Function LoginPassword(c As SqliteConnection, name As String) As Object
+        Using cmd = c.CreateCommand()
+            cmd.CommandText = "SELECT [Password] FROM [BC_Logins] WHERE [Name] = @n"
+            cmd.Parameters.AddWithValue("@n", name)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
     Public Shared Sub ForgetTables()
         SyncLock Tables
             Tables.Clear()
@@ -169,6 +178,9 @@ Partial Public Class Session
                 Case Else
                     If first = "ALTER" AndAlso words.Count > 2 AndAlso (words(1).ToUpperInvariant() = "LOGIN" OrElse words(1).ToUpperInvariant() = "USER") Then
                         AlterLogin(words)
+                        w.Done(doneTok, 1, 0, 0)
+                    ElseIf first = "RESTORE" AndAlso words.Count > 2 AndAlso words(1).ToUpperInvariant() = "DATABASE" Then
+                        RestoreDatabase(words, args)
                         w.Done(doneTok, 1, 0, 0)
                     ElseIf (Char.IsLetter(first(0)) OrElse first(0) = "["c) AndAlso Not SqlWords.Contains(first) Then
                         Return Exec(words, args, w, depth)
@@ -321,16 +333,39 @@ Partial Public Class Session
         Database = name
     End Sub
 
-    ''' <summary>ALTER LOGIN|USER [name] WITH PASSWORD=N'...': changes the stand-in's password until it stops.</summary>
-    Private Shared Sub AlterLogin(words As List(Of String))
+    ''' <summary>ALTER LOGIN|USER [name] WITH PASSWORD=N'...': changes the stand-in's password until it stops, or a user's log-in's.</summary>
+    Private Sub AlterLogin(words As List(Of String))
         Dim name = Unbracket(words(2)), i = words.FindIndex(Function(x) x.Equals("PASSWORD", StringComparison.OrdinalIgnoreCase))
-        If Not name.Equals(Program.Settings("User"), StringComparison.OrdinalIgnoreCase) Then
+        Dim own = name.Equals(Program.Settings("User"), StringComparison.OrdinalIgnoreCase)
+        If Not own AndAlso Engine.LoginPassword(Conn, name) Is Nothing Then
             Throw New SqlError(15151, 16, String.Format("Cannot alter the login '{0}', because it does not exist or you do not have permission.", name))
         End If
         If i < 0 OrElse i + 2 >= words.Count OrElse Not (words(i + 2).StartsWith("'") OrElse words(i + 2).StartsWith("N'", StringComparison.OrdinalIgnoreCase)) Then
             Throw New SqlError(102, 15, "Incorrect syntax near 'PASSWORD'.")
         End If
-        Program.Settings("Password") = CStr(Literal(words.Skip(i + 2).Take(1).ToList(), Nothing))
+        Dim password = CStr(Literal(words.Skip(i + 2).Take(1).ToList(), Nothing))
+        If own Then Program.Settings("Password") = password : Return
+        Using cmd = Conn.CreateCommand()
+            cmd.CommandText = "UPDATE [BC_Logins] SET [Password] = @p WHERE [Name] = @n"
+            cmd.Parameters.AddWithValue("@p", password)
+            cmd.Parameters.AddWithValue("@n", name)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>RESTORE DATABASE [db] FROM DISK = N'file' | @variable: the database's content replaced by that of a backup file
+    ''' (one that BackUpDB wrote, a copy of the SQLite database).</summary>
+    Private Sub RestoreDatabase(words As List(Of String), args As Dictionary(Of String, Object))
+        Dim i = words.FindIndex(Function(x) x.Equals("DISK", StringComparison.OrdinalIgnoreCase))
+        Dim backup = If(i < 0 OrElse i + 2 >= words.Count, Nothing, TryCast(Literal(words.Skip(i + 2).Take(1).ToList(), args), String))
+        If backup Is Nothing OrElse Not File.Exists(backup) Then
+            Throw New SqlError(3201, 16, String.Format("Cannot open backup device '{0}'. Operating system error 2(The system cannot find the file specified.).", backup))
+        End If
+        Using source As New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = backup, .Mode = SqliteOpenMode.ReadOnly, .Pooling = False}.ToString())
+            source.Open()
+            source.BackupDatabase(Conn)
+        End Using
+        Engine.ForgetTables()
     End Sub
 
     ''' <summary>T-SQL bits into SQLite: N'..', [db.]dbo. prefixes, TOP n, WITH (NOLOCK), SCOPE_IDENTITY, @@IDENTITY, @@ROWCOUNT, @@TRANCOUNT.</summary>

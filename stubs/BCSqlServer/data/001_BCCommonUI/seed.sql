@@ -34,6 +34,25 @@ INSERT INTO [Goods] ([ID], [ParentID], [GroupFlag], [Name], [Active]) VALUES (1,
 INSERT INTO [Goods] ([ID], [ParentID], [GroupFlag], [Code], [Name], [Active], [MeasureID], [CurrencyID], [Price], [VAT], [WithRest])
 VALUES (2, 1, 0, 'P001', 'Kava', 1, 2, 1, 10.00, 21, 1), (3, 1, 0, 'S001', 'Konsultacija', 1, 3, 1, 50.00, 21, 0);
 INSERT INTO [GoodMeasures] ([GoodID], [MeasureID], [Price], [Scale], [Scale2]) VALUES (2, 1, 5.00, 0.5, 2);
+-- The good card's fields (GoodView's grid; a group shows those with GroupFlag 1) and the bank account dialog's (frmAccounts,
+-- PersonalBankAccountView: O0000500).
+INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [GroupCaption],
+  [RelatedOID], [Length]) VALUES
+  ('O0000200', 'Code', 'Kodas', 1, 1, 1, 1, 'Kodas', NULL, 50), ('O0000200', 'Name', 'Pavadinimas', 1, 2, 1, 1, 'Pavadinimas', NULL, 200),
+  ('O0000200', 'MeasureID', 'Matavimo vienetas', 1, 3, 1, 0, NULL, 'O0001606', 0),
+  ('O0000200', 'CurrencyID', 'Valiuta', 1, 4, 1, 0, NULL, 'O0002200', 0), ('O0000200', 'Price', 'Kaina', 1, 5, 1, 0, NULL, NULL, 0),
+  ('O0000200', 'PriceWithVAT', 'Kaina su PVM', 1, 6, 1, 0, NULL, NULL, 0),
+  ('O0000200', 'VATIndication', 'Apmokestinama PVM', 1, 7, 1, 0, NULL, NULL, 0),
+  ('O0000200', 'VAT', 'Specifinis PVM, %', 1, 8, 1, 0, NULL, NULL, 0),
+  ('O0000200', 'AmountPrecision', 'Kiekio tikslumas', 1, 9, 1, 0, NULL, NULL, 0),
+  ('O0000200', 'Garanty', 'Garantija, mėn.', 1, 10, 1, 0, NULL, NULL, 50),
+  ('O0000200', 'Comment', 'Pastabos', 1, 11, 1, 1, 'Pastabos', NULL, 500),
+  ('O0000500', 'BankID', 'Bankas', 1, 1, 1, 0, NULL, 'O0000300', 0),
+  ('O0000500', 'AccountNumber', 'Sąskaitos numeris', 1, 2, 1, 0, NULL, NULL, 50),
+  ('O0000500', 'MainAccountFlag', 'Pagrindinė sąskaita', 1, 3, 1, 0, NULL, NULL, 0),
+  ('O0000500', 'CardType', 'Kortelės tipas', 1, 4, 1, 0, NULL, NULL, 50),
+  ('O0000500', 'CardNumber', 'Kortelės numeris', 1, 5, 1, 0, NULL, NULL, 50),
+  ('O0000500', 'ValidFrom', 'Galioja nuo', 1, 6, 1, 0, NULL, NULL, 0), ('O0000500', 'ValidTo', 'Galioja iki', 1, 7, 1, 0, NULL, NULL, 0);
 
 -- J26 the settings rows and the fields the settings grid shows.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001800', 'Administravimas', 'AppSettingsSystem'),
@@ -87,11 +106,13 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0001402', 'Name', 'Vardas', 1, 1, 1, 0, 50), ('O0001402', 'LastName', 'Pavardė', 1, 2, 1, 0, 50),
   ('O0001402', 'PersonalCode', 'Asmens kodas', 1, 3, 1, 0, 20);
 
--- J24 a role with one user; the components of BCCommonUI's catalogues and the permissions its views ask for.
+-- J24 a role with one user; the components of BCCommonUI's catalogues and the permissions its views ask for; a folder is the
+-- layout's own component (its SCName, which BCSideView checks).
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001500', 'Saugumas', 'SecUsers'), ('O0000900', 'Komponentai', 'BC_Components');
 INSERT INTO [SecUsers] ([ID], [ParentID], [Name], [UserID]) VALUES (1, 0, 'Buhalteriai', NULL), (2, 1, 'buhalteris', NULL);
+INSERT INTO [BC_Logins] ([Name], [Password]) VALUES ('buhalteris', NULL);
 INSERT INTO [BC_Components] ([ID], [ParentID], [ComponentID], [Name], [Type], [Icon], [SortOrder]) VALUES
-  (1, 0, NULL, 'Bendrieji duomenys', 0, 'stdClose', 1), (2, 0, NULL, 'Standartiniai', 0, 'stdClose', 2),
+  (1, 0, 'COMLayout', 'Bendrieji duomenys', 0, 'stdClose', 1), (2, 0, 'STDLayout', 'Standartiniai', 0, 'stdClose', 2),
   (10, 1, 'CFirms', 'Įmonės', 1, 'O0000100', 1), (11, 1, 'CBanks', 'Bankai', 1, 'O0000300', 2),
   (12, 1, 'CGoods', 'Prekės, paslaugos', 1, 'Good', 3), (13, 1, 'CReference', 'Žinynai', 1, 'Reference', 4),
   (14, 1, 'CCurrency', 'Valiutos', 1, 'O0002200', 5), (15, 1, 'CFirmsAC', 'Įmonių sąskaitos', 2, NULL, 6),
@@ -100,10 +121,10 @@ INSERT INTO [BC_Components] ([ID], [ParentID], [ComponentID], [Name], [Type], [I
   (22, 2, 'CSecurity', 'Saugumas', 1, NULL, 3), (23, 2, 'CAdmin', 'Administravimas', 1, NULL, 4);
 
 -- J27 two periodic procedures, one failed run.
-INSERT INTO [BC_ScheduledJobs] ([ID], [Name], [ProcedureName], [IsEnabled], [FirstRunOn], [IsRepeatable], [NextRunOn], [LastStartOn],
-  [LastRunOn], [LastRunOK]) VALUES
-  (1, 'Skolų perskaičiavimas', 'BC_RecalculateDebts', 1, '2024-01-01 02:00:00', 1, '2024-01-02 02:00:00', '2024-01-01 02:00:00', '2024-01-01 02:01:00', 1),
-  (2, 'Valiutų kursų atnaujinimas', 'BC_UpdateRates', 0, '2024-01-01 03:00:00', 1, NULL, '2024-01-01 03:00:00', '2024-01-01 03:00:05', 0);
+INSERT INTO [BC_ScheduledJobs] ([ID], [Name], [Description], [ProcedureName], [IsEnabled], [FirstRunOn], [IsRepeatable], [NextRunOn],
+  [LastStartOn], [LastRunOn], [LastRunOK]) VALUES
+  (1, 'Skolų perskaičiavimas', 'Perskaičiuoja klientų skolas.', 'BC_RecalculateDebts', 1, '2024-01-01 02:00:00', 1, '2024-01-02 02:00:00', '2024-01-01 02:00:00', '2024-01-01 02:01:00', 1),
+  (2, 'Valiutų kursų atnaujinimas', 'Įrašo dienos valiutų kursus.', 'BC_UpdateRates', 0, '2024-01-01 03:00:00', 1, NULL, '2024-01-01 03:00:00', '2024-01-01 03:00:05', 0);
 INSERT INTO [BC_ScheduledJobsHistory] ([ScheduledJobID], [ErrorDate], [ErrorNumber], [ErrorLine], [ErrorMessage]) VALUES
   (2, '2024-01-01 03:00:05', 50000, 12, 'Nepavyko gauti kursų.');
 INSERT INTO [BC_ServiceState] ([ID], [State]) VALUES (1, 1);

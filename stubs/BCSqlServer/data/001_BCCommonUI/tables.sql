@@ -124,16 +124,16 @@ ALTER TABLE [Accounts] ADD COLUMN [ValidFrom] datetime;
 ALTER TABLE [Accounts] ADD COLUMN [ValidTo] datetime;
 
 -- J24 Security: roles (ParentID 0) and their users (ParentID = the role; UserID = the employee, O0001401), object
--- O0001500; the components whose permissions are set (O0000900; Type: 0 folder/component, 1 object, 2 command, 3 reports,
--- 4 public). Permissions themselves are the core's BC_Permissions (UserName = a role's or user's name).
+-- O0001500; the components whose permissions are set (O0000900; Type: 0 component (a folder is one: a layout), 1 object,
+-- 2 command, 3 reports, 4 public). Permissions themselves are the core's BC_Permissions (UserName = a role's or user's name).
 CREATE TABLE [SecUsers] ([ID] INTEGER PRIMARY KEY, [ParentID] int NOT NULL DEFAULT 0, [Name] nvarchar(128) NOT NULL COLLATE NOCASE UNIQUE,
   [UserID] int);
 CREATE TABLE [BC_Components] ([ID] INTEGER PRIMARY KEY, [ParentID] int NOT NULL DEFAULT 0, [ComponentID] nvarchar(128) COLLATE NOCASE,
   [Name] nvarchar(200), [Type] int NOT NULL DEFAULT 1, [Icon] nvarchar(50), [SortOrder] int);
 
 -- J27 Periodic database procedures (PeriodicalActionsView; saved as table BC_ScheduledJobs) and their error history;
--- the scheduler's on/off state (GetServiceBrokerState).
-CREATE TABLE [BC_ScheduledJobs] ([ID] INTEGER PRIMARY KEY, [Name] nvarchar(100), [ProcedureName] nvarchar(128),
+-- the scheduler's on/off state (GetServiceBrokerState). The view reads them through the system settings node O0001801.
+CREATE TABLE [BC_ScheduledJobs] ([ID] INTEGER PRIMARY KEY, [Name] nvarchar(100), [Description] nvarchar(500), [ProcedureName] nvarchar(128),
   [IsEnabled] bit NOT NULL DEFAULT 0, [FirstRunOn] datetime, [IsRepeatable] bit NOT NULL DEFAULT 0, [NextRunOn] datetime,
   [LastStartOn] datetime, [LastRunOn] datetime, [LastRunOK] bit);
 CREATE TABLE [BC_ScheduledJobsHistory] ([ID] INTEGER PRIMARY KEY, [ScheduledJobID] int NOT NULL, [ErrorDate] datetime,

@@ -1,16 +1,22 @@
--- Stand-in data (BCSqlServer): BCReport3UI's object header, one report type (firms by country) and, in the contracts'
--- report catalogue (O3010100), a group holding two reports of that type.
+-- Stand-in data (BCSqlServer): BCReport3UI's object header, the report types (firms by country for the contracts' report
+-- catalogue O3010100, accounts' turnover for the additional bookkeeping reports O0200500) and, in the contracts' report
+-- catalogue, a group holding two reports of the firms type.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0003000', 'Ataskaitos', 'Reports3');
 
 INSERT INTO [ReportTemplates3] ([ID], [FOID], [ReportType], [ReportName]) VALUES
-  (1, 'O3010100', 'Report_Firms', 'Įmonės pagal šalis');
+  (1, 'O3010100', 'Report_Firms', 'Įmonės pagal šalis'), (2, 'O0200500', 'Report_AccountTurnover', 'Sąskaitų apyvartos');
 INSERT INTO [ReportTemplateColumns3] ([ReportType], [Name], [Caption], [Visible], [Position], [Width], [Alignment], [Total],
   [Decimals], [ParOrder], [ParameterType], [FilterCaption], [RelatedOID]) VALUES
   ('Report_Firms', 'NameCountry', 'Šalis', 1, 1, 3, 0, 0, NULL, NULL, NULL, NULL, NULL),
   ('Report_Firms', 'Name', 'Pavadinimas', 1, 2, 6, 0, 0, NULL, NULL, NULL, NULL, NULL),
   ('Report_Firms', 'Code', 'Kodas', 1, 3, 3, 0, 0, NULL, NULL, NULL, NULL, NULL),
   ('Report_Firms', 'Cnt', 'Kiekis', 1, 4, 2, 1, 1, 0, NULL, NULL, NULL, NULL),
-  ('Report_Firms', 'FirmID', 'Įmonė', 0, 5, 0, 0, 0, NULL, 1, 1, 'Įmonė', 'O0000100');
+  ('Report_Firms', 'FirmID', 'Įmonė', 0, 5, 0, 0, 0, NULL, 1, 1, 'Įmonė', 'O0000100'),
+  ('Report_AccountTurnover', 'Account', 'Sąskaita', 1, 1, 2, 0, 0, NULL, NULL, NULL, NULL, NULL),
+  ('Report_AccountTurnover', 'Name', 'Pavadinimas', 1, 2, 6, 0, 0, NULL, NULL, NULL, NULL, NULL),
+  ('Report_AccountTurnover', 'Debit', 'Debetas', 1, 3, 2, 1, 1, 2, NULL, NULL, NULL, NULL),
+  ('Report_AccountTurnover', 'Credit', 'Kreditas', 1, 4, 2, 1, 1, 2, NULL, NULL, NULL, NULL),
+  ('Report_AccountTurnover', 'AccountID', 'Sąskaita', 0, 5, 0, 0, 0, NULL, 1, 1, 'Sąskaita', 'O0200400');
 
 INSERT INTO [Reports3] ([ID], [ParentID], [GroupFlag], [GUID], [Name], [FOID], [ReportType]) VALUES
   (1, 0, 1, 'C0A80031-0000-4000-8000-000000000001', 'Sutarčių ataskaitos', 'O3010100', '');

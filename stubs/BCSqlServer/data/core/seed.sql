@@ -21,3 +21,9 @@ INSERT INTO [BC_DBVersion] ([Upgrade], [SP]) VALUES (1, 0);
 INSERT INTO [BC_Errors] ([ErrCode], [ErrDescriptionLT]) VALUES
   (547, 'Įrašas susietas su kitais duomenimis, todėl jo pakeisti ar ištrinti negalima.'),
   (2627, 'Toks įrašas jau yra.');
+
+-- The system parts that the modules check (none registered: the stand-in registers nothing).
+INSERT INTO [BC_SystemComponents] ([SystemID], [SystemName], [SystemComponentName], [RunsCount], [Type], [SystemCode]) VALUES
+  ('0101', 'Personalas', 'Personalo kortelės', 1, 1, '0001'), ('0101', 'Personalas', 'Darbo laiko grafikai', 1, 1, '0002'),
+  ('0101', 'Personalas', 'Nuobaudos', 1, 1, '0003'), ('0104', 'Prekyba', 'Priminimai dėl įsiskolinimo el. paštu', 1, 1, '0000'),
+  ('0500', 'Tiksliniai atsiskaitymai', 'Mokėjimo pranešimai', 1, 1, '0000');

@@ -43,6 +43,11 @@ CREATE TABLE [BC_DBVersion] ([Upgrade] int NOT NULL, [SP] int NOT NULL);
 -- Lithuanian texts for SQL error numbers (BC_GetError; the client shows the original message when there is none).
 CREATE TABLE [BC_Errors] ([ErrCode] int NOT NULL PRIMARY KEY, [ErrDescriptionLT] nvarchar(1000));
 
--- Licensed components as the registration view lists them (BC_A_GetSystemComponents). Empty: nothing is registered.
+-- Licensed components as the registration view lists them (BC_A_GetSystemComponents): the system parts the modules check
+-- (BCMainUI.CheckAuthorization SystemID, SystemCode = the part); RunsCount 0 would mean registered, 1 is not registered.
 CREATE TABLE [BC_SystemComponents] ([SystemID] nvarchar(10), [SystemName] nvarchar(100), [SystemComponentName] nvarchar(100),
-  [RunsCount] int, [Type] int);
+  [RunsCount] int, [Type] int, [SystemCode] nvarchar(4));
+
+-- Log-ins of the database's users besides the stand-in's own (BCSqlServer.ini User): added with a security user
+-- (DO0001500_AddUser), their password set by ALTER LOGIN; NULL until one is set (no log-in with it yet).
+CREATE TABLE [BC_Logins] ([Name] nvarchar(128) NOT NULL COLLATE NOCASE PRIMARY KEY, [Password] nvarchar(128));

@@ -1,5 +1,4 @@
--- Stand-in procedure (BCSqlServer): a good's discounts (GoodView, GoodGroupView). Discounts (O1000600) belong to TradeUI:
--- empty here.
+-- Stand-in procedure (BCSqlServer): the discounts of a good or goods group and those it inherits from its groups (GoodView,
+-- GoodGroupView), as for a firm.
 -- params: @OIDR
-SELECT NULL AS [OIDR], NULL AS [DiscountTypeName], NULL AS [VariantName], 0.0 AS [SumFrom], 0.0 AS [SumTo], 0.0 AS [Percent],
-  NULL AS [GoodName], 1 AS [Valid], NULL AS [FirmName] WHERE 0;
+exec DO0000100_GetDiscounts @OIDR;

@@ -1,5 +1,4 @@
--- Stand-in procedure (BCSqlServer): the documents of one of the staff in a period (PersonalView). Documents belong to other
--- modules: empty here, with the columns the view reads.
+-- Stand-in procedure (BCSqlServer): the trade documents addressed to one of the staff in a period (PersonalView: DocName,
+-- Number, Date, Suma, Debt, Sign), as for a firm.
 -- params: @OIDR, @DateFrom, @DateTo
-SELECT NULL AS [OIDR], NULL AS [OType], NULL AS [DocName], NULL AS [Number], NULL AS [Date], 0.0 AS [Suma], 0.0 AS [Debt],
-  1 AS [Sign] WHERE 0;
+exec DO0000100_GetTraffic @OIDR, @DateFrom, @DateTo;

@@ -578,7 +578,7 @@ Public Class RenterTests
     <Fact>
     Public Sub J93_APersonRegisteredAtAPremiseIsListedWithTheirCode()
         Dim Person As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0001402").GetBCObject("O00014022")
-        Person.Fields("PersonalCode") = "38001010000"
+        Person.Fields("PersCode") = "38001010000"
         Assert.Equal(0, Person.Save().ErrCode)
         Dim View As Control = OpenCard("O12006004")
         Dim Area As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO

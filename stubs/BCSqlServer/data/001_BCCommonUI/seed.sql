@@ -104,7 +104,7 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0001401', 'Name', 'Vardas', 1, 1, 1, 0, 50), ('O0001401', 'LastName', 'Pavardė', 1, 2, 1, 0, 50),
   ('O0001401', 'UsrTitle', 'Pareigos', 1, 3, 1, 0, 100),
   ('O0001402', 'Name', 'Vardas', 1, 1, 1, 0, 50), ('O0001402', 'LastName', 'Pavardė', 1, 2, 1, 0, 50),
-  ('O0001402', 'PersonalCode', 'Asmens kodas', 1, 3, 1, 0, 20);
+  ('O0001402', 'PersCode', 'Asmens kodas', 1, 3, 1, 0, 20);
 
 -- J24 a role with one user; the components of BCCommonUI's catalogues and the permissions its views ask for; a folder is the
 -- layout's own component (its SCName, which BCSideView checks).

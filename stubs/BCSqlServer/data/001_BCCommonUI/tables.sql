@@ -112,7 +112,7 @@ ALTER TABLE [Users] ADD COLUMN [CreationDate] datetime;
 ALTER TABLE [Users] ADD COLUMN [UpdatedByUser] nvarchar(100);
 ALTER TABLE [Users] ADD COLUMN [UpdateDate] datetime;
 CREATE TABLE [Persons] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [ParentCode] nvarchar(50),
-  [Name] nvarchar(50) COLLATE NOCASE, [LastName] nvarchar(50) COLLATE NOCASE, [PersonalCode] nvarchar(20), [Active] int DEFAULT 1,
+  [Name] nvarchar(50) COLLATE NOCASE, [LastName] nvarchar(50) COLLATE NOCASE, [PersCode] nvarchar(20), [Active] int DEFAULT 1,
   [PermanentResidenceIndetification] int DEFAULT 1, [Phone] nvarchar(50), [EMail] nvarchar(100), [CreatedByUser] nvarchar(100),
   [CreationDate] datetime, [UpdatedByUser] nvarchar(100), [UpdateDate] datetime);
 CREATE TABLE [UserAddresses] ([ID] INTEGER PRIMARY KEY, [User02ID] int NOT NULL, [AddressType] nvarchar(50), [Region] nvarchar(100),

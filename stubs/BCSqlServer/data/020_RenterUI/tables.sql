@@ -222,11 +222,3 @@ BEGIN INSERT INTO [RenterHistory] ([RenterClientID], [RenterAddressAreaID], [Act
     n.[Name], n.[ID] IS NOT NULL
   FROM [RenterTaxTypes] tt LEFT JOIN [RenterAreaClients] ac ON ac.[ID] = OLD.[RenterAreaClientID] LEFT JOIN [RenterAreaNames] n ON n.[ID] = OLD.[RenterAddressAreaID]
   WHERE tt.[ID] = OLD.[RenterTaxTypeID]; END;
-
--- The person's code as RenterUI's premise card reads it (persons registered at a premise: RP.Fields("PersCode")); BCCommonUI's
--- persons keep it as PersonalCode (their card's field), so the triggers keep PersCode equal to it.
-ALTER TABLE [Persons] ADD COLUMN [PersCode] nvarchar(20);
-CREATE TRIGGER [Persons_PersCode_Inserted] AFTER INSERT ON [Persons]
-BEGIN UPDATE [Persons] SET [PersCode] = NEW.[PersonalCode] WHERE [ID] = NEW.[ID]; END;
-CREATE TRIGGER [Persons_PersCode_Edited] AFTER UPDATE OF [PersonalCode], [PersCode] ON [Persons]
-BEGIN UPDATE [Persons] SET [PersCode] = NEW.[PersonalCode] WHERE [ID] = NEW.[ID] AND [PersCode] IS NOT NEW.[PersonalCode]; END;

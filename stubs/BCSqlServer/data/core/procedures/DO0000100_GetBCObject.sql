@@ -4,5 +4,5 @@
 -- and OType (FirmUIO.GetIconKey).
 -- params: @OIDR
 SELECT f.*, 'O0000100' || f.[ID] AS [OIDR], f.[Name] AS [Preview],
-  CASE WHEN f.[GroupFlag] = 1 THEN 'Group' ELSE 'Firm' END || CASE WHEN f.[Active] = 0 THEN 'NA' ELSE '' END AS [OType]
+  CASE WHEN f.[GroupFlag] = 1 THEN 'Group' || CASE WHEN f.[Active] = 0 THEN 'NA' ELSE '' END WHEN f.[Active] = 0 THEN 'FirmNA' ELSE 'C' END AS [OType]
 FROM [Firms] f WHERE f.[ID] = CAST(substr(@OIDR, 9) AS INTEGER);

@@ -6,7 +6,7 @@
 -- params: @OIDR, @Find, @ShowActive, @ShowNotActive, @ShowCode
 SELECT f.[ID], 'O0000100' || f.[ID] AS [OIDR], f.[ParentID], f.[GroupFlag], f.[Code],
   CASE WHEN @ShowCode > 0 AND f.[GroupFlag] = 0 AND ifnull(f.[Code], '') <> '' THEN f.[Name] || ' (' || f.[Code] || ')' ELSE f.[Name] END AS [Preview],
-  CASE WHEN f.[GroupFlag] = 1 THEN 'Group' ELSE 'Firm' END || CASE WHEN f.[Active] = 0 THEN 'NA' ELSE '' END AS [OType]
+  CASE WHEN f.[GroupFlag] = 1 THEN 'Group' || CASE WHEN f.[Active] = 0 THEN 'NA' ELSE '' END WHEN f.[Active] = 0 THEN 'FirmNA' ELSE 'C' END AS [OType]
 FROM [Firms] f
 WHERE CASE WHEN ifnull(@Find, '') <> '' THEN f.[Name] LIKE '%' || @Find || '%' AND f.[GroupFlag] = 0
            WHEN length(@OIDR) > 8 THEN f.[ParentID] = CAST(substr(@OIDR, 9) AS INTEGER)

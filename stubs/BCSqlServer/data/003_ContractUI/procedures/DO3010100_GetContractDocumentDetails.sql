@@ -1,9 +1,10 @@
 -- Stand-in procedure (BCSqlServer): the trade documents linked to a contract (ContractView's documents tab): sums with VAT from
--- their lines; no payments are kept here, so the debt is the sum.
+-- their lines; the debt is the sum less the BR lines that name the document or its own BR operation (BROper.FOIDR) as the debt they cover.
 -- params: @OIDR
 SELECT d.[ID], l.[OIDR], d.[OType], trim(ifnull(d.[Serija], '') || ' ' || ifnull(d.[Number], '')) AS [Preview], ifnull(g.[Name], '') AS [DocGroupName],
   d.[Date], ifnull(f.[Name], '') AS [FirmName], ifnull(s.[DocumentSum], 0) AS [DocumentSum], ifnull(s.[DocumentVAT], 0) AS [DocumentVAT],
-  ifnull(s.[DocumentSum], 0) AS [DocumentDebt], l.[ID] AS [LinkID], d.[DocumentGroupID] AS [GroupID]
+  ifnull(s.[DocumentSum], 0) - ifnull((SELECT sum(b.[SumA]) FROM [BR] b WHERE b.[GUID] IN (SELECT p.[BRGUID] FROM [BRProperties] p
+    WHERE p.[FOIDR] = l.[OIDR] OR p.[FOIDR] IN (SELECT 'O0201500' || o.[ID] FROM [BROper] o WHERE o.[FOIDR] = l.[OIDR]))), 0) AS [DocumentDebt], l.[ID] AS [LinkID], d.[DocumentGroupID] AS [GroupID]
 FROM [ContractDocuments] l JOIN [Contracts] c ON c.[GUID] = l.[ContractGUID] JOIN [Documents] d ON 'O1000100' || d.[ID] = l.[OIDR]
   LEFT JOIN [DocumentGroups] g ON g.[ID] = d.[DocumentGroupID] LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = d.[AddresseeOIDR]
   LEFT JOIN (SELECT [DocumentGUID], round(sum([SumA] * (1 + ifnull([VATFactor], 0) / 100.0)), 2) AS [DocumentSum],

@@ -7,6 +7,20 @@ Public Class CRMTests
     ''' <summary>A message box the program shows meanwhile is printed and closed (a test must not wait on one).</summary>
     Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
 
+    ''' <summary>The test's answers to the modal dialogs the program shows, by type: each runs once its dialog is shown and its
+    ''' message loop idle (so an answer may wait for the dialog's lists and open another dialog).</summary>
+    Private Shared ReadOnly Answers As New Dictionary(Of Type, Action(Of Form))
+
+    Shared Sub New()
+        AddHandler Application.Idle, Sub(s, e)
+                                         For Each Frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso Answers.ContainsKey(f.GetType)).ToArray
+                                             Dim Act As Action(Of Form) = Answers(Frm.GetType)
+                                             Answers.Remove(Frm.GetType)
+                                             Act(Frm)
+                                         Next
+                                     End Sub
+    End Sub
+
     Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
         ' The attachment dialog of a dropped file gets its note and is saved, as the user does.
         For Each Frm As CRMUI.frmContactAttachment In Application.OpenForms.OfType(Of CRMUI.frmContactAttachment).ToArray
@@ -28,7 +42,8 @@ Public Class CRMTests
             View.Dock = DockStyle.Fill
             Frm.Controls.Add(View)
         End If
-        Dim Done As Boolean = TypeOf View IsNot CRMUI.ContactView AndAlso TypeOf View IsNot CRMUI.ContactCenterView
+        ' The views that load in the background are ready once their worker completes.
+        Dim Done As Boolean = TypeOf View IsNot CRMUI.ContactView AndAlso TypeOf View IsNot CRMUI.ContactCenterView AndAlso TypeOf View IsNot BCCommonUI.frmWordDocument
         If Not Done Then AddHandler CType(CObj(View), DalriVan.IDesktopForm).BWorkerComplete, Sub(s, e) Done = True
         Frm.Show()
         Dim Until As Date = Now.AddSeconds(20)
@@ -57,6 +72,24 @@ Public Class CRMTests
         Return Opened
     End Function
 
+    ''' <summary>Picks an item in a selector's dialog (BCSelect) as the user does: the nodes whose texts start so, each group opened
+    ''' as a double-click opens it, then its select button.</summary>
+    Private Shared Sub Pick(ByVal Selector As BCViews.txtSelect, ByVal ParamArray Path As String())
+        Answers(GetType(BCViews.BCSelect)) = Sub(Dlg)
+                                                 Dim All As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Nothing
+                                                 All = Function(Nodes) Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(All(n.Nodes)))
+                                                 Dim Tree As TreeView = Find(Of TreeView)(Dlg, "trvMain")
+                                                 For Each Text As String In Path
+                                                     WaitUntil(Function() All(Tree.Nodes).Any(Function(n) n.Text.StartsWith(Text)))
+                                                     Tree.SelectedNode = All(Tree.Nodes).FirstOrDefault(Function(n) n.Text.StartsWith(Text))
+                                                     If Tree.SelectedNode Is Nothing Then Exit For
+                                                     If Text IsNot Path.Last Then CType(CType(Dlg, BCViews.BCSelect).BCSideView, BCViews.BCSideView).RefreshNode(CType(Tree.SelectedNode, BCViews.BCTreeNode))
+                                                 Next
+                                                 If Tree.SelectedNode Is Nothing Then Dlg.Close() Else Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                             End Sub
+        Find(Of Button)(Selector, "btnSelect").PerformClick()
+    End Sub
+
     <Fact>
     Public Sub J47_ContactsAreListedInTheirProjectAndFilteredByThePreview()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
@@ -75,6 +108,22 @@ Public Class CRMTests
     End Sub
 
     <Fact>
+    Public Sub J47_ANewContactIsMadeUnderAProjectNode()
+        Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
+        Dim Project As DataRow = Contacts.GetBCObjectList("").Table.Select("Preview = 'Paslaugos'")(0)
+        ' The side view hands a node's menu to the object that the node's OIDR begins with.
+        Dim Menu As New ContextMenuStrip
+        LoggedIn.GetObjectUI(CStr(Project("OIDR")).Substring(0, 8)).GetMenu(New BCViews.BCTreeNode With {.Row = Project}, Menu.Items)
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Card As Control = Open(PutOnDesktop(Sub() Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Naujas kontaktas").PerformClick()))
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSSource"), "Internetas")
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "Klientai", "UAB ""Klientas""")
+        Find(Of BCBaseViews.BCTextBox)(Card, "txtInformation").Text = "Paroda"
+        Find(Of Button)(Card, "btnSave").PerformClick()
+        Assert.Contains("00000001 UAB ""Klientas"" Paroda", From r As DataRow In Contacts.GetBCObjectList("", Project).Table.Rows Select CStr(r("Preview")))
+    End Sub
+
+    <Fact>
     Public Sub J48_ContactCardSavesADroppedFileAsAnAttachment()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
@@ -86,6 +135,8 @@ Public Class CRMTests
         Dim File As String = IO.Path.Combine(IO.Path.GetTempPath, "J48 pasiulymas.txt")
         IO.File.WriteAllText(File, "Pasiūlymas")
         Dim Documents As ListView = Find(Of ListView)(View, "lvwDocuments")
+        ' The sale linked to the contact is listed with its sum and debt.
+        Assert.Contains("Pardavimas, suma: 121, skola: 121", Documents.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "BND PR-0002").SubItems(1).Text)
         GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Documents,
             {New DragEventArgs(New DataObject(File), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
         Assert.Equal("Kliento pasiūlymas", Documents.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "J48 pasiulymas.txt").SubItems(1).Text)
@@ -181,10 +232,29 @@ Public Class CRMTests
         Dim View As CRMUI.ContactTaskTypeView = Open(New CRMUI.ContactTaskTypeView With {.BCObjectUIO = Types.GetBCObject(CStr(Item("OIDR")))})
         Assert.Equal(2, Find(Of ListView)(View, "lvwStates").Items.Count)
         Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Skambutis klientui"
+        ' "Pridėti" in the states' menu: the state dialog takes a standard state picked in its selector, a name and its order.
+        Answers(GetType(CRMUI.ContactTaskTypeStateAddView)) = Sub(Dlg)
+                                                                 Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSStandardTaskType"), "Pradėta")
+                                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtName").TextBox.Text = "Skambinama"
+                                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtOrder").TextBox.Text = "3"
+                                                                 Dim Save As Button = Find(Of Button)(Dlg, "btnSave")
+                                                                 If Save.Enabled Then Save.PerformClick() Else Dlg.Close()
+                                                             End Sub
+        Find(Of ListView)(View, "lvwStates").ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Pridėti").PerformClick()
         Find(Of Button)(View, "btnSave").PerformClick()
         Assert.Equal("Skambutis klientui", Types.GetBCObjectList("", Project).Table.Rows(0)("Preview"))
-        Dim State As DataRow = View.BCObjectUIO.Ds.Tables("CRMContactStatusTypes").Rows(1)
-        Assert.Equal("Baigtas", LoggedIn.GetObjectUI("O3000500").GetBCObject(CStr(State("OIDR"))).Row("Name"))
+        Dim States As DataTable = Types.GetBCObject(CStr(Item("OIDR"))).Ds.Tables("CRMContactStatusTypes")
+        Assert.Equal({"Naujas", "Baigtas", "Skambinama Pradėta"}, From r As DataRow In States.Rows Select Trim(r("Name") & " " & If(r("Code") = "3", r("StandardName"), "")))
+        Assert.Equal("Baigtas", LoggedIn.GetObjectUI("O3000500").GetBCObject(CStr(States.Rows(1)("OIDR"))).Row("Name"))
+    End Sub
+
+    <Fact>
+    Public Sub J51_CRMReferencesListTheProjectsAndASavedProjectIsAPermissionComponent()
+        ' The CRM side view's "Žinynai" lists the kinds of references, a kind its items.
+        Dim Kind As DataRow = LoggedIn.GetObjectUI("O3000200").GetBCObjectList("O3000200").Table.Select("Preview = 'Projektai'")(0)
+        Dim Item As DataRow = LoggedIn.GetObjectUI(CStr(Kind("OIDR"))).GetBCObjectList(CStr(Kind("OIDR"))).Table.Select("Preview = 'Pardavimai'")(0)
+        Assert.Equal(0, LoggedIn.GetObjectUI("O3000204").GetBCObject(CStr(Item("OIDR"))).Save().ErrCode)
+        Assert.Single(LoggedIn.Properties("DO0000900_GetBCObjectList", "'',''").Table.Select("ComponentID = 'O30002041' AND Preview = 'Pardavimai'"))
     End Sub
 
 End Class

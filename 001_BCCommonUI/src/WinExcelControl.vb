@@ -268,6 +268,8 @@ ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
             SetExcelPosition()
             ResizeExcel()
             Excel.Visible = True
+        Catch ex As TypeLoadException
+            ' No user32 (Mono off Windows): Excel stays a window of its own, as Word does.
         Catch ex As Exception
             MessageError(String.Format("Excel activation error: {0}", ex.Message))
         End Try
@@ -344,9 +346,10 @@ ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
                     Return String.Empty
                 End Try
             End If
-            ' The caller gets a separate copy, not the file Excel keeps open. An empty string
-            ' means the save failed.
-            Dim newfilename As String = ExportUIO.GetFileUniqueName("xlsx", "tmp", False)
+            ' The caller gets a separate copy, not the file Excel keeps open, under a name of its
+            ' own (an open file that is not locked would be deleted). An empty string means the
+            ' save failed.
+            Dim newfilename As String = ExportUIO.GetFileUniqueName("xlsx", Path.GetFileNameWithoutExtension(filename) & "_", False)
             File.Copy(filename, newfilename)
             Thread.CurrentThread.CurrentCulture = oldCulture
             Return newfilename

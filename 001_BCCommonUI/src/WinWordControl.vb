@@ -334,9 +334,10 @@ Partial Public Class WinWordControl
                     Return String.Empty
                 End Try
             End If
-            ' The caller gets a separate copy rather than the file Word keeps open. An empty
-            ' string is returned on any failure.
-            Dim DocPath As String = ExportUIO.GetFileUniqueName("docx", "tmp", False)
+            ' The caller gets a separate copy rather than the file Word keeps open, under a name of
+            ' its own: where the open file is not locked, GetFileUniqueName would delete it and give
+            ' its name back. An empty string is returned on any failure.
+            Dim DocPath As String = ExportUIO.GetFileUniqueName("docx", Path.GetFileNameWithoutExtension(filename) & "_", False)
             File.Copy(filename, DocPath)
             Return DocPath
         Catch ex As Exception

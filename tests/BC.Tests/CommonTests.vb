@@ -472,6 +472,29 @@ Public Class CommonTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub J22_ExcelTemplateTypedInItsEditorIsSavedToTheCatalogue()
+        Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")
+        Dim Folder As DataRow = Export.GetBCObjectList("O3010100Templ").Table.Select("OIDR = 'O0005000T'")(0)
+        ' "New Excel template" on the contracts' templates folder opens the Excel editor; a cell is typed and saved.
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler MainUI.AddBCObjectToDesktop, Handler
+        Export.GetMenu(New BCViews.BCTreeNode With {.Row = Folder}, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Naujas dokumento šablonas(Excel)").PerformClick()
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+        Dim Editor As Control = Open(Opened)
+        Find(Of BCCommonUI.WinExcelControl)(Editor, "WinExcelControl").Workbook.ActiveSheet.Cells(1, 1).Value = "Sąskaita"
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(Editor, "txtlName").TextBox.Text = "Sąskaitų lentelė"
+        PressSave(Editor)
+        Assert.Empty(Messages)
+        Dim Listed As DataRow = Export.GetBCObjectList(Folder("OIDR").ToString, Folder).Table.Select("Preview = 'Sąskaitų lentelė'")(0)
+        Using Book = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(New IO.MemoryStream(CType(Export.GetBCObject(Listed("OIDR").ToString).Row("ImageContent"), Byte())), False)
+            Assert.Equal("Sąskaita", Book.WorkbookPart.WorksheetParts.First.Worksheet.InnerText)
+        End Using
+        ' Closed as the desktop closes it: its saved-state timer, which sets en-US at each tick, stops.
+        CType(Editor, BCViews.BCBaseUC).QueryRemove()
+    End Sub
+
     ''' <summary>The SMTP receiver that tests/run starts (Debian's python3-aiosmtpd): it keeps each message it gets in a maildir.</summary>
     Private Const SmtpPort As String = "18025", MailFolder As String = "/tmp/bc-mail/new"
 

@@ -61,7 +61,7 @@ Public Class ContractTests
         Dim Frm As New Form With {.Width = 900, .Height = 700}
         View.Dock = DockStyle.Fill
         Frm.Controls.Add(View)
-        Dim Done As Boolean = TypeOf View IsNot ContractUI.ContractView
+        Dim Done As Boolean = TypeOf View IsNot ContractUI.ContractView AndAlso TypeOf View IsNot BCCommonUI.frmWordDocument
         If Not Done Then AddHandler CType(CObj(View), BCViews.BCBaseUC).BWorkerComplete, Sub(s, e) Done = True
         Frm.Show()
         Dim Until As Date = Now.AddSeconds(20)
@@ -172,15 +172,14 @@ Public Class ContractTests
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         Dim NumberTag As String = Contracts.GetBCObject("O30101004").PrintableDocumentTags(True).plainTags.First(Function(t) t.Key = "Contract").plainTags.First(Function(t) t.FieldName = "ContractNumber").TAG
-        ' A Word template of the contracts' templates folder, as "new Word template" makes it.
+        ' A Word template made on a fresh database: "Naujas Word šablonas" on the contracts' templates folder opens the editor, where it is typed and saved.
         Dim Export As BCCommonUI.ExportUIO = LoggedIn.GetObjectUI("O0005000")
-        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
-        With Template.Row
-            .Item("FOID") = "O3010100" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = "Paslaugų sutarties šablonas"
-            .Item("ImageContent") = WordFile("Sutartis Nr. " & NumberTag)
-        End With
-        Assert.Equal(0, Template.Save().ErrCode)
         Dim Folder As DataRow = Export.GetBCObjectList("O3010100Templ").Table.Select("OIDR = 'O0005000T'")(0)
+        Dim Editor As Control = Open(Desktop(Sub() Export.GetMenu(New BCViews.BCTreeNode With {.Row = Folder}, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Naujas Word šablonas").PerformClick()))
+        Find(Of BCCommonUI.WinWordControl)(Editor, "WinWordControl").document.Content.Text = "Sutartis Nr. " & NumberTag
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(Editor, "txtlName").TextBox.Text = "Paslaugų sutarties šablonas"
+        Find(Of Button)(Editor, "btnSave").PerformClick()
+        Editor.FindForm.Dispose()
         PickRow = Export.GetBCObjectList(CStr(Folder("OIDR")), Folder).Table.Select("Preview = 'Paslaugų sutarties šablonas'")(0)
         ' The type names no template: "Parodyti/Spausdinti" lets the user pick one and opens the new text in the Word editor.
         Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))

@@ -110,7 +110,7 @@ Public Class CRMTests
     <Fact>
     Public Sub J47_ANewContactIsMadeUnderAProjectNode()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
-        Dim Project As DataRow = Contacts.GetBCObjectList("").Table.Select("Preview = 'Paslaugos'")(0)
+        Dim Project As DataRow = Contacts.GetBCObjectList("").Table.Select("Preview = 'Pardavimai'")(0)
         ' The side view hands a node's menu to the object that the node's OIDR begins with.
         Dim Menu As New ContextMenuStrip
         LoggedIn.GetObjectUI(CStr(Project("OIDR")).Substring(0, 8)).GetMenu(New BCViews.BCTreeNode With {.Row = Project}, Menu.Items)
@@ -118,9 +118,12 @@ Public Class CRMTests
         Dim Card As Control = Open(PutOnDesktop(Sub() Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Naujas kontaktas").PerformClick()))
         Pick(Find(Of BCViews.txtSelect)(Card, "txtSSource"), "Internetas")
         Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "Klientai", "UAB ""Klientas""")
+        ' The project fills the contact from the client's main address and contact person.
+        Dim Contact As DataRow = CType(Card, BCViews.BCBaseUC).BCObjectUIO.Row
+        Assert.Equal({1, 1}, {CInt(Contact("ClientAddressID")), CInt(Contact("ClientContactPersonID"))})
         Find(Of BCBaseViews.BCTextBox)(Card, "txtInformation").Text = "Paroda"
         Find(Of Button)(Card, "btnSave").PerformClick()
-        Assert.Contains("00000001 UAB ""Klientas"" Paroda", From r As DataRow In Contacts.GetBCObjectList("", Project).Table.Rows Select CStr(r("Preview")))
+        Assert.Contains("00000002 UAB ""Klientas"" Paroda", From r As DataRow In Contacts.GetBCObjectList("", Project).Table.Rows Select CStr(r("Preview")))
     End Sub
 
     <Fact>

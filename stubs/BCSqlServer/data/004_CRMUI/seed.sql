@@ -1,11 +1,11 @@
--- Stand-in data (BCSqlServer): CRMUI's object headers, a project with a contact (linked to a sale) and its open task, a project that
--- does not fill a new contact from its client's data, and a task type with two states.
+-- Stand-in data (BCSqlServer): CRMUI's object headers, a project with a contact (linked to a sale) and its open task, and a task
+-- type with two states.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O3000100', 'Kontaktai', 'CRMContacts'),
   ('O3000204', 'Projektai', 'CRMProjects'), ('O3000201', 'Kontaktų šaltiniai', 'CRMContactSources'),
   ('O3000203', 'Atmetimo priežastys', 'CRMRejectTypes'), ('O3000300', 'Kontaktų tipai', 'CRMContactTypes'),
   ('O3000400', 'Užduotys', 'CRMContactTasks'), ('O3000500', 'Užduočių tipų būsenos', 'CRMContactStatusTypes'),
   ('O3000200', 'CRM žinynai', NULL), ('O3000205', 'Standartinės būsenos', 'CRMStandardStatusTypes'), ('O3000206', 'Objektai', 'CRMObjects');
-INSERT INTO [CRMProjects] ([ID], [Code], [Name], [AutoFillFirmData]) VALUES (1, '-P', 'Pardavimai', 1), (2, '-S', 'Paslaugos', 0);
+INSERT INTO [CRMProjects] ([ID], [Code], [Name], [AutoFillFirmData]) VALUES (1, '-P', 'Pardavimai', 1);
 INSERT INTO [CRMContacts] ([ID], [ProjectID], [Number], [Date], [OType], [FirmID], [Information], [ManagerID], [Result]) VALUES
   (1, 1, '00000001', '2026-02-01 10:00:00', 'Contact', 3, 'Pasiūlymas klientui', 1, '');
 INSERT INTO [CRMStandardStatusTypes] ([ID], [Code], [Name]) VALUES (1, 'Recorded', 'Užregistruota'), (2, 'Started', 'Pradėta'), (3, 'Completed', 'Atlikta');

@@ -256,7 +256,6 @@ Partial Public Class txtSelect
         SQLCommandText = SelectTypeGroupBox
         ObjectBc = SelectTypeGroupBox
         WithoutSelect = SelectTypeGroupBox
-        Objects = SelectTypeGroupBox
         BCObjectsSelect = SelectTypeGroupBox
         ClassificationSelect = SelectTypeGroupBox
         _01_Normal = SelectTypeTreeView
@@ -314,6 +313,7 @@ Partial Public Class txtSelect
         Nothing_ = SelectTypeTreeView
         NotSet = SelectTypeTreeView
         ObjectBrowse = SelectTypeTreeView
+        Objects = SelectTypeTreeView
         ObjectSelect = SelectTypeTreeView
         ObjectSelectForm = SelectTypeTreeView
         ObjectTreeView = SelectTypeTreeView

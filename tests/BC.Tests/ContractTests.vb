@@ -8,6 +8,8 @@ Public Class ContractTests
     Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
     ''' <summary>The row the user picks in the next select dialog (BCSelect).</summary>
     Private Shared PickRow As DataRow
+    ''' <summary>The node the user picks in the next select dialog's tree, by its text.</summary>
+    Private Shared PickNode As String
     ''' <summary>How the user fills the next dialog of a type before pressing its Save.</summary>
     Private Shared ReadOnly Fill As New Dictionary(Of Type, Action(Of Form))
 
@@ -22,18 +24,30 @@ Public Class ContractTests
                                                                   Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
             Frm.Close()
         Next
-        For Each Dlg As BCViews.BCSelect In Application.OpenForms.OfType(Of BCViews.BCSelect).ToArray
-            If PickRow Is Nothing Then Continue For
-            Find(Of TextBox)(Dlg, "txtSelect").Tag = PickRow
-            PickRow = Nothing
-            Find(Of Button)(Dlg, "btnSelect").PerformClick()
-        Next
         For Each Dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) Fill.ContainsKey(f.GetType)).ToArray
             Dim Act As Action(Of Form) = Fill(Dlg.GetType)
             Fill.Remove(Dlg.GetType)
             Act(Dlg)
             Find(Of Button)(Dlg, "btnSave").Enabled = True
             Find(Of Button)(Dlg, "btnSave").PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>Answers the select dialogs; a timer of its own, as a dialog the guard fills may open one (Mono's timer does not re-enter its tick).</summary>
+    Private Shared WithEvents Picker As New Timer With {.Interval = 300, .Enabled = True}
+
+    Private Shared Sub Picker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Picker.Tick
+        For Each Dlg As BCViews.BCSelect In Application.OpenForms.OfType(Of BCViews.BCSelect).ToArray
+            If PickNode IsNot Nothing AndAlso Dlg.Visible Then
+                Dim Tree As TreeView = Find(Of TreeView)(Dlg, "trvMain")
+                Tree.SelectedNode = Tree.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = PickNode)
+                PickNode = Nothing
+                Find(Of Button)(Dlg, "btnSelect").PerformClick()
+            End If
+            If PickRow Is Nothing Then Continue For
+            Find(Of TextBox)(Dlg, "txtSelect").Tag = PickRow
+            PickRow = Nothing
+            Find(Of Button)(Dlg, "btnSelect").PerformClick()
         Next
     End Sub
 
@@ -61,7 +75,7 @@ Public Class ContractTests
         Dim Frm As New Form With {.Width = 900, .Height = 700}
         View.Dock = DockStyle.Fill
         Frm.Controls.Add(View)
-        Dim Done As Boolean = TypeOf View IsNot ContractUI.ContractView
+        Dim Done As Boolean = Not (TypeOf View Is ContractUI.ContractView OrElse TypeOf View Is BCCommonUI.frmWordDocument)
         If Not Done Then AddHandler CType(CObj(View), BCViews.BCBaseUC).BWorkerComplete, Sub(s, e) Done = True
         Frm.Show()
         Dim Until As Date = Now.AddSeconds(20)
@@ -103,7 +117,8 @@ Public Class ContractTests
         ' Each tab's "new" item opens its dialog; the user fills it and saves.
         Fill(GetType(ContractUI.ExecutionPlanView)) = Sub(d)
                                                           Find(Of Control)(d, "txtName").Text = "Serverių diegimas"
-                                                          Find(Of BCViews.txtSelect)(d, "txtSManager").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00014011", False)
+                                                          PickNode = "Sistemos Administratorius"
+                                                          Find(Of Button)(Find(Of BCViews.txtSelect)(d, "txtSManager"), "btnSelect").PerformClick()
                                                       End Sub
         Click(Find(Of ListView)(View, "lvwExecPlan"), "mnuExecPlanNew")
         Fill(GetType(ContractUI.PlanPaymentView)) = Sub(d) Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtSum").TextBox.Text = "605"
@@ -132,7 +147,7 @@ Public Class ContractTests
         Dim Saved As BCSystem2007.BCObjectUIO = Contracts.GetBCObject("O30101001")
         Assert.Equal("Serverių priežiūra", Saved.Row("ContractObject"))
         Assert.Equal(2, Saved.Ds.Tables("ContractSides").Rows.Count)
-        Assert.Equal("Serverių diegimas", Saved.Ds.Tables("ContractExecutionPlans").Rows(0)("Name"))
+        Assert.Equal("Serverių diegimas 1", String.Format("{0} {1}", Saved.Ds.Tables("ContractExecutionPlans").Rows(0)("Name"), Saved.Ds.Tables("ContractExecutionPlans").Rows(0)("UserID")))
         Assert.Equal(605D, CDec(Saved.Ds.Tables("ContractPaymentPlans").Rows(0)("PaymentSum")))
         Assert.Equal("EUR", Saved.Ds.Tables("ContractPaymentPlans").Rows(0)("CurrencyCode"))
         Assert.Equal("Pasirašyta", Saved.Ds.Tables("ContractStatuses").Rows(0)("Comment"))

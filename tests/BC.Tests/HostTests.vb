@@ -26,6 +26,8 @@ Public Class HostTests
             Window.Dispose()
         Next
         Windows.Clear()
+        ' Mono ends the disposed windows' X windows through the message loop; a next window must not paint over them.
+        Application.DoEvents()
     End Sub
 
     Private Shared ReadOnly Windows As New List(Of BCHost.MainWindow)

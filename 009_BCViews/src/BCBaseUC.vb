@@ -402,11 +402,13 @@ Public Class BCBaseUC
   Private Sub FillAsync()
     ' DoWork runs on a worker thread, so this branch is normally taken. The procedure is then
     ' marshalled back and runs on the UI thread. The worker only defers the work and does not move
-    ' it off the UI thread.
-    If Me.InvokeRequired Then
+    ' it off the UI thread. Mono answers InvokeRequired False, and its Invoke runs the delegate on
+    ' the calling thread, while the handle that the view's Load starts this from is still being
+    ' made; so the worker thread is told by itself, and BeginInvoke always posts to the UI thread.
+    If Me.InvokeRequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
       Dim d As New delegateFillAsync(AddressOf FillAsync)
       Try
-        Me.Invoke(d)
+        Me.EndInvoke(Me.BeginInvoke(d))
       Catch ex As Exception
         If Not BCMainUI.IsLegacyBCInterface Then BCMainUI.MessageError(ex.Message)
       End Try

@@ -208,10 +208,11 @@ Public Class BCBaseUCSimple
         Try
             ' DoWork calls this on a pool thread, where btnClose reports InvokeRequired, so the
             ' first branch re-enters on the UI thread. The worker thread then waits while
-            ' ProcedureAsync runs on the UI thread.
-            If Me.InvokeRequired Then
+            ' ProcedureAsync runs on the UI thread. (Mono may answer InvokeRequired False there
+            ' while the handle is still being made, and its Invoke would run on this thread.)
+            If Me.InvokeRequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
                 Dim _MaA As New delegateFillAsync(AddressOf FillAsync)
-                Me.Invoke(_MaA)
+                Me.EndInvoke(Me.BeginInvoke(_MaA))
             Else
                 Me.Invoke(Me.BWorker.ProcedureAsync)
             End If

@@ -48,16 +48,6 @@ Public Class BookkeepTests
         Return View
     End Function
 
-    ''' <summary>Pumps the window messages until the condition holds (asynchronous fills come back through Invoke).</summary>
-    Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
-        Dim Until As Date = Now.AddSeconds(20)
-        While Not Condition() AndAlso Now < Until
-            Application.DoEvents()
-            Threading.Thread.Sleep(5)
-        End While
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>The view's own Save button, pressed as the user does; no message box may come up meanwhile.</summary>
     Private Shared Sub PressSave(ByVal View As Control)
         Dim Count As Integer = Messages.Count

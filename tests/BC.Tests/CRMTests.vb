@@ -54,13 +54,6 @@ Public Class CRMTests
         Return View
     End Function
 
-    Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
-        Dim Until As Date = Now.AddSeconds(20)
-        While Not Condition() AndAlso Now < Until
-            Application.DoEvents()
-        End While
-    End Sub
-
     ''' <summary>The form the program puts on the desktop while Action runs.</summary>
     Private Shared Function PutOnDesktop(ByVal Action As Action) As Control
         Dim Opened As Control = Nothing

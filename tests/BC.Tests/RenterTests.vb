@@ -132,16 +132,6 @@ Public Class RenterTests
         Return CType(Shown, Control)
     End Function
 
-    ''' <summary>Pumps the window messages until the condition holds (asynchronous fills come back through Invoke).</summary>
-    Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
-        Dim Until As Date = Now.AddSeconds(20)
-        While Not Condition() AndAlso Now < Until
-            Application.DoEvents()
-            Threading.Thread.Sleep(5)
-        End While
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>Clicks a list as the user does (a click or double-click on its selected item).</summary>
     Private Shared Sub ClickList(ByVal List As ListView, ByVal Index As Integer, Optional ByVal Handler As String = "OnClick")
         List.Items(Index).Selected = True

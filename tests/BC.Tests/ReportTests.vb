@@ -79,16 +79,6 @@ Public Class ReportTests
         Return View
     End Function
 
-    ''' <summary>Pumps the window messages until the condition holds (asynchronous fills come back through Invoke).</summary>
-    Private Shared Sub WaitUntil(ByVal Condition As Func(Of Boolean))
-        Dim Until As Date = Now.AddSeconds(20)
-        While Not Condition() AndAlso Now < Until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Application.DoEvents()
-    End Sub
-
     Private Shared Sub AddToDesktop(ByVal Sender As Object, ByVal e As BCSystem2007.BCMainUI.BCDeskTopEventArgs)
         Desktop.Add(e.Form)
     End Sub

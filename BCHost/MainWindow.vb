@@ -60,10 +60,17 @@ Public Class MainWindow
         SideView.RefreshNode(Node, TableFind, FindString)
     End Sub
 
-    ''' <summary>An object's node (OIDR longer than its 8-character OID, as the desktop's drop takes); not a catalogue's folder.</summary>
+    ''' <summary>
+    ''' An object's node; not the main node, a blank node or a catalogue's folder (a sub-catalogue row that the side view
+    ''' lists under the main node of a multi-catalogue).
+    ''' </summary>
     Private Sub SideView_BCTreeViewNodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles SideView.BCTreeViewNodeMouseDoubleClick
         Dim Node As BCTreeNode = TryCast(e.Node, BCTreeNode)
-        If Node IsNot Nothing AndAlso Node.Row IsNot Nothing AndAlso Node.Row("OIDR").ToString.Length > 8 Then MainUI.PutBCObjectToDesktop(Node.Row("OIDR").ToString, False)
+        If Node Is Nothing OrElse Node.Row Is Nothing OrElse Node.IsMainNode OrElse Node.Row("OIDR").ToString.StartsWith("O0000000") Then Return
+        Dim Parent As BCTreeNode = TryCast(Node.Parent, BCTreeNode)
+        Dim Catalogue As BCCatalogueDescription = TryCast(Node.TreeView.Tag, BCCatalogueDescription)
+        If Parent IsNot Nothing AndAlso Parent.IsMainNode AndAlso Catalogue IsNot Nothing AndAlso Catalogue.CatalogueType = enumCatalogueType.MultiCatalogue Then Return
+        MainUI.PutBCObjectToDesktop(Node.Row("OIDR").ToString, False)
     End Sub
 
     Private Sub Desktop_UpdateDB() Handles Desktop.UpdateDB

@@ -256,6 +256,7 @@ Partial Public Class txtSelect
         SQLCommandText = SelectTypeGroupBox
         ObjectBc = SelectTypeGroupBox
         WithoutSelect = SelectTypeGroupBox
+        Objects = SelectTypeGroupBox
         BCObjectsSelect = SelectTypeGroupBox
         ClassificationSelect = SelectTypeGroupBox
         _01_Normal = SelectTypeTreeView
@@ -313,7 +314,6 @@ Partial Public Class txtSelect
         Nothing_ = SelectTypeTreeView
         NotSet = SelectTypeTreeView
         ObjectBrowse = SelectTypeTreeView
-        Objects = SelectTypeTreeView
         ObjectSelect = SelectTypeTreeView
         ObjectSelectForm = SelectTypeTreeView
         ObjectTreeView = SelectTypeTreeView
@@ -821,6 +821,8 @@ Partial Public Class txtSelect
                 Return SelectObjectFromTreeviewType(localBCObjectUIO)
 
             Case enumTxtSelectType.SelectTypeGroupBox
+                ' The list runs its query; a selector with none (Objects, e.g. a plan's executor) shows the object tree.
+                If String.IsNullOrEmpty(Me._SQLCommandText) Then Return SelectObjectFromTreeviewType(localBCObjectUIO)
                 Return SelectObjectFromGroupBox(localBCObjectUIO)
 
         End Select

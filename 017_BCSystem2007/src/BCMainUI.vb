@@ -1360,6 +1360,9 @@ Public Class BCMainUI
             If AuthorizationType = AuthorizationTypes.SyroLixNotAuthorized Then
                 AuthorizeResult.ErrCode = 16
                 AuthorizeResult.ErrDescription = My.Resources.con_Info_SyroLix5NotAuthorized
+                CloseConnection(0)
+                SqlClient.SqlConnection.ClearAllPools()
+                ConnectionString = String.Empty
             ElseIf AuthorizationType = AuthorizationTypes.SyroLixFull Then
                 Dim BOResult As DalriVan.BOResult = Methods("BC_A_CheckLoadCount", "NONE", True)
                 AuthorizeResult.ErrCode = BOResult.ErrCode

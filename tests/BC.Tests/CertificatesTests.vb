@@ -99,18 +99,32 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
-    Public Sub NewWorkSafetyBookStartsFromTheLastAndOnlyTheLastActualIsShown()
+    Public Sub J61_NewWorkSafetyBookStartsFromTheLastTakesAPickedCertificateAndOnlyTheLastActualIsShown()
         Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000").GetBCObject("O0601000701")
         Using Dlg As New PersonalCertificatesUI.frmWorkSafetyBook With {.BCObjectUIO = Employee, .LastCertificateNumber = "DSK-2"}
             Open(Dlg)
             Assert.Equal("DSK-2", Find(Of Control)(Dlg, "txtBookNumber").Text)
             Assert.Equal(Today.AddYears(5), Find(Of BCViews.BCDate)(Dlg, "dtpValidTo").DateTimePicker.Value.Date)
-            Find(Of BCViews.txtSelect)(Dlg, "txtSQualificationCertificates").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O06002001")
             Find(Of BCViews.txtSelect)(Dlg, "txtSCertificateDrawer").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00001001")
+            ' The certificate is picked from the list that the selector's query gives (the employee's certificates).
+            Dim Pick As EventHandler = Nothing
+            Pick = Sub(s, e)
+                       Dim List As BCViews.BCGroupSelect = Application.OpenForms.OfType(Of BCViews.BCGroupSelect).FirstOrDefault(Function(f) f.Visible)
+                       If List Is Nothing Then Return
+                       RemoveHandler Application.Idle, Pick
+                       Dim Item As ListViewItem = Find(Of ListView)(List, "BCListView").Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Elektrikas (K-1)")
+                       Find(Of Control)(List, "txtSelect").Tag = Item.Tag
+                       Find(Of Button)(List, "btnSelect").PerformClick()
+                   End Sub
+            AddHandler Application.Idle, Pick
+            Find(Of Button)(Find(Of BCViews.txtSelect)(Dlg, "txtSQualificationCertificates"), "btnSelect").PerformClick()
+            Assert.Equal("Elektrikas", Find(Of Control)(Dlg, "txtQualification").Text)
             Find(Of Control)(Dlg, "txtBookNumber").Text = "DSK-3"
+            Assert.True(Find(Of Button)(Dlg, "btnSave").Enabled)
             Find(Of Button)(Dlg, "btnSave").PerformClick()
             Assert.True(Dlg.boolOK)
         End Using
+        Assert.Equal("Elektrikas", LoggedIn.Properties("DO0600300_GetWorkSafetyBooks", "701").Table.Select("BookNumber = 'DSK-3'")(0)("QualificationName"))
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0601000").PrepareBCObjectForDesktop("O0601000701"), Control))
         Dim Books As ListView = Find(Of ListView)(View, "lvwWorkSafetyBook")
         Assert.Equal({"DSK-3"}, Texts(Books))

@@ -215,6 +215,19 @@ Public Class HostTests
         End Using
     End Sub
 
+    ''' <summary>J26: a double-click on an administration settings node (Administravimas › Programos nustatymai › Prekių nustatymai) puts its settings on the desktop.</summary>
+    <Fact>
+    Public Sub J26_DoubleClickOnASettingsNodePutsItsSettingsOnTheDesktop()
+        Using Window As BCHost.MainWindow = Desktop()
+            Dim Tree As TreeView = Catalogue(Window, "L00010011", "Administravimas")
+            DoubleClick(Window, Node(Tree, "Programos nustatymai"))
+            DoubleClick(Window, Node(Tree, "Prekių nustatymai"))
+            Assert.Equal({"frmAppSetting"}, From Page As TabPage In Tabs(Window).TabPages Select View(Page).GetType.Name)
+            Assert.Equal("O0001802", CType(DesktopView(Window), BCViews.BCBaseUC).BCObjectUIO.OIDR)
+            Assert.Empty(Messages)
+        End Using
+    End Sub
+
     ''' <summary>J46: a new contract type, once saved, moves to its own tab key: the next "Naujas sutarties tipas" is a new card.</summary>
     <Fact>
     Public Sub J46_SavedNewContractTypeLeavesTheNewTypesTab()

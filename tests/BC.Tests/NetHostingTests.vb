@@ -8,7 +8,7 @@ Imports BCSystem2007
 Public Class NetHostingTests
 
     Private Shared Wrapper As NetHosting.WrapperSyroLix2008
-    Private Shared Began, Ended, Refused, ImagesAfterBegin As String
+    Private Shared Began, Ended, Refused, RefusedAgain, ImagesAfterBegin As String
     Private Shared VersionAfterRefusal As Integer = -1
     Private Shared LegacyAfterBegin As Boolean
     Private Shared MainUIAfterBegin As BCMainUI
@@ -53,6 +53,7 @@ Public Class NetHostingTests
             Ended = Wrapper.InicializeEnd()
             Refused = Wrapper.ConnectToSource()
             VersionAfterRefusal = Wrapper.DBCurrentInfo.Version
+            RefusedAgain = Wrapper.ConnectToSource()
         Finally
             For i As Integer = 0 To CoreState.Length - 1
                 CoreState(i).SetValue(Nothing, Core(i))
@@ -233,6 +234,8 @@ Public Class NetHostingTests
     <Fact>
     Public Sub J4_TheLicenceCheckRefusesTheLogIn()
         Assert.Equal("Programa šiai duomenų bazei neužregistruota.", Refused)
+        ' The refusal closed the connection: a second call is refused the same way, not taken as logged in.
+        Assert.Equal(Refused, RefusedAgain)
         ' The log-in ended there: the database version was not read.
         Assert.Equal(0, VersionAfterRefusal)
     End Sub

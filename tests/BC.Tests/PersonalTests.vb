@@ -199,6 +199,40 @@ Public Class PersonalTests
         Assert.Equal(0, LoggedIn.GetObjectUIOtemp("O0400100701", False).Methods("DeletePersonalExtraCharge", Added("GUID").ToString).ErrCode)
     End Sub
 
+    ''' <summary>J72: the contracts list's "Naujas dokumentas(Word)" fills the picked template with the contract's and its employee's tags.</summary>
+    <Fact>
+    Public Sub J72_ContractDocumentHoldsTheContractAndItsEmployee()
+        Dim Card As Control = Open(CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100701"), Control))
+        Dim Contracts As ListView = Find(Of ListView)(Card, "lvwContracts")
+        Dim Tags As BCSystem2007.documentTags = LoggedIn.GetObjectUIOtemp(CStr(Contracts.Items(0).Tag("OIDR"))).PrintableDocumentTags(True)
+        Dim NumberTag As String = Tags.PlainTagsItem("PersonalContract").plainTags.First(Function(t) t.FieldName = "Number").TAG
+        Dim NameTag As String = Tags.PlainTagsItem("PersonalCardCommon").plainTags.First(Function(t) t.FieldName = "LastName").TAG
+        Dim Export As BCCommonUI.ExportUIO = LoggedIn.GetObjectUI("O0005000")
+        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = "O0101200" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = "Darbo sutarties blankas"
+            .Item("ImageContent") = WordFile("Sutartis " & NumberTag & ", darbuotojas " & NameTag)
+        End With
+        Assert.Equal(0, Template.Save().ErrCode)
+        Dim Folder As DataRow = Export.GetBCObjectList("O0101200Templ").Table.Select("OIDR = 'O0005000T'")(0)
+        Dim Picked As DataRow = Export.GetBCObjectList(CStr(Folder("OIDR")), Folder).Table.Select("Preview = 'Darbo sutarties blankas'")(0)
+        AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
+                                            Find(Of TextBox)(Dlg, "txtSelect").Tag = Picked
+                                            Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                        End Sub)
+        Contracts.Items(0).Selected = True
+        Dim Printed As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Printed = CType(e.Form, Control)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        CType(Contracts.ContextMenuStrip.Items.Find("mnuPersonalContract_Print_Word", True)(0), ToolStripMenuItem).PerformClick()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Open(CType(Printed, BCCommonUI.frmWordDocument))
+        Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Find(Of BCCommonUI.WinWordControl)(Printed, "WinWordControl").filename, False)
+            Assert.Contains("Sutartis DS-7, darbuotojas Petraitis", Doc.MainDocumentPart.Document.Body.InnerText)
+        End Using
+        Printed.FindForm.Dispose()
+    End Sub
+
     <Fact>
     Public Sub J73_DocumentPrintedFromTheCardIsListedOnIt()
         ' The document as the Word editor saves one made from the card: FOID the card's kind, FOIDR the card's object.

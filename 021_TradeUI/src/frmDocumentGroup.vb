@@ -545,7 +545,7 @@ Public Class frmDocumentGroup
         End If
     End Sub
 
-    Private Sub Control_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVATRegister.TextChanged, cmbGoodsRestoring.TextChanged, chbRoundSum.CheckedChanged
+    Private Sub Control_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVATRegister.SelectedIndexChanged, cmbGoodsRestoring.SelectedIndexChanged, chbRoundSum.CheckedChanged
         If boolChanging Then Exit Sub
         ValidateInput()
     End Sub

@@ -48,16 +48,8 @@ Public Class frmDocumentGroupSale
 
     Public Overrides Sub SaveControls()
         Dim obj As DataRow = Me.BCObjectUIO.Fields
-        Dim VatReturn As Short
 
-        obj("VATRegisterIndication") = cmbVATRegistry.SelectedIndex
-
-        VatReturn = CType(cmbReturn.SelectedIndex, Short)
-        ' Inverse of the load mapping: item 0 saves 1, anything else saves -1. A stored 1 and -1
-        ' both survive a load and save unchanged.
-        If VatReturn = 0 Then VatReturn = 1 Else VatReturn = -1
-        obj("RestoringSign") = VatReturn
-
+        ' The VAT register and returns are saved by frmDocumentGroup from its settings tab, where the user picks them.
         obj("VATIndication") = chkUseVAT.Checked
         obj("VatFactor") = txtVATvalue.Text
 

@@ -245,6 +245,45 @@ Public Class TradeTests
         Assert.Equal(0, Opers.DeleteBCObject(Opers.FindObject(Number).Table.Rows(0), False).ErrCode)
     End Sub
 
+    <Fact>
+    Public Sub J98_SaleInAGroupWithAFinanceGroupGetsItsBROperationAndPaymentPlan()
+        ' A new sale of "Pardavimai" (its finance group "Pardavimų operacijos"), numbered by the group, paid in two weeks.
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+        Dim Number As String = Find(Of BCBaseViews.BCTextBox)(View, "txtNumber").Text
+        Assert.StartsWith("PR-", Number)
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        AddLine(View, 3, 2, 50)
+        LinesEdited(View)
+        Dim PayDate As DateTimePicker = Find(Of DateTimePicker)(View, "dtpPayDate")
+        PayDate.Checked = True
+        PayDate.Value = Date.Today.AddDays(14)
+        PressSave(View)
+        ' Opened again, its "Buhalterinė operacija" shows the lines made by the group's templates, and its payment plan the date.
+        Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
+        Dim Sale As Control = Open(CType(Documents.PrepareBCObjectForDesktop(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR), Control))
+        Dim Lines As String = Nothing, Plan As String = Nothing
+        Answer(Of BCSystem2007.frmBCObjectModal)(Sub(Dlg)
+                                                     Lines = String.Join(" | ", From Item As ListViewItem In Find(Of ListView)(Dlg, "lvwBRRecord").Items
+                                                                                Select String.Join(" ", Item.SubItems(1).Text, Item.SubItems(2).Text, Item.SubItems(3).Text))
+                                                     Dlg.Close()
+                                                 End Sub)
+        MenuItem(Sale, "Buhalterinė operacija").PerformClick()
+        Answer(Of BookkeepUI.frmBROperPaymentPlan)(Sub(Dlg)
+                                                       Plan = String.Join(" | ", From Item As ListViewItem In Find(Of ListView)(Dlg, "lvwPaymentsPlan").Items Select Item.SubItems(0).Text)
+                                                       Dlg.Close()
+                                                   End Sub)
+        GetType(TradeUI.DocumentOrderView).GetMethod("lblPayTo_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Sale, {Find(Of Label)(Sale, "lblPayTo"), EventArgs.Empty})
+        Assert.Empty(Answers)
+        Assert.Equal("2410 5000 100.00 | 2410 4492 21.00", Lines.Replace(",", "."))
+        Assert.Equal(Date.Today.AddDays(14).ToString("d"), Plan)
+        ' Read back: the operation of the sale's number, with its lines and payment plan.
+        Dim Oper As BCSystem2007.BCObjectUIO = CType(CType(Sale, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO).BROper
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500").GetBCObject(Oper.OIDR)
+        Assert.Equal(Number, Saved.Fields("Number"))
+        Assert.Equal({"2410 5000 100", "2410 4492 21"}, From Row As DataRow In Saved.Ds.Tables("BR").Rows Select String.Format("{0} {1} {2:0.##}", Row("AccountD"), Row("AccountC"), Row("SumA")))
+        Assert.Equal(Date.Today.AddDays(14), CDate(Saved.Ds.Tables("BROperPaymentPlan").Rows(0)("DateTo")))
+    End Sub
+
     Private Shared Sub WaitForMessage(ByVal Count As Integer)
         Dim Until As Date = Now.AddSeconds(5)
         While Messages.Count = Count AndAlso Now < Until
@@ -273,8 +312,8 @@ Public Class TradeTests
         AddHandler Application.Idle, Handler
     End Sub
 
-    ''' <summary>Opens a list's context menu on its selected row and returns the item with the given text.</summary>
-    Private Shared Function MenuItem(ByVal List As ListView, ByVal Text As String) As ToolStripItem
+    ''' <summary>Opens a list's (a view's) context menu on its selected row and returns the item with the given text.</summary>
+    Private Shared Function MenuItem(ByVal List As Control, ByVal Text As String) As ToolStripItem
         List.ContextMenuStrip.Show(List, 5, 5)
         Dim Item As ToolStripItem = List.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Text)
         List.ContextMenuStrip.Close()
@@ -450,6 +489,38 @@ Public Class TradeTests
         Assert.Equal(String.Empty, String.Join(" | ", Messages.Skip(Count)))
         Assert.Equal(0, Groups.DeleteBCObject(Group, False).ErrCode)
         Assert.DoesNotContain("Didmeninė prekyba", Previews(Groups.GetBCObjectList(CStr(Node("Prekyba")("OIDR")), Node("Prekyba")).Table))
+    End Sub
+
+    ''' <summary>The VAT register and returns of a sale group, picked on its card's settings tab ("Nustatymai").</summary>
+    Private Shared Function Settings(ByVal Card As Control) As ComboBox()
+        Dim Page As TabPage = CType(Find(Of GroupBox)(Card, "gbParameters").Parent, TabPage)
+        CType(Page.Parent, TabControl).SelectedTab = Page
+        Application.DoEvents()
+        Return {Find(Of ComboBox)(Card, "cmbVATRegister"), Find(Of ComboBox)(Card, "cmbGoodsRestoring")}
+    End Function
+
+    <Fact>
+    Public Sub J101_SaleGroupSavesTheVATRegisterAndReturnsPickedOnItsSettingsTab()
+        Dim Group As DataRow = Node("Prekyba", "Pardavimai")
+        Dim Card As Control = Open(ClickMenu(Groups, Group, "Į darbalaukį"))
+        Assert.Equal("frmDocumentGroupSale", Card.GetType.Name)
+        Dim Picked() As ComboBox = Settings(Card)
+        Assert.True(Picked(0).Visible AndAlso Picked(1).Visible)
+        Assert.Equal({0, 0}, From Box In Picked Select Box.SelectedIndex)
+        Picked(0).SelectedIndex = 2
+        Picked(1).SelectedIndex = 1
+        PressSave(Card)
+        Dim Saved As DataRow = LoggedIn.GetObjectUIO(CStr(Group("OIDR"))).Row
+        Assert.Equal({2, -1}, {CInt(Saved("VATRegisterIndication")), CInt(Saved("RestoringSign"))})
+        ' Opened again, the card shows them; put back, the group is saved as before.
+        Card = Open(ClickMenu(Groups, Group, "Į darbalaukį"))
+        Picked = Settings(Card)
+        Assert.Equal({2, 1}, From Box In Picked Select Box.SelectedIndex)
+        Picked(0).SelectedIndex = 0
+        Picked(1).SelectedIndex = 0
+        PressSave(Card)
+        Saved = LoggedIn.GetObjectUIO(CStr(Group("OIDR"))).Row
+        Assert.Equal({0, 1}, {CInt(Saved("VATRegisterIndication")), CInt(Saved("RestoringSign"))})
     End Sub
 
     <Fact>

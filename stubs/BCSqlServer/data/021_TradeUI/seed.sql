@@ -3,13 +3,15 @@
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O1000100', 'Dokumentai', 'Documents'),
   ('O1000200', 'Dokumentų grupės', 'DocumentGroups'), ('O1000500', 'Dokumentų savybės', 'DocumentProperties'),
   ('O1000600', 'Nuolaidos', 'Discounts'), ('O0001602', 'Prekybos dokumentų tipai', 'DocumentTypes'),
-  ('O0001610', 'Nuolaidų tipai', 'DiscountTypes');
+  ('O0001610', 'Nuolaidų tipai', 'DiscountTypes'), ('O0001612', 'Operacijų šablonų tipai', 'DocumentBRTemplateTypes');
 
 INSERT INTO [DocumentTypes] ([ID], [Code], [Name]) VALUES (1, 'OFFER', 'Pasiūlymas'), (2, 'ORDER', 'Užsakymas'),
   (3, 'SALE', 'Pardavimas'), (4, 'PURCHASE', 'Pirkimas'), (5, 'TRANSFER', 'Perkėlimas'), (6, 'WRITEOFF', 'Nurašymas'),
   (7, 'PRODUCTION', 'Gamyba');
 INSERT INTO [DiscountTypes] ([ID], [Code], [Name], [Percent]) VALUES (1, 'PAST', 'Pastovaus kliento nuolaida', 5),
   (2, 'KIEK', 'Kiekio nuolaida', 10);
+INSERT INTO [DocumentBRTemplateTypes] ([ID], [Code], [Name]) VALUES (1, 'GOOD', 'Prekė'), (2, 'SERVICE', 'Paslauga'), (3, 'VAT', 'PVM'),
+  (4, 'COST', 'Savikaina');
 
 -- J101 a common group with purchase, sale, order and offer groups (numbered PREFIX-0001 on), warehouse 1.
 INSERT INTO [DocumentGroups] ([ID], [ParentID], [GroupFlag], [OType], [Name], [VATIndication], [VATFactor]) VALUES
@@ -20,6 +22,23 @@ INSERT INTO [DocumentGroups] ([ID], [ParentID], [GroupFlag], [OType], [Name], [D
   (3, 1, 0, 'Group', 'Pardavimai', 3, 1, 21, 1, 'Prefix_AutoNumber', 'PR', '0000', 1, 'BND', 1),
   (4, 1, 0, 'Group', 'Užsakymai', 2, 1, 21, 1, 'Prefix_AutoNumber', 'U', '0000', 0, '', 1),
   (5, 1, 0, 'Group', 'Pasiūlymai', 1, 1, 21, 1, 'Prefix_AutoNumber', 'PAS', '0000', 0, '', 1);
+-- J98 the sales' finance group: a finance group of trade documents (form O1000100) under BookkeepUI's "Įmonės operacijos",
+-- whose parameters give a template (in "Kasos šablonai") to each kind (goods and services on the buyers' debt, VAT payable), and the sale group's
+-- pick of it (a sale there gets its BR operation and payment plan).
+INSERT INTO [BRAccountPlan] ([ParentID], [GroupFlag], [Account], [Name], [Type])
+  SELECT [ID], 0, '4492', 'Mokėtinas PVM', 'K' FROM [BRAccountPlan] WHERE [Account] = '44';
+INSERT INTO [BRTemplate] ([GUID], [ParentID], [GroupFlag], [Name], [Comment], [ParentCode], [NewMode]) VALUES
+  ('A0000000-0000-0000-0000-000000000101', 2, 0, 'Prekių pardavimas', 'Pardavimas pirkėjui', '', 0),
+  ('A0000000-0000-0000-0000-000000000102', 2, 0, 'Pardavimo PVM', 'PVM pirkėjui', '', 0);
+INSERT INTO [BRTemplateAcc] ([GUID], [BRTemplateGUID], [AccountD], [AccountC], [Factor]) VALUES
+  ('B0000000-0000-0000-0000-000000000101', 'A0000000-0000-0000-0000-000000000101', '2410', '5000', 1),
+  ('B0000000-0000-0000-0000-000000000102', 'A0000000-0000-0000-0000-000000000102', '2410', '4492', 1);
+INSERT INTO [BROperGroups] ([ParentID], [GroupFlag], [Name], [OType], [Settings], [FormOID], [Parameters], [DefaultTemplateID],
+  [BRTemplateID], [SerijaIndication], [Serija], [ANMask], [ANPrefix], [ANGroupBy], [ANCycle], [ANMinimal], [ANTemplate], [ANDateFormat])
+  SELECT 1, 0, 'Pardavimų operacijos', 'O1000100', '', 'O1000100', '1#' || s.[ID] || '#2#' || s.[ID] || '#3#' || v.[ID], 0, 0, 0, '',
+    '', '', 0, 0, 0, '', ''
+  FROM [BRTemplate] s, [BRTemplate] v WHERE s.[GUID] = 'A0000000-0000-0000-0000-000000000101' AND v.[GUID] = 'A0000000-0000-0000-0000-000000000102';
+UPDATE [DocumentGroups] SET [BROperGroupID] = (SELECT [ID] FROM [BROperGroups] WHERE [Name] = 'Pardavimų operacijos') WHERE [ID] = 3;
 
 -- J101 the fields of a document group that its card's grid (frmDocumentGroup.BcGrid, tab "Savybės") edits: those no
 -- type card has a control of: its name, series (used when SerijaIndication is set) and print template (an O0005000 OIDR).

@@ -7,6 +7,14 @@ CREATE TABLE [DocumentTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0
 CREATE TABLE [DiscountTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20), [Percent] decimal(9,4) DEFAULT 0, [SumFrom] decimal(18,2) DEFAULT 0,
   [SumTo] decimal(18,2) DEFAULT 0);
+CREATE TABLE [DocumentBRTemplateTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
+  [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
+-- J98 the BR templates of goods by kind (SALE, COST, PURCHASE: BCCommonUI's good templates, O0000800, over BookkeepUI's
+-- templates), which the BR operation of a document takes before its finance group's; and the BR lines a document makes
+-- (TAG the kind of line, FGUID the goods line it is made of).
+CREATE TABLE [GoodBRTemplates] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [Code] nvarchar(20), [BRTemplateID] int);
+ALTER TABLE [BR] ADD COLUMN [TAG] nvarchar(20);
+ALTER TABLE [BR] ADD COLUMN [FGUID] uniqueidentifier;
 
 -- J101 Document groups (O1000200): common groups (GroupFlag 1, OType GroupGROUP; int: the UIO compares it with 1) hold
 -- groups; document groups (OType Group) hold the documents of their type, with VAT, numbering (AN*), series, finance group (BROperGroupID), warehouse, print template.

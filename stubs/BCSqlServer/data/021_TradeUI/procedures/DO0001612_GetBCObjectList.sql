@@ -1,0 +1,8 @@
+-- Stand-in procedure (BCSqlServer): the generic object pattern, D{OID}_GetBCObjectList, for the reference BR template kinds of a finance group (O0001612, table DocumentBRTemplateTypes).
+-- ReferenceUIO sends 'OIDR' (the kind's OID for the top level, a group's OIDR below it), or '',N'text' to find; the trade documents send no argument (all kinds).
+-- params: @OIDR, @Find
+SELECT t.*, 'O0001612' || t.[ID] AS [OIDR], t.[Name] AS [Preview], NULL AS [OType] FROM [DocumentBRTemplateTypes] t
+WHERE CASE WHEN ifnull(@OIDR, '') = '' THEN t.[Name] LIKE '%' || ifnull(@Find, '') || '%'
+           WHEN length(@OIDR) > 8 THEN t.[ParentID] = CAST(substr(@OIDR, 9) AS INTEGER)
+           ELSE ifnull(t.[ParentID], 0) = 0 END
+ORDER BY t.[GroupFlag] DESC, t.[ID];

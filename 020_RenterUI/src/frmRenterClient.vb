@@ -179,6 +179,8 @@ Partial Public Class frmRenterClient
     Private Sub dtpValidTo_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpValidTo.ValueChanged
         If boolLoading Then Exit Sub
         ValidateControls()
+        ' frmRenterClientActions closes the links and taxes at the picked date (BCObjectUIO.Fields("ValidTo")).
+        BCObjectUIO.Fields("ValidTo") = If(dtpValidTo.DateTimePicker.Checked, CObj(dtpValidTo.DateTimePicker.Value), DBNull.Value)
         If Not boolNew AndAlso dtpValidTo.DateTimePicker.Checked Then SetCurrentAction(ClientAtions.actionSetUpClientValidTo)
     End Sub
 

@@ -114,6 +114,8 @@ Partial Public Class frmRenterObjectAddressArea
     Private Sub dtpValidTo_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpValidTo.ValueChanged
         If boolChanging Then Exit Sub
         txtNumber_TextChanged(sender, e)
+        ' frmRenterObjectAddressAreaActions closes the clients and taxes at the picked date (BCObjectUIO.Fields("ValidTo")).
+        BCObjectUIO.Fields("ValidTo") = If(dtpValidTo.DateTimePicker.Checked, CObj(dtpValidTo.DateTimePicker.Value), DBNull.Value)
         If dtpValidTo.DateTimePicker.Checked Then SetCurrentAction(AreaAtions.actionSetUpAreaValidTo)
     End Sub
 

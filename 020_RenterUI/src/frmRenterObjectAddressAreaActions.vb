@@ -47,6 +47,8 @@ Public Class frmRenterObjectAddressAreaActions
                 ' Naujai paskaičiuojamas mokesčių galiojimo pabaigos data
 
                 TaxValidTo.Visible = False
+                ' The hidden picker holds the premise's new valid-to, which the taxes close at.
+                TaxValidTo.DateTimePicker.Value = BCObjectUIO.Fields("ValidTo")
                 ' With the picker hidden, the list takes the whole tab page.
                 lvwClosedTaxes.Dock = DockStyle.Fill
 
@@ -130,8 +132,8 @@ Public Class frmRenterObjectAddressAreaActions
             Case frmRenterObjectAddressArea.AreaAtions.actionChangeDestination
                 lastActionDate = BCObjectUIO.Fields("ValidTo")
             Case frmRenterObjectAddressArea.AreaAtions.actionSetUpAreaValidTo
-                ' In this mode the picker is hidden, so its current value serves as the fallback
-                ' end date.
+                ' In this mode the picker is hidden; it holds the premise's new valid-to (Load), the
+                ' fallback end date.
                 lastActionDate = TaxValidTo.DateTimePicker.Value
         End Select
 

@@ -223,25 +223,41 @@ Public Class RenterTests
         Assert.Equal("Nuomos sutartis", System.Text.Encoding.UTF8.GetString(CType(Content("DocumentImage"), Byte())))
     End Sub
 
+    ''' <summary>The actions dialog once its lists are filled (the dialog pumps messages while it loads).</summary>
+    Private Shared Function Loaded(ByVal Dlg As Form) As Boolean
+        Return Find(Of ListView)(Dlg, "lvwClosedClients").Items.Count > 0 AndAlso Dlg.Cursor Is Cursors.Default
+    End Function
+
     <Fact>
-    Public Sub J85_AClientsValidToClosesItsPremiseAndTaxAndStaysInItsHistory()
+    Public Sub J85_AClientsValidToClosesItsPremisesAndTaxesAtThePickedDateAndStaysInItsHistory()
         Dim Card As Control = OpenCard("O12001007")
         With Find(Of BCViews.BCDate)(Card, "dtpValidTo").DateTimePicker
             .Checked = True
             .Value = #3/31/2025#
         End With
-        PressSave(Card)
-        ' The panel pumps messages while it loads: it is answered once its premises are listed.
+        Dim Listed As String() = Nothing
         OnDialog = Function(Dlg)
-                       If Not TypeOf Dlg Is RenterUI.frmRenterClientActions OrElse Find(Of ListView)(Dlg, "lvwClosedClients").Items.Count = 0 Then Return False
+                       If Not TypeOf Dlg Is RenterUI.frmRenterClientActions OrElse Not Loaded(Dlg) Then Return False
+                       Listed = (From Name In {"lvwClosedClients", "lvwClosedTaxes"} From Item As ListViewItem In Find(Of ListView)(Dlg, Name).Items
+                                 Select Item.SubItems("ValidTo").Text & If(Item.Checked, " +", " -")).ToArray
                        Find(Of Button)(Dlg, "btnSave").PerformClick()
                        Return True
                    End Function
         Find(Of Button)(Card, "btnActions").PerformClick()
+        Assert.Equal(Enumerable.Repeat("2025.03.31 +", 5), Listed)
         PressSave(Card)
         Dim Saved As DataSet = LoggedIn.GetObjectUI("O1200100").GetBCObject("O12001007").Ds
-        Assert.Equal({"2025-03-31", "2025-03-31"}, From Name In {"RenterAreaClients", "RenterAreaTaxes"} From Row As DataRow In Saved.Tables(Name).Rows
-                                                    Select CDate(Row("ValidTo")).ToString("yyyy-MM-dd"))
+        Assert.Equal(Enumerable.Repeat("2025-03-31", 5), From Name In {"RenterAreaClients", "RenterAreaTaxes"} From Row As DataRow In Saved.Tables(Name).Rows
+                                                         Select CDate(Row("ValidTo")).ToString("yyyy-MM-dd"))
+        ' The next months' calculation charges each premise's rent once up to the valid-to, and nothing after it.
+        Dim Taxes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200200")
+        Dim Charged As New List(Of Decimal)
+        For Each Month As Date In {#3/1/2025#, #4/1/2025#}
+            Dim Period As String = String.Format("'{0:yyyy-MM-dd}','{1:yyyy-MM-dd}'", Month, Month.AddMonths(1).AddDays(-1))
+            Assert.Equal(0, Taxes.Methods("InsertRenterTaxes", Period & ",'O12001007','','',0,'sa','O00014011'", True).ErrCode)
+            Charged.Add(Aggregate Row As DataRow In Taxes.Properties("GetTaxValuesCalculated", Period & ",'','O12001007','','',0").Table.Rows Into Sum(CDec(Row("SumA"))))
+        Next
+        Assert.Equal({300D, 0D}, Charged)
         Dim Groups As ListView = Find(Of ListView)(Card, "lvwGroupHistory")
         ClickList(Groups, 0)
         Dim Link As Integer = Array.IndexOf(Texts(Groups), "Pilies g. 12-2") + 1
@@ -619,6 +635,26 @@ Public Class RenterTests
     End Sub
 
     <Fact>
+    Public Sub J93_APremisesValidToClosesItsClientAndTaxAtThePickedDate()
+        Dim View As Control = OpenCard("O12006006")
+        With Find(Of BCViews.BCDate)(View, "dtpValidTo").DateTimePicker
+            .Checked = True
+            .Value = #5/31/2025#
+        End With
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmRenterObjectAddressAreaActions OrElse Not Loaded(Dlg) Then Return False
+                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                       Return True
+                   End Function
+        Find(Of Button)(View, "btnActions").PerformClick()
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006006")
+        Assert.Equal({"2025-05-31", "2025-05-31", "2025-05-31"}, From Row In {Saved.Fields, Saved.Ds.Tables("RenterAreaClients").Rows(0), Saved.Ds.Tables("RenterAreaTaxes").Rows(0)}
+                                                                Select CDate(Row("ValidTo")).ToString("yyyy-MM-dd"))
+        Assert.Equal(1, Saved.Ds.Tables("RenterAreaTaxes").Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub J94_StreetDestinationAndDiscountListsAreKept()
         Dim Streets As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200500")
         Dim View As Control = Open(ClickMenu(Streets, Nothing, "Nauja gatvė"))
@@ -670,6 +706,18 @@ Public Class RenterTests
         Find(Of Button)(Centre, "btnFill").PerformClick()
         Assert.Contains("Pilies g. 12-2 Remontas baigtas Pilies g. 12-2 Patalpa redaguota", From Item As ListViewItem In Find(Of ListView)(Centre, "lvwHistoryCenter").Items
                                                                                          Select String.Join(" ", From i In {3, 4, 5, 6} Select Item.SubItems(i).Text))
+    End Sub
+
+    <Fact>
+    Public Sub J95_TheActionCentreListsTheInvoicesOfAPeriod()
+        Dim Centre As Control = Open(ClickMenu(LoggedIn.GetObjectUI("O1200100"), Nothing, "Vieksmų centras"))
+        Find(Of ComboBox)(Centre, "cmbSelectType").SelectedIndex = 3
+        Find(Of CheckBox)(Centre, "chkFirms").Checked = True
+        Find(Of BCViews.BCDate)(Centre, "dtpFrom").DateTimePicker.Value = #9/1/2024#
+        Find(Of BCViews.BCDate)(Centre, "dtpTo").DateTimePicker.Value = #9/30/2024#
+        Find(Of Button)(Centre, "btnFill").PerformClick()
+        Assert.Equal({"Sistemos Administratorius UAB ""Nuomininkas"" BND PR-0101 UAB ""Nuomininkas"" Raginimas nepažymėtas spausdinimui"},
+                     From Item As ListViewItem In Find(Of ListView)(Centre, "lvwHistoryCenter").Items Select String.Join(" ", From i In {1, 3, 4, 5, 6} Select Item.SubItems(i).Text))
     End Sub
 
     <Fact>

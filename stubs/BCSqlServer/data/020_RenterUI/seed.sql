@@ -2,8 +2,8 @@
 -- premises, three tax types with tariffs (rent by area, electricity by meter, waste as a building tax); renter clients
 -- (firms 2001-2003): two in groups, the first renting premise 1 with rent, electricity and the building tax, its
 -- October 2024 meter reading and November 2024 rent calculated; the third without premises; two more (firms 2004, 2005)
--- renting premise 3 and a fourth premise of the second building, each with rent; destinations, discounts, the calculation
--- settings.
+-- renting premise 3 and a fourth premise of the second building, each with rent; from 2025 the fifth client also rents a fifth
+-- premise (rent, electricity) and the fourth a sixth one (rent); destinations, discounts, the calculation settings.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
   ('O1200100', 'Klientai', 'RenterClients'), ('O1200200', 'Mokesčiai', 'RenterTaxTypes'), ('O1200300', 'Nuolaidos', 'RenterDiscounts'),
   ('O1200400', 'Adresai', 'RenterObjectAddress'), ('O1200500', 'Gatvės', 'RenterStreets'), ('O1200600', 'Patalpos', 'RenterObjectAddressAreas'),
@@ -17,7 +17,8 @@ INSERT INTO [RenterObjectAddress] ([ID], [StreetID], [FirmID], [BuildingNumber],
   (1, 1, 1, '5', '', 'LT-01103'), (2, 2, 1, '12', '', 'LT-01123');
 INSERT INTO [RenterObjectAddressAreas] ([ID], [RenterObjectAddressID], [Number], [ClientArea], [CommonArea], [Description], [ValidFrom], [DestinationID]) VALUES
   (1, 1, '1', 50, 60, 'Biuras', '2024-01-01 00:00:00', 1), (2, 1, '2', 30, 30, 'Parduotuvė', '2024-01-01 00:00:00', 2),
-  (3, 2, '1', 80, 90, 'Sandėlis', '2024-01-01 00:00:00', NULL), (4, 2, '2', 40, 40, 'Dirbtuvės', '2024-01-01 00:00:00', NULL);
+  (3, 2, '1', 80, 90, 'Sandėlis', '2024-01-01 00:00:00', NULL), (4, 2, '2', 40, 40, 'Dirbtuvės', '2024-01-01 00:00:00', NULL),
+  (5, 2, '3', 20, 20, 'Kontora', '2024-01-01 00:00:00', NULL), (6, 2, '4', 35, 35, 'Garažas', '2024-01-01 00:00:00', NULL);
 INSERT INTO [RenterGroupTemplates] ([ID], [Text]) VALUES (1, 'Komunaliniai mokesčiai');
 INSERT INTO [RenterDestinations] ([ID], [Code], [Name]) VALUES (1, 'BIU', 'Biuras'), (2, 'PREK', 'Prekyba');
 INSERT INTO [RenterDiscounts] ([ID], [ParentID], [GroupFlag], [Name], [Percent]) VALUES (1, 0, 0, 'Pensininkams', 10), (2, 0, 0, 'Daugiavaikėms šeimoms', 20);
@@ -46,10 +47,11 @@ INSERT INTO [RenterClients] ([ID], [ParentID], [GroupFlag], [Name], [ClientOIDR]
   (7, 0, 0, NULL, 'O00001002005', 1005, '2024-01-01 00:00:00', 0);
 INSERT INTO [RenterAreaClients] ([ID], [RenterAddressAreaID], [RenterClientID], [ClientArea], [IncludeInCount], [ValidFrom]) VALUES
   (1, 1, 3, 50, 0, '2024-01-01 00:00:00'), (2, 3, 4, 80, 0, '2024-01-01 00:00:00'), (3, 3, 6, 40, 0, '2024-01-01 00:00:00'),
-  (4, 4, 7, 40, 0, '2024-01-01 00:00:00');
+  (4, 4, 7, 40, 0, '2024-01-01 00:00:00'), (5, 5, 7, 20, 0, '2025-01-01 00:00:00'), (6, 6, 6, 35, 0, '2025-01-01 00:00:00');
 INSERT INTO [RenterAreaTaxes] ([ID], [RenterAddressAreaID], [RenterAreaClientID], [RenterTaxTypeID], [RenterAddressTaxID], [ValidFrom], [IndividualValue]) VALUES
   (1, 1, 1, 2, NULL, '2024-01-01 00:00:00', NULL), (2, 1, 1, 3, NULL, '2024-01-01 00:00:00', 0), (3, 1, 1, 4, 1, '2024-01-01 00:00:00', NULL),
-  (4, 3, 2, 2, NULL, '2024-01-01 00:00:00', NULL), (5, 3, 3, 2, NULL, '2024-01-01 00:00:00', NULL), (6, 4, 4, 2, NULL, '2024-01-01 00:00:00', NULL);
+  (4, 3, 2, 2, NULL, '2024-01-01 00:00:00', NULL), (5, 3, 3, 2, NULL, '2024-01-01 00:00:00', NULL), (6, 4, 4, 2, NULL, '2024-01-01 00:00:00', NULL),
+  (7, 5, 5, 2, NULL, '2025-01-01 00:00:00', NULL), (8, 5, 5, 3, NULL, '2025-01-01 00:00:00', 0), (9, 6, 6, 2, NULL, '2025-01-01 00:00:00', NULL);
 INSERT INTO [RenterTaxValues] ([RenterAreaTaxID], [RenterClientID], [DateFrom], [DateTo], [Tariff], [Value], [SumA], [CounterFrom],
   [CounterValue], [CreateDate], [CreatedByUser]) VALUES
   (1, 3, '2024-11-01', '2024-11-30', 5, 50, 250, NULL, NULL, '2024-12-01 10:00:00', 'Sistemos Administratorius'),

@@ -206,6 +206,7 @@ Public Class ContractUIO
                 .Item("ContractObject") = String.Empty
                 .Item("State") = 0
                 .Item("Fine") = 0
+                .Item("CurrencyID") = BCSettings.ApplicationSettings.MyCompanyInfo("BaseCurrencyID")
             End With
             result.Preview = conNewContract
         End If

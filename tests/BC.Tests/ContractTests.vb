@@ -132,7 +132,8 @@ Public Class ContractTests
         Click(Find(Of ListView)(View, "lvwDiscount"), "mnuDiscountNew")
         Fill(GetType(ContractUI.GoodView)) = Sub(d)
                                                  Find(Of BCViews.txtSelect)(d, "txtSGood").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00002002", False)
-                                                 Find(Of BCViews.txtSelect)(d, "txtSType").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00016111", False)
+                                                 PickNode = "Sutartinė kaina"
+                                                 Find(Of Button)(Find(Of BCViews.txtSelect)(d, "txtSType"), "btnSelect").PerformClick()
                                                  Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtPrice").TextBox.Text = "9"
                                              End Sub
         Click(Find(Of ListView)(View, "lvwGoods"), "mnuGoodNew")
@@ -154,6 +155,22 @@ Public Class ContractTests
         Assert.Equal(5D, CDec(Saved.Ds.Tables("ContractDiscounts").Rows(0)("DiscountValue")))
         Assert.Equal("2 1 9", String.Format("{0} {1} {2:0.##}", Saved.Ds.Tables("GoodPrices").Rows(0)("GoodID"), Saved.Ds.Tables("GoodPrices").Rows(0)("GoodPriceTypeID"), Saved.Ds.Tables("GoodPrices").Rows(0)("Price")))
         Assert.Equal("Priedas", Text.Encoding.UTF8.GetString(CType(Saved.Ds.Tables("ContractImages").Rows(0)("Content"), Byte())))
+    End Sub
+
+    <Fact>
+    Public Sub J43_PlanPaymentOfANewContractIsSavedWithIt()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
+        Dim TypeGroup As DataRow = Contracts.GetBCObjectList("").Table.Select("Preview = 'Paslaugų sutartis'")(0)
+        Dim View As Control = Open(Desktop(Sub() Contracts.GetMenu(New BCViews.BCTreeNode With {.Row = TypeGroup}, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Nauja sutartis").PerformClick()))
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text = "S-010"
+        Find(Of Control)(View, "txtContractObject").Text = "Tinklo priežiūra"
+        Fill(GetType(ContractUI.PlanPaymentView)) = Sub(d) Find(Of Control)(d, "txtDescription").Text = "Avansas"
+        Click(Find(Of ListView)(View, "lvwPaymentPlan"), "mnuPlanPaymentNew")
+        Find(Of Button)(View, "btnSave").Enabled = True
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Dim Saved As BCSystem2007.BCObjectUIO = Contracts.GetBCObject(CStr(Contracts.GetBCObjectList(CStr(TypeGroup("ID")), TypeGroup).Table.Select("Preview LIKE 'S-010%'")(0)("OIDR")))
+        Assert.Equal("Avansas EUR", String.Format("{0} {1}", Saved.Ds.Tables("ContractPaymentPlans").Rows(0)("PaymentDescription"), Saved.Ds.Tables("ContractPaymentPlans").Rows(0)("CurrencyCode")))
     End Sub
 
     <Fact>
@@ -180,6 +197,20 @@ Public Class ContractTests
         Find(Of Button)(Sale, "btnSave").PerformClick()
         Application.DoEvents()
         Assert.Single(LoggedIn.GetObjectUI("O3010100").Properties("GetContractDocumentDetails", "'O30101004'").Table.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub J44_SalesOfTheContractAreSummedInItsActualInfo()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101001"), Control))
+        For Each Number As String In {"PR-0001", "PR-0002"}
+            PickRow = LoggedIn.GetObjectUI("O1000200").GetBCObjectList("O1000200", "'','" & Number & "','sa'").Table.Rows(0)
+            Click(Find(Of ListView)(View, "lvwDocuments"), "mnuTradeDocConnect")
+        Next
+        View.FindForm.Dispose()
+        ' Reopened, its actual info adds up both sales with VAT: (20 + 100) x 1.21.
+        View = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101001"), Control))
+        Assert.Contains(String.Format("Pardavimo dokumentų suma: {0:#0.00}", 145.2D), From i As ListViewItem In Find(Of ListView)(View, "lvwActualInfo").Items Select i.Text)
     End Sub
 
     <Fact>

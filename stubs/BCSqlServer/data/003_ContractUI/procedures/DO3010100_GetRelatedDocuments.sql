@@ -1,9 +1,10 @@
 -- Stand-in procedure (BCSqlServer): the trade documents with a reference to a contract ("Dokumentai su nuoroda" of ContractView): those
 -- whose BR operation (BROper.FOIDR = the document) names the contract as an addressee (a document's CONTRACTS property); RelatedOIDR is
 -- the document, as the linked documents' OIDR; sums with VAT from their lines, the debt less the lines that name the document or its
--- BR operation as the debt they cover.
+-- BR operation as the debt they cover. A sale is OType DINV, a purchase CINV (as in GetContractDocumentDetails).
 -- params: @OIDR
-SELECT d.[ID], 'O1000100' || d.[ID] AS [OIDR], 'O1000100' || d.[ID] AS [RelatedOIDR], d.[OType],
+SELECT d.[ID], 'O1000100' || d.[ID] AS [OIDR], 'O1000100' || d.[ID] AS [RelatedOIDR],
+  CASE d.[OType] WHEN 'SALE' THEN 'DINV' WHEN 'PURCHASE' THEN 'CINV' ELSE d.[OType] END AS [OType],
   trim(ifnull(d.[Serija], '') || ' ' || ifnull(d.[Number], '')) AS [Preview], ifnull(g.[Name], '') AS [DocGroupName], d.[Date],
   ifnull(f.[Name], '') AS [FirmName], ifnull(s.[DocumentSum], 0) AS [DocumentSum],
   ifnull(s.[DocumentSum], 0) - ifnull((SELECT sum(b.[SumA]) FROM [BR] b WHERE b.[GUID] IN (SELECT p.[BRGUID] FROM [BRProperties] p

@@ -141,6 +141,32 @@ Public Class CRMTests
     End Sub
 
     <Fact>
+    Public Sub J48_TaskIsAddedToTheContactFromTheCardsTaskMenu()
+        Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(Contacts.PrepareBCObjectForDesktop("O30001001"), Control))
+        ' A right-click on the tasks tab's list offers the project's task types that have states; the task dialog saves the new task.
+        Find(Of TabControl)(View, "tcContact").SelectedTab = Find(Of TabPage)(View, "tbpContactTasks")
+        Dim Menu As ContextMenuStrip = Find(Of ListView)(View, "lvwTasks").ContextMenuStrip
+        GetType(ContextMenuStrip).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Menu, {New System.ComponentModel.CancelEventArgs})
+        Dim Add As ToolStripMenuItem = CType(Menu.Items(0), ToolStripMenuItem)
+        Assert.StartsWith("Skambutis", Add.DropDownItems.Cast(Of ToolStripItem).Single.Text)
+        Answers(GetType(CRMUI.ContactTaskView)) = Sub(Dlg)
+                                                     Find(Of TextBox)(Dlg, "txtDescription").Text = "Išsiųsti sutartį"
+                                                     Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                 End Sub
+        Add.DropDownItems(0).PerformClick()
+        View.FindForm.Dispose()
+        ' The contact opened again lists the task with its type and first state, and among its open tasks.
+        View = Open(CType(Contacts.PrepareBCObjectForDesktop("O30001001"), Control))
+        Dim Added As ListViewItem = Find(Of ListView)(View, "lvwTasks").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "Išsiųsti sutartį")
+        Assert.StartsWith("Skambutis", Added.Text)
+        Assert.Equal("Naujas", Added.SubItems(2).Text)
+        Assert.Contains("Išsiųsti sutartį", From i As ListViewItem In Find(Of ListView)(View, "lvwActual").Items Where i.SubItems.Count > 1 Select i.SubItems(1).Text)
+        View.FindForm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub J49_ContactIsPrintedAndExportedToItsProjectsWordTemplate()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
@@ -251,6 +277,140 @@ Public Class CRMTests
         Dim Item As DataRow = LoggedIn.GetObjectUI(CStr(Kind("OIDR"))).GetBCObjectList(CStr(Kind("OIDR"))).Table.Select("Preview = 'Pardavimai'")(0)
         Assert.Equal(0, LoggedIn.GetObjectUI("O3000204").GetBCObject(CStr(Item("OIDR"))).Save().ErrCode)
         Assert.Single(LoggedIn.Properties("DO0000900_GetBCObjectList", "'',''").Table.Select("ComponentID = 'O30002041' AND Preview = 'Pardavimai'"))
+    End Sub
+
+    ''' <summary>A field of frmReference's grid (BCGrid) by its caption.</summary>
+    Private Shared Function Field(Of T As Control)(ByVal Form As Control, ByVal Caption As String) As T
+        Dim Grid As Control = Find(Of Control)(Form, "BcGrid")
+        Dim Label As Control = (From c As Control In All(Grid) Where TypeOf c Is Label AndAlso c.Text = Caption).First
+        Return (From c As Control In All(Label.Parent) Where TypeOf c Is T AndAlso c.Top = Label.Top).First
+    End Function
+
+    Private Shared Function All(ByVal Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(All(c)))
+    End Function
+
+    ''' <summary>"Naujas įrašas" in the menu of a kind's node of the CRM references' tree: its new item in frmReference.</summary>
+    Private Shared Function NewReference(ByVal Kind As String) As Control
+        Dim Row As DataRow = LoggedIn.GetObjectUI("O3000200").GetBCObjectList("O3000200").Table.Select("Preview = '" & Kind & "'")(0)
+        Dim Node As New BCViews.BCTreeNode With {.Row = Row}
+        Dim Root As New BCViews.BCTreeNode
+        Root.Nodes.Add(Node)
+        Dim Menu As New ContextMenuStrip
+        LoggedIn.GetObjectUI(CStr(Row("OIDR"))).GetMenu(Node, Menu.Items)
+        Return Open(PutOnDesktop(Sub() Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Naujas įrašas").PerformClick()))
+    End Function
+
+    <Fact>
+    Public Sub J51_ASourceAndAProjectAreEnteredInTheReferenceForm()
+        Dim Source As Control = NewReference("Kontaktų šaltiniai")
+        Assert.IsType(Of BCCommonUI.frmReference)(Source)
+        Field(Of TextBox)(Source, "Kodas").Text = "PAR"
+        Field(Of TextBox)(Source, "Pavadinimas").Text = "Paroda"
+        Find(Of Button)(Source, "btnSave").PerformClick()
+        ' The project picks the new source in its grid's selector.
+        Dim Project As Control = NewReference("Projektai")
+        Field(Of TextBox)(Project, "Kodas").Text = "-A"
+        Field(Of TextBox)(Project, "Pavadinimas").Text = "Aptarnavimas"
+        Pick(Field(Of BCViews.txtSelect)(Project, "Kontakto šaltinis"), "Paroda")
+        Find(Of Button)(Project, "btnSave").PerformClick()
+        Dim Sources As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000201")
+        Dim Saved As DataRow = Sources.GetBCObjectList("O3000201").Table.Select("Preview = 'Paroda'").Single
+        Assert.Equal("PAR", Saved("Code"))
+        Dim Projects As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000204")
+        Dim Read As DataRow = Projects.GetBCObject(CStr(Projects.GetBCObjectList("O3000204").Table.Select("Preview = 'Aptarnavimas'").Single()("OIDR"))).Row
+        Assert.Equal({"-A", CStr(Saved("ID"))}, {CStr(Read("Code")), CStr(Read("ContactSourceID"))})
+        Source.FindForm.Dispose()
+        Project.FindForm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub J51_NewTaskTypeIsShownInTheTree()
+        Dim Window As New BCHost.MainWindow(LoggedIn)
+        Try
+            Window.Show()
+            Window.BCSideView.RefreshLayout("L30010011")
+            WaitUntil(Function() Window.BCSideView.Enabled)
+            Dim Tab As Control = Find(Of Control)(Window.BCSideView, "BCTab")
+            Dim Catalogues As ContextMenuStrip = CType(Tab.GetType.GetProperty("mnuItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Tab, Nothing), ContextMenuStrip)
+            Catalogues.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Kontaktų tipai").PerformClick()
+            WaitUntil(Function() Window.BCSideView.Enabled)
+            Dim Tree As TreeView = Find(Of TreeView)(Window.BCSideView, "trvMain")
+            Dim Nodes As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Nothing
+            Nodes = Function(Level) Level.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
+            Dim Node = Function(Text As String) As TreeNode
+                           WaitUntil(Function() Nodes(Tree.Nodes).Any(Function(n) n.Text = Text))
+                           Return Nodes(Tree.Nodes).FirstOrDefault(Function(n) n.Text = Text)
+                       End Function
+            Dim Menu As ContextMenuStrip = CType(Window.BCSideView.GetType.GetProperty("mnuMain", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Window.BCSideView, Nothing), ContextMenuStrip)
+            Dim Click = Sub(At As TreeNode, Item As String)
+                            Tree.SelectedNode = At
+                            Tree.GetType.GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, {New MouseEventArgs(MouseButtons.Right, 1, At.Bounds.X + 2, At.Bounds.Y + 2, 0)})
+                            Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Item).PerformClick()
+                            Menu.Close()
+                            WaitUntil(Function() Window.DTContainer.Enabled AndAlso Window.BCSideView.Enabled)
+                        End Sub
+            Dim Project As TreeNode = Node("Pardavimai")
+            Tree.SelectedNode = Project
+            Tree.GetType.GetMethod("OnNodeMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, {New TreeNodeMouseClickEventArgs(Project, MouseButtons.Left, 2, 0, 0)})
+            ' A new type from a type's menu, saved on the desktop; the project's node lists it once refreshed.
+            WaitUntil(Function() Project.Nodes.Count > 0)
+            Click(Project.Nodes(0), "Naujas kontakto tipas")
+            Dim View As Control = CType(Find(Of TabControl)(Window.DTContainer, "DTtab").SelectedTab, BCViews.BCTabPage).GetBCControl
+            Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Susitikimas"
+            Find(Of Button)(View, "btnSave").PerformClick()
+            Click(Project, "Atnaujinti")
+            Dim Added As TreeNode = Node("Susitikimas")
+            Assert.Same(Project, Added.Parent)
+            Assert.Equal(Project.Nodes(0).ImageKey, Added.ImageKey)
+        Finally
+            ' The window stops handling the core's events (AddBCObjectToDesktop ...), as when the program ends.
+            Window.GetType.GetProperty("MainUI", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Window, Nothing, Nothing)
+            Window.Dispose()
+            Application.DoEvents()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J50_NewContactIsInTheClientCentresDefaultTaskListAndCount()
+        Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
+        Dim Project As DataRow = Contacts.GetBCObjectList("").Table.Select("Preview = 'Pardavimai'")(0)
+        Dim Menu As New ContextMenuStrip
+        LoggedIn.GetObjectUI(CStr(Project("OIDR")).Substring(0, 8)).GetMenu(New BCViews.BCTreeNode With {.Row = Project}, Menu.Items)
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Card As Control = Open(PutOnDesktop(Sub() Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Naujas kontaktas").PerformClick()))
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSSource"), "Internetas")
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "Klientai", "UAB ""Klientas""")
+        Find(Of BCBaseViews.BCTextBox)(Card, "txtInformation").Text = "Susitikimas parodoje"
+        Find(Of Button)(Card, "btnSave").PerformClick()
+        Dim Contact As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
+        Dim Number As String = Find(Of BCBaseViews.BCTextBoxWithLabel)(Card, "txtNumber").TextBox.Text
+        Try
+            ' Its task, from the card's task menu.
+            Find(Of TabControl)(Card, "tcContact").SelectedTab = Find(Of TabPage)(Card, "tbpContactTasks")
+            Dim Tasks As ContextMenuStrip = Find(Of ListView)(Card, "lvwTasks").ContextMenuStrip
+            GetType(ContextMenuStrip).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tasks, {New System.ComponentModel.CancelEventArgs})
+            Answers(GetType(CRMUI.ContactTaskView)) = Sub(Dlg) Find(Of Button)(Dlg, "btnSave").PerformClick()
+            CType(Tasks.Items(0), ToolStripMenuItem).DropDownItems(0).PerformClick()
+            Card.FindForm.Dispose()
+            ' The client's open tasks (the actual list) count it; the tasks tab's default list shows it.
+            Dim Centre As Control = ClientCentre()
+            Dim Actuals As ListView = Find(Of ListView)(Centre, "lvwActuals")
+            FindInCentre(Centre, "UAB ""Klientas""")
+            WaitUntil(Function() Actuals.Items.Count > 3)
+            Dim Lines As String() = Actuals.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray
+            Assert.Contains(Lines, Function(l) l.StartsWith(Number & "    Įvykdyti iki:"))
+            Assert.Contains(String.Format("Neįvykdytų užduočių: {0}", Lines.Count(Function(l) l.Contains("    Įvykdyti iki:"))), Lines)
+            Dim List As ListView = Find(Of ListView)(Centre, "lvwTasks")
+            Find(Of TabControl)(Centre, "tcMain").SelectedTab = Find(Of TabPage)(Centre, "tbpTasks")
+            Find(Of Button)(Centre, "btnTaskRefresh").PerformClick()
+            WaitUntil(Function() List.Items.Cast(Of ListViewItem).Any(Function(i) i.SubItems(4).Text = Number))
+            Assert.Contains(Number, From i As ListViewItem In List.Items Select i.SubItems(4).Text)
+            Centre.FindForm.Dispose()
+        Finally
+            ' The project's next contact number stays as the other tests expect it.
+            Contact.DeleteBCObject(False)
+        End Try
     End Sub
 
 End Class

@@ -18,3 +18,14 @@ INSERT INTO [CRMContactTasks] ([ID], [GUID], [ContactID], [TaskTypeID], [Descrip
 INSERT INTO [CRMContactTaskStatuses] ([TaskGUID], [StatusTypeID], [Date], [Description], [TargetManagerID]) VALUES
   ('A0000000-0000-0000-0000-000000000001', 1, '2026-02-01 10:00:00', 'Užregistruota', 1), ('A0000000-0000-0000-0000-000000000001', 2, NULL, '', 1);
 INSERT INTO [CRMContactDocuments] ([ContactID], [DocumentID]) VALUES (1, 3);
+-- The CRM references' fields (frmReference's grid): the contact sources, reject reasons, objects and projects (a project's contact
+-- source, client and Word template are picked from their objects).
+INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [RelatedOID], [Length]) VALUES
+  ('O3000201', 'Code', 'Kodas', 1, 1, 1, 1, NULL, 20), ('O3000201', 'Name', 'Pavadinimas', 1, 2, 1, 1, NULL, 200),
+  ('O3000203', 'Code', 'Kodas', 1, 1, 1, 1, NULL, 20), ('O3000203', 'Name', 'Pavadinimas', 1, 2, 1, 1, NULL, 200),
+  ('O3000206', 'Code', 'Kodas', 1, 1, 1, 1, NULL, 20), ('O3000206', 'Name', 'Pavadinimas', 1, 2, 1, 1, NULL, 200),
+  ('O3000204', 'Code', 'Kodas', 1, 1, 1, 1, NULL, 20), ('O3000204', 'Name', 'Pavadinimas', 1, 2, 1, 1, NULL, 200),
+  ('O3000204', 'AutoFillFirmData', 'Pildyti kontaktą kliento duomenimis', 1, 3, 1, 0, NULL, 0),
+  ('O3000204', 'ContactSourceID', 'Kontakto šaltinis', 1, 4, 1, 0, 'O3000201', 0),
+  ('O3000204', 'FirmID', 'Klientas', 1, 5, 1, 0, 'O0000100', 0),
+  ('O3000204', 'DocumentTemplateID', 'Word šablonas', 1, 6, 1, 0, 'O0005000', 0);

@@ -12,7 +12,7 @@ CREATE TABLE [CRMContactStatusTypes] ([ID] INTEGER PRIMARY KEY, [TaskTypeID] int
   [Code] nvarchar(20), [Name] nvarchar(100), [StandardStatusTypeID] int);
 CREATE TABLE [CRMStandardStatusTypes] ([ID] INTEGER PRIMARY KEY, [Code] nvarchar(20), [Name] nvarchar(100));
 CREATE TABLE [CRMContactTasks] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [ContactID] int, [TaskTypeID] int, [Description] ntext,
-  [PlanDate] datetime, [Priority] int DEFAULT 2, [ManagerID] int, [TargetManagerID] int, [Completed] bit DEFAULT 0, [UserRead] bit DEFAULT 0,
+  [PlanDate] datetime, [Priority] int DEFAULT 2, [ManagerID] int, [TargetManagerID] int, [Completed] bit DEFAULT 0, [UserRead] nvarchar(500),
   [LinkedTaskID] int, [Date] datetime, [CompleteDate] datetime, [ObjectID] int, [ObjectComment] nvarchar(500));
 CREATE TABLE [CRMContactTaskStatuses] ([ID] INTEGER PRIMARY KEY, [TaskGUID] uniqueidentifier, [StatusTypeID] int, [Date] datetime,
   [Description] nvarchar(500), [TargetManagerID] int);

@@ -1,9 +1,13 @@
 -- Stand-in procedure (BCSqlServer): the contact (task) types (O3000300). ContactTaskTypeUIO sends '','','' (root: the projects) or a
--- project row's OIDR, OType, Settings (its task types).
+-- project row's OIDR, OType, Settings (its task types); ContactView's task menu sends the contacts' OID, Null and the contact's project
+-- OIDR (the project's task types). Each type carries the count of its states (StatusesCount).
 -- params: @OIDR, @OType, @Settings
-SELECT p.[ID], 'O3000204' || p.[ID] AS [OIDR], p.[Name] AS [Preview], 1 AS [GroupFlag], 'Project' AS [OType], p.[ID] AS [Settings], p.[ID] AS [ProjectID]
+SELECT p.[ID], 'O3000204' || p.[ID] AS [OIDR], p.[Name] AS [Preview], 1 AS [GroupFlag], 'Project' AS [OType], p.[ID] AS [Settings], p.[ID] AS [ProjectID],
+  0 AS [StatusesCount]
 FROM [CRMProjects] p WHERE ifnull(@OIDR, '') = ''
 UNION ALL
-SELECT t.[ID], 'O3000300' || t.[ID], t.[Name], t.[GroupFlag], t.[OType], t.[ProjectID], t.[ProjectID]
-FROM [CRMContactTypes] t WHERE @OType = 'Project' AND t.[ProjectID] = CAST(@Settings AS INTEGER)
+SELECT t.[ID], 'O3000300' || t.[ID], t.[Name], t.[GroupFlag], t.[OType], t.[ProjectID], t.[ProjectID],
+  (SELECT count(*) FROM [CRMContactStatusTypes] s WHERE s.[TaskTypeID] = t.[ID])
+FROM [CRMContactTypes] t WHERE (@OType = 'Project' AND t.[ProjectID] = CAST(@Settings AS INTEGER))
+  OR (@OIDR = 'O3000100' AND 'O3000204' || t.[ProjectID] = @Settings)
 ORDER BY 4 DESC, 3;

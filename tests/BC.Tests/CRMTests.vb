@@ -385,14 +385,18 @@ Public Class CRMTests
         Find(Of Button)(Card, "btnSave").PerformClick()
         Dim Contact As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
         Dim Number As String = Find(Of BCBaseViews.BCTextBoxWithLabel)(Card, "txtNumber").TextBox.Text
+        Dim CardForm As Form = Card.FindForm
         Try
             ' Its task, from the card's task menu.
             Find(Of TabControl)(Card, "tcContact").SelectedTab = Find(Of TabPage)(Card, "tbpContactTasks")
             Dim Tasks As ContextMenuStrip = Find(Of ListView)(Card, "lvwTasks").ContextMenuStrip
             GetType(ContextMenuStrip).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tasks, {New System.ComponentModel.CancelEventArgs})
-            Answers(GetType(CRMUI.ContactTaskView)) = Sub(Dlg) Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Answers(GetType(CRMUI.ContactTaskView)) = Sub(Dlg)
+                                                         Find(Of TextBox)(Dlg, "txtDescription").Text = "Pakviesti į parodą"
+                                                         Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                     End Sub
             CType(Tasks.Items(0), ToolStripMenuItem).DropDownItems(0).PerformClick()
-            Card.FindForm.Dispose()
+            CardForm.Dispose()
             ' The client's open tasks (the actual list) count it; the tasks tab's default list shows it.
             Dim Centre As Control = ClientCentre()
             Dim Actuals As ListView = Find(Of ListView)(Centre, "lvwActuals")

@@ -14,6 +14,8 @@ Public Class BCDate
     ''' its source.
     ''' </summary>
     Public Event PropertyChanged(ByVal obj As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs) Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+    ''' <summary>Raised with PropertyChanged: Mono's Binding writes a control's value back only on its [Property]Changed event.</summary>
+    Public Event BindingDateValueChanged As EventHandler
 
     Public Event ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
 
@@ -85,6 +87,7 @@ Public Class BCDate
         If boolChechBoxValue And (Not dtpDate.Checked) Then
             RaiseEvent ValueChanged(sender, e)
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(BindingDateValuePropertyName))
+            RaiseEvent BindingDateValueChanged(Me, EventArgs.Empty)
         End If
     End Sub
 
@@ -107,6 +110,7 @@ Public Class BCDate
                                         DateAdd(DateInterval.Month, 1, DateSerial(dtpDate.Value.Year, dtpDate.Value.Month, 1)))
         End Select
         RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(BindingDateValuePropertyName))
+        RaiseEvent BindingDateValueChanged(Me, EventArgs.Empty)
         ' With no link, or with the linked control unchecked, no range adjustment is made.
         If mvarConnectedDTP Is Nothing OrElse Not mvarConnectedDTP.Checked Then
             Me.boolChange = False

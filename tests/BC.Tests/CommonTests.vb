@@ -275,11 +275,13 @@ Public Class CommonTests
         Dim Job As DataRow = Jobs.Items.Cast(Of ListViewItem).Select(Function(i) CType(i.Tag, DataRow)).First(Function(r) Not CBool(r("IsEnabled")))
         Dim Item As Form = Open(New BCCommonUI.PeriodicalActionItemView With {.Row = Job, .BCObjectUIO = View.BCObjectUIO})
         CType(Item.Controls.Find("chkIsEnabled", True)(0), CheckBox).Checked = True
+        CType(Item.Controls.Find("dtpFirstRunOn", True)(0), BCViews.BCDate).Value = #1/15/2027 4:30:00 AM#
         PressSave(Item)
         Assert.Empty(Messages)
         Dim Saved As DataRow = Administration.Properties("GetScheduledJobs", "'lt-LT'").Table.Select("ID = " & Job("ID").ToString)(0)
         Assert.True(CBool(Saved("IsEnabled")))
-        Assert.False(Saved.IsNull("NextRunOn"))
+        Assert.Equal(#1/15/2027 4:30:00 AM#, CDate(Saved("FirstRunOn")))
+        Assert.Equal(#1/15/2027 4:30:00 AM#, CDate(Saved("NextRunOn")))
     End Sub
 
     <Fact>

@@ -188,14 +188,18 @@ Public Class PersonalTests
         Dim Card As Control = Open(CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100701"), Control))
         AnswerNext(Of SalaryUI.SalaryPersonalExtraChargeRowView)(Sub(Dlg)
                                                                      Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtValue").TextBox.Text = "1.25"
+                                                                     Find(Of BCViews.BCDate)(Dlg, "dtpDatefrom").Value = #2/1/2027#
                                                                      Find(Of Button)(Dlg, "btnSave").PerformClick()
                                                                  End Sub)
         Dim Charges As ListView = Find(Of ListView)(Card, "lvwExtraCharges")
         Charges.ContextMenuStrip.Items("mnuPersonalSettingsAdd").PerformClick()
-        Dim FirstDay As Date = DalriVan.Extensions.ToFirstDateOfMounth(Today)
-        Assert.Equal({"2024.01.01", FirstDay.ToString("yyyy.MM.dd")}, Texts(Charges))
-        Dim Added As DataRow = LoggedIn.Properties("DO0100100_GetPersonalExtraCharges", "701").Table.Select("Factor = 1.25")(0)
-        Assert.Equal(FirstDay, CDate(Added("DateFrom")).Date)
+        Assert.Equal({"2024.01.01", "2027.02.01"}, Texts(Charges))
+        Dim Saved As DataTable = LoggedIn.Properties("DO0100100_GetPersonalExtraCharges", "701").Table
+        Dim Added As DataRow = Saved.Select("Factor = 1.25")(0)
+        Assert.Equal(#2/1/2027#, CDate(Added("DateFrom")))
+        Assert.True(Added.IsNull("DateTo"))
+        ' The open charge before it ends the day before the new one starts.
+        Assert.Equal(#1/31/2027#, CDate(Saved.Select("Factor <> 1.25")(0)("DateTo")))
         Assert.Equal(0, LoggedIn.GetObjectUIOtemp("O0400100701", False).Methods("DeletePersonalExtraCharge", Added("GUID").ToString).ErrCode)
     End Sub
 

@@ -309,6 +309,21 @@ Public Class TradeTests
         Assert.Equal("0", New NetHosting.WrapperSyroLix2008().DocumentUIO_Methods("ShowGoodBuyerContactPersons", Line("ID").ToString & "#O00001003"))
         Assert.Equal("Naujas įrašas > Petras Petraitis, Naujas įrašas", Listed)
         Assert.Equal("1", CStr(Documents.Properties("GetSaleContacts", Line("ID").ToString).Table.Rows(0)("FirmContactID")))
+        ' A second contact of the buyer is added on the placeholder row below the kept one.
+        Dim Contact As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0002100").GetBCObject(String.Empty)
+        Contact.Fields("FirmID") = 3 : Contact.Fields("Name") = "Jonas" : Contact.Fields("LastName") = "Jonaitis"
+        Assert.Equal(0, Contact.Save().ErrCode)
+        Answer(Of TradeUI.GoodBuyerContactPersonsView)(Sub(Dlg)
+                                                           Dim Items As ListView = Find(Of ListView)(Dlg, "lvwDetails")
+                                                           Items.Items(0).Selected = False
+                                                           Items.Items(1).Selected = True
+                                                           Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSContactPerson"), LoggedIn.GetObjectUIOtemp("O0002100" & CStr(Contact.Row("ID"))).Row)
+                                                           Listed = String.Join(", ", From Item As ListViewItem In Items.Items Select Item.Text)
+                                                           Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                       End Sub)
+        Assert.Equal("0", New NetHosting.WrapperSyroLix2008().DocumentUIO_Methods("ShowGoodBuyerContactPersons", Line("ID").ToString & "#O00001003"))
+        Assert.Equal("Petras Petraitis, Jonas Jonaitis, Naujas įrašas", Listed)
+        Assert.Equal({"1", CStr(Contact.Row("ID"))}, From Row As DataRow In Documents.Properties("GetSaleContacts", Line("ID").ToString).Table.Rows Select CStr(Row("FirmContactID")))
     End Sub
 
     ''' <summary>The report a print button shows, as text; its preview window is closed.</summary>

@@ -16,6 +16,8 @@ Public Class ReportTests
     ''' <summary>The forms that the objects put on the desktop.</summary>
     Private Shared ReadOnly Desktop As New List(Of Object)
     Private Shared WithEvents Answer As New Timer With {.Interval = 200}
+    ''' <summary>What the user does in the next modal windows, in turn: a step is tried on each open window until it returns True.</summary>
+    Private Shared ReadOnly Steps As New Queue(Of Func(Of Form, Boolean))
 
     ''' <summary>Modal windows are answered only during these tests.</summary>
     Public Sub New()
@@ -24,12 +26,15 @@ Public Class ReportTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Answer.Enabled = False
+        Steps.Clear()
     End Sub
 
     ''' <summary>Answers modal windows as a user would: a message box is closed, a save dialog gets SaveAs, a pick list its first item.</summary>
     Private Shared Sub Answer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answer.Tick
         For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
-            If Frm.GetType.Name = "MessageBoxForm" Then
+            If Steps.Count > 0 AndAlso Frm.Visible AndAlso Steps.Peek()(Frm) Then
+                Steps.Dequeue()
+            ElseIf Frm.GetType.Name = "MessageBoxForm" Then
                 Console.WriteLine("MESSAGE BOX: " & String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                                                   Where f.FieldType Is GetType(String) Select f.GetValue(Frm)).Trim)
                 Frm.Close()
@@ -46,6 +51,36 @@ Public Class ReportTests
                 OK.PerformClick()
             End If
         Next
+    End Sub
+
+    ''' <summary>
+    ''' A pick list (BCSelect) answered as the user does: the tree opened down to the node of each text in turn (a
+    ''' node's children load as it is double-clicked), the last one checked in a tree of check boxes or else selected, and OK.
+    ''' False while the tree does not show it yet.
+    ''' </summary>
+    Private Shared Function Pick(ByVal Frm As Form, ByVal ParamArray Path() As String) As Boolean
+        If TypeOf Frm IsNot BCViews.BCSelect Then Return False
+        Dim Tree As TreeView = Find(Of TreeView)(Frm, "trvMain")
+        Dim Node As TreeNode = Nothing
+        For i As Integer = 0 To Path.Length - 1
+            Node = All(If(Node Is Nothing, Tree.Nodes, Node.Nodes)).FirstOrDefault(Function(n) n.Text = Path(i))
+            If Node Is Nothing Then Return False
+            If i < Path.Length - 1 AndAlso Node.Nodes.Count = 0 Then
+                Tree.SelectedNode = Node
+                Raise(Tree, "OnNodeMouseDoubleClick", New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 2, 0, 0))
+                Return False
+            End If
+        Next
+        If Tree.CheckBoxes Then Node.Checked = True Else Find(Of TextBox)(Frm, "txtSelect").Tag = CType(Node, BCViews.BCTreeNode).Row
+        Dim OK As Button = Find(Of Button)(Frm, "btnSelect")
+        OK.Enabled = True
+        OK.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>Raises a control's own event (OnDoubleClick, OnClick ...) as the user's click does.</summary>
+    Private Shared Sub Raise(ByVal Target As Control, ByVal Name As String, ByVal e As EventArgs)
+        Target.GetType.GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Target, {e})
     End Sub
 
     Private Shared Function All(ByVal Parent As Control) As List(Of Control)
@@ -121,7 +156,7 @@ Public Class ReportTests
 
     ''' <summary>A column of a report's list, by name, row by row.</summary>
     Private Shared Function Column(ByVal Rows As ListView, ByVal Name As String) As List(Of String)
-        Return (From Item As ListViewItem In Rows.Items Select Item.SubItems(Name).Text).ToList
+        Return (From Item As ListViewItem In Rows.Items Select Item.SubItems(Rows.Columns(Name).Index).Text).ToList
     End Function
 
     ''' <summary>The cells of a workbook's first sheet, by reference (B2) to their text.</summary>
@@ -378,6 +413,115 @@ Public Class ReportTests
         Rename(View, "Visos įmonės (sąrašas)")
         PressSave(View)
         Assert.Equal("Visos įmonės (sąrašas)", Reports("O0003000").GetBCObject("O00030003").Fields("Name"))
+    End Sub
+
+    ''' <summary>A new report of the additional bookkeeping reports (Settings O0200500) from their menu, of the type offered there (account turnovers), named and saved.</summary>
+    Private Shared Function NewTurnoverReport(ByVal Name As String) As Control
+        Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0003000")
+        AddHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
+        ClickMenu(Uio, Catalogue3(Uio, "O0200500").Nodes(0), "Nauja ataskaita")
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
+        Dim View As Control = Open(Desktop.Last)
+        Rename(View, Name) : PressSave(View)
+        Return View
+    End Function
+
+    ''' <summary>A Word template of the reports (ExportUIO O0005000) with a report's tags: its name, and a table row of account, name and debit.</summary>
+    Private Shared Function TurnoverTemplate(ByVal OIDR As String, ByVal Name As String) As BCSystem2007.BCObjectUIO
+        Dim Tags As BCSystem2007.documentTags = Reports("O0003000").GetBCObject(OIDR).PrintableDocumentTags(False)
+        Dim NameTag As String = Tags.plainTags.First(Function(t) t.Key = "O0003000").plainTags.First(Function(t) t.FieldName = "Name").TAG
+        Dim Cell As Func(Of String, W.TableCell) = Function(Text) New W.TableCell(Paragraph(Text))
+        Dim CellTag As Func(Of String, String) = Function(Field) Tags.TableTagsItem("{Lentelė}").tableRowTags.First(Function(t) t.FieldName = Field).TAG
+        Dim Template As BCSystem2007.BCObjectUIO = Reports("O0005000").GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = "O0003000" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = Name
+            .Item("ImageContent") = WordFile(Paragraph(NameTag), New W.Table(New W.TableRow(Cell("{Lentelė}" & CellTag("Account")), Cell(CellTag("Name")), Cell(CellTag("Debit")))))
+        End With
+        Assert.Equal(0, Template.Save().ErrCode)
+        Return Template
+    End Function
+
+    ''' <summary>
+    ''' The settings dialog of a new report of account turnovers as the user works it: its column grid (the sums
+    ''' totalled), a filter value picked from the chart of accounts and a Word template picked from the reports'
+    ''' templates; saved with the report, and the fill keeps to the account.
+    ''' </summary>
+    <Fact>
+    Public Sub J64_SettingsDialogSetsAFilterAndAWordTemplateThatAreSavedAndUsed()
+        Dim View As Control = NewTurnoverReport("Pinigų apyvarta")
+        Dim OIDR As String = CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR
+        Dim Template As BCSystem2007.BCObjectUIO = TurnoverTemplate(OIDR, "Pinigų apyvartos šablonas")
+        Dim Totals As New List(Of String)
+        Steps.Enqueue(Function(Frm)
+                          If TypeOf Frm IsNot BCReport3UI.frmReport3Settings Then Return False
+                          Dim Columns As ListView = Find(Of ListView)(Frm, "lvwColumns")
+                          Totals.AddRange(From i As ListViewItem In Columns.Items Select i.SubItems(Columns.Columns("Total").Index).Text)
+                          Dim Filters As ListView = Find(Of ListView)(Frm, "lvwFilters")
+                          Filters.Items(0).Selected = True
+                          Frm.BeginInvoke(New Action(Sub() Raise(Filters, "OnDoubleClick", EventArgs.Empty)))
+                          Return True
+                      End Function)
+        Steps.Enqueue(Function(Frm) Pick(Frm, "2 Trumpalaikis turtas", "27 Pinigai ir pinigų ekvivalentai", "2710 Pinigai banke"))
+        Steps.Enqueue(Function(Frm)
+                          If TypeOf Frm IsNot BCReport3UI.frmReport3Settings Then Return False
+                          Frm.BeginInvoke(New Action(Sub() Raise(Find(Of Button)(Find(Of Control)(Frm, "txtSTemplate"), "btnSelect"), "OnClick", EventArgs.Empty)))
+                          Return True
+                      End Function)
+        Steps.Enqueue(Function(Frm) Pick(Frm, "Šablonai", "Pinigų apyvartos šablonas"))
+        Steps.Enqueue(Function(Frm)
+                          If TypeOf Frm IsNot BCReport3UI.frmReport3Settings Then Return False
+                          Find(Of Button)(Frm, "btnSave").PerformClick()
+                          Return True
+                      End Function)
+        Find(Of Button)(View, "btnFilter").PerformClick()
+        Assert.Empty(Steps)
+        Assert.Equal({"", "", "", "Taip", "Taip"}, Totals)
+        PressSave(View)
+
+        Dim Saved As BCSystem2007.BCObjectUIO = Reports("O0003000").GetBCObject(OIDR)
+        Assert.Equal("Pinigų apyvarta", Saved.Fields("Name"))
+        Assert.Equal(Template.OIDR, Saved.Fields("DocumentExportTemplateOIDR"))
+        Assert.Equal({"7"}, From v As DataRow In Saved.Ds.Tables("ReportFilterValues3").Rows Select CStr(v("Value")))
+        Dim Rows As ListView = Find(Of ListView)(Filled3(OIDR), "lvwReport")
+        Assert.Equal({"2710", "Iš viso"}, Column(Rows, "Account"))
+        Assert.Equal({"120", "120"}, Column(Rows, "Debit"))
+    End Sub
+
+    ''' <summary>
+    ''' A new report of account turnovers with its Word template, filled: its preview on the desktop shows its rows, and
+    ''' "Export to Word" fills the template with the report's name and its rows as the list shows them.
+    ''' </summary>
+    <Fact>
+    Public Sub J65_NewReportIsPreviewedAndExportedToItsWordTemplate()
+        Dim OIDR As String = CType(NewTurnoverReport("Apyvarta į Word"), BCViews.BCBaseUC).BCObjectUIO.OIDR
+        Dim Template As BCSystem2007.BCObjectUIO = TurnoverTemplate(OIDR, "Apyvartos šablonas")
+        Dim View As Control = Filled3(OIDR)
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Fields("DocumentExportTemplateOIDR") = Template.OIDR
+        Dim Rows As ListView = Find(Of ListView)(View, "lvwReport")
+        AddHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
+        Try
+            Find(Of Button)(View, "btnPrint").PerformClick()
+            Dim Viewer As DataDynamics.ActiveReports.Viewer.Viewer = Find(Of DataDynamics.ActiveReports.Viewer.Viewer)(Open(Desktop.Last), "ReportViewer")
+            Assert.Contains("Pirkėjų įsiskolinimas", Viewer.ReportViewer.Text)
+
+            Rows.ContextMenuStrip.Items("mnuExportToWord").PerformClick()
+            Dim Document As BCViews.BCBaseUC = CType(Desktop.Last, BCViews.BCBaseUC)
+            Dim Loaded As Boolean = False
+            AddHandler Document.BWorkerComplete, Sub(s, e) Loaded = True
+            Open(Document)
+            WaitUntil(Function() Loaded)
+            Dim Editor As Object = Find(Of Control)(Document, "WinWordControl")
+            Using Doc As WordprocessingDocument = WordprocessingDocument.Open(CStr(Editor.document.FullName), False)
+                Dim Body As W.Body = Doc.MainDocumentPart.Document.Body
+                Assert.Equal("Apyvarta į Word", Body.Elements(Of W.Paragraph).First.InnerText)
+                Dim Table As List(Of String) = Body.Descendants(Of W.TableCell).Select(Function(c) c.InnerText).ToList
+                Assert.Contains("Pirkėjų įsiskolinimas", Table)
+                Assert.Equal((From Item As ListViewItem In Rows.Items From Field In {"Account", "Name", "Debit"} Select Item.SubItems(Rows.Columns(Field).Index).Text).ToList, Table)
+            End Using
+            Document.FindForm.Dispose()
+        Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
+        End Try
     End Sub
 
     ''' <summary>

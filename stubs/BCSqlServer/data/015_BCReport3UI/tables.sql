@@ -27,9 +27,10 @@ CREATE TABLE [ReportTemplates3] ([ID] INTEGER PRIMARY KEY, [FOID] nvarchar(8), [
   [ReportName] nvarchar(200), [CheckUserPermissions] int DEFAULT 0, [ActionsFOID] nvarchar(8), [ActionsMethod] nvarchar(128));
 
 -- Fields of a report type: columns (Visible 1 shown by default) and parameters (ParOrder = the procedure's argument,
--- ParameterType: 1 object, 2 period, 3 date, 4 list, 5 value, 6 procedure).
+-- ParameterType: 1 object, 2 period, 3 date, 4 list, 5 value, 6 procedure). Total is a bit, and the columns keep their
+-- order: the settings dialog (frmReport3Settings.CreateColumnsSettings) lays out its column grid by it.
 CREATE TABLE [ReportTemplateColumns3] ([ID] INTEGER PRIMARY KEY, [ReportType] nvarchar(128) NOT NULL, [Name] nvarchar(128),
-  [Caption] nvarchar(200), [Visible] int DEFAULT 0, [Position] int, [Width] float, [WidthInView] int, [Alignment] int DEFAULT 0,
-  [Total] int DEFAULT 0, [Decimals] int, [DecimalsAll] int, [ZeroNotPreview] int, [ParOrder] int, [ParameterType] int,
+  [Caption] nvarchar(200), [Visible] int DEFAULT 0, [Position] int, [Total] bit DEFAULT 0, [Width] float, [WidthInView] int,
+  [Alignment] int DEFAULT 0, [Decimals] int, [DecimalsAll] int, [ZeroNotPreview] int, [ParOrder] int, [ParameterType] int,
   [HeaderPeriod] int, [FilterRequired] int, [StandardFlagExt] int, [IsCanGroupSelect] int, [FilterCaption] nvarchar(200),
   [RelatedOID] nvarchar(200));

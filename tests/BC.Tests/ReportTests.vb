@@ -29,7 +29,7 @@ Public Class ReportTests
         Steps.Clear()
     End Sub
 
-    ''' <summary>Answers modal windows as a user would: a message box is closed, a save dialog gets SaveAs, a pick list its first item.</summary>
+    ''' <summary>Answers modal windows as a user would: the test's next step, else a message box is closed, a save dialog gets SaveAs, a pick list its first item.</summary>
     Private Shared Sub Answer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answer.Tick
         For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToArray
             If Steps.Count > 0 AndAlso Frm.Visible AndAlso Steps.Peek()(Frm) Then
@@ -55,8 +55,8 @@ Public Class ReportTests
 
     ''' <summary>
     ''' A pick list (BCSelect) answered as the user does: the tree opened down to the node of each text in turn (a
-    ''' node's children load as it is double-clicked), the last one checked in a tree of check boxes or else selected, and OK.
-    ''' False while the tree does not show it yet.
+    ''' node's children load as it is double-clicked), the last one checked in a tree of check boxes or else
+    ''' selected, and OK. False while the tree does not show it yet.
     ''' </summary>
     Private Shared Function Pick(ByVal Frm As Form, ByVal ParamArray Path() As String) As Boolean
         If TypeOf Frm IsNot BCViews.BCSelect Then Return False

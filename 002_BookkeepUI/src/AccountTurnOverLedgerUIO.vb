@@ -144,10 +144,11 @@ Public Class AccountTurnOverLedgerUIO
         ' creat first row with rest by start of period if not exists then last row by end of period 
         CreateResultRestRow(ds.Tables(0), tmpTable, True)
         CreateResultRestRow(ds.Tables(1), tmpTable, False)
-        ' The table is passed on only through Invoke, so it reaches the callback only when this
-        ' runs off the UI thread.
-        If _callbackObject.invokerequired Then
-            _callbackObject.invoke(_callBackDelegate, tmpTable)
+        ' The table is passed on only when this runs off the UI thread, as in BCBaseUC.FillAsync:
+        ' Mono may answer InvokeRequired False on the worker thread (and its Invoke then runs
+        ' there), so the worker thread is told by itself and BeginInvoke posts to the UI thread.
+        If _callbackObject.invokerequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
+            _callbackObject.EndInvoke(_callbackObject.BeginInvoke(_callBackDelegate, tmpTable))
         End If
     End Sub
 

@@ -96,8 +96,11 @@ Public Class BROperLedgerUIO
         For Each row As DataRow In dt.Select(String.Join(" AND ", filters), String.Empty)
             resultTable.ImportRow(row)
         Next
-        If _callbackObject.invokerequired Then
-            _callbackObject.invoke(_callBackDelegate, resultTable)
+        ' As BCBaseUC.FillAsync: Mono may answer InvokeRequired False on the worker thread (and its
+        ' Invoke then runs there), so the worker thread is told by itself and BeginInvoke posts to
+        ' the UI thread.
+        If _callbackObject.invokerequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
+            _callbackObject.EndInvoke(_callbackObject.BeginInvoke(_callBackDelegate, resultTable))
         End If
     End Sub
 End Class

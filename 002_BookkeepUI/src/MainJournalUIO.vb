@@ -161,8 +161,11 @@ Public Class MainJournalUIO
                 CreateBaseCurrencySummaryRow(litasTable, resultTable)
             End If
         End If
-        If _callbackObject.invokerequired Then
-            _callbackObject.invoke(_callBackDelegate, resultTable)
+        ' As BCBaseUC.FillAsync: Mono may answer InvokeRequired False on the worker thread (and its
+        ' Invoke then runs there), so the worker thread is told by itself and BeginInvoke posts to
+        ' the UI thread.
+        If _callbackObject.invokerequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
+            _callbackObject.EndInvoke(_callbackObject.BeginInvoke(_callBackDelegate, resultTable))
         End If
     End Sub
 

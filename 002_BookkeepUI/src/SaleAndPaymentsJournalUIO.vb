@@ -416,10 +416,12 @@ Public Class SaleAndPaymentsJournalUIO
             ResultTable = prepareTable_AddTotal(oDataTable, ResultTable)
         End If
 
-        ' The finished table is handed to the caller only through Invoke on the callback
-        ' object.
-        If _callbackObject.invokerequired Then
-            _callbackObject.Invoke(_callBackDelegate, ResultTable)
+        ' The finished table is handed to the caller only through the callback object, as in
+        ' BCBaseUC.FillAsync: Mono may answer InvokeRequired False on the worker thread (and its
+        ' Invoke then runs there), so the worker thread is told by itself and BeginInvoke posts to
+        ' the UI thread.
+        If _callbackObject.invokerequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
+            _callbackObject.EndInvoke(_callbackObject.BeginInvoke(_callBackDelegate, ResultTable))
         End If
     End Sub
 

@@ -1848,10 +1848,12 @@ Partial Public Class BCReport3UIO
             ' form is not left waiting.
             If TypeOf Result.BCProperty Is DataTable = False Then
 
-                ' The callback is only run through Invoke. It is skipped when this handler already
-                ' runs on the form's thread.
-                If _callbackObject.invokerequired Then
-                    _callbackObject.invoke(_callBackDelegate, New DataTable)
+                ' The callback is run on the form's thread, and skipped when this handler already
+                ' runs there. As in BCBaseUC.FillAsync: Mono may answer InvokeRequired False on the
+                ' worker thread (and its Invoke then runs there), so the worker thread is told by
+                ' itself and BeginInvoke posts to the UI thread.
+                If _callbackObject.invokerequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
+                    _callbackObject.EndInvoke(_callbackObject.BeginInvoke(_callBackDelegate, New DataTable))
                 End If
 
                 Return
@@ -1894,8 +1896,9 @@ Partial Public Class BCReport3UIO
             If resultTable Is Nothing Then resultTable = New DataTable
 
             Try
-                If _callbackObject.invokerequired Then
-                    _callbackObject.invoke(_callBackDelegate, resultTable)
+                ' As above (BCBaseUC.FillAsync): on the form's thread, through BeginInvoke.
+                If _callbackObject.invokerequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
+                    _callbackObject.EndInvoke(_callbackObject.BeginInvoke(_callBackDelegate, resultTable))
                 End If
             Catch ex As Exception
             End Try

@@ -465,6 +465,93 @@ Public Class BookkeepTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A journal put on the desktop of BCHost's window as the user does (Buhalterija › Žurnalai, its tree menu
+    ''' "Į darbalaukį"), its period picked in its header, its account (and currency) in its settings, and filled: the
+    ''' texts of its list.
+    ''' </summary>
+    Private Shared Function JournalFromWindow(ByVal Name As String, ByVal DateFrom As Date, ByVal DateTo As Date, ByVal Account As String, ByVal Currency As String) As String()
+        Dim NonPublic As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        ' The program's culture (its dates go to the procedures as short dates).
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
+        Using Window As New BCHost.MainWindow(LoggedIn)
+            Window.Show()
+            Window.BCSideView.RefreshLayout("L02020011")
+            WaitUntil(Function() Window.BCSideView.Enabled)
+            Dim Tab As Control = Find(Of Control)(Window.BCSideView, "BCTab")
+            CType(Tab.GetType.GetProperty("mnuItems", NonPublic).GetValue(Tab, Nothing), ContextMenuStrip).Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Žurnalai").PerformClick()
+            Dim Tree As TreeView = Find(Of TreeView)(Window.BCSideView, "trvMain")
+            WaitUntil(Function() Window.BCSideView.Enabled AndAlso NodeByText(Tree.Nodes, Name) IsNot Nothing)
+            Tree.SelectedNode = NodeByText(Tree.Nodes, Name)
+            GetType(TreeView).GetMethod("OnMouseUp", NonPublic).Invoke(Tree, {New MouseEventArgs(MouseButtons.Right, 1, Tree.SelectedNode.Bounds.X + 2, Tree.SelectedNode.Bounds.Y + 2, 0)})
+            Dim Menu As ContextMenuStrip = CType(Window.BCSideView.GetType.GetProperty("mnuMain", NonPublic).GetValue(Window.BCSideView, Nothing), ContextMenuStrip)
+            Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Į darbalaukį").PerformClick()
+            Menu.Close()
+            WaitUntil(Function() Window.DTContainer.Enabled)
+            Dim View As Control = CType(Find(Of TabControl)(Window.DTContainer, "DTtab").SelectedTab, BCViews.BCTabPage).GetBCControl
+            With Find(Of BCBaseViews.BCPeriod)(View, "bcPeriod")
+                .DateFrom = DateFrom : .DateTo = DateTo
+            End With
+            Answer(Of BCReport3UI.frmReport3Settings)(Sub(Dlg)
+                                                          Dim Accounts As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccount")
+                                                          Accounts.SelectedItem = Accounts.Items.Cast(Of Object).First(Function(a) a.ToString.StartsWith(Account))
+                                                          If Currency.Length > 0 Then Find(Of ComboBox)(Dlg, "cmbCurrency").SelectedItem = Currency
+                                                          Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                      End Sub)
+            Find(Of Button)(View, "btnFilter").PerformClick()
+            Dim Button As Button = Find(Of Button)(View, "btnFill")
+            Button.PerformClick()
+            WaitUntil(Function() Button.Enabled)
+            Dim Cells As String() = (From Item As ListViewItem In Find(Of ListView)(View, "lvwReport").Items, Cell As ListViewItem.ListViewSubItem In Item.SubItems Select Cell.Text).ToArray
+            ' As the program's one window ends: it stops handling the core's events.
+            Window.GetType.GetProperty("MainUI", NonPublic).SetValue(Window, Nothing, Nothing)
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Return Cells
+        End Using
+    End Function
+
+    ''' <summary>J41: the account turnover ledger of the bank account, from BCHost's window, shows the account's operation.</summary>
+    <Fact>
+    Public Sub J41_AccountTurnoverLedgerFromTheWindowShowsTheAccountsOperations()
+        Dim Count As Integer = Messages.Count
+        Assert.Contains("B-0001", JournalFromWindow("Sąskaitos apyvartos žurnalas", #11/1/2026#, #12/31/2026#, "2710", ""))
+        Assert.Empty(Messages.Skip(Count))
+    End Sub
+
+    ''' <summary>
+    ''' J41: the cash journal of the cash account in euros, from BCHost's window, shows the cash operations, also one saved
+    ''' from its card without a number (the cash operations are not numbered).
+    ''' </summary>
+    <Fact>
+    Public Sub J41_CashJournalFromTheWindowShowsTheCashOperations()
+        Dim Count As Integer = Messages.Count
+        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
+        Dim View As Control = Open(ClickMenu(Groups, Groups.GetBCObjectList("O02014001").Table.Select("Preview = 'Kasos operacijos'")(0), "Nauja operacija"))
+        Using Dlg As New BookkeepUI.frmBROperRecord With {.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtSum").Text = "15"
+            Dim Debit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountD"), Credit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountC")
+            Debit.SelectedIndex = Debit.FindString("2720")
+            Credit.SelectedIndex = Credit.FindString("5000")
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+        End Using
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtComment").TextBox.Text = "Grąža į kasą"
+        PressSave(View)
+        ' The firm's base currency, as Authorize reads it: lines in no other currency are in it.
+        Dim Base As String = BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency = CStr(LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row("BaseCurrency"))
+        Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
+        Try
+            Dim Rows As String() = JournalFromWindow("Kasos knyga", #11/1/2026#, Today, "2720", "EUR")
+            Assert.Equal({True, True}, {Rows.Contains("K-0001"), Rows.Contains("Grąža į kasą")})
+        Finally
+            BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency = Base
+            Opers.DeleteBCObject(Opers.FindObject("Grąža į kasą").Table.Rows(0), False)
+        End Try
+        Assert.Empty(Messages.Skip(Count))
+    End Sub
+
     ''' <summary>J64: a journal's settings button opens its settings with the kinds of addressee to filter by.</summary>
     <Fact>
     Public Sub J64_JournalSettingsOfferTheKindsOfAddressee()

@@ -78,9 +78,14 @@ CREATE TRIGGER [BROperDebtAdjustmentGroupAccountSettings_Owner] AFTER INSERT ON 
 WHEN NEW.[BROperDebtAdjustmentGroupID] IS NULL
 BEGIN UPDATE [BROperDebtAdjustmentGroupAccountSettings] SET [BROperDebtAdjustmentGroupID] = (SELECT max([ID]) FROM [BROperDebtAdjustmentGroups]) WHERE [ID] = NEW.[ID]; END;
 
--- J41 Journals: the rows of the main journal and of an account's rests pass through these tables, so that the client
--- gets their sums as decimals (MainJournalUIO and AccountTurnOverLedgerUIO read them with Field(Of Decimal/Byte)).
+-- J41 Journals: the rows of the main journal and of an account's rests and turnover pass through these tables, so that
+-- the client gets their sums as decimals (MainJournalUIO and AccountTurnOverLedgerUIO read them with Field(Of Decimal/Byte)).
 CREATE TABLE [GeneralLedgerRows] ([Account] nvarchar(20), [AccName] nvarchar(200), [GroupFlag] tinyint, [CurrCode] nvarchar(3),
   [RestD] decimal(18,2), [RestC] decimal(18,2), [Debit] decimal(18,2), [Credit] decimal(18,2), [SaldoD] decimal(18,2),
   [SaldoC] decimal(18,2));
 CREATE TABLE [AccountRestRows] ([CurrCode] nvarchar(3), [RestLt] decimal(18,2), [RestCurr] decimal(18,2), [SortOrder] int);
+CREATE TABLE [AccountTurnoverRows] ([BRID] int, [Number] nvarchar(50), [BROperOIDR] nvarchar(20), [BROperFOIDR] nvarchar(20),
+  [Parameters] nvarchar(500), [Comment] nvarchar(500), [DateD] datetime, [BRDate] datetime, [Sign] int, [Account] nvarchar(20),
+  [AccountCorresp] nvarchar(20), [SumD] decimal(18,2), [SumCurrD] decimal(18,2), [CurrCodeD] nvarchar(3), [SumC] decimal(18,2),
+  [SumCurrC] decimal(18,2), [CurrCodeC] nvarchar(3), [AddrByAcc] ntext, [AddrByAccFOIDR] nvarchar(20), [AddrByCoresp] ntext,
+  [AddrByCorespFOIDR] nvarchar(20));

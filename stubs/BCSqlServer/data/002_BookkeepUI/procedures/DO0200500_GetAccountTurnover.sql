@@ -1,8 +1,11 @@
 -- Stand-in procedure (BCSqlServer): the turnover of an account (and its sub-accounts) @DateFrom to @DateTo (short dates
 -- yyyy-MM-dd) (AccountTurnOverLedgerUIO, the cash journal): one row per BR line and side the account is on, with the
--- corresponding account, the sums on that side, and the addressees of both sides; @Addressee ('' all) as in the rests.
+-- corresponding account, the sums on that side, and the addressees of both sides; @Addressee ('' all) as in the rests;
+-- through [AccountTurnoverRows] for the column types. The number of an operation saved without one is ''.
 -- params: @Account, @DateFrom, @DateTo, @Addressee
-SELECT br.[ID] AS [BRID], o.[Number], 'O0201500' || o.[ID] AS [BROperOIDR], o.[FOIDR] AS [BROperFOIDR], '' AS [Parameters],
+DELETE FROM [AccountTurnoverRows];
+INSERT INTO [AccountTurnoverRows]
+SELECT br.[ID] AS [BRID], ifnull(o.[Number], '') AS [Number], 'O0201500' || o.[ID] AS [BROperOIDR], o.[FOIDR] AS [BROperFOIDR], '' AS [Parameters],
   o.[Comment], o.[DateD], br.[DateD] AS [BRDate], s.[Sign],
   CASE s.[Sign] WHEN 1 THEN br.[AccountD] ELSE br.[AccountC] END AS [Account],
   CASE s.[Sign] WHEN 1 THEN br.[AccountC] ELSE br.[AccountD] END AS [AccountCorresp],
@@ -19,3 +22,4 @@ FROM [BR] br JOIN [BROper] o ON o.[GUID] = br.[BROperGUID] JOIN (SELECT 1 AS [Si
 WHERE substr(br.[DateD], 1, 10) BETWEEN @DateFrom AND @DateTo
   AND (ifnull(@Addressee, '') = '' OR EXISTS (SELECT 1 FROM [BRProperties] p WHERE p.[BRGUID] = br.[GUID] AND p.[FOIDR] LIKE @Addressee || '%'))
 ORDER BY br.[DateD], o.[Number], br.[ID];
+SELECT * FROM [AccountTurnoverRows] ORDER BY [BRDate], [Number], [BRID];

@@ -511,11 +511,34 @@ Public Class BookkeepTests
         End Using
     End Function
 
-    ''' <summary>J41: the account turnover ledger of the bank account, from BCHost's window, shows the account's operation.</summary>
+    ''' <summary>An operation of the group with one line of 15 on the accounts, saved from its card as the user does.</summary>
+    Private Shared Sub AddOperation(ByVal Group As String, ByVal Debit As String, ByVal Credit As String, ByVal Comment As String)
+        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
+        Dim View As Control = Open(ClickMenu(Groups, Groups.GetBCObjectList("O02014001").Table.Select("Preview = '" & Group & "'")(0), "Nauja operacija"))
+        Using Dlg As New BookkeepUI.frmBROperRecord With {.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO}
+            Open(Dlg)
+            Find(Of TextBox)(Dlg, "txtSum").Text = "15"
+            Dim AccountD As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountD"), AccountC As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountC")
+            AccountD.SelectedIndex = AccountD.FindString(Debit)
+            AccountC.SelectedIndex = AccountC.FindString(Credit)
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+        End Using
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtComment").TextBox.Text = Comment
+        PressSave(View)
+    End Sub
+
+    ''' <summary>J41: the account turnover ledger of the bank account, from BCHost's window, shows the account's operations.</summary>
     <Fact>
     Public Sub J41_AccountTurnoverLedgerFromTheWindowShowsTheAccountsOperations()
         Dim Count As Integer = Messages.Count
-        Assert.Contains("B-0001", JournalFromWindow("Sąskaitos apyvartos žurnalas", #11/1/2026#, #12/31/2026#, "2710", ""))
+        AddOperation("Banko operacijos", "2710", "2410", "Avansas į banką")
+        Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
+        Try
+            Dim Rows As String() = JournalFromWindow("Sąskaitos apyvartos žurnalas", #11/1/2026#, Today, "2710", "")
+            Assert.Equal({True, True}, {Rows.Contains("B-0001"), Rows.Contains("Avansas į banką")})
+        Finally
+            Opers.DeleteBCObject(Opers.FindObject("Avansas į banką").Table.Rows(0), False)
+        End Try
         Assert.Empty(Messages.Skip(Count))
     End Sub
 
@@ -526,18 +549,7 @@ Public Class BookkeepTests
     <Fact>
     Public Sub J41_CashJournalFromTheWindowShowsTheCashOperations()
         Dim Count As Integer = Messages.Count
-        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
-        Dim View As Control = Open(ClickMenu(Groups, Groups.GetBCObjectList("O02014001").Table.Select("Preview = 'Kasos operacijos'")(0), "Nauja operacija"))
-        Using Dlg As New BookkeepUI.frmBROperRecord With {.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO}
-            Open(Dlg)
-            Find(Of TextBox)(Dlg, "txtSum").Text = "15"
-            Dim Debit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountD"), Credit As ComboBox = Find(Of ComboBox)(Dlg, "cmbAccountC")
-            Debit.SelectedIndex = Debit.FindString("2720")
-            Credit.SelectedIndex = Credit.FindString("5000")
-            Find(Of Button)(Dlg, "btnSave").PerformClick()
-        End Using
-        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtComment").TextBox.Text = "Grąža į kasą"
-        PressSave(View)
+        AddOperation("Kasos operacijos", "2720", "5000", "Grąža į kasą")
         ' The firm's base currency, as Authorize reads it: lines in no other currency are in it.
         Dim Base As String = BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency = CStr(LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row("BaseCurrency"))

@@ -370,6 +370,54 @@ Public Class CommonTests
     End Sub
 
     <Fact>
+    Public Sub J18_PackAddedOnTheGoodCardIsListedWithItsCategoryAndType()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
+        Dim Packs As ListView = List(View, "GoodPacks")
+        Answers(GetType(BCCommonUI.frmGoodPack)) = Sub(Dlg)
+                                                       Find(Of BCViews.txtSelect)(Dlg, "txtPackCategory").SelectedRow = MainUI.GetObjectUI("O0001632").GetBCObjectList("O0001632").Table.Rows(0)
+                                                       Find(Of BCViews.txtSelect)(Dlg, "txtPackType").SelectedRow = MainUI.GetObjectUI("O0001633").GetBCObjectList("O0001633").Table.Rows(0)
+                                                       Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtWeight").TextBox.Text = "250"
+                                                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                   End Sub
+        Packs.ContextMenuStrip.Items("mnuPack_Add").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Equal({"Dėžė", "Kartoninė"}, {Packs.Items(0).Text, Packs.Items(0).SubItems(1).Text})
+    End Sub
+
+    <Fact>
+    Public Sub J18_NewGoodInACodedGroupGetsTheNextStructuredCode()
+        ' The goods setting "StructuredCode" on, and a group coded 7 (a new good takes the log-in firm's currency).
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Settings As BCSystem2007.BCObjectUIO = CType(Ready.GetObjectUIO("O00018021"), BCSystem2007.BCObjectUIO)
+        Settings.Fields("StructuredCode") = True
+        Assert.Equal(0, Settings.Save(Nothing).ErrCode)
+        Dim Goods As BCSystem2007.BCObjectUIO = MainUI.GetObjectUI("O0000200")
+        Dim Group As BCSystem2007.BCObjectUIO = Goods.GetBCObject("")
+        Group.Fields("GroupFlag") = 1 : Group.Fields("ParentID") = 0 : Group.Fields("Code") = "7" : Group.Fields("Name") = "Arbatos"
+        Assert.Equal(0, Group.Save(Nothing).ErrCode)
+        Dim Node As New BCViews.BCTreeNode With {.Row = Goods.GetBCObjectList("").Table.Select("Preview = 'Arbatos'")(0)}
+        ' "Nauja prekė" on the group: the first good's code is left for the user to finish, the next one follows it.
+        Dim Codes As New List(Of String)
+        For Each Name As String In {"Žalioji arbata", "Juodoji arbata"}
+            Dim View As Control = Nothing
+            Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) View = CType(e.Form, Control)
+            AddHandler MainUI.AddBCObjectToDesktop, Handler
+            Dim Menu As New ContextMenuStrip
+            Goods.GetMenu(Node, Menu.Items)
+            Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Nauja prekė").PerformClick()
+            RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+            Dim Good As BCSystem2007.BCObjectUIO = CType(Open(View), BCViews.BCBaseUC).BCObjectUIO
+            Codes.Add(Good.Fields("Code").ToString)
+            If Codes.Count = 1 Then Good.Fields("Code") = "7001"
+            Good.Fields("Name") = Name
+            PressSave(View)
+            Assert.Empty(Messages)
+        Next
+        Assert.Equal({"7???", "7002"}, Codes)
+        Assert.Equal({"7001", "7002"}, From Row As DataRow In Goods.GetBCObjectList(CStr(Node.Row("OIDR"))).Table.Rows Order By Row("Code") Select CStr(Row("Code")))
+    End Sub
+
+    <Fact>
     Public Sub J16_FirmCardListsItsDocumentsContractsAndDiscounts()
         LithuanianDesktop()
         Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))

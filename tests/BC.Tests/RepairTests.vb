@@ -23,6 +23,23 @@ Public Class RepairTests
         Find(Of BCBaseViews.BCTextBoxWithLabel)(Parent, Name).TextBox.Text = Text
     End Sub
 
+    ''' <summary>The test's answers to the modal dialogs the program shows, by type; a message box is printed and closed.</summary>
+    Private Shared ReadOnly Answers As New Dictionary(Of Type, Action(Of Form))
+    Private Shared WithEvents Guard As New Timer With {.Interval = 300, .Enabled = True}
+
+    Private Shared Sub Guard_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Guard.Tick
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToArray
+            If Frm.GetType.Name = "MessageBoxForm" Then
+                Console.WriteLine("MESSAGE BOX: " & String.Join(" ", From f In Frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                                      Where f.FieldType Is GetType(String) Select f.GetValue(Frm)))
+                Frm.Close()
+            ElseIf Answers.ContainsKey(Frm.GetType) Then
+                Dim Act As Action(Of Form) = Answers(Frm.GetType)
+                Answers.Remove(Frm.GetType) : Act(Frm)
+            End If
+        Next
+    End Sub
+
     ''' <summary>The row a pick in the goods catalogue (O0000200, not in RepairUI's data) gives a service.</summary>
     Private Shared Function Service() As DataRow
         Dim Goods As New DataTable
@@ -95,6 +112,57 @@ Public Class RepairTests
         Dim Saved As DataRow = References.GetBCObject(Item.OIDR).Row
         Assert.Equal("Remontuojama", Saved("Name"))
         Assert.Equal(5, Saved("GoodID"))
+    End Sub
+
+    <Fact>
+    Public Sub J60_NewStatusTakesAServiceAndThePricesAddedToItsList()
+        ' The firm the log-in reads (a new good's currency); the references' tree as the side view shows it.
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim References As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3020200")
+        Dim Tree As BCViews.BCTreeView = Open(New BCViews.BCTreeView)
+        Dim Node As BCViews.BCTreeNode = Tree.AddBCNode(References.GetBCObjectList("O3020200").Table.Rows(0), Tree.AddBCNode("B", " ", True))
+        Dim View As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) View = CType(e.Form, Control)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Dim Menu As New ContextMenuStrip
+        References.GetMenu(Node, Menu.Items)
+        Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Naujas įrašas").PerformClick()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Open(View)
+        Fill(View, "txtName", "Patikrinta")
+        ' The service picked in the goods tree: the group opened, then the service.
+        Answers(GetType(BCViews.BCSelect)) = Sub(Dlg)
+                                                 Dim All As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Nothing
+                                                 All = Function(Nodes) Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(All(n.Nodes)))
+                                                 Dim Goods As TreeView = Find(Of TreeView)(Dlg, "trvMain")
+                                                 For Each Text As String In {"Prekės", "Konsultacija"}
+                                                     WaitUntil(Function() All(Goods.Nodes).Any(Function(n) n.Text.EndsWith(Text)))
+                                                     Goods.SelectedNode = All(Goods.Nodes).First(Function(n) n.Text.EndsWith(Text))
+                                                     If Text = "Prekės" Then CType(CType(Dlg, BCViews.BCSelect).BCSideView, BCViews.BCSideView).RefreshNode(CType(Goods.SelectedNode, BCViews.BCTreeNode))
+                                                 Next
+                                                 Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                             End Sub
+        Find(Of Button)(Find(Of BCViews.txtSelect)(View, "txtSService"), "btnSelect").PerformClick()
+        Assert.Empty(Answers)
+        Assert.Equal("EUR", Find(Of Label)(View, "lblGoodCurrencyCode").Text)
+        Find(Of Button)(View, "btnSave").PerformClick()
+        ' Two prices added through the list's "Pridėti", each in its dialog.
+        Dim Prices As ListView = Find(Of ListView)(View, "lvwPriceList")
+        For Each Price As String() In {New String() {"Diagnostika", "12"}, New String() {"Valymas", "30"}}
+            Answers(GetType(RepairUI.RepairStatusPriceView)) = Sub(Dlg)
+                                                                   Fill(Dlg, "txtAction", Price(0))
+                                                                   Fill(Dlg, "txtPrice", Price(1))
+                                                                   Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                               End Sub
+            Prices.ContextMenuStrip.Items("mnuAdd").PerformClick()
+            Assert.Empty(Answers)
+        Next
+        Dim Status As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Assert.Equal(3, References.GetBCObject(Status.OIDR).Row("GoodID"))
+        Dim Saved As DataTable = Status.Properties("GetPriceList", Status.OIDR, "RepairPriceList").Table
+        Assert.Equal({"Diagnostika 12", "Valymas 30"}, From Row As DataRow In Saved.Rows Select String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1:0.##}", Row("Action"), Row("Price")))
+        Assert.Equal({"Diagnostika", "Valymas"}, From Item As ListViewItem In Prices.Items Select Item.Text)
+        Tree.FindForm.Dispose() : View.FindForm.Dispose()
     End Sub
 
     <Fact>

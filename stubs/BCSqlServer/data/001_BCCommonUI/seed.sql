@@ -79,6 +79,8 @@ INSERT INTO [BC_ReferenceKinds] ([OID], [Name], [Settings], [SortOrder]) VALUES 
   ('O0001633', 'Pakuočių rūšys', 'GroupsDisabled', 7), ('O0001638', 'Dokumentų tipai', 'GroupsDisabled', 8);
 INSERT INTO [Locations] ([ID], [Code], [Name]) VALUES (1, 'C', 'Centrinis sandėlis');
 INSERT INTO [Measures] ([ID], [Code], [Name]) VALUES (1, 'vnt', 'vnt.'), (2, 'kg', 'kg'), (3, 'val', 'val.');
+INSERT INTO [GoodPackCategories] ([ID], [Code], [Name]) VALUES (1, 'D', 'Dėžė');
+INSERT INTO [GoodPackTypes] ([ID], [Code], [Name]) VALUES (1, 'K', 'Kartoninė');
 INSERT INTO [PersonalTitles] ([ID], [ParentID], [GroupFlag], [Code], [Name]) VALUES (1, 0, 0, 'DIR', 'Direktorius'),
   (2, 0, 0, 'BUH', 'Buhalteris');
 INSERT INTO [PersonalDocumentTypes] ([ID], [Code], [Name], [IsRequiredSignature]) VALUES (1, 'INSTR', 'Pareiginė instrukcija', 1);

@@ -158,7 +158,8 @@ Public Class RepairTests
             Assert.Empty(Answers)
         Next
         Dim Status As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
-        Assert.Equal(3, References.GetBCObject(Status.OIDR).Row("GoodID"))
+        Dim Read As DataRow = References.GetBCObject(Status.OIDR).Row
+        Assert.Equal({"3", "EUR"}, {Read("GoodID").ToString, Read("GoodCurrencyCode").ToString})
         Dim Saved As DataTable = Status.Properties("GetPriceList", Status.OIDR, "RepairPriceList").Table
         Assert.Equal({"Diagnostika 12", "Valymas 30"}, From Row As DataRow In Saved.Rows Select String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1:0.##}", Row("Action"), Row("Price")))
         Assert.Equal({"Diagnostika", "Valymas"}, From Item As ListViewItem In Prices.Items Select Item.Text)

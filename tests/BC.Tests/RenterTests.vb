@@ -11,6 +11,7 @@ Public Class RenterTests
     Private Shared Confirm As Boolean
     ''' <summary>The file the user names in the next save or open dialog.</summary>
     Private Shared SaveAs As String
+    Private Shared FileDialogShown As Date
     ''' <summary>Fills and closes the next modal dialog it is True for.</summary>
     Private Shared OnDialog As Func(Of Form, Boolean)
     ''' <summary>The row the user picks in the next select dialog (BCSelect).</summary>
@@ -56,6 +57,10 @@ Public Class RenterTests
         Next
         For Each Dlg As Form In Application.OpenForms.Cast(Of Form).ToArray
             If SaveAs Is Nothing OrElse Not Dlg.GetType.FullName.Contains("CommonDialog") Then Continue For
+            ' Mono's dialog lists its folder on a thread of its own, which fails (and ends the process) once the dialog is gone.
+            If FileDialogShown = Nothing Then FileDialogShown = Now
+            If Now < FileDialogShown.AddSeconds(2) Then Continue For
+            FileDialogShown = Nothing
             All(Dlg).OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = SaveAs
             SaveAs = Nothing
             All(Dlg).OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()

@@ -39,6 +39,12 @@ Friend Module TestCore
         BCSystem2007.BCSystem.BCSettings.UserSettings.Name = "sa"
         BCSystem2007.BCMainUI.SetSQLConnection(_Connection, ConnectionString)
         BCSystem2007.BCSystem.BCSettings.UserSettings.Row = _MainUI.Properties("DOMain_GetUserInfo", "'sa'").Row
+        ' The firm's row and its base currency, which Authorize reads before the licence check.
+        With BCSystem2007.BCSystem.BCSettings.ApplicationSettings
+            .MyCompanyInfo = _MainUI.Properties("BC_A_GetAuthorizedFirm").Row
+            .BaseCurrency = .MyCompanyInfo("BaseCurrency").ToString
+            .BaseCurrencyID = CInt(.MyCompanyInfo("BaseCurrencyID"))
+        End With
     End Sub
 
     ''' <summary>Pumps the window messages until the condition holds (background fills come back through Invoke).</summary>

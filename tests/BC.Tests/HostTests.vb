@@ -26,6 +26,8 @@ Public Class HostTests
             Window.Dispose()
         Next
         Windows.Clear()
+        ' A view's busy indicator runs on a thread of its own; Mono's X11 driver must not serve it beside the next test.
+        WaitUntil(Function() Not Application.OpenForms.OfType(Of BCViews.frmBusyIndicator).Any)
         ' Mono ends the disposed windows' X windows through the message loop; a next window must not paint over them.
         Application.DoEvents()
     End Sub
@@ -78,6 +80,9 @@ Public Class HostTests
                        Frm.Close()
                        Return True
                    End Function
+        ' The earlier tests' fonts are finalized first: libgdiplus frees fonts on the finalizer thread unsafely beside the message box's.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         Try
             BCHost.Program.Main({"/S127.0.0.1", "/M.", "BC", "/Usa", "/Pbc"})
         Finally

@@ -26,8 +26,6 @@ Public Class HostTests
             Window.Dispose()
         Next
         Windows.Clear()
-        ' A view's busy indicator runs on a thread of its own; Mono's X11 driver must not serve it beside the next test.
-        WaitUntil(Function() Not Application.OpenForms.OfType(Of BCViews.frmBusyIndicator).Any)
         ' Mono ends the disposed windows' X windows through the message loop; a next window must not paint over them.
         Application.DoEvents()
     End Sub

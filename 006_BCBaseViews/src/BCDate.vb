@@ -235,6 +235,17 @@ Public Class BCDate
     ''' This is the property BCDialog.BindControl binds for BCDate. Unchecked counts as empty only
     ''' while the checkbox is shown. In design mode it returns Nothing and ignores sets.
     ''' </summary>
+    ''' <summary>
+    ''' Format handler that the BindControl helpers give a binding of BindingDateValue: Mono cannot format DBNull into
+    ''' its Date?, so an empty date unchecks the picker, as Nothing does here.
+    ''' </summary>
+    Public Shared Sub BindingDateValue_Format(ByVal sender As Object, ByVal e As ConvertEventArgs)
+        If Not IsDBNull(e.Value) Then Return
+        Dim Picker As BCDate = CType(CType(sender, Binding).Control, BCDate)
+        Picker.Checked = False
+        e.Value = Picker.DateTimePicker.Value
+    End Sub
+
     <Browsable(False), Bindable(True)> Public Property BindingDateValue() As Date?
         Get
             If Me.DesignMode Then Return Nothing

@@ -121,8 +121,7 @@ Public Class BCDialog
                 b = New Binding(PropertyName, Table, FieldName, True, DataSourceUpdateMode.OnPropertyChanged)
                 ' Mono cannot format DBNull into txtSelect's Integer? BindingObjectID; 0 means "no record" there too.
                 If PropertyName = "BindingObjectID" Then b.NullValue = 0
-                ' Nor DBNull into BCDate's Date? BindingDateValue: an empty date unchecks the picker, as Nothing does there.
-                If PropertyName = "BindingDateValue" Then AddHandler b.Format, Sub(s, e) If IsDBNull(e.Value) Then CType(Control, BCDate).Checked = False : e.Value = CType(Control, BCDate).DateTimePicker.Value
+                If PropertyName = "BindingDateValue" Then AddHandler b.Format, AddressOf BCDate.BindingDateValue_Format
             End If
             Control.DataBindings.Add(b)
 

@@ -303,8 +303,7 @@ Public Class BCBaseUC
                                               System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged)
         ' Mono cannot format DBNull into txtSelect's Integer? BindingObjectID; 0 means "no record" there too.
         If PropertyName = "BindingObjectID" Then bn.NullValue = 0
-        ' Nor DBNull into BCDate's Date? BindingDateValue: an empty date unchecks the picker, as Nothing does there.
-        If PropertyName = "BindingDateValue" Then AddHandler bn.Format, Sub(s, e) If IsDBNull(e.Value) Then CType(Control, BCBaseViews.BCDate).Checked = False : e.Value = CType(Control, BCBaseViews.BCDate).DateTimePicker.Value
+        If PropertyName = "BindingDateValue" Then AddHandler bn.Format, AddressOf BCBaseViews.BCDate.BindingDateValue_Format
       End If
       Control.DataBindings.Add(bn)
 

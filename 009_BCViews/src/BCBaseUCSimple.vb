@@ -153,8 +153,7 @@ Public Class BCBaseUCSimple
             Else
                 bindind = New Windows.Forms.Binding(PropertyName, Table, _
                                                                      FieldName, True, Windows.Forms.DataSourceUpdateMode.OnPropertyChanged)
-                ' Mono cannot format DBNull into BCDate's Date? BindingDateValue: an empty date unchecks the picker, as Nothing does there.
-                If PropertyName = "BindingDateValue" Then AddHandler bindind.Format, Sub(s, e) If IsDBNull(e.Value) Then CType(Control, BCBaseViews.BCDate).Checked = False : e.Value = CType(Control, BCBaseViews.BCDate).DateTimePicker.Value
+                If PropertyName = "BindingDateValue" Then AddHandler bindind.Format, AddressOf BCBaseViews.BCDate.BindingDateValue_Format
             End If
             Control.DataBindings.Add(bindind)
 

@@ -387,6 +387,55 @@ Public Class CommonTests
     End Sub
 
     <Fact>
+    Public Sub J18_GoodCardTakesABRTemplateForAKind()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
+        Dim Templates As ListView = List(View, "BRTemplates")
+        Assert.Equal({"Pardavimas", "Savikaina", "Pirkimas"}, From i As ListViewItem In Templates.Items Select i.Text)
+        Templates.Items(0).Selected = True
+        ' "Taisyti" on the sale kind: the template is picked in its selector's tree (Kasos šablonai, Prekių pardavimas), then saved.
+        Answers(GetType(BCCommonUI.frmGoodProperty)) =
+            Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                         Answers(GetType(BCViews.BCSelect)) = Sub(Sel) PickInTree(CType(Sel, BCViews.BCSelect), "Kasos šablonai", "Prekių pardavimas")
+                                         Dim All As Func(Of Control, IEnumerable(Of Control)) = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(All(k)))
+                                         Find(Of Button)(All(Dlg).OfType(Of BCViews.txtSelect).First(Function(t) CStr(CType(t.Tag, DataRow)("Name")) = "BRTemplateID"), "btnSelect").PerformClick()
+                                         Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                     End Sub)
+        ' A right-click on the list: its menu with the list as SourceControl (set as Mono's right-click sets it).
+        GetType(ContextMenuStrip).GetMethod("SetSourceControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Templates.ContextMenuStrip, {Templates})
+        Templates.ContextMenuStrip.Show(Templates, 5, 5)
+        Templates.ContextMenuStrip.Close()
+        Templates.ContextMenuStrip.Items("mnuEdit").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Equal("Prekių pardavimas", List(View, "BRTemplates").Items(0).SubItems(1).Text)
+    End Sub
+
+    ''' <summary>A selector's tree: the folder's children are loaded, and the item is clicked and taken with "Pasirinkti".</summary>
+    Private Shared Sub PickInTree(ByVal Sel As BCViews.BCSelect, ByVal Folder As String, ByVal Item As String)
+        Dim Tree As TreeView = Find(Of TreeView)(Sel, "trvMain")
+        WaitUntil(Function() Tree.Nodes.Count > 1 AndAlso Tree.Nodes(1).Nodes.Count > 0)
+        Tree.SelectedNode = Tree.Nodes(1).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Folder)
+        CType(Sel.BCSideView, BCViews.BCSideView).RefreshNode(CType(Tree.SelectedNode, BCViews.BCTreeNode))
+        WaitUntil(Function() Tree.SelectedNode.Nodes.Count > 0)
+        Tree.SelectedNode = Tree.SelectedNode.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Item)
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, {New TreeNodeMouseClickEventArgs(Tree.SelectedNode, MouseButtons.Left, 1, 0, 0)})
+        Find(Of Button)(Sel, "btnSelect").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub J18_GoodCardShowsItsGroupsTemplateAsInherited()
+        ' The group "Prekės" takes "Kasos pajamos" for purchases, as its card's template dialog saves it (O0000800).
+        Dim Template As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000800").GetBCObject("")
+        Template.Fields("GoodID") = 1 : Template.Fields("GoodBRTemplateTypeID") = 3 : Template.Fields("BRTemplateID") = 4
+        Assert.Equal(0, Template.Save(Nothing).ErrCode)
+        Try
+            Dim View As Control = Open(MainUI.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002003"))
+            Assert.Equal("Kasos pajamos (šablonas paveldėtas)", List(View, "BRTemplates").Items(2).SubItems(1).Text)
+        Finally
+            Template.DeleteBCObject(False)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J18_NewGoodInACodedGroupGetsTheNextStructuredCode()
         ' The goods setting "StructuredCode" on, and a group coded 7 (a new good takes the log-in firm's currency).
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row

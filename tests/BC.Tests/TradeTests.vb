@@ -284,6 +284,26 @@ Public Class TradeTests
         Assert.Equal(Date.Today.AddDays(14), CDate(Saved.Ds.Tables("BROperPaymentPlan").Rows(0)("DateTo")))
     End Sub
 
+    <Fact>
+    Public Sub J98_TheGoodsOwnSaleTemplateComesBeforeTheFinanceGroups()
+        ' The service's sale template "Kasos pajamos" (2720/5000), as its card's template dialog saves it (O0000800).
+        Dim Template As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0000800").GetBCObject("")
+        Template.Fields("GoodID") = 3 : Template.Fields("GoodBRTemplateTypeID") = 1 : Template.Fields("BRTemplateID") = 4
+        Assert.Equal(0, Template.Save(Nothing).ErrCode)
+        Try
+            Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+            Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+            AddLine(View, 3, 1, 40)
+            LinesEdited(View)
+            PressSave(View)
+            Dim Oper As BCSystem2007.BCObjectUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO).BROper
+            Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500").GetBCObject(Oper.OIDR)
+            Assert.Equal({"2720 5000 40", "2410 4492 8.4"}, From Row As DataRow In Saved.Ds.Tables("BR").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1} {2:0.##}", Row("AccountD"), Row("AccountC"), Row("SumA")))
+        Finally
+            Template.DeleteBCObject(False)
+        End Try
+    End Sub
+
     Private Shared Sub WaitForMessage(ByVal Count As Integer)
         Dim Until As Date = Now.AddSeconds(5)
         While Messages.Count = Count AndAlso Now < Until

@@ -29,13 +29,16 @@ INSERT INTO [DayRate] ([CurrencyID], [DateD], [Rate], [currencyRate]) VALUES (2,
 -- J18 goods: a group with a good and a service; units.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0000200', 'Prekės, paslaugos', 'Goods'),
   ('O0000400', 'Matavimo vienetai', 'GoodMeasures'), ('O0000600', 'Kainos', 'GoodPrices'),
-  ('O0000700', 'Minimalūs kiekiai', 'GoodMinAmounts'), ('O0001000', 'Pakuotės', 'GoodPacks');
+  ('O0000700', 'Minimalūs kiekiai', 'GoodMinAmounts'), ('O0001000', 'Pakuotės', 'GoodPacks'),
+  ('O0000800', 'Prekių šablonai', 'GoodBRTemplates'), ('O0001613', 'Atsargų šablonų tipai', 'GoodBRTemplateTypes');
+INSERT INTO [GoodBRTemplateTypes] ([ID], [Code], [Name]) VALUES (1, 'SALE', 'Pardavimas'), (2, 'COST', 'Savikaina'),
+  (3, 'PURCHASE', 'Pirkimas');
 INSERT INTO [Goods] ([ID], [ParentID], [GroupFlag], [Name], [Active]) VALUES (1, 0, 1, 'Prekės', 1);
 INSERT INTO [Goods] ([ID], [ParentID], [GroupFlag], [Code], [Name], [Active], [MeasureID], [CurrencyID], [Price], [VAT], [WithRest])
 VALUES (2, 1, 0, 'P001', 'Kava', 1, 2, 1, 10.00, 21, 1), (3, 1, 0, 'S001', 'Konsultacija', 1, 3, 1, 50.00, 21, 0);
 INSERT INTO [GoodMeasures] ([GoodID], [MeasureID], [Price], [Scale], [Scale2]) VALUES (2, 1, 5.00, 0.5, 2);
--- The good card's fields (GoodView's grid; a group shows those with GroupFlag 1) and the bank account dialog's (frmAccounts,
--- PersonalBankAccountView: O0000500).
+-- The good card's fields (GoodView's grid; a group shows those with GroupFlag 1), its BR template dialog's (frmGoodProperty:
+-- O0000800) and the bank account dialog's (frmAccounts, PersonalBankAccountView: O0000500).
 INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [GroupCaption],
   [RelatedOID], [Length]) VALUES
   ('O0000200', 'Code', 'Kodas', 1, 1, 1, 1, 'Kodas', NULL, 50), ('O0000200', 'Name', 'Pavadinimas', 1, 2, 1, 1, 'Pavadinimas', NULL, 200),
@@ -47,6 +50,8 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0000200', 'AmountPrecision', 'Kiekio tikslumas', 1, 9, 1, 0, NULL, NULL, 0),
   ('O0000200', 'Garanty', 'Garantija, mėn.', 1, 10, 1, 0, NULL, NULL, 50),
   ('O0000200', 'Comment', 'Pastabos', 1, 11, 1, 1, 'Pastabos', NULL, 500),
+  ('O0000800', 'GoodBRTemplateTypeID', 'Atsargų šablono tipas', 1, 1, 1, 0, NULL, 'O0001613', 0),
+  ('O0000800', 'BRTemplateID', 'Šablonas', 1, 2, 1, 0, NULL, 'O0201600', 0),
   ('O0000500', 'BankID', 'Bankas', 1, 1, 1, 0, NULL, 'O0000300', 0),
   ('O0000500', 'AccountNumber', 'Sąskaitos numeris', 1, 2, 1, 0, NULL, NULL, 50),
   ('O0000500', 'MainAccountFlag', 'Pagrindinė sąskaita', 1, 3, 1, 0, NULL, NULL, 0),

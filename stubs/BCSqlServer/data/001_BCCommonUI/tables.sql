@@ -97,6 +97,16 @@ CREATE TABLE [GoodPriceTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 
 CREATE TABLE [GoodMinAmounts] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [MinAmount] decimal(18,6), [Location] nvarchar(100));
 CREATE TABLE [GoodPacks] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [GoodPackCategoryID] int, [GoodPackTypeID] int,
   [Weight] decimal(18,3), [ValidFrom] datetime, [ValidTo] datetime, [CreateDate] datetime);
+-- The good's (or group's) BR templates (O0000800) by stock template kind (O0001613; Code SALE, COST or PURCHASE, which a
+-- document's BR operation asks for), over BookkeepUI's templates; the template in effect is its own, else its nearest group's.
+CREATE TABLE [GoodBRTemplateTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
+  [Name] nvarchar(100) COLLATE NOCASE);
+CREATE TABLE [GoodBRTemplates] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [GoodBRTemplateTypeID] int NOT NULL, [BRTemplateID] int);
+CREATE VIEW [GoodBRTemplatesInEffect] AS
+WITH RECURSIVE up([GoodID], [OwnerID], [Depth]) AS (SELECT [ID], [ID], 0 FROM [Goods]
+  UNION ALL SELECT up.[GoodID], g.[ParentID], up.[Depth] + 1 FROM up JOIN [Goods] g ON g.[ID] = up.[OwnerID] WHERE g.[ParentID] <> 0)
+SELECT g.[ID] AS [GoodID], t.[GoodBRTemplateTypeID], t.[ID], t.[BRTemplateID], min(up.[Depth]) AS [Depth]
+FROM up JOIN [Goods] g ON g.[ID] = up.[GoodID] JOIN [GoodBRTemplates] t ON t.[GoodID] = up.[OwnerID] GROUP BY g.[ID], t.[GoodBRTemplateTypeID];
 
 -- J26 Application settings: objects O0001801 (system), O0001802 (goods), O0001803 (trade) of AdministrationUIO, one row
 -- each (ApplicationSettings.Settings("O00018021").Item("StructuredCode") etc.; frmAppSetting edits them in a BCGrid).

@@ -9,10 +9,7 @@ CREATE TABLE [DiscountTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0
   [SumTo] decimal(18,2) DEFAULT 0);
 CREATE TABLE [DocumentBRTemplateTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
--- J98 the BR templates of goods by kind (SALE, COST, PURCHASE: BCCommonUI's good templates, O0000800, over BookkeepUI's
--- templates), which the BR operation of a document takes before its finance group's; and the BR lines a document makes
--- (TAG the kind of line, FGUID the goods line it is made of).
-CREATE TABLE [GoodBRTemplates] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [Code] nvarchar(20), [BRTemplateID] int);
+-- J98 the BR lines a document makes (TAG the kind of line, FGUID the goods line it is made of).
 ALTER TABLE [BR] ADD COLUMN [TAG] nvarchar(20);
 ALTER TABLE [BR] ADD COLUMN [FGUID] uniqueidentifier;
 

@@ -1,6 +1,11 @@
--- Stand-in procedure (BCSqlServer): a good's stock templates by template type (GoodView, GoodGroupView: GoodBRTemplateTypeName,
--- BRTemplateName, ID, ID2 = inherited from the group, GoodBRTemplateTypeOIDR). They are BCCommonUI's good BR templates
--- (O0000800, over BookkeepUI's templates), which no table here keeps and no job writes: no rows.
+-- Stand-in procedure (BCSqlServer): a good's (or group's) stock templates, one row per kind (GoodView, GoodGroupView, frmGood:
+-- GoodBRTemplateTypeName, BRTemplateName, ID = its own template row, ID2 = the row inherited from its nearest group,
+-- GoodBRTemplateTypeOIDR); OIDR opens its own row (O0000800), none for a kind it has no row of.
 -- params: @OIDR
-SELECT NULL AS [OIDR], NULL AS [ID], NULL AS [ID2], NULL AS [GoodBRTemplateTypeOIDR], NULL AS [GoodBRTemplateTypeName],
-  NULL AS [BRTemplateName] WHERE 0;
+SELECT CASE WHEN e.[Depth] = 0 THEN 'O0000800' || e.[ID] END AS [OIDR], CASE WHEN e.[Depth] = 0 THEN e.[ID] END AS [ID],
+  CASE WHEN e.[Depth] > 0 THEN e.[ID] END AS [ID2], 'O0001613' || k.[ID] AS [GoodBRTemplateTypeOIDR], k.[Name] AS [GoodBRTemplateTypeName],
+  b.[Name] AS [BRTemplateName]
+FROM [GoodBRTemplateTypes] k
+  LEFT JOIN [GoodBRTemplatesInEffect] e ON e.[GoodBRTemplateTypeID] = k.[ID] AND e.[GoodID] = CAST(substr(@OIDR, 9) AS INTEGER)
+  LEFT JOIN [BRTemplate] b ON b.[ID] = e.[BRTemplateID]
+WHERE k.[GroupFlag] = 0 ORDER BY k.[ID];

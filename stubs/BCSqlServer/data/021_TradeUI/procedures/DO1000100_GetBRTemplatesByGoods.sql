@@ -1,5 +1,6 @@
--- Stand-in procedure (BCSqlServer): the goods' own BR templates of a kind for a document's BR operation
--- (DocumentsUIO.GetGoodBRTemplatesByTemplateCode: @GoodsIDs as '#2#3#', @Code SALE, COST or PURCHASE).
+-- Stand-in procedure (BCSqlServer): the goods' BR templates of a kind in effect (their own, else their group's), which a
+-- document's BR operation takes before its finance group's (DocumentsUIO.GetGoodBRTemplatesByTemplateCode: @GoodsIDs as
+-- '#2#3#', @Code SALE, COST or PURCHASE).
 -- params: @GoodsIDs, @Code
-SELECT g.[GoodID] AS [GoodId], g.[BRTemplateID] FROM [GoodBRTemplates] g
-WHERE instr(@GoodsIDs, '#' || g.[GoodID] || '#') > 0 AND g.[Code] = @Code ORDER BY g.[ID];
+SELECT e.[GoodID] AS [GoodId], e.[BRTemplateID] FROM [GoodBRTemplatesInEffect] e JOIN [GoodBRTemplateTypes] k ON k.[ID] = e.[GoodBRTemplateTypeID]
+WHERE instr(@GoodsIDs, '#' || e.[GoodID] || '#') > 0 AND k.[Code] = @Code AND e.[BRTemplateID] IS NOT NULL ORDER BY e.[GoodID];

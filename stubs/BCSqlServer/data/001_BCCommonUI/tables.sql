@@ -102,6 +102,7 @@ CREATE TABLE [GoodPacks] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [Good
 CREATE TABLE [GoodBRTemplateTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(100) COLLATE NOCASE);
 CREATE TABLE [GoodBRTemplates] ([ID] INTEGER PRIMARY KEY, [GoodID] int NOT NULL, [GoodBRTemplateTypeID] int NOT NULL, [BRTemplateID] int);
+-- (Its GoodID comes from Goods, not from the CTE: a result column that comes from a CTE fails in the stand-in, see its README.)
 CREATE VIEW [GoodBRTemplatesInEffect] AS
 WITH RECURSIVE up([GoodID], [OwnerID], [Depth]) AS (SELECT [ID], [ID], 0 FROM [Goods]
   UNION ALL SELECT up.[GoodID], g.[ParentID], up.[Depth] + 1 FROM up JOIN [Goods] g ON g.[ID] = up.[OwnerID] WHERE g.[ParentID] <> 0)

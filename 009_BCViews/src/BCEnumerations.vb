@@ -65,6 +65,7 @@ Public Enum enumConnectedBCDateType
     enumNone = ConnectedDTPTypeDateFrom
     Generic = ConnectedDTPTypeDateFrom
     NoConnect = ConnectedDTPTypeDateFrom
+    ' None is an end picker's in the views; the start pickers that named it name ConnectedDTPTypeDateTo.
     None = ConnectedDTPTypeDateFrom
     NormalDTP = ConnectedDTPTypeDateFrom
     notConnected = ConnectedDTPTypeDateFrom

@@ -116,7 +116,7 @@ Partial Class frmPreviewSettings
         '
         'dtpFrom
         '
-        Me.dtpFrom.ConnectedBCDateType = BCViews.enumConnectedBCDateType.none
+        Me.dtpFrom.ConnectedBCDateType = BCViews.enumConnectedBCDateType.ConnectedDTPTypeDateTo
         Me.dtpFrom.ConnectedDTP = Me.dtpTo
         Me.dtpFrom.DateDayType = BCViews.enumDateDayType.none
         Me.dtpFrom.LabelText = "Nuo"

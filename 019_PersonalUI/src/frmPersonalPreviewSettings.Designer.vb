@@ -65,7 +65,7 @@ Partial Class frmPersonalPreviewSettings
         '
         'dtpFrom
         '
-        Me.dtpFrom.ConnectedBCDateType = BCViews.enumConnectedBCDateType.None
+        Me.dtpFrom.ConnectedBCDateType = BCViews.enumConnectedBCDateType.ConnectedDTPTypeDateTo
         Me.dtpFrom.ConnectedDTP = Me.dtpTo
         Me.dtpFrom.DateDayType = BCViews.enumDateDayType.None
         Me.dtpFrom.LabelText = "Nuo"

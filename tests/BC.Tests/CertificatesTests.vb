@@ -74,6 +74,19 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
+    Public Sub J61_PreviewSettingsStartDatePushesTheEndForwardNeverBack()
+        Using Dlg As New PersonalCertificatesUI.frmPreviewSettings With {.ViewMode = "0", .DateFrom = #1/1/2022#, .DateTo = #12/31/2026#}
+            Open(Dlg)
+            Dim DateFrom As BCViews.BCDate = Find(Of BCViews.BCDate)(Dlg, "dtpFrom")
+            DateFrom.DateTimePicker.Value = #3/1/2022#
+            Assert.Equal(#12/31/2026#, Find(Of BCViews.BCDate)(Dlg, "dtpTo").DateTimePicker.Value.Date)
+            DateFrom.DateTimePicker.Value = #1/5/2027#
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.Equal(#1/5/2027#, Dlg.DateTo.Date)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PreviewSettingsHideTheEmployeesDismissedOutsideTheDates()
         Dim Employees As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000")
         Dim Gamyba As DataRow = List(Employees, "").Select("Preview = 'Gamyba'")(0)

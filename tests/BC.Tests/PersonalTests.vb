@@ -345,6 +345,7 @@ Public Class PersonalTests
             Using Dlg As PersonalUI.frmPersonalPreviewSettings = Open(New PersonalUI.frmPersonalPreviewSettings With {.ViewMode = "0", .DateFrom = #1/1/1900#, .DateTo = #12/31/2999#})
                 Find(Of BCViews.BCDate)(Dlg, "dtpFrom").DateTimePicker.Value = #1/1/2023#
                 Find(Of Button)(Dlg, "btnWrite").PerformClick()
+                Assert.Equal(#12/31/2999#, Dlg.DateTo)
             End Using
             Dim Staff As BCSystem2007.BCObjectUIO = Catalogue.GetBCObject("O0100100")
             Assert.Equal({"Petraitis Petras"}, Previews(Staff.GetBCObjectList("", Staff.GetBCObjectList("").Table.Rows(1)).Table))

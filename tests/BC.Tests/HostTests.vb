@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' BCHost's main window behind the log-in: the side view's layouts, catalogues and tree menus and the desktop's tabs
-''' and menu as the user clicks them (J10, J15, J22, J40, J46, J68, J84, J97), and the log-in's licence refusal.
+''' and menu as the user clicks them (J10, J15, J20, J22, J40, J46, J68, J84, J97), and the log-in's licence refusal.
 ''' </summary>
 Public Class HostTests
     Implements IDisposable
@@ -204,6 +204,18 @@ Public Class HostTests
             Dim Mail = Function() IO.Directory.GetFiles("/tmp/bc-mail/new").Select(Function(f) IO.File.ReadAllText(f)).FirstOrDefault(Function(t) t.Contains(Subject))
             WaitUntil(Function() Mail() IsNot Nothing, 30)
             Assert.Contains("aktai@klientas.lt", Mail())
+            Assert.Empty(Messages)
+        End Using
+    End Sub
+
+    ''' <summary>J20: a double-click on a bank (Bendri duomenys › Bankai) loads the bank's own children, none: the list of
+    ''' banks is not nested under it.</summary>
+    <Fact>
+    Public Sub J20_DoubleClickOnABankNestsNoListUnderIt()
+        Using Window As BCHost.MainWindow = Desktop()
+            Dim Bank As TreeNode = Node(Catalogue(Window, "L00001011", "Bankai"), "Swedbank, AB")
+            DoubleClick(Window, Bank)
+            Assert.Empty(Bank.Nodes)
             Assert.Empty(Messages)
         End Using
     End Sub

@@ -6,5 +6,5 @@ SELECT t.[ID], 'O1000500' AS [OIDR], t.[Name] AS [Preview], 1 AS [GroupFlag], 'G
 FROM [DocumentPropertyTypes] t WHERE ifnull(@Settings, '') = ''
 UNION ALL
 SELECT p.[ID], 'O1000500' || p.[ID], p.[Name], 0, '', CAST(p.[DocumentPropertyTypeID] AS TEXT)
-FROM [DocumentProperties] p WHERE ifnull(@Settings, '') <> '' AND p.[DocumentPropertyTypeID] = CAST(@Settings AS INTEGER)
+FROM [DocumentProperties] p WHERE ifnull(@Settings, '') <> '' AND p.[DocumentPropertyTypeID] = CAST(@Settings AS INTEGER) AND length(@OIDR) <= 8
 ORDER BY 4 DESC, 1;

@@ -140,7 +140,8 @@ Partial Public Class frmRenterClient
             txtSPayer.BCObjectUIO = BCMainUI.GetObjectUIOtemp(If(.IsNull("PayerOIDR"), "O0000100", .Item("PayerOIDR").ToString), False)
             txtGroup.BCObjectUIO = BCMainUI.GetObjectUIOtemp("O1200100" & .Item("ParentID").ToString, False)
             txtGroup.Fields = BCObjectUIO.Fields
-            If Not .IsNull("ValidFrom") Then dtpValidFrom.DateTimePicker.Value = .Item("ValidFrom")
+            ' A new client starts today, as dtpDate does.
+            dtpValidFrom.DateTimePicker.Value = If(.IsNull("ValidFrom"), Today, CDate(.Item("ValidFrom")))
             dtpValidTo.DateTimePicker.Checked = Not .IsNull("ValidTo")
             If Not .IsNull("ValidTo") Then dtpValidTo.DateTimePicker.Value = .Item("ValidTo")
             txtDescription.Text = .Item("Description").ToString

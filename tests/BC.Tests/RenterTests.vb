@@ -228,6 +228,16 @@ Public Class RenterTests
         Assert.Equal("Nuomos sutartis", System.Text.Encoding.UTF8.GetString(CType(Content("DocumentImage"), Byte())))
     End Sub
 
+    <Fact>
+    Public Sub J85_ANewClientMadeOnItsCardIsValidFromToday()
+        Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
+        Dim Card As Control = Open(ClickMenu(Clients, Clients.GetBCObjectList("").Table.Select("GroupFlag = 0")(0), "Naujas klientas"))
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "O00001002003")
+        PressSave(Card)
+        Dim Client As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
+        Assert.Equal(Today, CDate(Clients.GetBCObject(Client.OIDR).Fields("ValidFrom")).Date)
+    End Sub
+
     ''' <summary>The actions dialog once its lists are filled (the dialog pumps messages while it loads).</summary>
     Private Shared Function Loaded(ByVal Dlg As Form) As Boolean
         Return Find(Of ListView)(Dlg, "lvwClosedClients").Items.Count > 0 AndAlso Dlg.Cursor Is Cursors.Default

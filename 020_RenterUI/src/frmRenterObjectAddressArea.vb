@@ -354,7 +354,13 @@ Partial Public Class frmRenterObjectAddressArea
             .DS = BCObjectUIO.Ds
             .BCObjectUIO = BCObjectUIO
             .ShowDialog()
-            If .boolOK Then lvwTaxByClient_Refresh()
+            If .boolOK Then
+                ' frmTaxGroups saved the groups itself; the card's taxes are read again with them, so that
+                ' the card's Save does not write the taxes back with the groups they had before.
+                RefreshTable("RenterAreaTaxes")
+                RefreshTable("RenterAreaTaxesGroups")
+                lvwTaxByClient_Refresh()
+            End If
 
         End With
     End Sub

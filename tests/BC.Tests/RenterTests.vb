@@ -650,8 +650,17 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J93_APremisesValidToClosesItsClientAndTaxAtThePickedDate()
+    Public Sub J93_APremisesValidToClosesItsClientAndTaxesAtThePickedDateAndATaxKeepsItsGroup()
         Dim View As Control = OpenCard("O12006006")
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmTaxGroups Then Return False
+                       Find(Of ComboBox)(Dlg, "cmbTaxGroup").Text = "Kontoros nuoma"
+                       Dim List As ListView = Find(Of ListView)(Dlg, "lvwGroups")
+                       List.Items(Array.IndexOf(Texts(List), "Nuoma")).Checked = True
+                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                       Return True
+                   End Function
+        Find(Of BCBaseViews.BCListView)(View, "lvwTaxByClient").DependentRowContextMenuStrip.Items("mnuNewGroup").PerformClick()
         With Find(Of BCViews.BCDate)(View, "dtpValidTo").DateTimePicker
             .Checked = True
             .Value = #5/31/2025#
@@ -664,9 +673,10 @@ Public Class RenterTests
         Find(Of Button)(View, "btnActions").PerformClick()
         PressSave(View)
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006006")
-        Assert.Equal({"2025-05-31", "2025-05-31", "2025-05-31"}, From Row In {Saved.Fields, Saved.Ds.Tables("RenterAreaClients").Rows(0), Saved.Ds.Tables("RenterAreaTaxes").Rows(0)}
-                                                                Select CDate(Row("ValidTo")).ToString("yyyy-MM-dd"))
-        Assert.Equal(1, Saved.Ds.Tables("RenterAreaTaxes").Rows.Count)
+        Dim Taxes As DataRow() = Saved.Ds.Tables("RenterAreaTaxes").Select("", "TaxTypeName")
+        Assert.Equal(Enumerable.Repeat("2025-05-31", 4), From Row In {Saved.Fields, Saved.Ds.Tables("RenterAreaClients").Rows(0)}.Concat(Taxes)
+                                                         Select CDate(Row("ValidTo")).ToString("yyyy-MM-dd"))
+        Assert.Equal({"Elektra ", "Nuoma Kontoros nuoma"}, From Row In Taxes Select String.Format("{0} {1}", Row("TaxTypeName"), Row("GroupName")))
     End Sub
 
     <Fact>

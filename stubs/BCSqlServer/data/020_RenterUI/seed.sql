@@ -3,7 +3,7 @@
 -- (firms 2001-2003): two in groups, the first renting premise 1 with rent, electricity and the building tax, its
 -- October 2024 meter reading and November 2024 rent calculated; the third without premises; two more (firms 2004, 2005)
 -- renting premise 3 and a fourth premise of the second building, each with rent; from 2025 the fifth client also rents a fifth
--- premise (rent, electricity) and the fourth a sixth one (rent); destinations, discounts, the calculation settings.
+-- premise (rent, electricity) and the fourth a sixth one (rent, electricity); destinations, discounts, the calculation settings.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
   ('O1200100', 'Klientai', 'RenterClients'), ('O1200200', 'Mokesčiai', 'RenterTaxTypes'), ('O1200300', 'Nuolaidos', 'RenterDiscounts'),
   ('O1200400', 'Adresai', 'RenterObjectAddress'), ('O1200500', 'Gatvės', 'RenterStreets'), ('O1200600', 'Patalpos', 'RenterObjectAddressAreas'),
@@ -51,7 +51,8 @@ INSERT INTO [RenterAreaClients] ([ID], [RenterAddressAreaID], [RenterClientID], 
 INSERT INTO [RenterAreaTaxes] ([ID], [RenterAddressAreaID], [RenterAreaClientID], [RenterTaxTypeID], [RenterAddressTaxID], [ValidFrom], [IndividualValue]) VALUES
   (1, 1, 1, 2, NULL, '2024-01-01 00:00:00', NULL), (2, 1, 1, 3, NULL, '2024-01-01 00:00:00', 0), (3, 1, 1, 4, 1, '2024-01-01 00:00:00', NULL),
   (4, 3, 2, 2, NULL, '2024-01-01 00:00:00', NULL), (5, 3, 3, 2, NULL, '2024-01-01 00:00:00', NULL), (6, 4, 4, 2, NULL, '2024-01-01 00:00:00', NULL),
-  (7, 5, 5, 2, NULL, '2025-01-01 00:00:00', NULL), (8, 5, 5, 3, NULL, '2025-01-01 00:00:00', 0), (9, 6, 6, 2, NULL, '2025-01-01 00:00:00', NULL);
+  (7, 5, 5, 2, NULL, '2025-01-01 00:00:00', NULL), (8, 5, 5, 3, NULL, '2025-01-01 00:00:00', 0), (9, 6, 6, 2, NULL, '2025-01-01 00:00:00', NULL),
+  (10, 6, 6, 3, NULL, '2025-01-01 00:00:00', 0);
 INSERT INTO [RenterTaxValues] ([RenterAreaTaxID], [RenterClientID], [DateFrom], [DateTo], [Tariff], [Value], [SumA], [CounterFrom],
   [CounterValue], [CreateDate], [CreatedByUser]) VALUES
   (1, 3, '2024-11-01', '2024-11-30', 5, 50, 250, NULL, NULL, '2024-12-01 10:00:00', 'Sistemos Administratorius'),

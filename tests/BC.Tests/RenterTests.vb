@@ -375,6 +375,47 @@ Public Class RenterTests
     End Sub
 
     <Fact>
+    Public Sub J87_AClientMadeOnItsCardWithAutomaticNumberingIsInvoiced()
+        Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
+        Dim Card As Control = Open(ClickMenu(Clients, Clients.GetBCObjectList("").Table.Select("GroupFlag = 0")(0), "Naujas klientas"))
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "O00001002004")
+        PressSave(Card)
+        Dim Client As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
+        Dim Premise As Control = OpenCard("O12006005")
+        Dim Area As BCSystem2007.BCObjectUIO = CType(Premise, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmAddClient With {.BCObjectUIO = Area}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSClient"), Client.OIDR)
+            Find(Of TextBox)(Dlg, "txtClientArea").Text = "10"
+            PressSave(Dlg)
+        End Using
+        PressSave(Premise)
+        Dim Link As DataRow = Area.Ds.Tables("RenterAreaClients").Select("RenterClientID = " & Client.Fields("ID").ToString)(0)
+        Using Dlg As New RenterUI.frmInputTaxes With {.BCObjectUIO = Area, .DS = Area.Ds}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSTax"), "O12002002")
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSClient"), Area.Properties("GetRenterAreaClients", String.Format("'{0}',1,Null,{1}", Area.OIDR, Link("ID"))).Row)
+            PressSave(Dlg)
+        End Using
+        PressSave(Premise)
+        Card = OpenCard(Client.OIDR)
+        Dim Values As ListView = Find(Of ListView)(Card, "lvwTaxValues")
+        For Each Item As String In {"mnuCalculateTax", "mnuCreateInvoce"}
+            OnDialog = Function(Dlg)
+                           If Not TypeOf Dlg Is RenterUI.frmCalculate AndAlso Not TypeOf Dlg Is RenterUI.frmGenerateInvoices Then Return False
+                           Find(Of Button)(Dlg, "btnSave").PerformClick()
+                           Return True
+                       End Function
+            Values.Items(Values.Items.Count - 1).Selected = True
+            GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Values, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+            Values.ContextMenuStrip.Items(Item).PerformClick()
+        Next
+        Dim Invoices As DataTable = Client.BCMainUI.GetObjectUI("O1200200").Properties("GetInvoices", String.Format("'{0:yyyy-MM-dd}','','','{1}','','',0,0,0,0", Today, Client.OIDR)).Table
+        Assert.Equal({"Nuoma 50"}, From Row As DataRow In Invoices.Rows Select String.Format("{0} {1:0.##}", Row("TaxName"), Row("SumA")))
+        Assert.Equal(CInt(Client.Fields("ID")), CInt(Invoices.Rows(0)("ClientInternalCode")))
+    End Sub
+
+    <Fact>
     Public Sub J88_MeterReadingsOfAMonthAreListedAndTheirActPreviewed()
         Dim View As Control = OpenCalculation(#10/1/2024#)
         Dim Page As TabPage = Find(Of TabPage)(View, "tbpCounters")

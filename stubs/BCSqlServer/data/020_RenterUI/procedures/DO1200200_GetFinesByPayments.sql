@@ -2,6 +2,7 @@
 -- the tax month (@DateTaxes), the debt periods inside the fine period (dates yyyyMMdd) after its payment term, cut by its
 -- payments: one row per period with its days, the debt in it and the payment that ended it; the fine document that
 -- already charges a period, if any. Filtered by tax and client ID (0 = all).
+-- A client numbered automatically (no ClientInternalCode) gets its ID as its number, as its card shows it.
 -- params: @DateTaxes, @DateFrom, @DateTo, @TaxOIDR, @ClientID, @Municipality, @OnlyWithDebt, @FineMaxDays
 WITH [t] AS (SELECT date(substr(@DateTaxes, 1, 4) || '-' || substr(@DateTaxes, 5, 2) || '-' || substr(@DateTaxes, 7, 2)) AS [Taxes],
     date(substr(@DateFrom, 1, 4) || '-' || substr(@DateFrom, 5, 2) || '-' || substr(@DateFrom, 7, 2)) AS [FineFrom],
@@ -9,7 +10,8 @@ WITH [t] AS (SELECT date(substr(@DateTaxes, 1, 4) || '-' || substr(@DateTaxes, 5
   [seg] AS (SELECT p.[RenterExportedInvoiceID] AS [InvoiceID], p.[ID] AS [PaymentID] FROM [RenterInvoicePayments] p, [t]
     WHERE date(p.[DatePayment]) <= [t].[FineTo] UNION ALL SELECT e.[ID], NULL FROM [RenterExportedInvoices] e),
   [x] AS (SELECT 'O1000100' || d.[ID] AS [InvoiceOIDR], d.[GUID] AS [InvoiceGUID], ifnull(c.[PayerOIDR], c.[ClientOIDR]) AS [PayerOIDR],
-    ifnull(pf.[Name], f.[Name]) AS [PayerName], c.[ClientInternalCode], c.[ID] AS [RenterClientID], d.[Date] AS [DocumentDate],
+    ifnull(pf.[Name], f.[Name]) AS [PayerName], ifnull(c.[ClientInternalCode], c.[ID]) AS [ClientInternalCode],
+    c.[ID] AS [RenterClientID], d.[Date] AS [DocumentDate],
     trim(ifnull(d.[Serija], '') || ' ' || ifnull(d.[Number], '')) AS [DocumentNumber], d.[PayDate] AS [PaymentTermin],
     CAST((SELECT sum(sl.[Amount] * sl.[Price]) FROM [Sales] sl WHERE sl.[DocumentGUID] = d.[GUID]) AS REAL) AS [DocumentSum],
     (SELECT min(v.[DateFrom]) || ' - ' || max(v.[DateTo]) FROM [RenterTaxValues] v WHERE v.[DocumentGUID] = d.[GUID]) AS [TaxPeriod],

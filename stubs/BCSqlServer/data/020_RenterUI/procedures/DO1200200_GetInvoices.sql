@@ -2,9 +2,11 @@
 -- sale document of the period (dates in the client's short format, an empty To: open) with its client, payer, sum, what
 -- its payments covered, the taxes' period and names; filtered by tax, client and premise OIDR ('' = all) and by the
 -- clients' delivery (post, e-mail, none; none ticked = all).
+-- A client numbered automatically (no ClientInternalCode) gets its ID as its number, as its card shows it.
 -- params: @DateFrom, @DateTo, @TaxOIDR, @ClientOIDR, @AddressOIDR, @Reserved, @Reserved2, @ByPost, @ByEmail, @NotSent
 SELECT e.[ID], e.[RenterClientId] AS [RenterClientID], 'O1200100' || c.[ID] AS [ClientOIDR], ifnull(c.[PayerOIDR], c.[ClientOIDR]) AS [PayerOIDR],
-  c.[ClientInternalCode], ifnull(f.[Name], c.[Name]) AS [ClientName], ifnull(pf.[Name], f.[Name]) AS [PayerName], c.[InvoiceDeliveryType],
+  ifnull(c.[ClientInternalCode], c.[ID]) AS [ClientInternalCode], ifnull(f.[Name], c.[Name]) AS [ClientName],
+  ifnull(pf.[Name], f.[Name]) AS [PayerName], c.[InvoiceDeliveryType],
   (SELECT sum(s.[Amount] * s.[Price]) FROM [Sales] s WHERE s.[DocumentGUID] = d.[GUID]) AS [SumA], e.[ID] AS [InvoiceID],
   (SELECT ifnull(sum(p.[SumCover]), 0) FROM [RenterInvoicePayments] p WHERE p.[RenterExportedInvoiceID] = e.[ID]) AS [SumCover],
   trim(ifnull(d.[Serija], '') || ' ' || ifnull(d.[Number], '')) AS [DocumentNumber], d.[Date] AS [DocumentDate], d.[PayDate] AS [PaymentTermin],

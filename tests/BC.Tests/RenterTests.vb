@@ -228,6 +228,16 @@ Public Class RenterTests
         Assert.Equal("Nuomos sutartis", System.Text.Encoding.UTF8.GetString(CType(Content("DocumentImage"), Byte())))
     End Sub
 
+    <Fact>
+    Public Sub J85_ANewClientMadeOnItsCardIsValidFromToday()
+        Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
+        Dim Card As Control = Open(ClickMenu(Clients, Clients.GetBCObjectList("").Table.Select("GroupFlag = 0")(0), "Naujas klientas"))
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "O00001002003")
+        PressSave(Card)
+        Dim Client As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
+        Assert.Equal(Today, CDate(Clients.GetBCObject(Client.OIDR).Fields("ValidFrom")).Date)
+    End Sub
+
     ''' <summary>The actions dialog once its lists are filled (the dialog pumps messages while it loads).</summary>
     Private Shared Function Loaded(ByVal Dlg As Form) As Boolean
         Return Find(Of ListView)(Dlg, "lvwClosedClients").Items.Count > 0 AndAlso Dlg.Cursor Is Cursors.Default
@@ -362,6 +372,47 @@ Public Class RenterTests
         Assert.Empty(Invoices.Items)
         Assert.Empty(Calculation.Properties("GetInvoices", String.Format("'{0:yyyy-MM-dd}','','','O12001003','','',0,0,0,0", Today)).Table.Rows)
         Assert.Equal({0, 1}, From Created In {1, 0} Select Calculation.Properties("GetTaxValuesCalculated", "'2024-11-01','2024-11-30','','O12001003','',''," & Created).Table.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J87_AClientMadeOnItsCardWithAutomaticNumberingIsInvoiced()
+        Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
+        Dim Card As Control = Open(ClickMenu(Clients, Clients.GetBCObjectList("").Table.Select("GroupFlag = 0")(0), "Naujas klientas"))
+        Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "O00001002004")
+        PressSave(Card)
+        Dim Client As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
+        Dim Premise As Control = OpenCard("O12006005")
+        Dim Area As BCSystem2007.BCObjectUIO = CType(Premise, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmAddClient With {.BCObjectUIO = Area}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSClient"), Client.OIDR)
+            Find(Of TextBox)(Dlg, "txtClientArea").Text = "10"
+            PressSave(Dlg)
+        End Using
+        PressSave(Premise)
+        Dim Link As DataRow = Area.Ds.Tables("RenterAreaClients").Select("RenterClientID = " & Client.Fields("ID").ToString)(0)
+        Using Dlg As New RenterUI.frmInputTaxes With {.BCObjectUIO = Area, .DS = Area.Ds}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSTax"), "O12002002")
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSClient"), Area.Properties("GetRenterAreaClients", String.Format("'{0}',1,Null,{1}", Area.OIDR, Link("ID"))).Row)
+            PressSave(Dlg)
+        End Using
+        PressSave(Premise)
+        Card = OpenCard(Client.OIDR)
+        Dim Values As ListView = Find(Of ListView)(Card, "lvwTaxValues")
+        For Each Item As String In {"mnuCalculateTax", "mnuCreateInvoce"}
+            OnDialog = Function(Dlg)
+                           If Not TypeOf Dlg Is RenterUI.frmCalculate AndAlso Not TypeOf Dlg Is RenterUI.frmGenerateInvoices Then Return False
+                           Find(Of Button)(Dlg, "btnSave").PerformClick()
+                           Return True
+                       End Function
+            Values.Items(Values.Items.Count - 1).Selected = True
+            GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Values, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+            Values.ContextMenuStrip.Items(Item).PerformClick()
+        Next
+        Dim Invoices As DataTable = Client.BCMainUI.GetObjectUI("O1200200").Properties("GetInvoices", String.Format("'{0:yyyy-MM-dd}','','','{1}','','',0,0,0,0", Today, Client.OIDR)).Table
+        Assert.Equal({"Nuoma 50"}, From Row As DataRow In Invoices.Rows Select String.Format("{0} {1:0.##}", Row("TaxName"), Row("SumA")))
+        Assert.Equal(CInt(Client.Fields("ID")), CInt(Invoices.Rows(0)("ClientInternalCode")))
     End Sub
 
     <Fact>
@@ -640,8 +691,17 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J93_APremisesValidToClosesItsClientAndTaxAtThePickedDate()
+    Public Sub J93_APremisesValidToClosesItsClientAndTaxesAtThePickedDateAndATaxKeepsItsGroup()
         Dim View As Control = OpenCard("O12006006")
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmTaxGroups Then Return False
+                       Find(Of ComboBox)(Dlg, "cmbTaxGroup").Text = "Kontoros nuoma"
+                       Dim List As ListView = Find(Of ListView)(Dlg, "lvwGroups")
+                       List.Items(Array.IndexOf(Texts(List), "Nuoma")).Checked = True
+                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                       Return True
+                   End Function
+        Find(Of BCBaseViews.BCListView)(View, "lvwTaxByClient").DependentRowContextMenuStrip.Items("mnuNewGroup").PerformClick()
         With Find(Of BCViews.BCDate)(View, "dtpValidTo").DateTimePicker
             .Checked = True
             .Value = #5/31/2025#
@@ -654,9 +714,10 @@ Public Class RenterTests
         Find(Of Button)(View, "btnActions").PerformClick()
         PressSave(View)
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006006")
-        Assert.Equal({"2025-05-31", "2025-05-31", "2025-05-31"}, From Row In {Saved.Fields, Saved.Ds.Tables("RenterAreaClients").Rows(0), Saved.Ds.Tables("RenterAreaTaxes").Rows(0)}
-                                                                Select CDate(Row("ValidTo")).ToString("yyyy-MM-dd"))
-        Assert.Equal(1, Saved.Ds.Tables("RenterAreaTaxes").Rows.Count)
+        Dim Taxes As DataRow() = Saved.Ds.Tables("RenterAreaTaxes").Select("", "TaxTypeName")
+        Assert.Equal(Enumerable.Repeat("2025-05-31", 4), From Row In {Saved.Fields, Saved.Ds.Tables("RenterAreaClients").Rows(0)}.Concat(Taxes)
+                                                         Select CDate(Row("ValidTo")).ToString("yyyy-MM-dd"))
+        Assert.Equal({"Elektra ", "Nuoma Kontoros nuoma"}, From Row In Taxes Select String.Format("{0} {1}", Row("TaxTypeName"), Row("GroupName")))
     End Sub
 
     <Fact>

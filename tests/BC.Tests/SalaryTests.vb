@@ -28,6 +28,24 @@ Public Class SalaryTests
         Assert.Equal(FirstDay, CDate(Added("DateFrom")).Date)
     End Sub
 
+    ''' <summary>Jurgis Jurgaitis (703): PersonalExtraCharge shows the window modally, as the employee card calls it.</summary>
+    <Fact>
+    Public Sub J53_ExtraChargeIsSavedThroughTheSalaryWindowForASeededEmployee()
+        Dim Answer As New Timer With {.Interval = 300, .Enabled = True}
+        AddHandler Answer.Tick, Sub()
+                                    Dim Dlg = Application.OpenForms.OfType(Of SalaryUI.SalaryPersonalExtraChargeRowView).FirstOrDefault(Function(f) f.Visible)
+                                    If Dlg Is Nothing Then Exit Sub
+                                    Answer.Stop()
+                                    Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtValue").TextBox.Text = "1.3"
+                                    Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                End Sub
+        Dim Saved As DalriVan.BOResultCommon = CType(LoggedIn.GetObjectUIO("O0400100703"), DalriVan.ISalaryPersonal).PersonalExtraCharge()
+        Answer.Dispose()
+        Assert.True(Saved.BCProperty, Saved.ErrDescription)
+        Dim Charges As DataTable = LoggedIn.GetObjectUI("O0400100").GetBCObject("O0400100703").Ds.Tables("SalaryPersonalExtraCharges")
+        Assert.Equal(1.3D, CDec(Charges.Rows.Cast(Of DataRow).Single()("ExtraPayValue")))
+    End Sub
+
     <Fact>
     Public Sub CancelledRowChangesNothingAndAChargeIsDeletedByItsGuid()
         Dim Salary As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0400100").GetBCObject("O0400100402")

@@ -1,7 +1,6 @@
 -- Stand-in data (BCSqlServer): SalaryUI's tables. An employee's salary data (O0400100) and salary card (O0400300) are read
 -- as the user's row (O0001401); SalaryPersonalUIO ties the employee's extra charges to that row's GUID
--- (SalaryPersonalExtraChargeRowView: PersonalExtraChargesGUID = the user's GUID).
-ALTER TABLE [Users] ADD COLUMN [GUID] uniqueidentifier;
+-- (SalaryPersonalExtraChargeRowView: PersonalExtraChargesGUID = the user's GUID, the core's Users.GUID).
 CREATE TABLE [SalaryPersonalExtraCharges] ([GUID] uniqueidentifier NOT NULL PRIMARY KEY,
   [PersonalExtraChargesGUID] uniqueidentifier NOT NULL, [DateFrom] datetime, [DateTo] datetime, [ExtraPayValue] decimal(18,4));
 CREATE TABLE [SalaryPersonalExtraChargesRows] ([GUID] uniqueidentifier NOT NULL PRIMARY KEY,

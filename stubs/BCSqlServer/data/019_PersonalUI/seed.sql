@@ -30,9 +30,9 @@ INSERT INTO [Users] ([ID], [LoginName], [Name], [LastName], [UsrTitle], [GUID], 
   [CitizenshipID]) VALUES
   (701, 'petras.p', 'Petras', 'Petraitis', 'Direktorius', '70100000-0000-0000-0000-000000000701', 2, 1, '0007',
    '2019-02-01 00:00:00', NULL, '1980-05-17 00:00:00', '38005170000', 0, 2, '+370 600 11111', 'User', 700, 1, 1, 1),
-  (702, 'ona.o', 'Ona', 'Onaitė', 'Buhalterė', NULL, 1, 2, '0008', '2021-09-01 00:00:00', NULL, '1990-11-02 00:00:00',
+  (702, 'ona.o', 'Ona', 'Onaitė', 'Buhalterė', '70200000-0000-0000-0000-000000000702', 1, 2, '0008', '2021-09-01 00:00:00', NULL, '1990-11-02 00:00:00',
    '', 1, 0, NULL, 'User', 0, 2, 1, NULL),
-  (703, 'jurgis.j', 'Jurgis', 'Jurgaitis', 'Meistras', NULL, 2, NULL, '0003', '2015-01-05 00:00:00', '2022-06-30 00:00:00',
+  (703, 'jurgis.j', 'Jurgis', 'Jurgaitis', 'Meistras', '70300000-0000-0000-0000-000000000703', 2, NULL, '0003', '2015-01-05 00:00:00', '2022-06-30 00:00:00',
    '1975-01-20 00:00:00', '37501200000', 0, 0, NULL, 'User', 0, NULL, NULL, NULL);
 INSERT INTO [PersonalFamily] ([ID], [UserID], [Name], [LastName], [BirthDay], [RelationshipMode], [Comment]) VALUES
   (1, 701, 'Lukas', 'Petraitis', '2010-04-12 00:00:00', 0, NULL);

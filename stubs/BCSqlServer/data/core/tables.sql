@@ -23,9 +23,10 @@ CREATE TABLE [Firms] ([ID] INTEGER PRIMARY KEY, [ParentID] int, [GroupFlag] int 
   [IsMyFirm] bit DEFAULT 0, [Active] int DEFAULT 1, [CreatedByUser] nvarchar(100), [CreationDate] datetime, [UpdatedByUser] nvarchar(100),
   [UpdateDate] datetime, [rowguid] uniqueidentifier);
 
--- Users (object O0001401); LoginName is the SQL log-in (DOMain_GetUserInfo).
+-- Users (object O0001401); LoginName is the SQL log-in (DOMain_GetUserInfo). Every user has a GUID (newid() by default), which
+-- the employee's extra charges (SalaryPersonalExtraCharges) are tied to.
 CREATE TABLE [Users] ([ID] INTEGER PRIMARY KEY, [LoginName] nvarchar(128) COLLATE NOCASE UNIQUE,
-  [Name] nvarchar(50), [LastName] nvarchar(50), [UsrTitle] nvarchar(100));
+  [Name] nvarchar(50), [LastName] nvarchar(50), [UsrTitle] nvarchar(100), [GUID] uniqueidentifier DEFAULT (newid()));
 
 -- Component permissions of users other than SA (bit mask of BCSecurity: 1 select, 2 insert, 4 update, 8 delete, 16.. denies).
 CREATE TABLE [BC_Permissions] ([ID] INTEGER PRIMARY KEY, [UserName] nvarchar(128) NOT NULL COLLATE NOCASE,

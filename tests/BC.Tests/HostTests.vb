@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' BCHost's main window behind the log-in: the side view's layouts, catalogues and tree menus and the desktop's tabs
-''' and menu as the user clicks them (J10, J15, J22, J40, J46, J68, J84, J97), and the log-in's licence refusal.
+''' and menu as the user clicks them (J10, J15, J22, J40, J46, J63, J68, J84, J97), and the log-in's licence refusal.
 ''' </summary>
 Public Class HostTests
     Implements IDisposable
@@ -275,6 +275,32 @@ Public Class HostTests
             Dim Staffs As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
             Dim Added As DataRow = Staffs.GetBCObjectList("", Staffs.GetBCObjectList("").Table.Rows(0)).Table.Select("Preview = 'Rūtaitė Rūta'").Single
             Assert.Equal(0, Staffs.DeleteBCObject(Added, False).ErrCode)
+        End Using
+    End Sub
+
+    ''' <summary>Buhalterija › Papildomos ataskaitos › "Nauja ataskaita", the only tab: once saved, the card stays on the desktop under its new key.</summary>
+    <Fact>
+    Public Sub J63_SavedNewReportAsTheOnlyTabStaysOnTheDesktop()
+        Using Window As BCHost.MainWindow = Desktop()
+            OnDialog = Function(Dlg)
+                           If TypeOf Dlg IsNot BCViews.BCGroupSelect OrElse Find(Of ListView)(Dlg, "BCListView").Items.Count = 0 Then Return False
+                           Find(Of TextBox)(Dlg, "txtSelect").Tag = Find(Of ListView)(Dlg, "BCListView").Items(0).Tag
+                           Find(Of Button)(Dlg, "btnSelect").Enabled = True
+                           Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                           Return True
+                       End Function
+            ClickMenu(Window, Catalogue(Window, "L02020011", "Papildomos ataskaitos").Nodes(0), "Nauja ataskaita")
+            Dim Card As Control = DesktopView(Window)
+            Dim Box As BCBaseViews.BCTextBoxWithLabel = Find(Of BCBaseViews.BCTextBoxWithLabel)(Card, "txtName")
+            Box.TextBox.Focus() : Box.TextBox.Text = "Mano apyvartos"
+            Find(Of Button)(Card, "btnSave").Focus()
+            Find(Of Button)(Card, "btnSave").PerformClick()
+            WaitUntil(Function() Window.DTContainer.Enabled)
+            Dim Report As BCSystem2007.BCObjectUIO = CType(Card, BCViews.BCBaseUC).BCObjectUIO
+            Assert.True(Window.Visible)
+            Assert.Equal({Report.OIDR}, From Page As TabPage In Tabs(Window).TabPages Select Page.Name)
+            Assert.Same(Card, DesktopView(Window))
+            Assert.Equal(0, Report.DeleteBCObject(Report.GetBCObjectList("O0200500").Table.Select("Preview = 'Mano apyvartos'").Single, False).ErrCode)
         End Using
     End Sub
 

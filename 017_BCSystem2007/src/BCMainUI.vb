@@ -1362,7 +1362,11 @@ Public Class BCMainUI
                 AuthorizeResult.ErrDescription = My.Resources.con_Info_SyroLix5NotAuthorized
                 CloseConnection(0)
                 SqlClient.SqlConnection.ClearAllPools()
+                ' As before any log-in: no connection for a data call to reopen, no user's or firm's row.
+                MainConnection = Nothing
                 ConnectionString = String.Empty
+                BCSettings.UserSettings.Row = Nothing
+                BCSettings.ApplicationSettings.MyCompanyInfo = Nothing
             ElseIf AuthorizationType = AuthorizationTypes.SyroLixFull Then
                 Dim BOResult As DalriVan.BOResult = Methods("BC_A_CheckLoadCount", "NONE", True)
                 AuthorizeResult.ErrCode = BOResult.ErrCode

@@ -424,7 +424,11 @@ Module mdlBCMainUI
     Friend Function CheckMainConnection(ByVal con As SqlConnection, Optional ByVal connectionNumber As Int32 = 0) As DalriVan.BOResult
         CheckMainConnection = New DalriVan.BOResult
         Try
-            If con.State <> ConnectionState.Open Then
+            If con Is Nothing Then
+                ' No log-in (or a refused one): GetConnection gives no connection.
+                CheckMainConnection.ErrDescription = My.Resources.con_Info_SqlDisconected
+                CheckMainConnection.ErrCode = 16
+            ElseIf con.State <> ConnectionState.Open Then
                 If Not BCMainUI.GetTransaction(0) Is Nothing Then
                     CheckMainConnection.ErrDescription = My.Resources.con_Info_SqlDisconected
                     CheckMainConnection.ErrCode = 16

@@ -8,7 +8,7 @@ Imports BCSystem2007
 Public Class NetHostingTests
 
     Private Shared Wrapper As NetHosting.WrapperSyroLix2008
-    Private Shared Began, Ended, Refused, RefusedAgain, ImagesAfterBegin As String
+    Private Shared Began, Ended, Refused, RefusedAgain, ImagesAfterBegin, PreviewAfterRefusal As String
     Private Shared VersionAfterRefusal As Integer = -1
     Private Shared LegacyAfterBegin As Boolean
     Private Shared MainUIAfterBegin As BCMainUI
@@ -54,6 +54,7 @@ Public Class NetHostingTests
             Refused = Wrapper.ConnectToSource()
             VersionAfterRefusal = Wrapper.DBCurrentInfo.Version
             RefusedAgain = Wrapper.ConnectToSource()
+            PreviewAfterRefusal = Wrapper.GetObjectPreview("O00003001")
         Finally
             For i As Integer = 0 To CoreState.Length - 1
                 CoreState(i).SetValue(Nothing, Core(i))
@@ -238,6 +239,12 @@ Public Class NetHostingTests
         Assert.Equal(Refused, RefusedAgain)
         ' The log-in ended there: the database version was not read.
         Assert.Equal(0, VersionAfterRefusal)
+    End Sub
+
+    <Fact>
+    Public Sub J4_AfterTheRefusalNoDataCallReachesTheDatabase()
+        ' As before any log-in: the bank's card is not read.
+        Assert.Equal("", PreviewAfterRefusal)
     End Sub
 
     ''' <summary>A service-pack file as the upgrade dialog reads it: a gzipped DataSet with the coded script.</summary>

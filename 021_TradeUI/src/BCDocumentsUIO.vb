@@ -86,9 +86,9 @@ Public Class DocumentOfferUIO
         End If
         Sqltr = sqlTRResult.sqlTransaction
 
-        If BOResult.ErrCode = 0 Then BOResult = PrepareDocumentPayDateForSave()
-
         If BOResult.ErrCode = 0 Then BOResult = PrepareDocumentHeaderForSave()
+
+        If BOResult.ErrCode = 0 Then BOResult = PrepareDocumentPayDateForSave()
 
         If BOResult.ErrCode = 0 And boolWithBROper Then
             BOResult = BROper.Save(Nothing, Sqltr)

@@ -82,8 +82,8 @@ Public Class DocumentPurchaseUIO
         If result.ErrCode <> BCErrorCodes.NoError Then Return result '---
 
         ' Each preparation step runs only if every earlier step succeeded.
-        If (result.ErrCode = BCErrorCodes.NoError) Then result = PrepareDocumentPayDateForSave()
         If (result.ErrCode = BCErrorCodes.NoError) Then result = PrepareDocumentHeaderForSave()
+        If (result.ErrCode = BCErrorCodes.NoError) Then result = PrepareDocumentPayDateForSave()
         If (result.ErrCode = BCErrorCodes.NoError) Then result = PrepareDocumentItemsForSave(sqlTrans)
         '------BR
         If (result.ErrCode = BCErrorCodes.NoError) AndAlso boolWithBROper Then

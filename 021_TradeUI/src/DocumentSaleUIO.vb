@@ -141,14 +141,14 @@ Public Class DocumentSaleUIO
             oRes = CheckPurchasesForSale()
         End If
         'Leidžiamas išsaugojimas antai
-        'Dokumento apmokėjimo data:
-        If oRes.ErrCode = ERR_NO_ERROR Then
-            oRes = PrepareDocumentPayDateForSave()
-        End If
-
         'Dokumento antraštės paruošimas:
         If oRes.ErrCode = ERR_NO_ERROR Then
             oRes = PrepareDocumentHeaderForSave()
+        End If
+
+        'Dokumento apmokėjimo data:
+        If oRes.ErrCode = ERR_NO_ERROR Then
+            oRes = PrepareDocumentPayDateForSave()
         End If
         'Dokumento eilučių paruošimas:
         If oRes.ErrCode = ERR_NO_ERROR Then

@@ -601,10 +601,28 @@ Public Class BCGrid
             Next obj
         End With
     End Sub
+    ''' <summary>
+    ''' Mono's Control.OnEnabledChanged calls the overridable Refresh (.NET's only repaints): the desktop's
+    ''' busy indicator, which disables it while a view's Load runs its fill, built the editors before
+    ''' the view's fill (AddListView, the values it sets) and its own Refresh. Here it only repaints.
+    ''' </summary>
+    Private boolEnabledChanging As Boolean
+    Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
+        boolEnabledChanging = True
+        Try
+            MyBase.OnEnabledChanged(e)
+        Finally
+            boolEnabledChanging = False
+        End Try
+    End Sub
     Public Overrides Sub Refresh()
 
         'Проверка на Null
         If mvarBCObjectUIO Is Nothing Then Exit Sub
+        If boolEnabledChanging Then
+            MyBase.Refresh()
+            Exit Sub
+        End If
 
         Dim boolGroup As Boolean = IsGroup()
 

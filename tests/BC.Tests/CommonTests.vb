@@ -469,6 +469,47 @@ Public Class CommonTests
     End Sub
 
     <Fact>
+    Public Sub J18_GoodCardOnTheDesktopShowsTheStructuredCodeOfANewAndACopiedGood()
+        ' The goods setting "StructuredCode" on, a group coded 64 and its good 64005.
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Settings As BCSystem2007.BCObjectUIO = CType(MainUI.GetObjectUIO("O00018021"), BCSystem2007.BCObjectUIO)
+        Settings.Fields("StructuredCode") = True
+        Assert.Equal(0, Settings.Save(Nothing).ErrCode)
+        Dim Goods As BCSystem2007.BCObjectUIO = MainUI.GetObjectUI("O0000200")
+        Dim Group As BCSystem2007.BCObjectUIO = Goods.GetBCObject("")
+        Group.Fields("GroupFlag") = 1 : Group.Fields("ParentID") = 0 : Group.Fields("Code") = "64" : Group.Fields("Name") = "Sultys"
+        Assert.Equal(0, Group.Save(Nothing).ErrCode)
+        Dim Good As BCSystem2007.BCObjectUIO = Goods.GetBCObject("")
+        Good.Fields("GroupFlag") = 0 : Good.Fields("ParentID") = Group.Fields("ID") : Good.Fields("Code") = "64005" : Good.Fields("Name") = "Obuolių sultys"
+        Good.Fields("MeasureID") = 1 : Good.Fields("CurrencyID") = 1
+        Assert.Equal(0, Good.Save(Nothing).ErrCode)
+        ' "Nauja prekė" on the group, its card on the desktop of the program's window (its busy indicator disables the desktop
+        ' while the card fills); saved, the card's copy button.
+        Dim Host As Object = BCSystem2007.BCMainUI.BCInterface
+        Dim Window As New BCHost.MainWindow(MainUI)
+        Shown.Add(Window)
+        Window.Show()
+        Try
+            Dim Menu As New ContextMenuStrip
+            Goods.GetMenu(New BCViews.BCTreeNode With {.Row = Goods.GetBCObjectList("").Table.Select("Preview = 'Sultys'")(0)}, Menu.Items)
+            Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Nauja prekė").PerformClick()
+            Dim Card As Control = CType(Find(Of TabControl)(Window.DTContainer, "DTtab").SelectedTab, BCViews.BCTabPage).GetBCControl
+            Dim Grid As BCViews.BCGrid = Find(Of BCViews.BCGrid)(Card, "BcGrid")
+            WaitUntil(Function() Window.DTContainer.Enabled AndAlso Grid.GetControl("Code") IsNot Nothing)
+            Dim Codes As New List(Of String) From {Grid.GetControl("Code").Text}
+            Grid.GetControl("Name").Text = "Vyšnių sultys"
+            PressSave(Card)
+            Find(Of Button)(Card, "btnNew").PerformClick()
+            Codes.Add(Grid.GetControl("Code").Text)
+            Assert.Empty(Messages)
+            Assert.Equal({"64006", "64007"}, Codes)
+        Finally
+            Window.GetType.GetProperty("MainUI", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Window, Nothing, Nothing)
+            BCSystem2007.BCMainUI.BCInterface = Host
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J16_FirmCardListsItsDocumentsContractsAndDiscounts()
         LithuanianDesktop()
         Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))

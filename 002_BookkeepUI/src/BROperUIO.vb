@@ -541,12 +541,15 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
 
     ''' <summary>
     ''' All three Save overloads run this first. It copies required addressees into template lines,
-    ''' stamps CorrectionDate, and checks the payment plan.
+    ''' stamps CorrectionDate and the user who saves (as BROperInicialization does for a new one),
+    ''' and checks the payment plan.
     ''' </summary>
     Private Sub PrepareForSave()
         AddRequiredAddresseeFromStore()
 
         Fields.Item("CorrectionDate") = Date.Now.ToString
+        Fields.Item("ChangedByUserName") = BCSettings.UserSettings.Name
+        Fields.Item("ChangedByUserOIDR") = BCSettings.UserSettings.Row.Item("OIDR")
 
         PrepareForSavePaymentPlan()
     End Sub

@@ -164,6 +164,7 @@ Public Class BookkeepTests
         Using Dlg As New BookkeepUI.frmProtocol With {.BCObjectUIO = Saved}
             Open(Dlg)
             Assert.Equal(2, Find(Of ListView)(Dlg, "lvwBRLog").Items.Count)
+            Assert.Equal("sa", Find(Of Label)(Dlg, "lblUpdateUserName").Text)
         End Using
     End Sub
 
@@ -457,8 +458,10 @@ Public Class BookkeepTests
             Assert.Equal({True, True, False}, {Ledger.Contains("K-0001"), Ledger.Contains("P-0001"), Ledger.Contains("B-0001")})
             Assert.Contains("P-0001", Fill("Sąskaitos apyvartos žurnalas", "2026-11-01_2026-11-10", "2410"))
             Assert.Contains("K-0001", Fill("Kasos knyga", "2026-11-01_2026-11-10", "2720"))
-            Assert.Contains("P-0001", Fill("Pardavimų ir apmokėjimų žurnalas", "2026-11-01_2026-11-10", ""))
-            Assert.Contains("T-0001", Fill("Pirkimų ir mokėjimų žurnalas", "2026-11-01_2026-11-30", ""))
+            Dim Sales As String() = Fill("Pardavimų ir apmokėjimų žurnalas", "2026-11-01_2026-11-10", "")
+            Assert.Equal({True, True}, {Sales.Contains("P-0001"), Sales.Contains("300,00")})
+            Dim Purchases As String() = Fill("Pirkimų ir mokėjimų žurnalas", "2026-11-01_2026-11-30", "")
+            Assert.Equal({True, True}, {Purchases.Contains("T-0001"), Purchases.Contains("200,00")})
             Assert.Empty(Messages)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Culture

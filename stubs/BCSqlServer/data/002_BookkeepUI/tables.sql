@@ -78,8 +78,9 @@ CREATE TRIGGER [BROperDebtAdjustmentGroupAccountSettings_Owner] AFTER INSERT ON 
 WHEN NEW.[BROperDebtAdjustmentGroupID] IS NULL
 BEGIN UPDATE [BROperDebtAdjustmentGroupAccountSettings] SET [BROperDebtAdjustmentGroupID] = (SELECT max([ID]) FROM [BROperDebtAdjustmentGroups]) WHERE [ID] = NEW.[ID]; END;
 
--- J41 Journals: the rows of the main journal and of an account's rests and turnover pass through these tables, so that
--- the client gets their sums as decimals (MainJournalUIO and AccountTurnOverLedgerUIO read them with Field(Of Decimal/Byte)).
+-- J41 Journals: the rows of the main journal, of an account's rests and turnover and of the sales and purchases journals
+-- pass through these tables, so that the client gets their sums as decimals (MainJournalUIO and AccountTurnOverLedgerUIO
+-- read them with Field(Of Decimal/Byte); SaleAndPaymentsJournalUIO shows an integer's CDec without decimals).
 CREATE TABLE [GeneralLedgerRows] ([Account] nvarchar(20), [AccName] nvarchar(200), [GroupFlag] tinyint, [CurrCode] nvarchar(3),
   [RestD] decimal(18,2), [RestC] decimal(18,2), [Debit] decimal(18,2), [Credit] decimal(18,2), [SaldoD] decimal(18,2),
   [SaldoC] decimal(18,2));
@@ -89,3 +90,7 @@ CREATE TABLE [AccountTurnoverRows] ([BRID] int, [Number] nvarchar(50), [BROperOI
   [AccountCorresp] nvarchar(20), [SumD] decimal(18,2), [SumCurrD] decimal(18,2), [CurrCodeD] nvarchar(3), [SumC] decimal(18,2),
   [SumCurrC] decimal(18,2), [CurrCodeC] nvarchar(3), [AddrByAcc] ntext, [AddrByAccFOIDR] nvarchar(20), [AddrByCoresp] ntext,
   [AddrByCorespFOIDR] nvarchar(20));
+CREATE TABLE [DebtsJournalRows] ([OIDR] nvarchar(20), [DateD] datetime, [Nr] nvarchar(50), [Comment] nvarchar(500),
+  [ClientOIDR] nvarchar(20), [ClientName] nvarchar(200), [debt] decimal(18,2), [debtCurr] decimal(18,2), [SumA] decimal(18,2),
+  [SumCurr] decimal(18,2), [CurrCode] nvarchar(3), [PaymentDate] datetime, [RelatedOIDR] nvarchar(20), [RelatedDateD] datetime,
+  [RelatedNr] nvarchar(50), [RelatedComment] nvarchar(500));

@@ -3,7 +3,10 @@
 -- line's addressee), dated @DateFrom to @DateTo (yyyyMMdd), with their payments in the period (lines on the other side of
 -- those accounts that refer to the document) as negative SumA with PaymentDate and the payment as the related document;
 -- debt is the document's rest before the period, all in the base currency. @ClientOIDR ('' all); @PaymentMode not applied.
+-- Through [DebtsJournalRows] for the column types (the sums as decimals).
 -- params: @DateFrom, @DateTo, @Accounts, @ClientOIDR, @PaymentMode
+DELETE FROM [DebtsJournalRows];
+INSERT INTO [DebtsJournalRows]
 SELECT 'O0201500' || o.[ID] AS [OIDR], o.[DateD], o.[Number] AS [Nr], o.[Comment], p.[FOIDR] AS [ClientOIDR], p.[ShowString] AS [ClientName],
   CASE WHEN substr(o.[DateD], 1, 10) < [From] THEN br.[SumA] ELSE 0 END AS [debt],
   CASE WHEN substr(o.[DateD], 1, 10) < [From] THEN br.[SumA] ELSE 0 END AS [debtCurr],
@@ -37,3 +40,4 @@ FROM [BR] pb JOIN [BROper] po ON po.[GUID] = pb.[BROperGUID]
 WHERE substr(po.[DateD], 1, 10) <= [To] AND (ifnull(@ClientOIDR, '') = '' OR p.[FOIDR] = @ClientOIDR)
   AND CASE WHEN ifnull(@Accounts, '') = '' THEN pb.[AccountC] IN (SELECT a.[Account] FROM [BRAccountPlan] a
     JOIN [BRAProperties] q ON q.[ID] = a.[BRAPropertyID] WHERE q.[Code] = 'BUYERS') ELSE instr(',' || @Accounts || ',', ',' || pb.[AccountC] || ',') > 0 END;
+SELECT * FROM [DebtsJournalRows];

@@ -225,10 +225,9 @@ Public Class frmBRGroup
             If intArrLen > 0 Then
                 ' The parameters string holds "#"-separated items. Items at even positions are IDs
                 ' matched against the "O0001612" list for a heading, and items at odd positions
-                ' are template IDs. For example, "3#12#5#7" has 4 items, and CInt(2.5) rounds half
-                ' to even, giving 2 sections: templates 12 and 7 under the headings of rows 3 and
-                ' 5.
-                intArrQuestionLen = CInt((intArrLen + 1) / 2)
+                ' are template IDs, one section per pair. For example, "3#12#5#7" has 4 items,
+                ' giving 2 sections: templates 12 and 7 under the headings of rows 3 and 5.
+                intArrQuestionLen = intArrLen \ 2
                 ReDim strQuestions(intArrQuestionLen - 1)
                 ReDim strQuestionsDetailed(intArrQuestionLen - 1)
                 For j = 1 To intArrQuestionLen

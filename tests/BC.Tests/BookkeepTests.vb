@@ -292,6 +292,14 @@ Public Class BookkeepTests
                      Saved.Fields("Serija"), Saved.Fields("DefaultTemplateID").ToString, Saved.Fields("FormOID")})
     End Sub
 
+    ''' <summary>J35: the sales' finance group, opened by a double-click, shows each of its three template kinds with its template.</summary>
+    <Fact>
+    Public Sub J35_GroupWithThreeTemplateKindsOpensWithTheirSections()
+        Dim Sales As DataRow = LoggedIn.GetObjectUI("O0201400").GetBCObjectList("O02014001").Table.Select("Preview = 'Pardavimų operacijos'")(0)
+        Dim View As Control = Open(CType(LoggedIn.PutBCObjectToDesktop(CStr(Sales("OIDR")), True), Control))
+        Assert.Equal({"Prekė", "Prekių pardavimas", "Paslauga", "Prekių pardavimas", "PVM", "Pardavimo PVM"}, From Node As TreeNode In Find(Of TreeView)(View, "trwTemplates").Nodes Select Node.Text)
+    End Sub
+
     <Fact>
     Public Sub J36_SubAccountIsAddedUnderItsAccountAndListed()
         Dim Plan As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0200400")

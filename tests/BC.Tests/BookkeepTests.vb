@@ -164,6 +164,7 @@ Public Class BookkeepTests
         Using Dlg As New BookkeepUI.frmProtocol With {.BCObjectUIO = Saved}
             Open(Dlg)
             Assert.Equal(2, Find(Of ListView)(Dlg, "lvwBRLog").Items.Count)
+            Assert.Equal("sa", Find(Of Label)(Dlg, "lblUpdateUserName").Text)
         End Using
     End Sub
 
@@ -289,6 +290,14 @@ Public Class BookkeepTests
         Dim Saved As BCSystem2007.BCObjectUIO = Groups.GetBCObject("O02014003")
         Assert.Equal({"Kasos operacijos (EUR)", "1", "KAS", "4", "O0201500"}, {Saved.Fields("Name"), Saved.Fields("SerijaIndication").ToString,
                      Saved.Fields("Serija"), Saved.Fields("DefaultTemplateID").ToString, Saved.Fields("FormOID")})
+    End Sub
+
+    ''' <summary>J35: the sales' finance group, opened by a double-click, shows each of its three template kinds with its template.</summary>
+    <Fact>
+    Public Sub J35_GroupWithThreeTemplateKindsOpensWithTheirSections()
+        Dim Sales As DataRow = LoggedIn.GetObjectUI("O0201400").GetBCObjectList("O02014001").Table.Select("Preview = 'Pardavimų operacijos'")(0)
+        Dim View As Control = Open(CType(LoggedIn.PutBCObjectToDesktop(CStr(Sales("OIDR")), True), Control))
+        Assert.Equal({"Prekė", "Prekių pardavimas", "Paslauga", "Prekių pardavimas", "PVM", "Pardavimo PVM"}, From Node As TreeNode In Find(Of TreeView)(View, "trwTemplates").Nodes Select Node.Text)
     End Sub
 
     <Fact>
@@ -457,8 +466,10 @@ Public Class BookkeepTests
             Assert.Equal({True, True, False}, {Ledger.Contains("K-0001"), Ledger.Contains("P-0001"), Ledger.Contains("B-0001")})
             Assert.Contains("P-0001", Fill("Sąskaitos apyvartos žurnalas", "2026-11-01_2026-11-10", "2410"))
             Assert.Contains("K-0001", Fill("Kasos knyga", "2026-11-01_2026-11-10", "2720"))
-            Assert.Contains("P-0001", Fill("Pardavimų ir apmokėjimų žurnalas", "2026-11-01_2026-11-10", ""))
-            Assert.Contains("T-0001", Fill("Pirkimų ir mokėjimų žurnalas", "2026-11-01_2026-11-30", ""))
+            Dim Sales As String() = Fill("Pardavimų ir apmokėjimų žurnalas", "2026-11-01_2026-11-10", "")
+            Assert.Equal({True, True}, {Sales.Contains("P-0001"), Sales.Contains("300,00")})
+            Dim Purchases As String() = Fill("Pirkimų ir mokėjimų žurnalas", "2026-11-01_2026-11-30", "")
+            Assert.Equal({True, True}, {Purchases.Contains("T-0001"), Purchases.Contains("200,00")})
             Assert.Empty(Messages)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Culture

@@ -42,6 +42,8 @@ Public Module Program
         Dim MainUI As BCSystem2007.BCMainUI = BCSystem2007.BCSystem.MainUI
         MainUI.ImageList16 = New ImageList With {.ColorDepth = ColorDepth.Depth32Bit}
         MainUI.ImageList32 = New ImageList With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(32, 32)}
+        BCSystem2007.BCMainUI.IList16 = MainUI.ImageList16
+        BCSystem2007.BCMainUI.IList32 = MainUI.ImageList32
         AddHandler MainUI.AddImageToContainer, AddressOf MainUI_AddImageToContainer
         Return MainUI
     End Function

@@ -151,11 +151,22 @@ Public Class CRMTests
         GetType(ContextMenuStrip).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Menu, {New System.ComponentModel.CancelEventArgs})
         Dim Add As ToolStripMenuItem = CType(Menu.Items(0), ToolStripMenuItem)
         Assert.StartsWith("Skambutis", Add.DropDownItems.Cast(Of ToolStripItem).Single.Text)
+        ' The dialog's priority combo draws its items with the program's shared 16-pixel icons (BCMainUI.IList16).
+        Dim Drawn As Exception = Nothing
         Answers(GetType(CRMUI.ContactTaskView)) = Sub(Dlg)
+                                                     Dim Priority As ComboBox = Find(Of ComboBox)(Dlg, "cmbPriority")
+                                                     Try
+                                                         Using Bmp As New Drawing.Bitmap(100, 20), G As Drawing.Graphics = Drawing.Graphics.FromImage(Bmp)
+                                                             GetType(ComboBox).GetMethod("OnDrawItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Priority, {New DrawItemEventArgs(G, Priority.Font, New Drawing.Rectangle(0, 0, 100, 20), 2, DrawItemState.None)})
+                                                         End Using
+                                                     Catch ex As Reflection.TargetInvocationException
+                                                         Drawn = ex.InnerException
+                                                     End Try
                                                      Find(Of TextBox)(Dlg, "txtDescription").Text = "Išsiųsti sutartį"
                                                      Find(Of Button)(Dlg, "btnSave").PerformClick()
                                                  End Sub
         Add.DropDownItems(0).PerformClick()
+        Assert.Null(Drawn)
         View.FindForm.Dispose()
         ' The contact opened again lists the task with its type and first state, and among its open tasks.
         View = Open(CType(Contacts.PrepareBCObjectForDesktop("O30001001"), Control))

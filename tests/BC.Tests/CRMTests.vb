@@ -236,6 +236,32 @@ Public Class CRMTests
         Find(Of Button)(Centre, "btnTaskRefresh").PerformClick()
         WaitUntil(Function() Tasks.Items.Count > 0 AndAlso TypeOf Tasks.Items(0).Tag Is DataRow)
         Assert.Equal("00000001-P", Tasks.Items(0).SubItems(4).Text)
+        ' Its "Pridėti" offers the projects to start the client's new contact in.
+        Tasks.Items(0).Selected = True
+        GetType(ContextMenuStrip).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tasks.ContextMenuStrip, {New System.ComponentModel.CancelEventArgs})
+        Dim Add As ToolStripMenuItem = Tasks.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Pridėti")
+        Assert.True(Add.Enabled)
+        Assert.Equal({"Pardavimai"}, From i As ToolStripItem In Add.DropDownItems Select i.Text)
+    End Sub
+
+    <Fact>
+    Public Sub J50_ClientCentreStartsAContactForTheClientUnderAPickedProject()
+        Dim Centre As Control = ClientCentre()
+        Dim Actuals As ListView = Find(Of ListView)(Centre, "lvwActuals")
+        FindInCentre(Centre, "UAB ""Klientas""")
+        WaitUntil(Function() Actuals.Items.Count > 3)
+        ' The client's task offers "Nauja užduotis" with the projects; a project's item puts the client's new contact in it on the desktop.
+        Actuals.Items.Cast(Of ListViewItem).First(Function(i) i.Text.StartsWith("00000001-P")).Selected = True
+        GetType(ContextMenuStrip).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Actuals.ContextMenuStrip, {New System.ComponentModel.CancelEventArgs})
+        Dim NewTask As ToolStripMenuItem = Actuals.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Nauja užduotis")
+        Dim Card As CRMUI.ContactView = Open(PutOnDesktop(Sub() NewTask.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "Pardavimai").PerformClick()))
+        Assert.Equal({1, 3}, {CInt(Card.BCObjectUIO.Row("ProjectID")), CInt(Card.BCObjectUIO.Row("FirmID"))})
+        ' The new card's project switch lists the projects with its own checked.
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of Label)(Card, "lblProject"), {EventArgs.Empty})
+        Dim Projects As ContextMenuStrip = CType(GetType(CRMUI.ContactView).GetProperty("mnuProject", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Card), ContextMenuStrip)
+        Assert.True(Projects.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Pardavimai").Checked)
+        Card.FindForm.Dispose()
+        Centre.FindForm.Dispose()
     End Sub
 
     <Fact>

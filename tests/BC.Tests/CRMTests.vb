@@ -246,6 +246,18 @@ Public Class CRMTests
         Assert.Equal(String.Empty, Find(Of TextBox)(Centre, "txtFind").Text)
     End Sub
 
+    ''' <summary>"Pridėti" in a type card's states menu: the state dialog takes a standard state picked in its selector, a name and its order.</summary>
+    Private Shared Sub AddState(ByVal View As Control, ByVal Name As String, ByVal Order As String)
+        Answers(GetType(CRMUI.ContactTaskTypeStateAddView)) = Sub(Dlg)
+                                                                 Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSStandardTaskType"), "Pradėta")
+                                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtName").TextBox.Text = Name
+                                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtOrder").TextBox.Text = Order
+                                                                 Dim Save As Button = Find(Of Button)(Dlg, "btnSave")
+                                                                 If Save.Enabled Then Save.PerformClick() Else Dlg.Close()
+                                                             End Sub
+        Find(Of ListView)(View, "lvwStates").ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Pridėti").PerformClick()
+    End Sub
+
     <Fact>
     Public Sub J51_TaskTypeIsRenamedWithItsStates()
         Dim Types As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000300")
@@ -254,15 +266,7 @@ Public Class CRMTests
         Dim View As CRMUI.ContactTaskTypeView = Open(New CRMUI.ContactTaskTypeView With {.BCObjectUIO = Types.GetBCObject(CStr(Item("OIDR")))})
         Assert.Equal(2, Find(Of ListView)(View, "lvwStates").Items.Count)
         Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Skambutis klientui"
-        ' "Pridėti" in the states' menu: the state dialog takes a standard state picked in its selector, a name and its order.
-        Answers(GetType(CRMUI.ContactTaskTypeStateAddView)) = Sub(Dlg)
-                                                                 Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSStandardTaskType"), "Pradėta")
-                                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtName").TextBox.Text = "Skambinama"
-                                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtOrder").TextBox.Text = "3"
-                                                                 Dim Save As Button = Find(Of Button)(Dlg, "btnSave")
-                                                                 If Save.Enabled Then Save.PerformClick() Else Dlg.Close()
-                                                             End Sub
-        Find(Of ListView)(View, "lvwStates").ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Pridėti").PerformClick()
+        AddState(View, "Skambinama", "3")
         Find(Of Button)(View, "btnSave").PerformClick()
         Assert.Equal("Skambutis klientui", Types.GetBCObjectList("", Project).Table.Rows(0)("Preview"))
         Dim States As DataTable = Types.GetBCObject(CStr(Item("OIDR"))).Ds.Tables("CRMContactStatusTypes")
@@ -326,6 +330,11 @@ Public Class CRMTests
 
     <Fact>
     Public Sub J51_NewTaskTypeIsShownInTheTree()
+        Dim NewProject As Control = NewReference("Projektai")
+        Field(Of TextBox)(NewProject, "Kodas").Text = "-S"
+        Field(Of TextBox)(NewProject, "Pavadinimas").Text = "Servisas"
+        Find(Of Button)(NewProject, "btnSave").PerformClick()
+        NewProject.FindForm.Dispose()
         Dim Window As New BCHost.MainWindow(LoggedIn)
         Try
             Window.Show()
@@ -363,6 +372,17 @@ Public Class CRMTests
             Dim Added As TreeNode = Node("Susitikimas")
             Assert.Same(Project, Added.Parent)
             Assert.Equal(Project.Nodes(0).ImageKey, Added.ImageKey)
+            ' The new project's node offers its first type; saved, then saved again with a state, the project lists it.
+            Dim Servisas As TreeNode = Node("Servisas")
+            Click(Servisas, "Naujas kontakto tipas")
+            View = CType(Find(Of TabControl)(Window.DTContainer, "DTtab").SelectedTab, BCViews.BCTabPage).GetBCControl
+            Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Remontas"
+            Find(Of Button)(View, "btnSave").PerformClick()
+            AddState(View, "Taisoma", "1")
+            Find(Of Button)(View, "btnSave").PerformClick()
+            Click(Servisas, "Atnaujinti")
+            Assert.Same(Servisas, Node("Remontas").Parent)
+            Assert.Equal(1, CInt(CType(Node("Remontas"), BCViews.BCTreeNode).Row("StatusesCount")))
         Finally
             ' The window stops handling the core's events (AddBCObjectToDesktop ...), as when the program ends.
             Window.GetType.GetProperty("MainUI", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Window, Nothing, Nothing)

@@ -175,6 +175,11 @@ Partial Public Class Session
                     w.Done(doneTok, 1, 0, 0)
                 Case "EXEC", "EXECUTE"
                     Return Exec(words.Skip(1).ToList(), args, w, depth)
+                Case "IF"
+                    ' IF <condition> <statement> [ELSE <statement>]: the condition is evaluated as a SELECT, then one statement runs.
+                    Dim at = IfParts(tokens), v = Evaluate(tokens.Skip(at(0) + 1).Take(at(1) - at(0) - 1).ToList(), args)
+                    Dim branch = If(Not TypeOf v Is DBNull AndAlso Convert.ToInt64(v) <> 0, tokens.Skip(at(1)).Take(at(2) - at(1)), tokens.Skip(at(2) + 1))
+                    Return RunStatement(branch.ToList(), args, w, doneTok, depth)
                 Case Else
                     If first = "ALTER" AndAlso words.Count > 2 AndAlso (words(1).ToUpperInvariant() = "LOGIN" OrElse words(1).ToUpperInvariant() = "USER") Then
                         AlterLogin(words)
@@ -509,6 +514,19 @@ Partial Public Class Session
         Next
         result.Add(cur)
         Return result
+    End Function
+
+    ''' <summary>An IF's parts: the index of IF, of its statement's first word and of its ELSE (or the count), outside parentheses and CASE.</summary>
+    Private Shared Function IfParts(tokens As List(Of String)) As Integer()
+        Dim at = {tokens.FindIndex(AddressOf Significant), -1, tokens.Count}, depth = 0
+        For i = at(0) + 1 To tokens.Count - 1
+            Dim u = tokens(i).ToUpperInvariant()
+            If u = "(" OrElse u = "CASE" Then depth += 1
+            If u = ")" OrElse u = "END" Then depth -= 1
+            If depth = 0 AndAlso at(1) < 0 AndAlso {"SELECT", "INSERT", "UPDATE", "DELETE", "WITH"}.Contains(u) Then at(1) = i
+            If depth = 0 AndAlso at(1) >= 0 AndAlso u = "ELSE" Then at(2) = i : Exit For
+        Next
+        Return at
     End Function
 
     Private Shared Function Unbracket(t As String) As String

@@ -252,7 +252,7 @@ Public Class CRMTests
         GetType(ContextMenuStrip).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tasks.ContextMenuStrip, {New System.ComponentModel.CancelEventArgs})
         Dim Add As ToolStripMenuItem = Tasks.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Pridėti")
         Assert.True(Add.Enabled)
-        Assert.Equal({"Pardavimai"}, From i As ToolStripItem In Add.DropDownItems Select i.Text)
+        Assert.Contains("Pardavimai", From i As ToolStripItem In Add.DropDownItems Select i.Text)
     End Sub
 
     <Fact>

@@ -167,6 +167,50 @@ Public Class CRMTests
     End Sub
 
     <Fact>
+    Public Sub J48_J50_TaskWithItsFinalStateDatedIsNoLongerOpen()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3000100").PrepareBCObjectForDesktop("O30001001"), Control))
+        Find(Of TabControl)(View, "tcContact").SelectedTab = Find(Of TabPage)(View, "tbpContactTasks")
+        ' The task dialog dates (or undates) the final state 'Baigtas' and saves.
+        Dim Finish = Sub(Dated As Boolean)
+                         Answers(GetType(CRMUI.ContactTaskView)) = Sub(Dlg)
+                                                                      Find(Of TextBox)(Dlg, "txtDescription").Text = "Pasirašyti sutartį"
+                                                                      Dim States As ListView = Find(Of ListView)(Dlg, "lvwSatuses")
+                                                                      States.SelectedItems.Clear()
+                                                                      States.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Baigtas").Selected = True
+                                                                      GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(States, {EventArgs.Empty})
+                                                                      ' Its date box ticked and a date set (Mono's picker tells no tick), or cleared (the click's MouseUp tells the view).
+                                                                      Dim Picker As DateTimePicker = Find(Of BCViews.BCDate)(Dlg, "dtpStatusDate").DateTimePicker
+                                                                      GetType(Control).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Picker, {EventArgs.Empty})
+                                                                      Picker.Checked = Dated
+                                                                      If Dated Then Picker.Value = Picker.Value.AddMinutes(1)
+                                                                      GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Picker, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                                                                      Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                                  End Sub
+                     End Sub
+        Dim Menu As ContextMenuStrip = Find(Of ListView)(View, "lvwTasks").ContextMenuStrip
+        GetType(ContextMenuStrip).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Menu, {New System.ComponentModel.CancelEventArgs})
+        Finish(True)
+        CType(Menu.Items(0), ToolStripMenuItem).DropDownItems(0).PerformClick()
+        Dim IsOpen As Func(Of Boolean) = Function() (From i As ListViewItem In Find(Of ListView)(View, "lvwActual").Items Where i.SubItems.Count > 1 Select i.SubItems(1).Text).Contains("Pasirašyti sutartį")
+        Assert.False(IsOpen())
+        ' Nor does the client centre count it among the client's open tasks.
+        Dim Centre As Control = ClientCentre()
+        Dim Actuals As ListView = Find(Of ListView)(Centre, "lvwActuals")
+        FindInCentre(Centre, "UAB ""Klientas""")
+        WaitUntil(Function() Actuals.Items.Count > 3)
+        Assert.DoesNotContain(Actuals.Items.Cast(Of ListViewItem), Function(i) i.Text.EndsWith("Aprašymas:Pasirašyti sutartį"))
+        Centre.FindForm.Dispose()
+        ' Undated again from the card's task list, the task is open again.
+        Dim Tasks As ListView = Find(Of ListView)(View, "lvwTasks")
+        Tasks.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "Pasirašyti sutartį").Selected = True
+        Finish(False)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tasks, {EventArgs.Empty})
+        Assert.True(IsOpen())
+        View.FindForm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub J49_ContactIsPrintedAndExportedToItsProjectsWordTemplate()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row

@@ -27,3 +27,13 @@ CREATE TABLE [CRMContactDocuments] ([ID] INTEGER PRIMARY KEY, [ContactID] int NO
 CREATE TRIGGER [CRMContacts_Numbered] AFTER INSERT ON [CRMContacts] WHEN NEW.[Number] IS NULL
 BEGIN UPDATE [CRMContacts] SET [Number] = printf('%08d', (SELECT ifnull(max(CAST([Number] AS INTEGER)), 0) + 1
   FROM [CRMContacts] WHERE [ProjectID] = NEW.[ProjectID] AND [ID] <> NEW.[ID])) WHERE [ID] = NEW.[ID]; END;
+-- A task is completed once its final state (the highest state code, as ContactTaskView orders them) is dated: Completed and
+-- CompleteDate follow that state's date, as a state is dated or undated.
+CREATE TRIGGER [CRMContactTaskStatuses_Added] AFTER INSERT ON [CRMContactTaskStatuses]
+BEGIN UPDATE [CRMContactTasks] SET ([Completed], [CompleteDate]) = (SELECT ts.[Date] IS NOT NULL, ts.[Date] FROM [CRMContactTaskStatuses] ts
+  LEFT JOIN [CRMContactStatusTypes] s ON s.[ID] = ts.[StatusTypeID] WHERE ts.[TaskGUID] = NEW.[TaskGUID] ORDER BY s.[Code] DESC LIMIT 1)
+  WHERE [GUID] = NEW.[TaskGUID]; END;
+CREATE TRIGGER [CRMContactTaskStatuses_Dated] AFTER UPDATE ON [CRMContactTaskStatuses]
+BEGIN UPDATE [CRMContactTasks] SET ([Completed], [CompleteDate]) = (SELECT ts.[Date] IS NOT NULL, ts.[Date] FROM [CRMContactTaskStatuses] ts
+  LEFT JOIN [CRMContactStatusTypes] s ON s.[ID] = ts.[StatusTypeID] WHERE ts.[TaskGUID] = NEW.[TaskGUID] ORDER BY s.[Code] DESC LIMIT 1)
+  WHERE [GUID] = NEW.[TaskGUID]; END;

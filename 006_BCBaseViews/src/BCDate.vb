@@ -36,7 +36,7 @@ Public Class BCDate
     ''' </summary>
     Private boolChange As Boolean = False
     ''' <summary>
-    ''' Checkbox state captured at MouseEnter, so MouseUp can tell that a click cleared it.
+    ''' Checkbox state captured at MouseEnter, so MouseUp can tell that a click changed it.
     ''' </summary>
     Private boolChechBoxValue As Boolean
     Public Sub New()
@@ -83,8 +83,10 @@ Public Class BCDate
     End Sub
 
     Private Sub dtpTo_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dtpDate.MouseUp
-        ' Raises both events when a click cleared a checkbox that was set at MouseEnter.
-        If boolChechBoxValue And (Not dtpDate.Checked) Then
+        ' Raises both events when a click changed the checkbox from its state at MouseEnter (Mono's picker raises no
+        ' ValueChanged for a tick, either way).
+        If boolChechBoxValue <> dtpDate.Checked Then
+            boolChechBoxValue = dtpDate.Checked
             RaiseEvent ValueChanged(sender, e)
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(BindingDateValuePropertyName))
             RaiseEvent BindingDateValueChanged(Me, EventArgs.Empty)

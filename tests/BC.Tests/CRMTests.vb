@@ -190,11 +190,10 @@ Public Class CRMTests
                                                                       States.SelectedItems.Clear()
                                                                       States.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Baigtas").Selected = True
                                                                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(States, {EventArgs.Empty})
-                                                                      ' Its date box ticked and a date set (Mono's picker tells no tick), or cleared (the click's MouseUp tells the view).
+                                                                      ' Its date box ticked, or cleared, by a click (the click's MouseUp tells the view).
                                                                       Dim Picker As DateTimePicker = Find(Of BCViews.BCDate)(Dlg, "dtpStatusDate").DateTimePicker
                                                                       GetType(Control).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Picker, {EventArgs.Empty})
                                                                       Picker.Checked = Dated
-                                                                      If Dated Then Picker.Value = Picker.Value.AddMinutes(1)
                                                                       GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Picker, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
                                                                       Find(Of Button)(Dlg, "btnSave").PerformClick()
                                                                   End Sub

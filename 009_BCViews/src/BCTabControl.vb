@@ -33,6 +33,9 @@ Public Class BCTabControl
     End Function
 
     Public Sub RemoveTabPage(ByVal TabPage As TabPage)
+        ' The focus leaves the page first: Mono hands the focus of a removed page on to the tab control
+        ' while its selected index still points at that page, and fails there (with the last page gone).
+        If TabPage.ContainsFocus Then Me.Select()
         TabPages.Remove(TabPage)
     End Sub
 

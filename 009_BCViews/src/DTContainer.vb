@@ -48,9 +48,6 @@ Public Class DTContainer
             Try
                 BCForm = TabPg.GetBCControl
                 If BCForm.BCObjectUIO.OIDR <> OIDR Then
-                    ' The focus leaves the card's page first: Mono hands the focus of a removed page on to the
-                    ' tab control while its selected index still points at that page, and fails there.
-                    DTtab.Select()
                     RemoveObject(OIDR, True)
                     AddObject(New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = BCForm})
                 Else

@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' BCHost's main window behind the log-in: the side view's layouts, catalogues and tree menus and the desktop's tabs
-''' and menu as the user clicks them (J10, J15, J20, J22, J40, J46, J63, J68, J84, J97), and the log-in's licence refusal.
+''' and menu as the user clicks them (J7, J10, J15, J20, J22, J40, J46, J63, J68, J84, J97), and the log-in's licence refusal.
 ''' </summary>
 Public Class HostTests
     Implements IDisposable
@@ -313,6 +313,22 @@ Public Class HostTests
             Assert.Equal({Report.OIDR}, From Page As TabPage In Tabs(Window).TabPages Select Page.Name)
             Assert.Same(Card, DesktopView(Window))
             Assert.Equal(0, Report.DeleteBCObject(Report.GetBCObjectList("O0200500").Table.Select("Preview = 'Mano apyvartos'").Single, False).ErrCode)
+        End Using
+    End Sub
+
+    ''' <summary>J7/J15: Bendri duomenys › Bankai, a bank card the only tab with the focus in "Gatvė", closed from the tab menu: the desktop is empty, the program stays open.</summary>
+    <Fact>
+    Public Sub J7_J15_ClosingTheOnlyTabWithTheFocusInItsCardLeavesAnEmptyDesktop()
+        Using Window As BCHost.MainWindow = Desktop()
+            DoubleClick(Window, Node(Catalogue(Window, "L00001011", "Bankai"), "AB SEB bankas"))
+            Find(Of BCBaseViews.BCTextBoxWithLabel)(DesktopView(Window), "txtStreet").TextBox.Focus()
+            Dim Pages As TabControl = Tabs(Window)
+            Dim Rect As Rectangle = Pages.GetTabRect(0)
+            Raise(Pages, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, Rect.X + 3, Rect.Y + 3, 0))
+            Part(Of ToolStripMenuItem)(Window.DTContainer, "mnuCloseTab").PerformClick()
+            Application.DoEvents()
+            Assert.False(Window.IsDisposed)
+            Assert.Equal(0, Pages.TabCount)
         End Using
     End Sub
 

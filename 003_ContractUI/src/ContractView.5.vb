@@ -254,9 +254,9 @@ Partial Public Class ContractView
         With lvwContent
             If .Columns.Count = 0 Then
                 .AddColumn("Name", "Pavadinimas", HorizontalAlignment.Left, 250)
-                .AddColumn("CreateDate", "Sukūrimo data", HorizontalAlignment.Left, 120)
+                .AddColumn("CreateDate", "Sukūrimo data", HorizontalAlignment.Left, 120, True, "yyyy.MM.dd HH:mm")
                 .AddColumn("Creator", "Sukūrė", HorizontalAlignment.Left, 150)
-                .AddColumn("UpdateDate", "Redagavimo data", HorizontalAlignment.Left, 120)
+                .AddColumn("UpdateDate", "Redagavimo data", HorizontalAlignment.Left, 120, True, "yyyy.MM.dd HH:mm")
                 .AddColumn("Editor", "Redagavo", HorizontalAlignment.Left, 120)
             End If
         End With

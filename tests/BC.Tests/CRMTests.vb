@@ -517,4 +517,14 @@ Public Class CRMTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J48_ContactCardsTaskListShowsItsDates()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3000100").PrepareBCObjectForDesktop("O30001001"), Control))
+        Find(Of TabControl)(View, "tcContact").SelectedTab = Find(Of TabPage)(View, "tbpContactTasks")
+        ' The task planned for 2026-02-05 10:00, as the client centre shows it.
+        Assert.Equal("2026.02.05 10:00", Find(Of ListView)(View, "lvwTasks").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "Paskambinti dėl pasiūlymo").SubItems(3).Text)
+        View.FindForm.Dispose()
+    End Sub
+
 End Class

@@ -258,4 +258,68 @@ Public Class ContractTests
         Assert.Equal("Pardavimo sutartys", Types.GetBCObject(CStr(Item("OIDR"))).Row("ParentCode"))
     End Sub
 
+    <Fact>
+    Public Sub J45_ContractContentListsItsTextsDates()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        ' A text of the contract (a document made for it), saved with its creation and update dates.
+        Dim Text As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0005000").GetBCObject(String.Empty)
+        With Text.Row
+            .Item("FOID") = "O3010100" : .Item("FOIDR") = "O30101003" : .Item("TYPE") = "DOCWORD" : .Item("Name") = "Kavos tiekimo sutartis"
+        End With
+        Assert.Equal(0, Text.Save().ErrCode)
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101003"), Control))
+        Dim Item As ListViewItem = Find(Of ListView)(View, "lvwContent").Items(0)
+        Assert.Equal({String.Format("{0:yyyy.MM.dd HH:mm}", Text.Row("CreationDate")), String.Format("{0:yyyy.MM.dd HH:mm}", Text.Row("UpdateDate"))},
+                     {Item.SubItems(1).Text, Item.SubItems(3).Text})
+    End Sub
+
+    <Fact>
+    Public Sub J46_J43_NewContractOfANumberedTypeGetsTheTypesNextNumber()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        ' Sutarčių tipai: a new type beside 'Paslaugų sutartis', numbered by its prefix and then its number from 12.
+        Dim Types As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010201")
+        Dim Group As DataRow = Types.GetBCObjectList("").Table.Select("Preview = 'Pardavimo sutartys'")(0)
+        Dim TypeCard As Control = Open(CType(Types.PrepareBCObjectForDesktop(CStr(Types.GetBCObjectList(CStr(Group("OIDR")), Group).Table.Rows(0)("OIDR"))), Control))
+        Find(Of Button)(TypeCard, "btnNew").PerformClick()
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(TypeCard, "txtName").TextBox.Text = "Vidaus paslaugos"
+        Dim Parts As CheckedListBox = Find(Of CheckedListBox)(TypeCard, "CheckedListBox")
+        Parts.SelectedIndex = 3
+        Find(Of Button)(TypeCard, "btnUp").PerformClick()
+        Parts.SetItemChecked(2, True)
+        Parts.SetItemChecked(3, True)
+        Find(Of TextBox)(TypeCard, "txtPrefix").Text = "VP-"
+        Find(Of TextBox)(TypeCard, "txtMinimal").Text = "12"
+        Assert.Equal("VP--12", Find(Of TextBox)(TypeCard, "txtExample").Text)
+        Find(Of Button)(TypeCard, "btnSave").Enabled = True
+        Find(Of Button)(TypeCard, "btnSave").PerformClick()
+        ' Sutartys > 'Nauja sutartis' with that type picked; saved, the card's 'Nauja' numbers the next one.
+        Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
+        Dim View As Control = Open(Desktop(Sub() Contracts.GetMenu(New BCViews.BCTreeNode, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Nauja sutartis").PerformClick()))
+        PickRow = Types.GetBCObjectList(CStr(Group("OIDR")), Group).Table.Select("Preview = 'Vidaus paslaugos'")(0)
+        Find(Of Button)(Find(Of BCViews.txtSelect)(View, "txtSContractType"), "btnSelect").PerformClick()
+        Dim Number As TextBox = Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox
+        Assert.Equal("VP--12", Number.Text)
+        Find(Of Button)(View, "btnSave").Enabled = True
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Assert.Equal("VP--13", Number.Text)
+    End Sub
+
+    <Fact>
+    Public Sub J43_ContractStatusKeepsItsOwnEndDate()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
+        Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101003"), Control))
+        Fill(GetType(ContractUI.ContractStatusView)) = Sub(d)
+                                                           Find(Of BCBaseViews.BCDate)(d, "DateTo").Value = New Date(2028, 11, 30)
+                                                           Find(Of BCBaseViews.BCDate)(d, "DateTo").Checked = True
+                                                       End Sub
+        Click(Find(Of ListView)(View, "lvwStatus"), "mnuStatusAdd")
+        Find(Of Button)(View, "btnSave").Enabled = True
+        Find(Of Button)(View, "btnSave").PerformClick()
+        View.FindForm.Dispose()
+        View = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101003"), Control))
+        Assert.Equal(String.Format("Galioja iki {0:d}", New Date(2028, 11, 30)), Find(Of ListView)(View, "lvwStatus").Items(0).SubItems(2).Text)
+    End Sub
+
 End Class

@@ -11,7 +11,7 @@ CREATE TABLE [Contracts] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [Co
 CREATE TABLE [ContractSides] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [Sign] int, [FOIDR] nvarchar(30),
   [Responsible] nvarchar(100), [ResponsibleOIDR] nvarchar(30));
 CREATE TABLE [ContractStatuses] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [StatusID] int, [Date] datetime,
-  [Comment] nvarchar(500), [UserID] int);
+  [Comment] nvarchar(500), [UserID] int, [DateTo] datetime);
 CREATE TABLE [ContractStatusTypes] ([ID] int, [Name] nvarchar(100));
 CREATE TABLE [ContractExecutionPlans] ([ID] INTEGER PRIMARY KEY, [ContractGUID] uniqueidentifier, [Name] nvarchar(200), [Description] nvarchar(500),
   [PlanDateFrom] datetime, [PlanDateTo] datetime, [FactDateFrom] datetime, [FactDateTo] datetime, [UserID] int);

@@ -1,3 +1,3 @@
--- Stand-in procedure (BCSqlServer): a contract's statuses (a depended source of ContractUIO.Read); DateTo is the contract's end date.
+-- Stand-in procedure (BCSqlServer): a contract's statuses (a depended source of ContractUIO.Read); DateTo is the status's own end date.
 -- params: @OIDR
-SELECT s.*, c.[DateTo] FROM [ContractStatuses] s JOIN [Contracts] c ON c.[GUID] = s.[ContractGUID] WHERE c.[ID] = CAST(substr(@OIDR, 9) AS INTEGER) ORDER BY s.[Date], s.[ID];
+SELECT s.* FROM [ContractStatuses] s JOIN [Contracts] c ON c.[GUID] = s.[ContractGUID] WHERE c.[ID] = CAST(substr(@OIDR, 9) AS INTEGER) ORDER BY s.[Date], s.[ID];

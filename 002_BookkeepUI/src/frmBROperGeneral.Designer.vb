@@ -26,7 +26,7 @@ Partial Class frmBROperGeneral
         Me.txtComment = New BCBaseViews.BCTextBoxWithLabel()
         Me.dtpDate = New BCViews.BCDate()
         Me.txtNumber = New BCBaseViews.BCTextBoxWithLabel()
-        Me.dtpPayDate = New System.Windows.Forms.DateTimePicker()
+        Me.dtpPayDate = New BCBaseViews.BCDateTimePicker()
         Me.lblPayDate = New System.Windows.Forms.Label()
         Me.Panel = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel1 = New System.Windows.Forms.Panel()

@@ -37,7 +37,7 @@ Partial Class BCAutoNumber
         Me.txtExample = New BCBaseViews.BCTextBox(Me.components)
         Me.clbAutoNumber = New BCViews.BCListBoxUPDown
         Me.chbUserPrefInSN = New System.Windows.Forms.CheckBox
-        Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateFrom = New BCBaseViews.BCDateTimePicker
         Me.txtMinimal = New BCBaseViews.BCTextBox(Me.components)
         Me.txtPrefix = New BCBaseViews.BCTextBox(Me.components)
         Me.txtANTemplate = New BCBaseViews.BCTextBox(Me.components)

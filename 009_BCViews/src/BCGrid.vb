@@ -431,7 +431,7 @@ Public Class BCGrid
                     Case Else
                         If Column.DataType Is Type.GetType("System.DateTime") Then
 
-                            DateTimePicker = New DateTimePicker
+                            DateTimePicker = New BCBaseViews.BCDateTimePicker
                             With DateTimePicker
                                 .Location = New Point(intContlolLeft, intTop)
                                 .Name = "DateTimePicker" & intLevel.ToString

@@ -24,8 +24,8 @@ Partial Class frmPersonalEducation
     'Do not modify the following procedure using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker
-        Me.dtpDateTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateFrom = New BCBaseViews.BCDateTimePicker
+        Me.dtpDateTo = New BCBaseViews.BCDateTimePicker
         Me.Label1 = New System.Windows.Forms.Label
         Me.txtInstitution = New System.Windows.Forms.TextBox
         Me.txtSpeciality = New System.Windows.Forms.TextBox

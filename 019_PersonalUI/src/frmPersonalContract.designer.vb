@@ -124,7 +124,7 @@ Partial Class frmPersonalContract
         Me.lvwExtraHolidaysFixed = New BCBaseViews.BCListView
         Me.gbHolidaysRest = New System.Windows.Forms.GroupBox
         Me.Label17 = New System.Windows.Forms.Label
-        Me.dtpDateRest = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateRest = New BCBaseViews.BCDateTimePicker
         Me.txtHolidaysRest = New BCBaseViews.BCTextBox(Me.components)
         Me.mnuBasic1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuAdd1 = New System.Windows.Forms.ToolStripMenuItem("Naujas")

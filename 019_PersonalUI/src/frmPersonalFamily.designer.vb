@@ -27,7 +27,7 @@ Partial Class frmPersonalFamily
         Me.cmbRelationships = New System.Windows.Forms.ComboBox
         Me.txtComment = New System.Windows.Forms.TextBox
         Me.Label5 = New System.Windows.Forms.Label
-        Me.dtpDate = New System.Windows.Forms.DateTimePicker
+        Me.dtpDate = New BCBaseViews.BCDateTimePicker
         Me.Label4 = New System.Windows.Forms.Label
         Me.SuspendLayout()
         '

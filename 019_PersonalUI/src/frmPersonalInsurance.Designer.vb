@@ -23,7 +23,7 @@ Partial Class frmPersonalInsurance
     Me.Label2 = New System.Windows.Forms.Label()
     Me.Label1 = New System.Windows.Forms.Label()
     Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker()
-    Me.dtpDateTo = New System.Windows.Forms.DateTimePicker()
+    Me.dtpDateTo = New BCBaseViews.BCDateTimePicker()
     Me.Label3 = New System.Windows.Forms.Label()
     Me.txtSumInsurance = New BCBaseViews.BCTextBox(Me.components)
     Me.Label4 = New System.Windows.Forms.Label()

@@ -21,7 +21,7 @@ Partial Class frmPersonalInvalidity
     Private Sub InitializeComponent()
         Me.Label5 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
-        Me.dtpDateTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateTo = New BCBaseViews.BCDateTimePicker
         Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker
         Me.txtInvalidity = New BCViews.txtSelect
         Me.SuspendLayout()

@@ -77,7 +77,7 @@ Partial Class frmPersonal
         Me.dtpPrimaryHolidaysRestDate = New System.Windows.Forms.DateTimePicker
         Me.Label34 = New System.Windows.Forms.Label
         Me.txtHolidaysRest = New System.Windows.Forms.TextBox
-        Me.dtpHolidaysRest = New System.Windows.Forms.DateTimePicker
+        Me.dtpHolidaysRest = New BCBaseViews.BCDateTimePicker
         Me.Label33 = New System.Windows.Forms.Label
         Me.lvwWorkYears = New BCBaseViews.BCListView(Me.components)
         Me.mnuHolidays = New System.Windows.Forms.ContextMenuStrip(Me.components)
@@ -154,7 +154,7 @@ Partial Class frmPersonal
         Me.lvwUserAccounts = New BCBaseViews.BCListView(Me.components)
         Me.tpUserData_Military = New System.Windows.Forms.TabPage
         Me.Label31 = New System.Windows.Forms.Label
-        Me.dtpMilitaryDutyDateTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpMilitaryDutyDateTo = New BCBaseViews.BCDateTimePicker
         Me.txtMilitaryRegistration = New System.Windows.Forms.TextBox
         Me.Label29 = New System.Windows.Forms.Label
         Me.txtMilitaryCertificateNumber = New System.Windows.Forms.TextBox
@@ -198,7 +198,7 @@ Partial Class frmPersonal
         Me.mnuSFUserSum_Delete = New System.Windows.Forms.ToolStripMenuItem
         Me.tpSF_SumRest = New System.Windows.Forms.TabPage
         Me.lvwSFSumRest = New BCBaseViews.BCListView(Me.components)
-        Me.dtpSFStartDate = New System.Windows.Forms.DateTimePicker
+        Me.dtpSFStartDate = New BCBaseViews.BCDateTimePicker
         Me.Label40 = New System.Windows.Forms.Label
         Me.Label39 = New System.Windows.Forms.Label
         Me.txtSFMonths = New BCBaseViews.BCTextBox(Me.components)

@@ -21,9 +21,9 @@ Partial Class frmStaffDepartment
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.dtpDateTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateTo = New BCBaseViews.BCDateTimePicker
         Me.Label3 = New System.Windows.Forms.Label
-        Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateFrom = New BCBaseViews.BCDateTimePicker
         Me.lblDateFrom = New System.Windows.Forms.Label
         Me.txtUpperLevelItem = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label

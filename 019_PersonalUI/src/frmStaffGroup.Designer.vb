@@ -24,9 +24,9 @@ Partial Class frmStaffGroup
         Me.Label1 = New System.Windows.Forms.Label
         Me.lblName = New System.Windows.Forms.Label
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.dtpDateTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateTo = New BCBaseViews.BCDateTimePicker
         Me.Label3 = New System.Windows.Forms.Label
-        Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateFrom = New BCBaseViews.BCDateTimePicker
         Me.lblDateFrom = New System.Windows.Forms.Label
         Me.txtName = New BCBaseViews.BCTextBox(Me.components)
         Me.GroupBox1.SuspendLayout()

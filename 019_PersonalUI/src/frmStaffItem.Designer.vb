@@ -27,9 +27,9 @@ Partial Class frmStaffItem
         Me.txtSalary = New BCBaseViews.BCTextBox(Me.components)
         Me.Label2 = New System.Windows.Forms.Label
         Me.txtTitle = New BCViews.txtSelect
-        Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateFrom = New BCBaseViews.BCDateTimePicker
         Me.lblDateFrom = New System.Windows.Forms.Label
-        Me.dtpDateTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateTo = New BCBaseViews.BCDateTimePicker
         Me.Label3 = New System.Windows.Forms.Label
         Me.gbUserData = New System.Windows.Forms.GroupBox
         Me.txtUserDepartment = New System.Windows.Forms.TextBox

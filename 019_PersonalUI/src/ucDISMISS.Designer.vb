@@ -23,7 +23,7 @@ Partial Class ucDISMISS
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateFrom = New BCBaseViews.BCDateTimePicker
         Me.Label1 = New System.Windows.Forms.Label
         Me.btnRefreshDays = New BCViews.BCButton
         Me.txtDays = New BCBaseViews.BCTextBox(Me.components)

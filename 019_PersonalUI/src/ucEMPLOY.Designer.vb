@@ -22,7 +22,7 @@ Partial Class ucEMPLOY
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker()
+        Me.dtpDateFrom = New BCBaseViews.BCDateTimePicker()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '

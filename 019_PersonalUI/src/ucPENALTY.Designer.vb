@@ -28,7 +28,7 @@ Partial Class ucPENALTY
         Me.gbSF = New System.Windows.Forms.GroupBox
         Me.txtSFMonths = New BCBaseViews.BCTextBox(Me.components)
         Me.Label2 = New System.Windows.Forms.Label
-        Me.dtpSFDateFrom = New System.Windows.Forms.DateTimePicker
+        Me.dtpSFDateFrom = New BCBaseViews.BCDateTimePicker
         Me.Label1 = New System.Windows.Forms.Label
         Me.gbSF.SuspendLayout()
         Me.SuspendLayout()

@@ -32,7 +32,7 @@ Partial Class frmAddClient
         Me.rdbArea = New System.Windows.Forms.RadioButton
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.Label6 = New System.Windows.Forms.Label
-        Me.dtpTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpTo = New BCBaseViews.BCDateTimePicker
         Me.Label10 = New System.Windows.Forms.Label
         Me.dtpFrom = New System.Windows.Forms.DateTimePicker
         Me.txtSArea = New BCViews.txtSelect

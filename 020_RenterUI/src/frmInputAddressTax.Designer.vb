@@ -21,7 +21,7 @@ Partial Class frmInputAddressTax
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.Label6 = New System.Windows.Forms.Label
-        Me.dtpTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpTo = New BCBaseViews.BCDateTimePicker
         Me.Label10 = New System.Windows.Forms.Label
         Me.dtpFrom = New System.Windows.Forms.DateTimePicker
         Me.GroupBox1 = New System.Windows.Forms.GroupBox

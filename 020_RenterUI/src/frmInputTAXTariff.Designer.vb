@@ -23,7 +23,7 @@ Partial Class frmInputTAXTariff
         Me.Label1 = New System.Windows.Forms.Label
         Me.dtpFrom = New System.Windows.Forms.DateTimePicker
         Me.Label2 = New System.Windows.Forms.Label
-        Me.dtpTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpTo = New BCBaseViews.BCDateTimePicker
         Me.Label3 = New System.Windows.Forms.Label
         Me.txtTariff = New BCBaseViews.BCTextBox(Me.components)
         Me.txtTariff12 = New BCBaseViews.BCTextBox(Me.components)

@@ -30,7 +30,7 @@ Partial Class frmInputTaxes
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label6 = New System.Windows.Forms.Label
-        Me.dtpTo = New System.Windows.Forms.DateTimePicker
+        Me.dtpTo = New BCBaseViews.BCDateTimePicker
         Me.Label10 = New System.Windows.Forms.Label
         Me.dtpFrom = New System.Windows.Forms.DateTimePicker
         Me.gbResult = New System.Windows.Forms.GroupBox

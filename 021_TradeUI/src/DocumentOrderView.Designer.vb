@@ -61,7 +61,7 @@ Partial Class DocumentOrderView
         Me.lblCaptionSumWithoutDiscount = New System.Windows.Forms.Label
         Me.txtDiscountPercent = New BCBaseViews.BCTextBox(Me.components)
         Me.txtVAT = New BCBaseViews.BCTextBox(Me.components)
-        Me.dtpPayDate = New System.Windows.Forms.DateTimePicker
+        Me.dtpPayDate = New BCBaseViews.BCDateTimePicker
         Me.lblPayTo = New System.Windows.Forms.Label
         Me.btnPrint = New System.Windows.Forms.Button
         Me.lblDebt = New System.Windows.Forms.Label

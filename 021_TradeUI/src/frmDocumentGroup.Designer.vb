@@ -43,7 +43,7 @@ Partial Class frmDocumentGroup
         Me.Label7 = New System.Windows.Forms.Label
         Me.clbAutoNumber = New BCViews.BCListBoxUPDown
         Me.chbUserPrefInSN = New System.Windows.Forms.CheckBox
-        Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker
+        Me.dtpDateFrom = New BCBaseViews.BCDateTimePicker
         Me.txtMinimal = New BCBaseViews.BCTextBox(Me.components)
         Me.txtPrefix = New BCBaseViews.BCTextBox(Me.components)
         Me.txtANTemplate = New BCBaseViews.BCTextBox(Me.components)

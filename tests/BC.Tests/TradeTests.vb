@@ -636,4 +636,26 @@ Public Class TradeTests
         Assert.Equal("PIR-0001 " & Date.Today.AddDays(-10).ToString("d"), CStr(Tags.TableTagsItem("{Prekių lentelė}").tableRowTags.First(Function(t) t.FieldName = "PurchaseDoc").TagValue(CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("Sales").Rows(0))))
     End Sub
 
+    <Fact>
+    Public Sub J98_SaleWhosePayDateIsUntickedByAClickIsSavedWithoutIt()
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        AddLine(View, 3, 2, 50)
+        LinesEdited(View)
+        ' "Apmokėti iki" (ticked on a new sale) dated in two weeks, then unticked by a click in its box.
+        Dim PayDate As DateTimePicker = Find(Of DateTimePicker)(View, "dtpPayDate")
+        PayDate.Value = Date.Today.AddDays(14)
+        Dim Click As New MouseEventArgs(MouseButtons.Left, 1, 8, PayDate.ClientSize.Height \ 2, 0)
+        For Each Name As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(PayDate, {Click})
+        Next
+        Assert.False(PayDate.Checked)
+        PressSave(View)
+        Dim Document As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Assert.True(LoggedIn.GetObjectUI("O1000100").GetBCObject(Document.OIDR, "").Fields.IsNull("PayDate"))
+        Dim Oper As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500").GetBCObject(CType(Document, TradeUI.DocumentsUIO).BROper.OIDR)
+        Assert.DoesNotContain("Apmokėti iki", Oper.Fields("Comment").ToString)
+        Assert.Empty(Oper.Ds.Tables("BROperPaymentPlan").Rows)
+    End Sub
+
 End Class

@@ -156,6 +156,9 @@ Friend Class DocumentReturnSaleView
     End Sub
 
     Public Overrides Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' As the sale and purchase cards: a paid document is not changed (the UIO's Validate), else the card's save.
+        Dim RS As DalriVan.BOResultCommon = BCObjectUIO.Validate
+        If RS.ErrCode = DalriVan.BOResultErrCode.OK Then MyBase.btnSave_Click(sender, e) Else BCMainUI.MessageExclamation(RS.ErrDescription)
     End Sub
 
     Protected Overrides Sub RefreshGoods()

@@ -636,4 +636,35 @@ Public Class TradeTests
         Assert.Equal("PIR-0001 " & Date.Today.AddDays(-10).ToString("d"), CStr(Tags.TableTagsItem("{Prekių lentelė}").tableRowTags.First(Function(t) t.FieldName = "PurchaseDoc").TagValue(CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("Sales").Rows(0))))
     End Sub
 
+    <Fact>
+    Public Sub J98_CustomerReturnTakesALineAndIsSavedWithItsReturnSums()
+        ' A group set to returns of the purchase type makes customers' returns; its line is bought back at the sale price.
+        Dim View As Control = DebtShown(Open(ClickMenu(Groups, Node("Prekyba", "Pirkėjų grąžinimai"), "Naujas dokumentas")))
+        Assert.Equal("DocumentReturnSaleView", View.GetType.Name)
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        DebtShown(View)
+        AddLine(View, 2, 2, 6)("PriceSale") = 10
+        LinesEdited(View)
+        Assert.Equal("20.00", Find(Of ListView)(View, "lvwGoods").Items(0).SubItems(6).Text)
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
+        Assert.Equal("DocumentReturnSaleUIO", Saved.GetType.Name)
+        Assert.Equal({"2 10 20 20 4.2"}, From Line As DataRow In Saved.Ds.Tables("Purchases").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture,
+                     "{0:0.##} {1:0.##} {2:0.##} {3:0.##} {4:0.##}", Line("AmountMeasure"), Line("PriceSale"), Line("SumaReturn"), Line("SumAReturnBaseCurrency"), Line("VAT")))
+    End Sub
+
+    <Fact>
+    Public Sub J98_ReturnToTheSupplierIsSavedAndReadBack()
+        ' A group set to returns of the sale type makes returns to suppliers: goods go back out of the purchase they came with.
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Grąžinimai tiekėjams"), "Naujas dokumentas"))
+        Assert.Equal("DocumentReturnPurchaseView", View.GetType.Name)
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        AddLine(View, 2, 1, 6)
+        LinesEdited(View)
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
+        Assert.Equal("DocumentReturnPurchaseUIO", Saved.GetType.Name)
+        Assert.Equal({"1 1 6"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format("{0:0} {1} {2:0}", Line("Amount"), Line("PurchaseID"), Line("SumA")))
+    End Sub
+
 End Class

@@ -22,6 +22,12 @@ INSERT INTO [DocumentGroups] ([ID], [ParentID], [GroupFlag], [OType], [Name], [D
   (3, 1, 0, 'Group', 'Pardavimai', 3, 1, 21, 1, 'Prefix_AutoNumber', 'PR', '0000', 1, 'BND', 1),
   (4, 1, 0, 'Group', 'Užsakymai', 2, 1, 21, 1, 'Prefix_AutoNumber', 'U', '0000', 0, '', 1),
   (5, 1, 0, 'Group', 'Pasiūlymai', 1, 1, 21, 1, 'Prefix_AutoNumber', 'PAS', '0000', 0, '', 1);
+-- J98 groups set to returns (RestoringSign -1): of the purchase type, customers' returns (R_SALE); of the sale type,
+-- returns to suppliers (R_PURCHASE).
+INSERT INTO [DocumentGroups] ([ID], [ParentID], [GroupFlag], [OType], [Name], [DocumentTypeID], [VATIndication], [VATFactor],
+  [RestoringSign], [ANMask], [ANPrefix], [ANTemplate], [SerijaIndication], [Serija], [LocationID]) VALUES
+  (6, 1, 0, 'Group', 'Pirkėjų grąžinimai', 4, 1, 21, -1, 'Prefix_AutoNumber', 'GRP', '0000', 0, '', 1),
+  (7, 1, 0, 'Group', 'Grąžinimai tiekėjams', 3, 1, 21, -1, 'Prefix_AutoNumber', 'GRT', '0000', 0, '', 1);
 -- J98 the sales' finance group: a finance group of trade documents (form O1000100) under BookkeepUI's "Įmonės operacijos",
 -- whose parameters give a template (in "Kasos šablonai") to each kind (goods and services on the buyers' debt, VAT payable), and the sale group's
 -- pick of it (a sale there gets its BR operation and payment plan).

@@ -33,8 +33,9 @@ CREATE TABLE [DocumentProperties] ([ID] INTEGER PRIMARY KEY, [DocumentPropertyTy
 CREATE TABLE [DocumentGroupProperties] ([ID] INTEGER PRIMARY KEY, [DocumentGroupID] int NOT NULL, [DocumentPropertyID] int NOT NULL);
 
 -- J97/J98 Trade documents (O1000100): the header, its goods lines (Purchases for orders, purchases and returns of sales;
--- Sales for offers, sales and returns of purchases; a sale line names the purchase it takes stock from), the S/N items of
--- sale lines and the document's property values.
+-- Sales for offers, sales and returns of purchases; a sale line names the purchase it takes stock from; a Purchases line's
+-- PriceSale is the goods dialog's sale price, the price a return of a sale pays back), the S/N items of sale lines and the
+-- document's property values.
 CREATE TABLE [Documents] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [DocumentGroupID] int, [OType] nvarchar(20),
   [DocumentTypeCode] nvarchar(20), [Date] datetime, [PayDate] datetime, [ManagerID] int, [AddresseeOIDR] nvarchar(20),
   [CurrencyID] int, [CurrencyRate] decimal(18,9) DEFAULT 0, [CurrencyRateEUR] decimal(18,9) DEFAULT 0,
@@ -45,7 +46,7 @@ CREATE TABLE [Purchases] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [Do
   [MeasureID] int, [MeasureCode] nvarchar(20), [Amount] decimal(18,6) DEFAULT 0, [AmountMeasure] decimal(18,6) DEFAULT 0,
   [AmountFlag] int DEFAULT 0, [Price] decimal(18,6) DEFAULT 0, [DiscountFactor] decimal(9,4) DEFAULT 0, [VATFactor] decimal(5,2),
   [VATFlag] bit, [SumA] decimal(18,4), [CurrencyRate] decimal(18,9), [LocationID] int, [Comment] nvarchar(500),
-  [TargetID] int, [UsedAmountMeasure] decimal(18,6), [SourceID] int);
+  [TargetID] int, [UsedAmountMeasure] decimal(18,6), [SourceID] int, [PriceSale] decimal(18,6), [PriceSaleWithVAT] bit);
 CREATE TABLE [Sales] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [DocumentGUID] uniqueidentifier, [GoodID] int,
   [MeasureID] int, [MeasureCode] nvarchar(20), [Amount] decimal(18,6) DEFAULT 0, [AmountMeasure] decimal(18,6) DEFAULT 0,
   [AmountFlag] int DEFAULT 0, [Price] decimal(18,6) DEFAULT 0, [DiscountFactor] decimal(9,4) DEFAULT 0, [VATFactor] decimal(5,2),

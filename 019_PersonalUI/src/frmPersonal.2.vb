@@ -89,7 +89,10 @@ Partial Public Class frmPersonal
         If boolNew Then
             CreateTabPageReferences()
 
-            For Each tp As TabPage In tcCard.TabPages
+            ' tpUserData is selected first and the pages are removed over a copy: Mono shows no page in place of a
+            ' removed selected one, and it enumerates the live page list, so a removal skips the page after it.
+            tcCard.SelectedTab = tpUserData
+            For Each tp As TabPage In tcCard.TabPages.Cast(Of TabPage).ToArray
                 If tp IsNot tpUserData Then tcCard.TabPages.Remove(tp)
             Next
         Else

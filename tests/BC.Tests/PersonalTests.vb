@@ -375,4 +375,50 @@ Public Class PersonalTests
         Assert.Equal(547, Types.DeleteBCObject(Types.GetBCObjectList("").Table.Rows(0), False).ErrCode)
     End Sub
 
+    <Fact>
+    Public Sub J68_J71_NewEmployeeOnceSavedShowsAllItsTabs()
+        Dim Card As PersonalUI.frmPersonal = CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100"), PersonalUI.frmPersonal)
+        Card.BCObjectUIO.Fields("OType") = "User"
+        Card.BCObjectUIO.Fields("DepartmentID") = 1
+        Open(Card)
+        Find(Of TextBox)(Card, "txtUserName").Text = "Jonas"
+        Find(Of TextBox)(Card, "txtUserLastName").Text = "Jonaitis"
+        Find(Of Button)(Card, "btnSaveUserData").PerformClick()
+        Application.DoEvents()
+        Assert.Equal(7, Find(Of TabControl)(Card, "tcCard").TabPages.Count)
+        Assert.Equal(0, Card.BCObjectUIO.DeleteBCObject(False).ErrCode)
+    End Sub
+
+    <Fact>
+    Public Sub J71_InsuranceIsAddedWithItsSalaryCodeAndSum()
+        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100702")
+        Using Dlg As PersonalUI.frmPersonalInsurance = Open(New PersonalUI.frmPersonalInsurance With {.BCObjectUIO = Employee})
+            Find(Of ComboBox)(Dlg, "cmbSalaryCodes").SelectedItem = "51 Valstybinis socialinis draudimas"
+            Find(Of Control)(Dlg, "txtSumInsurance").Text = "150"
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        Dim Saved As DataRow = LoggedIn.Properties("DO0100100_GetInsurance", "'O0100100702'").Row
+        Assert.Equal(150D, CDec(Saved("SumInsurance")))
+        Assert.Equal("51", LoggedIn.GetObjectUIO("O0400400" & CStr(Saved("SalaryCodeID"))).Fields("Code"))
+    End Sub
+
+    <Fact>
+    Public Sub J71_IllnessIsSavedWithItsType()
+        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100702")
+        Dim Liga As DataRow = LoggedIn.GetObjectUI("O0001626").GetBCObjectList("O0001626").Table.Select("Preview = 'Liga'")(0)
+        Using Dlg As PersonalUI.frmPersonalIllness = Open(New PersonalUI.frmPersonalIllness With {.BCObjectUIO = Employee})
+            AnswerNext(Of BCViews.BCSelect)(Sub(Picker)
+                                                Find(Of TextBox)(Picker, "txtSelect").Tag = Liga
+                                                Find(Of Button)(Picker, "btnSelect").PerformClick()
+                                            End Sub)
+            Find(Of Button)(Find(Of BCViews.txtSelect)(Dlg, "txtIllnessTypes"), "btnSelect").PerformClick()
+            Find(Of Control)(Dlg, "txtNumber").Text = "1234567"
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        Dim Saved As DataRow = LoggedIn.Properties("DO0100100_GetIllness", "'O0100100702'").Table.Select("Number = '1234567'")(0)
+        Assert.Equal("Liga", Saved("Name"))
+    End Sub
+
 End Class

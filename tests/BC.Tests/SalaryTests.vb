@@ -61,7 +61,7 @@ Public Class SalaryTests
     Public Sub SalaryCodesShowTheirKindAndCardsReadTheEmployee()
         Dim Codes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0400400")
         Dim List As DataTable = Codes.GetBCObjectList("").Table
-        Assert.Equal({"SalaryCodeIncome", "SalaryCodeTax", "SalaryCodePayment"}, From Row As DataRow In List.Rows Select Codes.GetIconKey(Row).Icon)
+        Assert.Equal({"SalaryCodeIncome", "SalaryCodeTax", "SalaryCodeTax", "SalaryCodePayment"}, From Row As DataRow In List.Rows Select Codes.GetIconKey(Row).Icon)
         Assert.True(CType(Codes, DalriVan.IAsyncGetObjectListParameters).GetBCObjectListParemeters("", List.Rows(0)).IsNotBrowsable)
         Assert.Equal("01 Darbo užmokestis", Codes.GetBCObject("O04004001").Preview)
         Assert.Equal("Algirdas Algaitis", LoggedIn.GetObjectUI("O0400300").GetBCObject("O0400300401").Preview)

@@ -2,8 +2,9 @@
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
   ('O0400100', 'Darbo užmokesčio objektai', 'Users'), ('O0400300', 'Algos kortelės', 'Users'),
   ('O0400400', 'Algos straipsniai', 'SalaryCodes');
-INSERT INTO [SalaryCodes] ([ID], [GroupFlag], [OType], [Code], [Name]) VALUES
-  (1, 0, '0', '01', 'Darbo užmokestis'), (2, 0, '1', '50', 'Gyventojų pajamų mokestis'), (3, 0, '2', '90', 'Išmoka į banką');
+INSERT INTO [SalaryCodes] ([ID], [GroupFlag], [OType], [Code], [Name], [RuleCode]) VALUES
+  (1, 0, '0', '01', 'Darbo užmokestis', 'Salary'), (2, 0, '1', '50', 'Gyventojų pajamų mokestis', 'PajamMok'),
+  (3, 0, '2', '90', 'Išmoka į banką', NULL), (4, 0, '1', '51', 'Valstybinis socialinis draudimas', 'Sodra');
 INSERT INTO [Users] ([ID], [LoginName], [Name], [LastName], [UsrTitle], [GUID]) VALUES
   (401, 'algirdas', 'Algirdas', 'Algaitis', 'Buhalteris', '40100000-0000-0000-0000-000000000401'),
   (402, 'birute', 'Birutė', 'Birutaitė', 'Kasininkė', '40200000-0000-0000-0000-000000000402');

@@ -6,6 +6,7 @@ CREATE TABLE [SalaryPersonalExtraCharges] ([GUID] uniqueidentifier NOT NULL PRIM
 CREATE TABLE [SalaryPersonalExtraChargesRows] ([GUID] uniqueidentifier NOT NULL PRIMARY KEY,
   [PersonalExtraChargesGUID] uniqueidentifier NOT NULL REFERENCES [SalaryPersonalExtraCharges] ([GUID]) ON DELETE CASCADE,
   [DateFrom] datetime, [DateTo] datetime, [ExtraPayValue] decimal(18,4));
--- Salary codes (O0400400); OType: 0 income, 1 tax, 2 payment (the icon SalaryCodeUIO shows).
+-- Salary codes (O0400400); OType: 0 income, 1 tax, 2 payment (the icon SalaryCodeUIO shows); RuleCode: the rule the code is
+-- calculated by (SalaryUI's conPROC_*: Salary, Sodra, PajamMok ...).
 CREATE TABLE [SalaryCodes] ([ID] INTEGER PRIMARY KEY, [GroupFlag] bit DEFAULT 0, [OType] nvarchar(10), [Code] nvarchar(20),
-  [Name] nvarchar(200));
+  [Name] nvarchar(200), [RuleCode] nvarchar(10));

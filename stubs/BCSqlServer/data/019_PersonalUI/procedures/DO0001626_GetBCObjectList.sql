@@ -1,6 +1,6 @@
 -- Stand-in procedure (BCSqlServer): the illness type reference tree (O0001626): the children of a group, or the top level.
 -- params: @OIDR, @Find
-SELECT r.[ID], 'O0001626' || r.[ID] AS [OIDR], r.[Name] AS [Preview], r.[GroupFlag], r.[ParentID], r.[OType], r.[Code], r.[Name]
+SELECT r.[ID], 'O0001626' || r.[ID] AS [OIDR], r.[Name] AS [Preview], r.[GroupFlag], r.[ParentID], r.[OType], r.[Code], r.[Name], r.[EmployerPayIndication]
 FROM [PersonalIllnessTypes] r
 WHERE CASE WHEN length(@OIDR) > 8 THEN r.[ParentID] = CAST(substr(@OIDR, 9) AS INTEGER) ELSE ifnull(r.[ParentID], 0) = 0 END
 ORDER BY r.[GroupFlag] DESC, r.[Name];

@@ -98,14 +98,17 @@ Public Class PersonalView
             End If
         End If
 
-        ' For O0001402, accounts and documents are always added, whatever the update right.
+        ' For O0001402, accounts, addresses and documents are always added, whatever the update right.
         If BCObjectUIO.OID = "O0001402" Then
             Dim lvwTemp As BCBaseViews.BCListView = Me.BCGrid.AddListView(KEY_ACC, My.Resources.con_User_ACCOUNTS)
 
             lvwTemp.ContextMenuStrip = Me.mnuCommon
+            lvwTemp = Me.BCGrid.AddListView(KEY_USER_ADDRESSES, My.Resources.con_TEXT_Address)
+            lvwTemp.ContextMenuStrip = Me.mnuCommon
             lvwTemp = Nothing
 
             Me.FillAccounts()
+            Me.FillAddresses()
             Me.FillDocuments()
         End If
 

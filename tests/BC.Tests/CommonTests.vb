@@ -713,4 +713,56 @@ Public Class CommonTests
         Assert.Single(MainUI.GetObjectUI("O0000200").GetBCObjectList(String.Empty).Table.Select("Preview = 'Prekės'"))
     End Sub
 
+    ''' <summary>A list's menu as a right-click opens it (its SourceControl the list, set as Mono's right-click sets it).</summary>
+    Private Shared Function MenuOf(ByVal Lvw As ListView) As ContextMenuStrip
+        GetType(ContextMenuStrip).GetMethod("SetSourceControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Lvw.ContextMenuStrip, {Lvw})
+        Lvw.ContextMenuStrip.Show(Lvw, 5, 5)
+        Lvw.ContextMenuStrip.Close()
+        Return Lvw.ContextMenuStrip
+    End Function
+
+    <Fact>
+    Public Sub J23_PersonCardListsItsAddressesAndAddsOneThroughPrideti()
+        Dim View As Control = Open(Ready.GetObjectUI("O0001402").PrepareBCObjectForDesktop("O00014022"))
+        Dim Addresses As ListView = List(View, "UserAddresses")
+        Assert.Equal({"Gyvenamoji", "Pilies g."}, {Addresses.Items(0).Text, Addresses.Items(0).SubItems(3).Text})
+        ' "Pridėti": the address dialog, its type picked in the selector's tree, the street typed, saved.
+        Answers(GetType(BCCommonUI.PersonalAddressView)) =
+            Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                         Dim Grid As BCViews.BCGrid = Find(Of BCViews.BCGrid)(Dlg, "BcGrid")
+                                         Answers(GetType(BCViews.BCSelect)) = Sub(Sel)
+                                                                                  Dim Tree As TreeView = Find(Of TreeView)(Sel, "trvMain")
+                                                                                  Dim Node = Function() Tree.Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(n.Nodes.Cast(Of TreeNode))).FirstOrDefault(Function(n) n.Text = "Korespondencijos")
+                                                                                  WaitUntil(Function() Node() IsNot Nothing)
+                                                                                  Tree.SelectedNode = Node()
+                                                                                  Find(Of Button)(Sel, "btnSelect").PerformClick()
+                                                                              End Sub
+                                         Find(Of Button)(Grid.Controls.OfType(Of BCViews.txtSelect).First(Function(t) t.ColumnName = "AddressTypeID"), "btnSelect").PerformClick()
+                                         Grid.GetControl("Street").Text = "Gedimino pr."
+                                         Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                     End Sub)
+        MenuOf(Addresses).Items("mnuItemAdd").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Contains({"Korespondencijos", "Gedimino pr."}, From i As ListViewItem In List(View, "UserAddresses").Items Select {i.Text, i.SubItems(3).Text})
+    End Sub
+
+    <Fact>
+    Public Sub J18_HistoryOfASaleRowListsItsPurchaseAndTheSale()
+        LithuanianDesktop()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
+        Dim Traffic As ListView = List(View, "Traffic")
+        DoubleClick(Traffic, Traffic.Items(0))
+        Traffic.SelectedItems.Clear()
+        Traffic.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems("Number").Text = "PR-0001").Selected = True
+        ' "Prekės istorija" on the sale row.
+        Dim Rows As String()() = Nothing
+        Answers(GetType(BCCommonUI.frmHistory)) = Sub(Dlg)
+                                                      Rows = (From i As ListViewItem In Find(Of ListView)(Dlg, "lvwHistory").Items Select {i.SubItems(1).Text, i.SubItems(3).Text, i.SubItems(4).Text}).ToArray
+                                                      Dlg.Close()
+                                                  End Sub
+        MenuOf(Traffic).Items("mnuTrafficHistory").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Equal({({"PIR-0001", "UAB ""Klientas""", "10"}), ({"PR-0001", "UAB ""Klientas""", "2"})}, Rows)
+    End Sub
+
 End Class

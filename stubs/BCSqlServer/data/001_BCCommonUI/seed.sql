@@ -101,17 +101,25 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0001638', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100);
 
 -- J23 persons: a group with a person, an address and an account (the staff rows are 019_PersonalUI's and 008_SalaryUI's).
-INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001402', 'Asmenys', 'Persons'), ('O0002600', 'Adresai', 'UserAddresses');
+INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001402', 'Asmenys', 'Persons'), ('O0002600', 'Adresai', 'UserAddresses'),
+  ('O0001622', 'Adresų tipai', 'FirmAddressTypes');
 INSERT INTO [Persons] ([ID], [ParentID], [GroupFlag], [Name], [LastName]) VALUES (1, 0, 1, 'Klientai', ''),
   (2, 1, 0, 'Jonas', 'Petrauskas');
-INSERT INTO [UserAddresses] ([User02ID], [AddressType], [Region], [PostCode], [Street], [Building], [FlagMain]) VALUES
-  (2, 'Gyvenamoji', 'Vilnius', 'LT-01100', 'Pilies g.', '5', 1);
+INSERT INTO [FirmAddressTypes] ([ID], [Code], [Name]) VALUES (1, 'G', 'Gyvenamoji'), (2, 'K', 'Korespondencijos');
+INSERT INTO [UserAddresses] ([User02ID], [AddressTypeID], [Region], [PostCode], [Street], [Building], [FlagMain]) VALUES
+  (2, 1, 'Vilnius', 'LT-01100', 'Pilies g.', '5', 1);
 INSERT INTO [Accounts] ([FOIDR], [BankID], [AccountNumber], [MainAccountFlag]) VALUES ('O00014022', 1, 'LT120000000000000099', 1);
 INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [Length]) VALUES
   ('O0001401', 'Name', 'Vardas', 1, 1, 1, 0, 50), ('O0001401', 'LastName', 'Pavardė', 1, 2, 1, 0, 50),
   ('O0001401', 'UsrTitle', 'Pareigos', 1, 3, 1, 0, 100),
   ('O0001402', 'Name', 'Vardas', 1, 1, 1, 0, 50), ('O0001402', 'LastName', 'Pavardė', 1, 2, 1, 0, 50),
   ('O0001402', 'PersCode', 'Asmens kodas', 1, 3, 1, 0, 20);
+INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [RelatedOID], [Length]) VALUES
+  ('O0002600', 'AddressTypeID', 'Tipas', 1, 1, 1, 0, 'O0001622', 0), ('O0002600', 'Region', 'Gyvenvietė', 1, 2, 1, 0, NULL, 100),
+  ('O0002600', 'PostCode', 'Indeksas', 1, 3, 1, 0, NULL, 20), ('O0002600', 'Street', 'Gatvė', 1, 4, 1, 0, NULL, 200),
+  ('O0002600', 'Building', 'Namo num.', 1, 5, 1, 0, NULL, 20), ('O0002600', 'Room', 'Patalpos num.', 1, 6, 1, 0, NULL, 20),
+  ('O0002600', 'Phone', 'Telefonas', 1, 7, 1, 0, NULL, 50), ('O0002600', 'Fax', 'Faksas', 1, 8, 1, 0, NULL, 50),
+  ('O0002600', 'EMail', 'El. paštas', 1, 9, 1, 0, NULL, 100), ('O0002600', 'FlagMain', 'Pagrindinis', 1, 10, 1, 0, NULL, 0);
 
 -- J24 a role with one user; the components of BCCommonUI's catalogues and the permissions its views ask for; a folder is the
 -- layout's own component (its SCName, which BCSideView checks).

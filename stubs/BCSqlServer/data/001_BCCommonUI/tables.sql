@@ -59,6 +59,9 @@ CREATE TABLE [GoodPackCategories] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFA
   [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
 CREATE TABLE [GoodPackTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
+-- Address types (O0001622), which a person's address takes (UserAddresses.AddressTypeID, PersonalAddressView).
+CREATE TABLE [FirmAddressTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
+  [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
 
 -- J17 Currencies (O0002200, core table Currencies): the card's fields and words for sums; day rates (table DayRate, saved
 -- by CurrencyView / CurrencyRateView): Rate in LTL times, currencyRate per base currency.
@@ -126,7 +129,7 @@ CREATE TABLE [Persons] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [Gro
   [Name] nvarchar(50) COLLATE NOCASE, [LastName] nvarchar(50) COLLATE NOCASE, [PersCode] nvarchar(20), [Active] int DEFAULT 1,
   [PermanentResidenceIndetification] int DEFAULT 1, [Phone] nvarchar(50), [EMail] nvarchar(100), [CreatedByUser] nvarchar(100),
   [CreationDate] datetime, [UpdatedByUser] nvarchar(100), [UpdateDate] datetime);
-CREATE TABLE [UserAddresses] ([ID] INTEGER PRIMARY KEY, [User02ID] int NOT NULL, [AddressType] nvarchar(50), [Region] nvarchar(100),
+CREATE TABLE [UserAddresses] ([ID] INTEGER PRIMARY KEY, [User02ID] int NOT NULL, [AddressTypeID] int, [Region] nvarchar(100),
   [PostCode] nvarchar(20), [Street] nvarchar(200), [Building] nvarchar(20), [Room] nvarchar(20), [Phone] nvarchar(50),
   [Fax] nvarchar(50), [EMail] nvarchar(100), [FlagMain] bit DEFAULT 0);
 ALTER TABLE [Accounts] ADD COLUMN [CardType] nvarchar(50);

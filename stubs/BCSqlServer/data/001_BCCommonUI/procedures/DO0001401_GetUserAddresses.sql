@@ -1,3 +1,4 @@
--- Stand-in procedure (BCSqlServer): the addresses of one of the staff (PersonalView list; OIDR of O0002600).
+-- Stand-in procedure (BCSqlServer): the addresses of one of the staff (PersonalView list; OIDR of O0002600, AddressType the type's name).
 -- params: @OIDR
-SELECT a.*, 'O0002600' || a.[ID] AS [OIDR] FROM [UserAddresses] a WHERE 'O0001401' || a.[User02ID] = @OIDR ORDER BY a.[ID];
+SELECT a.*, 'O0002600' || a.[ID] AS [OIDR], t.[Name] AS [AddressType] FROM [UserAddresses] a
+  LEFT JOIN [FirmAddressTypes] t ON t.[ID] = a.[AddressTypeID] WHERE 'O0001401' || a.[User02ID] = @OIDR ORDER BY a.[ID];

@@ -159,7 +159,7 @@ Partial Public Class DocumentsUIO
                     Dim strComment As String = String.Format("{0} ", Trim(.Item("Info").ToString))
                     ' From here on the returned object is the group-properties result, so on
                     ' success the caller gets that result, not the empty one above.
-                    PrepareDocumentHeaderForSave = DocumentGroup.Properties("GetGroupProperties")
+                    PrepareDocumentHeaderForSave = DocumentGroup.Properties("GetGroupProperties", DocumentGroup.OIDR)
                     If PrepareDocumentHeaderForSave.ErrCode <> 0 Then Return PrepareDocumentHeaderForSave
                     Dim FilteredView As DataView = New DataView(PrepareDocumentHeaderForSave.Table)
                     FilteredView.RowFilter = " DocumentPropertyTypeCode = 'INFO' "
@@ -172,7 +172,7 @@ Partial Public Class DocumentsUIO
                             linDokProperID = dvViewGroupINFOItems.Item(nK).Item("DocumentPropertyID")
                             dvViewDocumentINFOItems.RowFilter = String.Format(" DocumentPropertyID = '{0}'", linDokProperID)
                             If dvViewDocumentINFOItems.Count > 0 Then
-                                strComment += String.Format("{0} ", Trim(dvViewGroupINFOItems.Item(0).Item("Info").ToString))
+                                strComment += String.Format("{0} ", Trim(dvViewGroupINFOItems.Item(nK).Item("Info").ToString))
                             End If
                         End If
                     Next nK

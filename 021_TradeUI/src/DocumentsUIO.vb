@@ -457,8 +457,8 @@ Partial Public Class DocumentsUIO
     End Function
     ''' <summary>
     ''' Both an empty target group and an empty new document are allowed. The group falls back to
-    ''' the source document's group, and the new document is created with that group's
-    ''' DocumentTypeCode.
+    ''' the source document's group (handed back, as the overrides read it), and the new document is
+    ''' created with that group's DocumentTypeCode.
     ''' </summary>
     Public Overridable Function CreateNewDocument(ByRef IExistingDocumentUIO As DalriVan.IBCObjectUIO, ByRef ITargetGroupUIO As DalriVan.IBCObjectUIO, ByRef ITargetLocationUIO As DalriVan.IBCObjectUIO, ByRef INewDocument As DalriVan.IBCObjectUIO) As DalriVan.BOResultCommon Implements ITradeDocument.CreateNewDocument
 
@@ -478,6 +478,7 @@ Partial Public Class DocumentsUIO
 
         If TargetGroupUIO Is Nothing Then
             TargetGroupUIO = ExistingDocumentUIO.DocumentGroup()
+            ITargetGroupUIO = TargetGroupUIO
         End If
 
 

@@ -258,4 +258,18 @@ Public Class ContractTests
         Assert.Equal("Pardavimo sutartys", Types.GetBCObject(CStr(Item("OIDR"))).Row("ParentCode"))
     End Sub
 
+    <Fact>
+    Public Sub J44_NewDocumentBasedOnTheSelectedSaleTakesItsLinesAndClient()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101003"), Control))
+        Dim Docs As ListView = Find(Of ListView)(View, "lvwDocuments")
+        PickRow = LoggedIn.GetObjectUI("O1000200").GetBCObjectList("O1000200", "'','PR-0002','sa'").Table.Rows(0)
+        Click(Docs, "mnuTradeDocConnect")
+        Docs.Items.Cast(Of ListViewItem).First(Function(i) i.Tag IsNot Nothing).Selected = True
+        PickRow = LoggedIn.GetObjectUIOtemp("O10002003", False).Row
+        Dim Sale As BCSystem2007.BCObjectUIO = CType(Open(Desktop(Sub() Click(Docs, "mnuTradeDocBasedOnContext"))), BCViews.BCBaseUC).BCObjectUIO
+        Assert.Equal({"O00001003 Konsultacija 2"}, From Line As DataRow In Sale.Ds.Tables("Sales").Rows Select String.Format("{0} {1} {2:0}", Sale.Row("AddresseeOIDR"), Line("GoodName"), Line("Amount")))
+        Click(Docs, "mnuTradeDocDisconnect")
+    End Sub
+
 End Class

@@ -276,11 +276,11 @@ Public Class TradeTests
         Assert.Empty(Answers)
         Assert.Equal("2410 5000 100.00 | 2410 4492 21.00", Lines.Replace(",", "."))
         Assert.Equal(Date.Today.AddDays(14).ToString("d"), Plan)
-        ' Read back: the operation of the sale's number, with its lines and payment plan.
+        ' Read back: the operation of the sale's number, its comment (the group's INFO property and the pay date), its lines and payment plan.
         Dim Oper As BCSystem2007.BCObjectUIO = CType(CType(Sale, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO).BROper
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500").GetBCObject(Oper.OIDR)
         Assert.Equal(Number, Saved.Fields("Number"))
-        Assert.Equal(String.Format("Apmokėti iki {0}", Date.Today.AddDays(14)), Saved.Fields("Comment"))
+        Assert.Equal(String.Format("Pristatoma per 3 d.d. - Apmokėti iki {0}", Date.Today.AddDays(14)), Saved.Fields("Comment"))
         Assert.Equal({"2410 5000 100", "2410 4492 21"}, From Row As DataRow In Saved.Ds.Tables("BR").Rows Select String.Format("{0} {1} {2:0.##}", Row("AccountD"), Row("AccountC"), Row("SumA")))
         Assert.Equal(Date.Today.AddDays(14), CDate(Saved.Ds.Tables("BROperPaymentPlan").Rows(0)("DateTo")))
     End Sub

@@ -1,10 +1,12 @@
 -- Stand-in procedure (BCSqlServer): the goods lines of a trade document (depended source "Sales" of the document's UIO) with
 -- the good's code, name, stock and S/N flags and the warehouse's name; for the print tags the line's number (Nr) and
--- the codes the goods table sorts by (Kodas, KanceliarinesPrekesKodas: no stationery codes are kept here).
+-- the codes the goods table sorts by (Kodas, KanceliarinesPrekesKodas: no stationery codes are kept here); the supplier of the
+-- purchase the line takes its goods from (FirmName, copied by a new document based on this one).
 -- params: @OIDR
 SELECT l.*, g.[Code] AS [GoodCode], g.[Name] AS [GoodName], ifnull(g.[WithRest], 0) AS [GoodWithRest],
   ifnull(g.[WithItems], 0) AS [GoodWithItems], w.[Name] AS [LocationName], row_number() OVER (ORDER BY l.[ID]) AS [Nr],
-  ifnull(g.[Code], '') AS [Kodas], '' AS [KanceliarinesPrekesKodas]
+  ifnull(g.[Code], '') AS [Kodas], '' AS [KanceliarinesPrekesKodas], f.[Name] AS [FirmName]
 FROM [Sales] l JOIN [Documents] d ON d.[GUID] = l.[DocumentGUID] LEFT JOIN [Goods] g ON g.[ID] = l.[GoodID]
-  LEFT JOIN [Locations] w ON w.[ID] = l.[LocationID]
+  LEFT JOIN [Locations] w ON w.[ID] = l.[LocationID] LEFT JOIN [Purchases] p ON p.[ID] = l.[PurchaseID]
+  LEFT JOIN [Documents] pd ON pd.[GUID] = p.[DocumentGUID] LEFT JOIN [Firms] f ON 'O0000100' || f.[ID] = pd.[AddresseeOIDR]
 WHERE d.[ID] = CAST(substr(@OIDR, 9) AS INTEGER) ORDER BY l.[ID];

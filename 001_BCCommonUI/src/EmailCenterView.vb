@@ -131,6 +131,13 @@ Public Class EmailCenterView
         With lvwDocuments.AddColumn("LastSentSumA", "Išsiųsta suma", HorizontalAlignment.Right, 100)
             .DependentItemName = "EmptyLastSentSumA"
         End With
+        ' The block's date and user, which the block and unblock menu items write to their rows.
+        With lvwDocuments.AddColumn("BlockDate", "Užblokuota", HorizontalAlignment.Left, 100)
+            .DependentItemName = "EmptyBlockDate"
+        End With
+        With lvwDocuments.AddColumn("BlockByUser", "Užblokavo", HorizontalAlignment.Left, 100)
+            .DependentItemName = "EmptyBlockByUser"
+        End With
 
 
         Try
@@ -647,7 +654,7 @@ Public Class EmailCenterView
 
             li.SubItems("BlockDate").Text = String.Empty
             li.SubItems("BlockByUser").Text = String.Empty
-            If li.Tag.Item("SentDate") = String.Empty Then
+            If li.Tag.IsNull("SentDate") Then
                 li.ImageKey = conIconBlankDocument
             Else
                 li.ImageKey = conIconCheckedDocument

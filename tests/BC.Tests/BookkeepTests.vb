@@ -640,4 +640,35 @@ Public Class BookkeepTests
         Next
     End Sub
 
+    ''' <summary>J21 (J40): the e-mail centre's "Užblokuoti siuntimą" blocks an act's client: the list filled again shows the block's
+    ''' date and user; "Atstatyti siuntimą" clears them.</summary>
+    <Fact>
+    Public Sub J21_BlockedClientShowsBlockedInTheListFilledAgainUntilUnblocked()
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        DalriVan.BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", "O0202500")
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Dim View As Control = Open(Opened)
+        Find(Of BCBaseViews.BCPeriod)(View, "Period").DateFrom = #10/1/2026#
+        Find(Of BCBaseViews.BCPeriod)(View, "Period").DateTo = #10/31/2026#
+        Find(Of RadioButton)(View, "optAll").Checked = True
+        Dim Documents As ListView = Find(Of ListView)(View, "lvwDocuments")
+        ' The list filled anew (its rows replaced); the act SA-001's row, selected.
+        Dim Act = Function() As DataRow
+                      Dim Old As ListViewItem = If(Documents.Items.Count > 0, Documents.Items(0), Nothing)
+                      Find(Of Button)(View, "btnFillDocumentList").PerformClick()
+                      WaitUntil(Function() Documents.Items.Count > 0 AndAlso Documents.Items(0) IsNot Old)
+                      Dim Item As ListViewItem = Documents.Items.Cast(Of ListViewItem).First(Function(i) CStr(CType(i.Tag, DataRow)("Number")) = "SA-001")
+                      Item.Selected = True
+                      Return CType(Item.Tag, DataRow)
+                  End Function
+        Assert.True(Act().IsNull("BlockDate"))
+        Documents.ContextMenuStrip.Items("mnuEMail_BlockSending").PerformClick()
+        Dim Blocked As DataRow = Act()
+        Assert.Equal({Today.ToShortDateString, BCSystem2007.BCMainUI.BCSettings.UserSettings.FullName}, {CStr(Blocked("BlockDate")), CStr(Blocked("BlockByUser"))})
+        Documents.ContextMenuStrip.Items("mnuEMail_UnblockSending").PerformClick()
+        Assert.True(Act().IsNull("BlockDate"))
+    End Sub
+
 End Class

@@ -37,4 +37,12 @@ Public Class DatabaseTests
         Assert.Equal(1, MainUI.Properties("DO4000400_GetBCObject", "'O40004001'").Rows.Count)
     End Sub
 
+    ''' <summary>J91, J10: the find compares as the server's case-insensitive collation does, for Lithuanian letters too
+    ''' ("Nuomos mokesčiai" › "Rasti" "šiukš" finds "Šiukšlių išvežimas").</summary>
+    <Fact>
+    Public Sub J91_J10_FindIgnoresTheCaseOfLithuanianLetters()
+        Dim Taxes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200200")
+        Assert.Equal({"Šiukšlių išvežimas"}, From Row As DataRow In Taxes.FindObject("šiukš").Table.Rows Select CStr(Row("Preview")))
+    End Sub
+
 End Class

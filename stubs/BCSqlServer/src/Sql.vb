@@ -77,6 +77,10 @@ Public Class Engine
         c.CreateFunction(Of String, Object)("len", Function(s) If(s Is Nothing, DBNull.Value, CObj(CLng(s.TrimEnd().Length))), True)
         c.CreateFunction(Of String, Integer, String)("left", Function(s, n) If(s Is Nothing, Nothing, s.Substring(0, Math.Min(n, s.Length))), True)
         c.CreateFunction(Of String, Integer, String)("right", Function(s, n) If(s Is Nothing, Nothing, s.Substring(s.Length - Math.Min(n, s.Length))), True)
+        ' SQL Server's case-insensitive collation folds every letter (Š/š, Ą/ą ...); SQLite's NOCASE and LIKE fold ASCII only.
+        c.CreateCollation("NOCASE", Function(x, y) String.CompareOrdinal(x.ToLowerInvariant(), y.ToLowerInvariant()))
+        c.CreateFunction(Of String, String, Object)("like", Function(p, s) LikeMatch(p, s, Nothing), True)
+        c.CreateFunction(Of String, String, String, Object)("like", AddressOf LikeMatch, True)
         ' raiserror('text' [, number]): fails the statement; the client gets SqlException with that number (default 50000).
         c.CreateFunction(Of String, Object)("raiserror", Function(s) As Object
                                                               Throw New Exception("50000|" & s)
@@ -85,6 +89,20 @@ Public Class Engine
                                                                     Throw New Exception(n & "|" & s)
                                                                 End Function)
         Return c
+    End Function
+
+    ''' <summary>like(pattern, text[, escape]), i.e. text LIKE pattern [ESCAPE e]: % any characters, _ one, e makes the next one plain.</summary>
+    Private Shared Function LikeMatch(p As String, s As String, e As String) As Object
+        If p Is Nothing OrElse s Is Nothing Then Return DBNull.Value
+        Dim re As New StringBuilder("^")
+        For i = 0 To p.Length - 1
+            If e IsNot Nothing AndAlso p(i) = e(0) AndAlso i + 1 < p.Length Then
+                i += 1 : re.Append(Regex.Escape(p(i)))
+            Else
+                re.Append(If(p(i) = "%"c, ".*", If(p(i) = "_"c, ".", Regex.Escape(p(i)))))
+            End If
+        Next
+        Return Regex.IsMatch(s, re.Append("\z").ToString(), RegexOptions.Singleline Or RegexOptions.IgnoreCase Or RegexOptions.CultureInvariant)
     End Function
 
     Public Shared Sub Run(c As SqliteConnection, sql As String)

@@ -327,13 +327,16 @@ Public Class ContractTests
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101003"), Control))
         Dim Docs As ListView = Find(Of ListView)(View, "lvwDocuments")
-        PickRow = LoggedIn.GetObjectUI("O1000200").GetBCObjectList("O1000200", "'','PR-0002','sa'").Table.Rows(0)
-        Click(Docs, "mnuTradeDocConnect")
-        Docs.Items.Cast(Of ListViewItem).First(Function(i) i.Tag IsNot Nothing).Selected = True
-        PickRow = LoggedIn.GetObjectUIOtemp("O10002003", False).Row
-        Dim Sale As BCSystem2007.BCObjectUIO = CType(Open(Desktop(Sub() Click(Docs, "mnuTradeDocBasedOnContext"))), BCViews.BCBaseUC).BCObjectUIO
-        Assert.Equal({"O00001003 Konsultacija 2"}, From Line As DataRow In Sale.Ds.Tables("Sales").Rows Select String.Format("{0} {1} {2:0}", Sale.Row("AddresseeOIDR"), Line("GoodName"), Line("Amount")))
-        Click(Docs, "mnuTradeDocDisconnect")
+        ' A service sale, and a stock good's sale: its line takes the good's lot that has a rest (purchase line 1).
+        For Each Based As String() In {({"PR-0002", "O00001003 Konsultacija 2 "}), ({"PR-0001", "O00001003 Kava 2 1"})}
+            PickRow = LoggedIn.GetObjectUI("O1000200").GetBCObjectList("O1000200", "'','" & Based(0) & "','sa'").Table.Rows(0)
+            Click(Docs, "mnuTradeDocConnect")
+            Docs.Items.Cast(Of ListViewItem).First(Function(i) i.Tag IsNot Nothing).Selected = True
+            PickRow = LoggedIn.GetObjectUIOtemp("O10002003", False).Row
+            Dim Sale As BCSystem2007.BCObjectUIO = CType(Open(Desktop(Sub() Click(Docs, "mnuTradeDocBasedOnContext"))), BCViews.BCBaseUC).BCObjectUIO
+            Assert.Equal({Based(1)}, From Line As DataRow In Sale.Ds.Tables("Sales").Rows Select String.Format("{0} {1} {2:0} {3}", Sale.Row("AddresseeOIDR"), Line("GoodName"), Line("Amount"), Line("PurchaseID")))
+            Click(Docs, "mnuTradeDocDisconnect")
+        Next
     End Sub
 
 End Class

@@ -756,10 +756,11 @@ Public Class CommonTests
         Traffic.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems("Number").Text = "PR-0001").Selected = True
         ' "Prekės istorija" on the sale row.
         Dim Rows As String()() = Nothing
-        Answers(GetType(BCCommonUI.frmHistory)) = Sub(Dlg)
-                                                      Rows = (From i As ListViewItem In Find(Of ListView)(Dlg, "lvwHistory").Items Select {i.SubItems(1).Text, i.SubItems(3).Text, i.SubItems(4).Text}).ToArray
-                                                      Dlg.Close()
-                                                  End Sub
+        ' Read once its Load has filled it (Load's SetCursorWait lets the guard's timer in before the fill).
+        Answers(GetType(BCCommonUI.frmHistory)) = Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                                                               Rows = (From i As ListViewItem In Find(Of ListView)(Dlg, "lvwHistory").Items Select {i.SubItems(1).Text, i.SubItems(3).Text, i.SubItems(4).Text}).ToArray
+                                                                               Dlg.Close()
+                                                                           End Sub)
         MenuOf(Traffic).Items("mnuTrafficHistory").PerformClick()
         Assert.Empty(Answers) : Assert.Empty(Messages)
         Assert.Equal({({"PIR-0001", "UAB ""Klientas""", "10"}), ({"PR-0001", "UAB ""Klientas""", "2"})}, Rows)

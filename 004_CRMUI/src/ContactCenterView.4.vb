@@ -210,7 +210,7 @@ Partial Public Class ContactCenterView
         lvwTasks.FillRows(Result.Table.Select(GetTaskFilter, conSortOrder))
         Result = Nothing
     End Sub
-    Public Function ColumnCoverter_PlaneDate(ByVal Item As System.Object, ByVal Row As System.Data.DataRow) As String
+    Public Shared Function ColumnCoverter_PlaneDate(ByVal Item As System.Object, ByVal Row As System.Data.DataRow) As String
         If Item Is DBNull.Value Then Return String.Empty
         Return CDate(Item).ToDateString("yyyy.MM.dd", "HH:mm")
     End Function

@@ -381,7 +381,7 @@ Partial Public Class ContactView
             lvwTasks.AddColumn("TaskTypeName", My.Resources.con_ContactCenterView_lvwTasksColumn_Type, HorizontalAlignment.Left, 100).DependentItemConverter = AddressOf DependentColumnConverter_TaskTypeName
             lvwTasks.AddColumn("Description", My.Resources.con_ContactCenterView_lvwTasksColumn_Description, HorizontalAlignment.Left, 400)
             lvwTasks.AddColumn("StatusTypeName", My.Resources.con_ContactCenterView_lvwTasksColumn_StatusTypeName, HorizontalAlignment.Left, 60)
-            lvwTasks.AddColumn("PlanDate", My.Resources.con_ContactCenterView_lvwTasksColumn_PlanDate, HorizontalAlignment.Left, 100, True, Function(Item, Row) If(Item Is DBNull.Value, String.Empty, CDate(Item).ToDateString("yyyy.MM.dd", "HH:mm")))
+            lvwTasks.AddColumn("PlanDate", My.Resources.con_ContactCenterView_lvwTasksColumn_PlanDate, HorizontalAlignment.Left, 100, True, AddressOf ContactCenterView.ColumnCoverter_PlaneDate)
             lvwTasks.AddColumn("CompleteDate", My.Resources.con_ContactCenterView_lvwTasksColumn_CompleteDate, HorizontalAlignment.Left, 100, True, "yyyy.MM.dd HH:mm")
             lvwTasks.AddColumn("TargetManagerName", My.Resources.con_ContactCenterView_lvwTasksColumn_TargetManagerName, HorizontalAlignment.Left, 120)
             lvwTasks.AddColumn("ManagerName", My.Resources.con_ContactCenterView_lvwTasksColumn_ManagerName, HorizontalAlignment.Left, 120)

@@ -400,11 +400,7 @@ Public Class CommonTests
                                          Find(Of Button)(All(Dlg).OfType(Of BCViews.txtSelect).First(Function(t) CStr(CType(t.Tag, DataRow)("Name")) = "BRTemplateID"), "btnSelect").PerformClick()
                                          Find(Of Button)(Dlg, "btnSave").PerformClick()
                                      End Sub)
-        ' A right-click on the list: its menu with the list as SourceControl (set as Mono's right-click sets it).
-        GetType(ContextMenuStrip).GetMethod("SetSourceControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Templates.ContextMenuStrip, {Templates})
-        Templates.ContextMenuStrip.Show(Templates, 5, 5)
-        Templates.ContextMenuStrip.Close()
-        Templates.ContextMenuStrip.Items("mnuEdit").PerformClick()
+        MenuOf(Templates).Items("mnuEdit").PerformClick()
         Assert.Empty(Answers) : Assert.Empty(Messages)
         Assert.Equal("Prekių pardavimas", List(View, "BRTemplates").Items(0).SubItems(1).Text)
     End Sub

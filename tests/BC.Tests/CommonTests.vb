@@ -752,11 +752,15 @@ Public Class CommonTests
         Traffic.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems("Number").Text = "PR-0001").Selected = True
         ' "Prekės istorija" on the sale row.
         Dim Rows As String()() = Nothing
-        ' Read once its Load has filled it (Load's SetCursorWait lets the guard's timer in before the fill).
-        Answers(GetType(BCCommonUI.frmHistory)) = Sub(Dlg) Dlg.BeginInvoke(Sub()
-                                                                               Rows = (From i As ListViewItem In Find(Of ListView)(Dlg, "lvwHistory").Items Select {i.SubItems(1).Text, i.SubItems(3).Text, i.SubItems(4).Text}).ToArray
-                                                                               Dlg.Close()
-                                                                           End Sub)
+        ' Read once its Load has filled it: Load's SetCursorWait runs DoEvents, which lets the guard's timer in before the fill,
+        ' with the wait cursor on until the fill ends.
+        Dim Read As Action(Of Form) = Nothing
+        Read = Sub(Dlg)
+                   If Cursor.Current Is Cursors.WaitCursor Then Answers(GetType(BCCommonUI.frmHistory)) = Read : Return
+                   Rows = (From i As ListViewItem In Find(Of ListView)(Dlg, "lvwHistory").Items Select {i.SubItems(1).Text, i.SubItems(3).Text, i.SubItems(4).Text}).ToArray
+                   Dlg.Close()
+               End Sub
+        Answers(GetType(BCCommonUI.frmHistory)) = Read
         MenuOf(Traffic).Items("mnuTrafficHistory").PerformClick()
         Assert.Empty(Answers) : Assert.Empty(Messages)
         Assert.Equal({({"PIR-0001", "UAB ""Klientas""", "10"}), ({"PR-0001", "UAB ""Klientas""", "2"})}, Rows)

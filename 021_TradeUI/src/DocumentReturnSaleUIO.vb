@@ -14,6 +14,12 @@ Public Class DocumentReturnSaleUIO
 		tbl.Columns.Add("SumAReturnWitoutDiscountBaseCurrency", Type.GetType("System.Decimal"))
 	End Sub
 
+	''' <summary>A new line starts with the sale price at 0, as its Price does: the return sums are calculated from it.</summary>
+	Public Overrides Function AddDocumentItem(Optional ByVal boolAlone As Boolean = False) As DataRow
+		AddDocumentItem = MyBase.AddDocumentItem(boolAlone)
+		AddDocumentItem.Item("PriceSale") = 0
+	End Function
+
 	Public Overrides Function CalculateAdditionalValueForRow(ByRef Row As DataRow) As DataRow
 
 		' The base calculation runs first, and this method then overrides its values with the

@@ -689,4 +689,14 @@ Public Class TradeTests
         Assert.Equal({"1 1 6"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format("{0:0} {1} {2:0}", Line("Amount"), Line("PurchaseID"), Line("SumA")))
     End Sub
 
+    <Fact>
+    Public Sub J98_CustomerReturnsNewGoodsLineIsCalculatedAsItsDialogLoads()
+        ' What the goods dialog's Load does for a new line (the dialog holds WPF and can't open here).
+        Dim View As Control = DebtShown(Open(ClickMenu(Groups, Node("Prekyba", "Pirkėjų grąžinimai"), "Naujas dokumentas")))
+        Dim Document As TradeUI.DocumentsUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO)
+        Dim Line As DataRow = Document.AddDocumentItem(True)
+        Document.CalculateAdditionalValueForRow(Line)
+        Assert.Equal({0D, 0D, 0D}, {CDec(Line("SumaReturn")), CDec(Line("VAT")), CDec(Line("SumAWithVAT"))})
+    End Sub
+
 End Class

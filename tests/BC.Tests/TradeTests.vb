@@ -689,4 +689,34 @@ Public Class TradeTests
         Assert.Equal({"1 1 6"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format("{0:0} {1} {2:0}", Line("Amount"), Line("PurchaseID"), Line("SumA")))
     End Sub
 
+    <Fact>
+    Public Sub J98_UserWithoutUpdateAfterPaymentSavesAnUnpaidSaleButNotAPaidOne()
+        ' Birutė, logged in, may change the sales of "Pardavimai" of any date, but not the paid ones (CDocumentUpdateAfterPayment).
+        Dim Main As BCSystem2007.BCMainUI = LoggedIn(), Documents As BCSystem2007.BCObjectUIO = Main.GetObjectUI("O1000100")
+        BCSystem2007.BCSystem.BCSettings.UserSettings.Row = Main.Properties("DOMain_GetUserInfo", "'birute'").Row
+        BCSystem2007.BCSystem.BCSettings.UserSettings.Name = "birute"
+        For Each Right As String In {"CDocumentGroupLock3", "COldDocumentUpdate"}
+            Main.BCSecurity.SetPermission(Right, New BCSystem2007.BCSecurity.BCPermission With {.UpdatePermission = True, .InsertPermission = True}, "birute")
+        Next
+        Dim Sale As Control = Open(CType(Documents.PrepareBCObjectForDesktop("O10001003"), Control))
+        Find(Of BCBaseViews.BCTextBox)(Sale, "txtInfo").Text = "Nuotolinė konsultacija"
+        PressSave(Sale)
+        Assert.Equal("Nuotolinė konsultacija", Documents.GetBCObject("O10001003", "").Fields("Info"))
+        ' Once a bank operation pays 10 of it, the sale is not saved.
+        Dim Pay As BookkeepUI.BROperUIO = CType(Main.GetObjectUI("O0201500").GetBCObject(""), BookkeepUI.BROperUIO)
+        Pay.Fields("BROperGroupID") = 2
+        Pay.BROperInicialization(False)
+        Dim Line As DataRow = Pay.AddBRRecordWithoutTemplate()
+        Line("AccountD") = "2710" : Line("AccountC") = "2410" : Line("SumA") = 10
+        Pay.Ds.Tables("BR").Rows.Add(Line)
+        Pay.Ds.Tables("BRProperties").Rows.Add(Nothing, Line("GUID"), "O10001003", "BND PR-0002", -1)
+        Assert.Equal(0, Pay.Save().ErrCode)
+        Find(Of BCBaseViews.BCTextBox)(Sale, "txtInfo").Text = "Konsultacija"
+        Find(Of Button)(Sale, "btnSave").PerformClick()
+        Application.DoEvents()
+        Assert.Equal(0, Pay.DeleteBCObject(False).ErrCode)
+        Assert.StartsWith("Dokumento išsaugoti negalima: jam jau yra mokėjimų!", Messages.Last)
+        Assert.Equal("Nuotolinė konsultacija", Documents.GetBCObject("O10001003", "").Fields("Info"))
+    End Sub
+
 End Class

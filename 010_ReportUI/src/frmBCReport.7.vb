@@ -135,6 +135,9 @@ Partial Public Class frmBCReport
         Dim lvw As ListViewItem
         lvw = lvwRows.Items.Add(" ")
         lvw.Name = lvwRows.Columns(0).Name
+        ' On .NET an item's Name is its first subitem's Name; on Mono the two are apart, so the first
+        ' subitem is named too, for the SubItems(name) lookups of the first column.
+        lvw.SubItems(0).Name = lvw.Name
         For Each LSC In lvwRows.Columns
             With LSC
                 ' Column 0 is the item's own text, so subitems start at index 1. Each subitem is

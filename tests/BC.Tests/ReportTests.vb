@@ -578,4 +578,27 @@ Public Class ReportTests
 
 #End Region
 
+    ''' <summary>J55 of a new report (its "Nr." column off): the fill shows no message and fills the total row.</summary>
+    <Fact>
+    Public Sub J55_NewReportWithoutRowNumbersIsFilledWithItsTotal()
+        Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0001900")
+        Uio.GetBCObjectList("O0601000")
+        AddHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
+        Try
+            ClickMenu(Uio, New BCViews.BCTreeNode, "Nauja ataskaita")
+        Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
+        End Try
+        Dim View As Control = Open(Desktop.Last)
+        Assert.False(Find(Of ListView)(View, "lvwColumns").Items("ReportRowNumber").Checked)
+        ' A message box would take this step (left open, Answer closes it next).
+        Steps.Enqueue(Function(f) f.GetType.Name = "MessageBoxForm")
+        Dim Rows As ListView = Find(Of ListView)(View, "lvwRows")
+        Find(Of Button)(View, "btnFill").PerformClick()
+        WaitUntil(Function() Rows.Items.Count > 0)
+        Assert.Single(Steps)
+        Assert.Equal("Iš viso:", Column(Rows, "Name").Last)
+        Assert.Equal(CStr(Rows.Items.Count - 1), Column(Rows, "Cnt").Last)
+    End Sub
+
 End Class

@@ -421,4 +421,24 @@ Public Class PersonalTests
         Assert.Equal("Liga", Saved("Name"))
     End Sub
 
+    <Fact>
+    Public Sub J71_InsuranceAddedOnTheCardIsListedWithItsSocialInsuranceAmount()
+        Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
+        Dim Card As Control = Open(CType(Staff.PrepareBCObjectForDesktop("O0100100701"), Control))
+        AnswerNext(Of PersonalUI.frmPersonalInsurance)(Sub(Dlg)
+                                                           Find(Of ComboBox)(Dlg, "cmbSalaryCodes").SelectedItem = "51 Valstybinis socialinis draudimas"
+                                                           Find(Of DateTimePicker)(Dlg, "dtpDateFrom").Value = #1/1/2026#
+                                                           Find(Of DateTimePicker)(Dlg, "dtpDateTo").Value = #12/31/2026#
+                                                           Find(Of DateTimePicker)(Dlg, "dtpDateTo").Checked = True
+                                                           Find(Of Control)(Dlg, "txtSumInsurance").Text = FormatNumber(137.4, 2, , , TriState.False)
+                                                           Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                       End Sub)
+        Find(Of ListView)(Card, "lvwInsurance").ContextMenuStrip.Items("mnuInsurance_Add").PerformClick()
+        Card = Open(CType(Staff.PrepareBCObjectForDesktop("O0100100701"), Control))
+        Dim Insurance As ListView = Find(Of ListView)(Card, "lvwInsurance")
+        ' 137,40 at code 51's tariff of 2026, 19,5 %.
+        Assert.Equal({FormatNumber(26.79, 2, , , TriState.False)}, From Item As ListViewItem In Insurance.Items Select Item.SubItems(4).Text)
+        Assert.Equal({"2024.01.01"}, Texts(Find(Of ListView)(Card, "lvwExtraCharges")))
+    End Sub
+
 End Class

@@ -10,3 +10,6 @@ CREATE TABLE [SalaryPersonalExtraChargesRows] ([GUID] uniqueidentifier NOT NULL 
 -- calculated by (SalaryUI's conPROC_*: Salary, Sodra, PajamMok ...).
 CREATE TABLE [SalaryCodes] ([ID] INTEGER PRIMARY KEY, [GroupFlag] bit DEFAULT 0, [OType] nvarchar(10), [Code] nvarchar(20),
   [Name] nvarchar(200), [RuleCode] nvarchar(10));
+-- A salary code's tariff (a percent) from a date on, e.g. the social insurance tariff of rule Sodra.
+CREATE TABLE [SalaryCodeTariffs] ([ID] INTEGER PRIMARY KEY, [SalaryCodeID] int NOT NULL REFERENCES [SalaryCodes] ([ID]) ON DELETE CASCADE,
+  [DateFrom] datetime NOT NULL, [Tariff] decimal(18,2));

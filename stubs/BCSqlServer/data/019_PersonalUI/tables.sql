@@ -86,7 +86,7 @@ CREATE TABLE [PersonalIllness] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL 
   [Diagnosis] nvarchar(50), [IllnessDateFrom] datetime, [Comment] nvarchar(500), [DateCard] datetime, [DaysForPayment] int,
   [StopCalculation] int DEFAULT 0);
 CREATE TABLE [PersonalInsurance] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE,
-  [DateFrom] datetime, [DateTo] datetime, [SumInsurance] decimal(18,2), [Tariff] decimal(18,2), [SalaryCodeID] int, [Comment] nvarchar(500));
+  [DateFrom] datetime, [DateTo] datetime, [SumInsurance] decimal(18,2), [SalaryCodeID] int, [Comment] nvarchar(500));
 CREATE TABLE [PersonalNotMainWorkPlace] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE,
   [DateFrom] datetime, [DateTo] datetime);
 

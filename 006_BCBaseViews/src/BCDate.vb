@@ -83,8 +83,8 @@ Public Class BCDate
     End Sub
 
     Private Sub dtpTo_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dtpDate.MouseUp
-        ' Raises both events when a click changed the checkbox from its state at MouseEnter (Mono's picker raises no
-        ' ValueChanged for a tick, either way).
+        ' Raises both events when the checkbox changed from its state at MouseEnter with no ValueChanged (a click on
+        ' the BCDateTimePicker raises one, which dtpDate_ValueChanged passes on and notes).
         If boolChechBoxValue <> dtpDate.Checked Then
             boolChechBoxValue = dtpDate.Checked
             RaiseEvent ValueChanged(sender, e)
@@ -97,6 +97,7 @@ Public Class BCDate
         If Me.boolChange Then
             Exit Sub
         End If
+        boolChechBoxValue = dtpDate.Checked
         ' The guard must be set before snapping, because assigning dtpDate.Value re-enters this
         ' handler.
         Me.boolChange = True

@@ -23,7 +23,7 @@ Partial Class BCDate
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.lblDate = New System.Windows.Forms.Label
-        Me.dtpDate = New System.Windows.Forms.DateTimePicker
+        Me.dtpDate = New BCDateTimePicker
         Me.SuspendLayout()
         '
         'lblDate

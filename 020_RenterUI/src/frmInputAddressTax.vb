@@ -64,8 +64,8 @@ Public Class frmInputAddressTax
         End If
 
         ' An unchecked end date gets a far-future month end so the From/To clamping in the
-        ' ValueChanged handlers never pulls the start date back. Assigning Value checks the box,
-        ' so it is cleared again.
+        ' ValueChanged handlers never pulls the start date back. Assigning Value ticks the box (as
+        ' .NET's picker does, BCDateTimePicker does so under Mono too), so it is cleared again.
         If Not (dtpTo.Checked) Then
             dtpTo.Value = BCFunctions.DateLastDay(Date.Today.AddYears(50))
             dtpTo.Checked = False

@@ -803,4 +803,36 @@ Public Class RenterTests
         Assert.Equal({"Nuoma 250", "Šiukšlių išvežimas 5"}, From Row As DataRow In January.Rows Select String.Format("{0} {1:0.##}", Row("TaxType"), Row("SumA")))
     End Sub
 
+    <Fact>
+    Public Sub J92_AnAddressTaxWithAnEndDateKeepsItWhenEdited()
+        Dim View As Control = OpenCard("O12004001")
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("RenterAddressTaxes").Rows(0)("ValidTo") = #8/31/2027#
+        PressSave(View)
+        Dim Taxes As ListView = Find(Of ListView)(View, "lvwTaxes")
+        Taxes.Items(0).Selected = True
+        GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Taxes, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        OnDialog = Function(Dlg) TypeOf Dlg Is RenterUI.frmInputAddressTax AndAlso Saved(Dlg)
+        Taxes.ContextMenuStrip.Items("mnuEditTax").PerformClick()
+        PressSave(View)
+        Assert.Equal(#8/31/2027#, CDate(LoggedIn.GetObjectUI("O1200400").GetBCObject("O12004001").Ds.Tables("RenterAddressTaxes").Rows(0)("ValidTo")))
+    End Sub
+
+    Private Shared Function Saved(ByVal Dlg As Form) As Boolean
+        PressSave(Dlg)
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub J93_APremiseTaxWithAnEndDateKeepsItWhenEdited()
+        Dim View As Control = OpenCard("O12006001")
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("RenterAreaTaxes").Select("ID = 1")(0)("ValidTo") = #8/31/2027#
+        PressSave(View)
+        Dim Taxes As BCBaseViews.BCListView = Find(Of BCBaseViews.BCListView)(View, "lvwTaxByClient")
+        Taxes.Items.Cast(Of ListViewItem).First(Function(Item) Not TypeOf Item.SubItems(1).Tag Is String AndAlso CType(Item.Tag, DataRow).Table.TableName = "RenterAreaTaxes" AndAlso CType(Item.Tag, DataRow)("ID") = 1).Selected = True
+        OnDialog = Function(Dlg) TypeOf Dlg Is RenterUI.frmInputTaxes AndAlso Saved(Dlg)
+        Taxes.DependentRowContextMenuStrip.Items("mnuEditTax").PerformClick()
+        PressSave(View)
+        Assert.Equal(#8/31/2027#, CDate(LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006001").Ds.Tables("RenterAreaTaxes").Select("ID = 1")(0)("ValidTo")))
+    End Sub
+
 End Class

@@ -421,4 +421,44 @@ Public Class PersonalTests
         Assert.Equal("Liga", Saved("Name"))
     End Sub
 
+    ''' <summary>J74: "Naujas įsakymas" of the employment kind takes an employee with a contract through "Pridėti" (the department,
+    ''' then the employee) and is saved with the member and the work data it gives (the contract's, on the worked-time code).</summary>
+    <Fact>
+    Public Sub J74_EmploymentOrderTakesAMemberAddedFromItsDepartmentAndIsSaved()
+        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")
+        With Employee.Fields
+            .Item("OType") = "User" : .Item("DepartmentID") = 1 : .Item("Name") = "Vida" : .Item("LastName") = "Vidaitė"
+        End With
+        Assert.Equal(0, Employee.Save().ErrCode)
+        Dim Contract As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O0101200")
+        With Contract.Fields
+            .Item("UserID") = Employee.Fields("ID") : .Item("Number") = "DS-11" : .Item("MainContractIndication") = 1 : .Item("ContractDate") = #3/3/2025#
+            .Item("ValidFromDate") = #3/3/2025# : .Item("WorkFromDate") = #3/3/2025# : .Item("DepartmentID") = 1 : .Item("MonthTariff") = 1600
+        End With
+        Assert.Equal(0, Contract.Save().ErrCode)
+        Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
+        Dim TypeNode As New BCViews.BCTreeNode With {.Row = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table.Select("Preview = 'Priėmimas į darbą'")(0)}
+        Dim View As PersonalUI.frmPersonalOrder = Open(CType(MenuView(TypeNode, "Naujas įsakymas"), PersonalUI.frmPersonalOrder))
+        AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
+                                            AnswerNext(Of BCViews.BCGroupSelect)(Sub(Users)
+                                                                                     Find(Of ListView)(Users, "BCListView").FindItemWithText("Vidaitė Vida").Checked = True
+                                                                                     Find(Of Button)(Users, "btnSelect").PerformClick()
+                                                                                 End Sub)
+                                            Find(Of TextBox)(Dlg, "txtSelect").Tag = LoggedIn.GetObjectUI("O0001604").GetBCObjectList("O0001604").Table.Select("Preview = 'Administracija'")(0)
+                                            Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                        End Sub)
+        Find(Of Button)(View, "btnAddMember").PerformClick()
+        Assert.Equal({"Vida Vidaitė"}, Texts(Find(Of ListView)(View, "lvwMembers")))
+        Assert.True(Find(Of Button)(View, "btnSave").Enabled)
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Dim Saved As BCSystem2007.BCObjectUIO = Orders.GetBCObject(View.BCObjectUIO.OIDR)
+        Assert.Equal(CInt(Employee.Fields("ID")), CInt(Saved.Ds.Tables("PersonalOrderMembers").Rows(0)("UserID")))
+        Dim Norm As DataRow = Saved.Ds.Tables("SalaryPersonalNorms").Rows(0)
+        Assert.Equal(#3/3/2025#, CDate(Norm("DateFrom")))
+        Assert.Equal(1600D, CDec(Norm("MonthTariff")))
+        Assert.Equal("FD", LoggedIn.GetObjectUIO("O0100800" & CStr(Norm("SalaryTimeCodeID"))).Fields("Code"))
+        Assert.Equal(0, Orders.DeleteBCObject(Saved.OIDR, True).ErrCode)
+        Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+    End Sub
+
 End Class

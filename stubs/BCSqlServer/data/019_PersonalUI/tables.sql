@@ -141,7 +141,7 @@ CREATE TABLE [SalaryPersonalNorms] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueident
   [PersonalID] int, [PersonalContractID] int, [DateFrom] datetime, [DateTo] datetime, [TitleID] int, [UserGroupID] int,
   [DepartmentID] int, [WorkRegimeID] int, [PersonalStaffID] int, [SalaryTypeIndication] int, [MonthTariff] decimal(18,2),
   [HourTariff] decimal(18,2), [EtatKoeff] decimal(18,4), [Percentage] decimal(18,4), [TariffKoeff] decimal(18,4),
-  [TariffKoeff2] decimal(18,4), [SalaryTimeCodeID] int);
+  [TariffKoeff2] decimal(18,4), [SalaryTimeCodeID] int, [SalaryCodeID] int);
 CREATE TABLE [PersonalOrderMemberExtention_BusinessTrip] ([ID] INTEGER PRIMARY KEY, [PersonalOrderMemberID] int,
   [DateFrom] datetime, [DateTo] datetime, [Days] int, [DailyAllowance] decimal(18,2), [DailyAllowanceSum] decimal(18,2),
   [RegionName] nvarchar(100), [CountryName] nvarchar(100));

@@ -476,6 +476,29 @@ Public Class BookkeepTests
         End Try
     End Sub
 
+    ''' <summary>Buhalterija › the catalogue in the side view of BCHost's window, once its tree shows the node Name.</summary>
+    Private Shared Function SideCatalogue(ByVal Window As BCHost.MainWindow, ByVal Catalogue As String, ByVal Name As String) As TreeView
+        Window.BCSideView.RefreshLayout("L02020011")
+        WaitUntil(Function() Window.BCSideView.Enabled)
+        Dim Tab As Control = Find(Of Control)(Window.BCSideView, "BCTab")
+        CType(Tab.GetType.GetProperty("mnuItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Tab, Nothing), ContextMenuStrip).Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Catalogue).PerformClick()
+        Dim Tree As TreeView = Find(Of TreeView)(Window.BCSideView, "trvMain")
+        WaitUntil(Function() Window.BCSideView.Enabled AndAlso NodeByText(Tree.Nodes, Name) IsNot Nothing)
+        Return Tree
+    End Function
+
+    ''' <summary>The tree node Name put on the desktop from its tree menu ("Į darbalaukį"): the view of the selected tab.</summary>
+    Private Shared Function ToDesktop(ByVal Window As BCHost.MainWindow, ByVal Tree As TreeView, ByVal Name As String) As Control
+        Dim NonPublic As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Tree.SelectedNode = NodeByText(Tree.Nodes, Name)
+        GetType(TreeView).GetMethod("OnMouseUp", NonPublic).Invoke(Tree, {New MouseEventArgs(MouseButtons.Right, 1, Tree.SelectedNode.Bounds.X + 2, Tree.SelectedNode.Bounds.Y + 2, 0)})
+        Dim Menu As ContextMenuStrip = CType(Window.BCSideView.GetType.GetProperty("mnuMain", NonPublic).GetValue(Window.BCSideView, Nothing), ContextMenuStrip)
+        Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Į darbalaukį").PerformClick()
+        Menu.Close()
+        WaitUntil(Function() Window.DTContainer.Enabled)
+        Return CType(Find(Of TabControl)(Window.DTContainer, "DTtab").SelectedTab, BCViews.BCTabPage).GetBCControl
+    End Function
+
     ''' <summary>
     ''' A journal put on the desktop of BCHost's window as the user does (Buhalterija › Žurnalai, its tree menu
     ''' "Į darbalaukį"), its period picked in its header, its account (and currency) in its settings, and filled: the
@@ -488,19 +511,7 @@ Public Class BookkeepTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
         Using Window As New BCHost.MainWindow(LoggedIn)
             Window.Show()
-            Window.BCSideView.RefreshLayout("L02020011")
-            WaitUntil(Function() Window.BCSideView.Enabled)
-            Dim Tab As Control = Find(Of Control)(Window.BCSideView, "BCTab")
-            CType(Tab.GetType.GetProperty("mnuItems", NonPublic).GetValue(Tab, Nothing), ContextMenuStrip).Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Žurnalai").PerformClick()
-            Dim Tree As TreeView = Find(Of TreeView)(Window.BCSideView, "trvMain")
-            WaitUntil(Function() Window.BCSideView.Enabled AndAlso NodeByText(Tree.Nodes, Name) IsNot Nothing)
-            Tree.SelectedNode = NodeByText(Tree.Nodes, Name)
-            GetType(TreeView).GetMethod("OnMouseUp", NonPublic).Invoke(Tree, {New MouseEventArgs(MouseButtons.Right, 1, Tree.SelectedNode.Bounds.X + 2, Tree.SelectedNode.Bounds.Y + 2, 0)})
-            Dim Menu As ContextMenuStrip = CType(Window.BCSideView.GetType.GetProperty("mnuMain", NonPublic).GetValue(Window.BCSideView, Nothing), ContextMenuStrip)
-            Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Į darbalaukį").PerformClick()
-            Menu.Close()
-            WaitUntil(Function() Window.DTContainer.Enabled)
-            Dim View As Control = CType(Find(Of TabControl)(Window.DTContainer, "DTtab").SelectedTab, BCViews.BCTabPage).GetBCControl
+            Dim View As Control = ToDesktop(Window, SideCatalogue(Window, "Žurnalai", Name), Name)
             With Find(Of BCBaseViews.BCPeriod)(View, "bcPeriod")
                 .DateFrom = DateFrom : .DateTo = DateTo
             End With
@@ -669,6 +680,26 @@ Public Class BookkeepTests
         Assert.Equal({Today.ToShortDateString, BCSystem2007.BCMainUI.BCSettings.UserSettings.FullName}, {CStr(Blocked("BlockDate")), CStr(Blocked("BlockByUser"))})
         Documents.ContextMenuStrip.Items("mnuEMail_UnblockSending").PerformClick()
         Assert.True(Act().IsNull("BlockDate"))
+    End Sub
+
+    ''' <summary>J63/J41: Buhalterija › Papildomos ataskaitos in BCHost's window lists its own reports, not the journals; its report
+    ''' of account turnovers, put on the desktop from its tree menu, fills.</summary>
+    <Fact>
+    Public Sub J63_AdditionalReportsListTheirOwnReportsNotTheJournals()
+        Dim NonPublic As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim Count As Integer = Messages.Count
+        Using Window As New BCHost.MainWindow(LoggedIn)
+            Window.Show()
+            Dim Tree As TreeView = SideCatalogue(Window, "Papildomos ataskaitos", "Sąskaitų apyvartos")
+            Assert.Equal({True, False}, {NodeByText(Tree.Nodes, "Sąskaitų apyvartos") IsNot Nothing, NodeByText(Tree.Nodes, "Didžioji knyga") IsNot Nothing})
+            Dim View As Control = ToDesktop(Window, Tree, "Sąskaitų apyvartos")
+            Dim Button As Button = Find(Of Button)(View, "btnFill")
+            Button.PerformClick()
+            WaitUntil(Function() Button.Enabled AndAlso Find(Of ListView)(View, "lvwReport").Items.Count > 0)
+            Assert.Contains("Pirkėjų įsiskolinimas", From Item As ListViewItem In Find(Of ListView)(View, "lvwReport").Items, Cell As ListViewItem.ListViewSubItem In Item.SubItems Select Cell.Text)
+            Window.GetType.GetProperty("MainUI", NonPublic).SetValue(Window, Nothing, Nothing)
+        End Using
+        Assert.Empty(Messages.Skip(Count))
     End Sub
 
 End Class

@@ -441,7 +441,6 @@ Public Class PersonalTests
         Assert.Equal({"2024.01.01"}, Texts(Find(Of ListView)(Card, "lvwExtraCharges")))
     End Sub
 
-    <Fact>
     ''' <summary>J74: "Naujas įsakymas" of the employment kind takes an employee with a contract through "Pridėti" (the department,
     ''' then the employee) and is saved with the member and the work data it gives (the contract's, on the worked-time code).</summary>
     <Fact>

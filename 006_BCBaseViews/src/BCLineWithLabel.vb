@@ -47,8 +47,11 @@ Public Class BCLineWithLabel
 
     Private Sub BCLineWithLabel_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         SetLableLeft()
-        ' Height follows the label so the line at Height / 2 runs through the text's middle.
-        Height = Label1.Height
+        ' Height follows the label so the line at Height / 2 runs through the text's middle; docked to fill (a table
+        ' cell), the parent sets it. Under Mono (X11) each resize comes back as a queued WM_WINDOWPOSCHANGED, outside
+        ' the parent's layout, so the label's height set against the cell's (the cell setting it back) went on without
+        ' end, and a DoEvents meanwhile never returned.
+        If Dock <> DockStyle.Fill Then Height = Label1.Height
     End Sub
 
     Private Sub SetLableLeft()

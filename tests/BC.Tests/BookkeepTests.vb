@@ -488,12 +488,7 @@ Public Class BookkeepTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
         Using Window As New BCHost.MainWindow(LoggedIn)
             Window.Show()
-            Window.BCSideView.RefreshLayout("L02020011")
-            WaitUntil(Function() Window.BCSideView.Enabled)
-            Dim Tab As Control = Find(Of Control)(Window.BCSideView, "BCTab")
-            CType(Tab.GetType.GetProperty("mnuItems", NonPublic).GetValue(Tab, Nothing), ContextMenuStrip).Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Žurnalai").PerformClick()
-            Dim Tree As TreeView = Find(Of TreeView)(Window.BCSideView, "trvMain")
-            WaitUntil(Function() Window.BCSideView.Enabled AndAlso NodeByText(Tree.Nodes, Name) IsNot Nothing)
+            Dim Tree As TreeView = CatalogueTree(Window, "Žurnalai", Name)
             Tree.SelectedNode = NodeByText(Tree.Nodes, Name)
             GetType(TreeView).GetMethod("OnMouseUp", NonPublic).Invoke(Tree, {New MouseEventArgs(MouseButtons.Right, 1, Tree.SelectedNode.Bounds.X + 2, Tree.SelectedNode.Bounds.Y + 2, 0)})
             Dim Menu As ContextMenuStrip = CType(Window.BCSideView.GetType.GetProperty("mnuMain", NonPublic).GetValue(Window.BCSideView, Nothing), ContextMenuStrip)
@@ -520,6 +515,17 @@ Public Class BookkeepTests
             Threading.Thread.CurrentThread.CurrentCulture = Culture
             Return Cells
         End Using
+    End Function
+
+    ''' <summary>A catalogue of the bookkeeping layout picked in the side view of BCHost's window; its tree once it lists the node.</summary>
+    Private Shared Function CatalogueTree(ByVal Window As BCHost.MainWindow, ByVal Catalogue As String, ByVal Node As String) As TreeView
+        Window.BCSideView.RefreshLayout("L02020011")
+        WaitUntil(Function() Window.BCSideView.Enabled)
+        Dim Tab As Control = Find(Of Control)(Window.BCSideView, "BCTab")
+        CType(Tab.GetType.GetProperty("mnuItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Tab, Nothing), ContextMenuStrip).Items.Cast(Of ToolStripItem).First(Function(i) i.Text = Catalogue).PerformClick()
+        Dim Tree As TreeView = Find(Of TreeView)(Window.BCSideView, "trvMain")
+        WaitUntil(Function() Window.BCSideView.Enabled AndAlso NodeByText(Tree.Nodes, Node) IsNot Nothing)
+        Return Tree
     End Function
 
     ''' <summary>An operation of the group with one line of 15 on the accounts, saved from its card as the user does.</summary>
@@ -669,6 +675,32 @@ Public Class BookkeepTests
         Assert.Equal({Today.ToShortDateString, BCSystem2007.BCMainUI.BCSettings.UserSettings.FullName}, {CStr(Blocked("BlockDate")), CStr(Blocked("BlockByUser"))})
         Documents.ContextMenuStrip.Items("mnuEMail_UnblockSending").PerformClick()
         Assert.True(Act().IsNull("BlockDate"))
+    End Sub
+
+    ''' <summary>
+    ''' J39: a double-click on "Pirkėjų skolų suderinimas" (Buhalterija › Skolų suderinimo aktai) in BCHost's window opens
+    ''' the group's card, and its acts, loading meanwhile, are listed under it (the card's Load pumps the messages that fill them).
+    ''' </summary>
+    <Fact>
+    Public Sub J39_DoubleClickOnTheActsGroupOpensItsCard()
+        Dim NonPublic As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using Window As New BCHost.MainWindow(LoggedIn)
+            Window.Show()
+            Dim Tree As TreeView = CatalogueTree(Window, "Skolų suderinimo aktai", "Pirkėjų skolų suderinimas")
+            Dim Group As TreeNode = NodeByText(Tree.Nodes, "Pirkėjų skolų suderinimas")
+            Tree.SelectedNode = Group
+            ' A double-click that never returns (the UI thread kept pumping) fails no assertion: the run is ended.
+            Using Watch As New Threading.Timer(Sub(s)
+                                                   Console.WriteLine("J39: the group's card did not open in 10 s")
+                                                   Environment.Exit(1)
+                                               End Sub, Nothing, 10000, Threading.Timeout.Infinite)
+                GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", NonPublic).Invoke(Tree, {New TreeNodeMouseClickEventArgs(Group, MouseButtons.Left, 2, 0, 0)})
+            End Using
+            WaitUntil(Function() Window.DTContainer.Enabled AndAlso Window.BCSideView.Enabled)
+            Assert.IsType(Of BookkeepUI.BROperDebtAdjustmentGroupView)(CType(Find(Of TabControl)(Window.DTContainer, "DTtab").SelectedTab, BCViews.BCTabPage).GetBCControl)
+            Assert.Contains("SA-001 UAB ""Klientas""", From Node As TreeNode In Group.Nodes Select Node.Text)
+            Window.GetType.GetProperty("MainUI", NonPublic).SetValue(Window, Nothing, Nothing)
+        End Using
     End Sub
 
 End Class

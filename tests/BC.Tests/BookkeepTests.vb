@@ -702,4 +702,30 @@ Public Class BookkeepTests
         Assert.Empty(Messages.Skip(Count))
     End Sub
 
+    ''' <summary>
+    ''' J39: a double-click on "Pirkėjų skolų suderinimas" (Buhalterija › Skolų suderinimo aktai) in BCHost's window opens
+    ''' the group's card, and its acts, loading meanwhile, are listed under it (the card's Load pumps the messages that fill them).
+    ''' </summary>
+    <Fact>
+    Public Sub J39_DoubleClickOnTheActsGroupOpensItsCard()
+        Dim NonPublic As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using Window As New BCHost.MainWindow(LoggedIn)
+            Window.Show()
+            Dim Tree As TreeView = SideCatalogue(Window, "Skolų suderinimo aktai", "Pirkėjų skolų suderinimas")
+            Dim Group As TreeNode = NodeByText(Tree.Nodes, "Pirkėjų skolų suderinimas")
+            Tree.SelectedNode = Group
+            ' A double-click that never returns (the UI thread kept pumping) fails no assertion: the run is ended.
+            Using Watch As New Threading.Timer(Sub(s)
+                                                   Console.WriteLine("J39: the group's card did not open in 10 s")
+                                                   Environment.Exit(1)
+                                               End Sub, Nothing, 10000, Threading.Timeout.Infinite)
+                GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", NonPublic).Invoke(Tree, {New TreeNodeMouseClickEventArgs(Group, MouseButtons.Left, 2, 0, 0)})
+            End Using
+            WaitUntil(Function() Window.DTContainer.Enabled AndAlso Window.BCSideView.Enabled)
+            Assert.IsType(Of BookkeepUI.BROperDebtAdjustmentGroupView)(CType(Find(Of TabControl)(Window.DTContainer, "DTtab").SelectedTab, BCViews.BCTabPage).GetBCControl)
+            Assert.Contains("SA-001 UAB ""Klientas""", From Node As TreeNode In Group.Nodes Select Node.Text)
+            Window.GetType.GetProperty("MainUI", NonPublic).SetValue(Window, Nothing, Nothing)
+        End Using
+    End Sub
+
 End Class

@@ -442,9 +442,10 @@ Public Class PersonalTests
     End Sub
 
     ''' <summary>J74: "Naujas įsakymas" of the employment kind takes an employee with a contract through "Pridėti" (the department,
-    ''' then the employee) and is saved with the member and the work data it gives (the contract's, on the worked-time code).</summary>
+    ''' then the employee) and is saved with the member and the work data it gives (the contract's, on the worked-time code),
+    ''' which her dismissal order then closes.</summary>
     <Fact>
-    Public Sub J74_EmploymentOrderTakesAMemberAddedFromItsDepartmentAndIsSaved()
+    Public Sub J74_EmploymentOrderTakesAMemberAddedFromItsDepartmentAndIsSavedAndADismissalClosesIt()
         Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")
         With Employee.Fields
             .Item("OType") = "User" : .Item("DepartmentID") = 1 : .Item("Name") = "Vida" : .Item("LastName") = "Vidaitė"
@@ -457,7 +458,8 @@ Public Class PersonalTests
         End With
         Assert.Equal(0, Contract.Save().ErrCode)
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
-        Dim TypeNode As New BCViews.BCTreeNode With {.Row = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table.Select("Preview = 'Priėmimas į darbą'")(0)}
+        Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
+        Dim TypeNode As New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Priėmimas į darbą'")(0)}
         Dim View As PersonalUI.frmPersonalOrder = Open(CType(MenuView(TypeNode, "Naujas įsakymas"), PersonalUI.frmPersonalOrder))
         AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
                                             AnswerNext(Of BCViews.BCGroupSelect)(Sub(Users)
@@ -477,6 +479,15 @@ Public Class PersonalTests
         Assert.Equal(#3/3/2025#, CDate(Norm("DateFrom")))
         Assert.Equal(1600D, CDec(Norm("MonthTariff")))
         Assert.Equal("FD", LoggedIn.GetObjectUIO("O0100800" & CStr(Norm("SalaryTimeCodeID"))).Fields("Code"))
+        ' Her dismissal order closes that work data (saved open, with no end date) on its day.
+        Dim Dismissal As PersonalUI.frmPersonalOrder = CType(MenuView(New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Atleidimas iš darbo'")(0)}, "Naujas įsakymas"), PersonalUI.frmPersonalOrder)
+        Dismissal.mUserID = CInt(Employee.Fields("ID"))
+        Open(Dismissal)
+        Find(Of DateTimePicker)(Dismissal, "dtpDateFrom").Value = Today.AddDays(1)
+        Assert.True(Find(Of Button)(Dismissal, "btnSave").Enabled)
+        Find(Of Button)(Dismissal, "btnSave").PerformClick()
+        Assert.Equal(Today.AddDays(1), CDate(Orders.GetBCObject(Saved.OIDR).Ds.Tables("SalaryPersonalNorms").Rows(0)("DateTo")))
+        Assert.Equal(0, Orders.DeleteBCObject(Dismissal.BCObjectUIO.OIDR, True).ErrCode)
         Assert.Equal(0, Orders.DeleteBCObject(Saved.OIDR, True).ErrCode)
         Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
     End Sub

@@ -58,7 +58,8 @@ INSERT INTO [PersonalOrderCategories] ([ID], [Code], [Name], [InterfaceType], [S
   (7, 'BUSINESS_TRIP', 'Komandiruotė', 'BUSINESS_TRIP', 310, NULL), (8, 'OTHER', 'Kiti įsakymai', 'Period', 400, NULL);
 INSERT INTO [PersonalOrderTypes] ([ID], [ParentID], [GroupFlag], [OType], [Name], [OrderCategoryID], [ANMask], [ANPrefix]) VALUES
   (1, 0, 1, 'Group', 'Personalo įsakymai', NULL, NULL, NULL), (2, 1, 0, 'OrderType', 'Priėmimas į darbą', 1, 'Prefix_AutoNumber', 'P'),
-  (3, 1, 0, 'OrderType', 'Kasmetinės atostogos', 4, NULL, NULL), (4, 1, 0, 'OrderType', 'Kvalifikacijos kėlimas', 8, 'Prefix_AutoNumber', 'K');
+  (3, 1, 0, 'OrderType', 'Kasmetinės atostogos', 4, NULL, NULL), (4, 1, 0, 'OrderType', 'Kvalifikacijos kėlimas', 8, 'Prefix_AutoNumber', 'K'),
+  (5, 1, 0, 'OrderType', 'Atleidimas iš darbo', 3, 'Prefix_AutoNumber', 'A');
 
 INSERT INTO [PersonalOrders] ([ID], [GUID], [OType], [Name], [OrderTypeID], [Number], [AutoNumber], [DateD], [DateFrom]) VALUES
   (1, '70100000-0000-0000-0000-000000001001', 'Order', 'Priėmimas į darbą', 2, 'P-1', 1, '2019-01-28 00:00:00', '2019-02-01 00:00:00');

@@ -72,7 +72,9 @@ INSERT INTO [BROperDebtAdjustments] ([ID], [BROperDebtAdjustmentGroupID], [Date]
   (1, 1, '2026-10-31 00:00:00', '', 'SA-001', 1, 'O00001003');
 
 -- J41 the journals (BCReport3 reports of the bookkeeping, FOID O0200500, opened by their ReportType), one of each kind,
--- with the base class that CommonJournalUIO gives its reports (the journals' catalogue lists by it).
+-- with the base class that CommonJournalUIO gives its reports (the journals' catalogue lists by it); J63 the additional
+-- bookkeeping reports (the same FOID, no base class): one of the report type that their catalogue offers (account
+-- turnovers), with its columns and its account filter.
 INSERT INTO [Reports3] ([ID], [ParentID], [GroupFlag], [GUID], [Name], [FOID], [ReportType], [FontName], [FontSize],
   [RowNumbers], [RowNumberWidth], [RowNumbersByGroups], [OnlyGroupingRows], [OnlyTotalRow], [GroupMode], [TopMargin],
   [LeftMargin], [RightMargin], [BottomMargin], [PageNumbering], [UserSignature], [CreationDateTime], [GridLinesVer],
@@ -82,14 +84,8 @@ INSERT INTO [Reports3] ([ID], [ParentID], [GroupFlag], [GUID], [Name], [FOID], [
   (103, 0, 0, 'C0A80041-0000-4000-8000-000000000003', 'Sąskaitos apyvartos žurnalas', 'O0200500', 'AccountTurnOverLedgerUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0, 'CommonJournalUIO'),
   (104, 0, 0, 'C0A80041-0000-4000-8000-000000000004', 'Kasos knyga', 'O0200500', 'CashJournalUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0, 'CommonJournalUIO'),
   (105, 0, 0, 'C0A80041-0000-4000-8000-000000000005', 'Pardavimų ir apmokėjimų žurnalas', 'O0200500', 'SaleAndPaymentsJournalUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0, 'CommonJournalUIO'),
-  (106, 0, 0, 'C0A80041-0000-4000-8000-000000000006', 'Pirkimų ir mokėjimų žurnalas', 'O0200500', 'PurchaseAndPaymentJournalUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0, 'CommonJournalUIO');
--- J63 the additional bookkeeping reports (the same FOID, no base class): one of the report type that their catalogue
--- offers (account turnovers), with its columns and its account filter.
-INSERT INTO [Reports3] ([ID], [ParentID], [GroupFlag], [GUID], [Name], [FOID], [ReportType], [FontName], [FontSize],
-  [RowNumbers], [RowNumberWidth], [RowNumbersByGroups], [OnlyGroupingRows], [OnlyTotalRow], [GroupMode], [TopMargin],
-  [LeftMargin], [RightMargin], [BottomMargin], [PageNumbering], [UserSignature], [CreationDateTime], [GridLinesVer],
-  [GridLinesHor], [ReportFooter], [CheckUserPermissions], [PrintSettings]) VALUES
-  (107, 0, 0, 'C0A80041-0000-4000-8000-000000000007', 'Sąskaitų apyvartos', 'O0200500', 'Report_AccountTurnover', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0);
+  (106, 0, 0, 'C0A80041-0000-4000-8000-000000000006', 'Pirkimų ir mokėjimų žurnalas', 'O0200500', 'PurchaseAndPaymentJournalUIO', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0, 'CommonJournalUIO'),
+  (107, 0, 0, 'C0A80041-0000-4000-8000-000000000007', 'Sąskaitų apyvartos', 'O0200500', 'Report_AccountTurnover', 'Arial', 9, 0, 1, 0, 0, 0, 1, 1, 2, 1, 1, 1, 0, 0, 1, 1, '', 0, 0, NULL);
 INSERT INTO [ReportColumns3] ([GUID], [ReportGUID], [Position], [Name], [Caption], [Width], [WidthInView], [Alignment],
   [Total], [GroupBy], [OrderBy], [Decimals], [DecimalsAll], [ZeroNotPreview]) VALUES
   ('C0A80042-0000-4000-8000-000000000001', 'C0A80041-0000-4000-8000-000000000007', 1, 'Account', 'Sąskaita', 2, 1134, 0, 0, 0, 1, NULL, 0, 0),

@@ -17,8 +17,9 @@ Public Class frmFirmInfo
 		End If
 		txtInfo.Text = rowInfo.Item("Info").ToString
 		dtFrom.DateTimePicker.Value = rowInfo.Item("DateFrom")
+		dtTo.DateTimePicker.Value = Today
+		dtTo.DateTimePicker.MinDate = dtFrom.DateTimePicker.Value
 		If rowInfo.IsNull("DateTo") Then
-			dtTo.DateTimePicker.Value = Today
 			dtTo.DateTimePicker.Checked = False
 		Else
 			dtTo.DateTimePicker.Checked = True
@@ -26,7 +27,6 @@ Public Class frmFirmInfo
 		End If
 		cmbProperty.SelectedIndex = CInt(rowInfo.Item("Priority") - 1)
 		fillColorForLabel()
-		dtTo.DateTimePicker.MinDate = dtFrom.DateTimePicker.Value
 		boolChanging = False
 	End Sub
 	Private Sub cmbProperty_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbProperty.SelectedIndexChanged

@@ -766,4 +766,45 @@ Public Class CommonTests
         Assert.Equal({({"PIR-0001", "UAB ""Klientas""", "10"}), ({"PR-0001", "UAB ""Klientas""", "2"})}, Rows)
     End Sub
 
+    ''' <summary>A note added to a firm card through its Informacija list's "add" item, from a day and, if given, to a day.</summary>
+    Private Shared Function AddFirmNote(ByVal View As Control, ByVal Info As String, ByVal From As Date, ByVal [To] As Date?) As ListView
+        Answers(GetType(BCCommonUI.frmFirmInfo)) = Sub(Dialog)
+                                                        Find(Of TextBox)(Dialog, "txtInfo").Text = Info
+                                                        Find(Of BCViews.BCDate)(Dialog, "dtFrom").DateTimePicker.Value = From
+                                                        If [To].HasValue Then Find(Of BCViews.BCDate)(Dialog, "dtTo").DateTimePicker.Value = [To].Value
+                                                        PressSave(Dialog)
+                                                    End Sub
+        Dim Notes As ListView = List(View, "FirmInfo")
+        MenuOf(Notes).Items("mnuAddNewInfo").PerformClick()
+        Return Notes
+    End Function
+
+    <Fact>
+    Public Sub J16_FirmNoteFromALaterDayWithNoEndReopensOpenAndIsReadBack()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
+        Dim From As New Date(Today.Year + 1, 2, 1)
+        Dim Notes As ListView = AddFirmNote(View, "Sandėlis uždarytas", From, Nothing)
+        ' Reopened by a double-click, its "iki" stays unticked, and it is saved again as it is.
+        Dim Ticked As Boolean = True
+        Answers(GetType(BCCommonUI.frmFirmInfo)) = Sub(Dialog)
+                                                        Ticked = Find(Of BCViews.BCDate)(Dialog, "dtTo").DateTimePicker.Checked
+                                                        PressSave(Dialog)
+                                                    End Sub
+        DoubleClick(Notes, Notes.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Sandėlis uždarytas"))
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.False(Ticked)
+        Dim Note As DataRow = CType(View, BCViews.BCBaseUC).BCObjectUIO.Properties("GetFirmInfo", "O00001003").Table.Select("Info = 'Sandėlis uždarytas'")(0)
+        Assert.Equal(From, CDate(Note("DateFrom")))
+        Assert.True(Note.IsNull("DateTo"))
+    End Sub
+
+    <Fact>
+    Public Sub J16_FirmNoteWithAnEndDateIsReadBackWithBothDates()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
+        Dim From As New Date(Today.Year + 1, 3, 1)
+        AddFirmNote(View, "Inventorizacija", From, From.AddDays(6))
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Dim Note As DataRow = CType(View, BCViews.BCBaseUC).BCObjectUIO.Properties("GetFirmInfo", "O00001003").Table.Select("Info = 'Inventorizacija'")(0)
+        Assert.Equal({From, From.AddDays(6)}, {CDate(Note("DateFrom")), CDate(Note("DateTo"))})
+    End Sub
 End Class

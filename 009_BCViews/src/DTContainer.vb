@@ -527,9 +527,17 @@ Public Class DTContainer
     ''' <summary>
     ''' The indicator dialog runs on its own STA thread because ShowDialog blocks and Windows Forms
     ''' needs STA. The loop keeps this UI thread pumping until that thread reports Running.
+    ''' Under Mono it is shown on this UI thread instead (see below).
     ''' </summary>
     Public Sub StartBusyIndicator()
         Me.Enabled = False
+        ' Mono's X11 driver keeps one window state for all threads: a second UI thread's paints race with this one's
+        ' ("Collection was modified" in Hwnd.AddInvalidArea) and end the program. Not modal, so the load goes on.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            Indicator = New frmBusyIndicator
+            Indicator.Show()
+            Return
+        End If
         _BusyIndicatoThread = New System.Threading.Thread(AddressOf ShowBCSplashScreen)
         _BusyIndicatoThread.SetApartmentState(Threading.ApartmentState.STA)
         _BusyIndicatoThread.Start()

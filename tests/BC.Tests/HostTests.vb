@@ -430,4 +430,20 @@ Public Class HostTests
         Return View(Tabs(Window).SelectedTab)
     End Function
 
+    ''' <summary>J7: a bank card opened on the desktop loads under the busy indicator, a window of the program's own UI thread
+    ''' (under Mono a second UI thread's paints race with it and end the program), closed once the card is loaded.</summary>
+    <Fact>
+    Public Sub J7_CardLoadsUnderABusyIndicatorOfTheProgramsOwnThread()
+        Using Window As BCHost.MainWindow = Desktop()
+            Dim Shown As New List(Of Form)
+            ' The desktop is enabled again just before the indicator is closed.
+            AddHandler Window.DTContainer.EnabledChanged,
+                Sub(s, e) If Window.DTContainer.Enabled Then Shown.AddRange(From f In Application.OpenForms.OfType(Of BCViews.frmBusyIndicator).ToArray Where f.IsHandleCreated AndAlso Not f.InvokeRequired AndAlso f.Visible)
+            DoubleClick(Window, Node(Catalogue(Window, "L00001011", "Bankai"), "AB SEB bankas"))
+            Assert.Equal("BankView", DesktopView(Window).GetType.Name)
+            Assert.NotEmpty(Shown)
+            Assert.Empty(Application.OpenForms.OfType(Of BCViews.frmBusyIndicator))
+        End Using
+    End Sub
+
 End Class

@@ -28,6 +28,8 @@ Public Class frmPersonalTitleDocument
         End If
 
         Me.txtSDocumentType.BindingObjectOID = "O0001638"
+        ' The bindings follow the table's current row, the first one unless put on the row to edit.
+        Me.BindingContext(Me.Row.Table).Position = Me.Row.Table.Rows.IndexOf(Me.Row)
 
         Me.BindControl(Me.Row.Table, Me.txtSDocumentType, "PersonalDocumentTypeID", AddressOf Me.ValidateInput, "", "")
         Me.BindControl(Me.Row.Table, Me.txtNote, "Note", AddressOf Me.ValidateInput, "", "")

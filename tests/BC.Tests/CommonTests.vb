@@ -766,4 +766,30 @@ Public Class CommonTests
         Assert.Equal({({"PIR-0001", "UAB ""Klientas""", "10"}), ({"PR-0001", "UAB ""Klientas""", "2"})}, Rows)
     End Sub
 
+    <Fact>
+    Public Sub J25_SecondDocumentOfATitleIsEditedAndGetsItsEndDate()
+        Dim View As Control = Open(Ready.GetObjectUI("O0001600").PrepareBCObjectForDesktop("O00016231"))
+        Dim Documents As ListView = List(View, "lvwDocuments")
+        ' "Redaguoti" on the second document: the note it shows is read, an end date set, saved.
+        Dim Note As String = Nothing
+        Answers(GetType(BCCommonUI.frmPersonalTitleDocument)) =
+            Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                         Note = Find(Of TextBox)(Dlg, "txtNote").Text
+                                         Find(Of BCViews.BCDate)(Dlg, "dtpValidTo").DateTimePicker.Value = New Date(2027, 6, 30)
+                                         ' A save that fails leaves the dialog open: it is closed, so that the test ends.
+                                         Try
+                                             Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                         Finally
+                                             If Dlg.DialogResult = DialogResult.None Then Dlg.Close()
+                                         End Try
+                                     End Sub)
+        Documents.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Įgaliojimų aprašas").Selected = True
+        MenuOf(Documents).Items("mnuDocumentEdit").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Equal("Įgaliojimų aprašas", Note)
+        Dim Rows As DataTable = MainUI.GetObjectUI("O0001623").Properties("GetTitleDocuments", "O00016231", "PersonalTitleDocuments").Table
+        Assert.Equal({"Direktoriaus instrukcija 2030-12-31", "Įgaliojimų aprašas 2027-06-30"},
+                     From r As DataRow In Rows.Rows Select r("Note").ToString & " " & CDate(r("ValidTo")).ToString("yyyy-MM-dd"))
+    End Sub
+
 End Class

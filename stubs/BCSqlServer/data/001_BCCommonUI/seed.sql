@@ -89,6 +89,9 @@ INSERT INTO [GoodPackTypes] ([ID], [Code], [Name]) VALUES (1, 'K', 'Kartoninė')
 INSERT INTO [PersonalTitles] ([ID], [ParentID], [GroupFlag], [Code], [Name]) VALUES (1, 0, 0, 'DIR', 'Direktorius'),
   (2, 0, 0, 'BUH', 'Buhalteris');
 INSERT INTO [PersonalDocumentTypes] ([ID], [Code], [Name], [IsRequiredSignature]) VALUES (1, 'INSTR', 'Pareiginė instrukcija', 1);
+-- J25 a title's two documents, the first with its end date.
+INSERT INTO [PersonalTitleDocuments] ([ID], [PersonalTitleID], [PersonalDocumentTypeID], [Note], [ValidTo], [DocumentName]) VALUES
+  (1, 1, 1, 'Direktoriaus instrukcija', '2030-12-31 00:00:00', 'instrukcija.docx'), (2, 1, 1, 'Įgaliojimų aprašas', NULL, 'igaliojimai.docx');
 INSERT INTO [VATTariffs] ([ID], [Code], [Name], [Value], [DateFrom]) VALUES (1, '21', 'Standartinis tarifas', 21, '2009-09-01 00:00:00');
 INSERT INTO [AdditionalDestinations] ([ID], [ParentID], [GroupFlag], [Name]) VALUES (1, 0, 1, 'Paskirtys');
 INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [RelatedOID], [Length]) VALUES

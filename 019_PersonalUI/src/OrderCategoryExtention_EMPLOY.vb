@@ -58,6 +58,9 @@ Public Class OrderCategoryExtention_EMPLOY
         ' Stops ucEMPLOY from raising ValueChanged while values are loaded, including date changes
         ' made by FillContractData.
         _uc.boolChanging = True
+        ' FillContractData sets the previous member's contract start as MinDate; it is lowered
+        ' before this member's (maybe earlier) date is set, and FillContractData sets his own.
+        _uc.dtpDateFrom.MinDate = System.Windows.Forms.DateTimePicker.MinimumDateTime
 
         With _OrderMemberRow
             If Not .IsNull("DateFrom") Then

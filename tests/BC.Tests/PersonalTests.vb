@@ -91,6 +91,19 @@ Public Class PersonalTests
         Return (From Row As DataRow In Table.Rows Select CStr(Row("Preview"))).ToArray
     End Function
 
+    ''' <summary>"Pridėti" on an order: the department Administracija, then the employee Name (as the list of its users shows it).</summary>
+    Private Shared Sub AddMember(ByVal View As PersonalUI.frmPersonalOrder, ByVal Name As String)
+        AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
+                                            AnswerNext(Of BCViews.BCGroupSelect)(Sub(Users)
+                                                                                     Find(Of ListView)(Users, "BCListView").FindItemWithText(Name).Checked = True
+                                                                                     Find(Of Button)(Users, "btnSelect").PerformClick()
+                                                                                 End Sub)
+                                            Find(Of TextBox)(Dlg, "txtSelect").Tag = LoggedIn.GetObjectUI("O0001604").GetBCObjectList("O0001604").Table.Select("Preview = 'Administracija'")(0)
+                                            Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                        End Sub)
+        Find(Of Button)(View, "btnAddMember").PerformClick()
+    End Sub
+
     <Fact>
     Public Sub J68_StaffListShowsDepartmentsAndANewEmployeeIsAddedAndDeleted()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
@@ -461,15 +474,7 @@ Public Class PersonalTests
         Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
         Dim TypeNode As New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Priėmimas į darbą'")(0)}
         Dim View As PersonalUI.frmPersonalOrder = Open(CType(MenuView(TypeNode, "Naujas įsakymas"), PersonalUI.frmPersonalOrder))
-        AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
-                                            AnswerNext(Of BCViews.BCGroupSelect)(Sub(Users)
-                                                                                     Find(Of ListView)(Users, "BCListView").FindItemWithText("Vidaitė Vida").Checked = True
-                                                                                     Find(Of Button)(Users, "btnSelect").PerformClick()
-                                                                                 End Sub)
-                                            Find(Of TextBox)(Dlg, "txtSelect").Tag = LoggedIn.GetObjectUI("O0001604").GetBCObjectList("O0001604").Table.Select("Preview = 'Administracija'")(0)
-                                            Find(Of Button)(Dlg, "btnSelect").PerformClick()
-                                        End Sub)
-        Find(Of Button)(View, "btnAddMember").PerformClick()
+        AddMember(View, "Vidaitė Vida")
         Assert.Equal({"Vida Vidaitė"}, Texts(Find(Of ListView)(View, "lvwMembers")))
         Assert.True(Find(Of Button)(View, "btnSave").Enabled)
         Find(Of Button)(View, "btnSave").PerformClick()
@@ -490,6 +495,50 @@ Public Class PersonalTests
         Assert.Equal(0, Orders.DeleteBCObject(Dismissal.BCObjectUIO.OIDR, True).ErrCode)
         Assert.Equal(0, Orders.DeleteBCObject(Saved.OIDR, True).ErrCode)
         Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+    End Sub
+
+    ''' <summary>J74: an employment order of two members whose contracts start on different days keeps each member's own start: a
+    ''' click back on the first (after the second's later start was shown) shows and saves his, not hers.</summary>
+    <Fact>
+    Public Sub J74_EmploymentOrderOfTwoMembersSavesTheFirstFromHisOwnContractStartAfterAClickBackOnHim()
+        Dim Starts As Date() = {#6/2/2025#, #6/9/2025#}
+        Dim Employees As New List(Of BCSystem2007.BCObjectUIO)
+        For Each Person As String() In {({"Mantas", "Mantauskas", "DS-21"}), ({"Rūta", "Rūtaitė", "DS-22"})}
+            Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")
+            With Employee.Fields
+                .Item("OType") = "User" : .Item("DepartmentID") = 1 : .Item("Name") = Person(0) : .Item("LastName") = Person(1)
+            End With
+            Assert.Equal(0, Employee.Save().ErrCode)
+            Dim Start As Date = Starts(Employees.Count)
+            Dim Contract As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O0101200")
+            With Contract.Fields
+                .Item("UserID") = Employee.Fields("ID") : .Item("Number") = Person(2) : .Item("MainContractIndication") = 1 : .Item("ContractDate") = Start
+                .Item("ValidFromDate") = Start : .Item("WorkFromDate") = Start : .Item("DepartmentID") = 1 : .Item("MonthTariff") = 1500
+            End With
+            Assert.Equal(0, Contract.Save().ErrCode)
+            Employees.Add(Employee)
+        Next
+        Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
+        Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
+        Dim TypeNode As New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Priėmimas į darbą'")(0)}
+        Dim View As PersonalUI.frmPersonalOrder = Open(CType(MenuView(TypeNode, "Naujas įsakymas"), PersonalUI.frmPersonalOrder))
+        AddMember(View, "Mantauskas Mantas")
+        AddMember(View, "Rūtaitė Rūta")
+        Dim Members As ListView = Find(Of ListView)(View, "lvwMembers")
+        Assert.Equal({"Mantas Mantauskas", "Rūta Rūtaitė"}, Texts(Members))
+        Members.Items(0).Selected = True
+        Assert.Equal(#6/2/2025#, Find(Of DateTimePicker)(View, "dtpDateFrom").Value)
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Dim Saved As BCSystem2007.BCObjectUIO = Orders.GetBCObject(View.BCObjectUIO.OIDR)
+        For i As Integer = 0 To 1
+            Dim ID As String = CStr(Employees(i).Fields("ID"))
+            Assert.Equal(Starts(i), CDate(Saved.Ds.Tables("PersonalOrderMembers").Select("UserID = " & ID)(0)("DateFrom")))
+            Assert.Equal(Starts(i), CDate(Saved.Ds.Tables("SalaryPersonalNorms").Select("PersonalID = " & ID)(0)("DateFrom")))
+        Next
+        Assert.Equal(0, Orders.DeleteBCObject(Saved.OIDR, True).ErrCode)
+        For Each Employee As BCSystem2007.BCObjectUIO In Employees
+            Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+        Next
     End Sub
 
 End Class

@@ -41,6 +41,8 @@ Public Class frmInputAddressTax
                 dtpFrom.Value = .Item("ValidFrom")
                 If Not (.IsNull("ValidTo")) Then
                     dtpTo.Value = .Item("ValidTo")
+                    ' dtpFrom_ValueChanged may already have moved dtpTo to this date, unticked.
+                    dtpTo.Checked = True
                 End If
                 Me.txtIndividualTariff.Text = .Item("IndividualTariff").ToString
 

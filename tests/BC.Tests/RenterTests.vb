@@ -835,4 +835,37 @@ Public Class RenterTests
         Assert.Equal(#8/31/2027#, CDate(LoggedIn.GetObjectUI("O1200600").GetBCObject("O12006001").Ds.Tables("RenterAreaTaxes").Select("ID = 1")(0)("ValidTo")))
     End Sub
 
+    <Fact>
+    Public Sub J92_AnAddressTaxFromALaterMonthEndingInThatMonthKeepsItsEndWhenItsTariffIsChanged()
+        Dim Start As Date = BCSystem2007.BCFunctions.DateFirstDay(Date.Today.AddYears(1))
+        Dim View As Control = OpenCard("O12004002")
+        Dim Address As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmInputAddressTax With {.DS = Address.Ds, .BCObjectUIO = Address}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSTax"), "O12002004")
+            Find(Of DateTimePicker)(Dlg, "dtpFrom").Value = Start
+            Find(Of DateTimePicker)(Dlg, "dtpTo").Value = Start.AddDays(19)
+            Find(Of DateTimePicker)(Dlg, "dtpTo").Checked = True
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        For Each Page As TabPage In {Find(Of TabPage)(View, "TabPage3"), Find(Of TabPage)(View, "tabPTaxes")}
+            CType(Page.Parent, TabControl).SelectedTab = Page
+        Next
+        Find(Of BCViews.BCDate)(View, "dtpDate").DateTimePicker.Value = Start
+        Find(Of Button)(View, "btnRefresh").PerformClick()
+        Dim Taxes As ListView = Find(Of ListView)(View, "lvwTaxes")
+        Taxes.Items(0).Selected = True
+        GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Taxes, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        OnDialog = Function(Dlg)
+                       If Not TypeOf Dlg Is RenterUI.frmInputAddressTax Then Return False
+                       Find(Of TextBox)(Dlg, "txtIndividualTariff").Text = "7"
+                       Return Saved(Dlg)
+                   End Function
+        Taxes.ContextMenuStrip.Items("mnuEditTax").PerformClick()
+        PressSave(View)
+        Dim Stored As DataRow = LoggedIn.GetObjectUI("O1200400").GetBCObject("O12004002").Ds.Tables("RenterAddressTaxes").Rows(0)
+        Assert.Equal({"7", BCSystem2007.BCFunctions.DateLastDay(Start).ToString}, {CDec(Stored("IndividualTariff")).ToString("0"), Stored("ValidTo").ToString})
+    End Sub
+
 End Class

@@ -380,15 +380,6 @@ Public Class BookkeepTests
         Assert.Equal("O02004008", Account.SelectedOIDR)
     End Sub
 
-    Private Shared Function NodeByText(ByVal Nodes As TreeNodeCollection, ByVal Text As String) As TreeNode
-        For Each Node As TreeNode In Nodes
-            If Node.Text = Text Then Return Node
-            Dim Child As TreeNode = NodeByText(Node.Nodes, Text)
-            If Child IsNot Nothing Then Return Child
-        Next
-        Return Nothing
-    End Function
-
     <Fact>
     Public Sub J39_NewActTakesTheClientsDocumentsAndIsSaved()
         Dim Adjustments As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202500")

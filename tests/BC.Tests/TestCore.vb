@@ -62,6 +62,16 @@ Friend Module TestCore
         Return CType(Parent.Controls.Find(Name, True)(0), T)
     End Function
 
+    ''' <summary>The first node with the given text in a tree.</summary>
+    Friend Function NodeByText(ByVal Nodes As TreeNodeCollection, ByVal Text As String) As TreeNode
+        For Each Node As TreeNode In Nodes
+            If Node.Text = Text Then Return Node
+            Dim Child As TreeNode = NodeByText(Node.Nodes, Text)
+            If Child IsNot Nothing Then Return Child
+        Next
+        Return Nothing
+    End Function
+
     ''' <summary>A Word file with one paragraph of text.</summary>
     Friend Function WordFile(ByVal Text As String) As Byte()
         Using Stream As New IO.MemoryStream

@@ -729,4 +729,68 @@ Public Class TradeTests
         Assert.Equal("Nuotolinė konsultacija", Documents.GetBCObject("O10001003", "").Fields("Info"))
     End Sub
 
+    <Fact>
+    Public Sub J98_OfferLineIsAddedByPickingTheGoodInTheDialogsTreeWithItsMeasureAndDiscount()
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pasiūlymai"), "Naujas dokumentas"))
+        Assert.Equal("DocumentOfferView", View.GetType.Name)
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        ' The card's window is the program's main window, whose height the dialog's goods selector reads.
+        Dim Host As Object = BCSystem2007.BCMainUI.BCInterface, Shown As String = Nothing
+        BCSystem2007.BCMainUI.BCInterface = View.FindForm
+        Answer(Of TradeUI.GoodOrderView)(Sub(Dlg)
+                                             Dim Menus = Function(Name As String) CType(GetType(TradeUI.frmEditGood).GetProperty(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg), ContextMenuStrip)
+                                             Dim Press = Sub(Name As String) GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of Button)(Dlg, Name), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                                             ' "Kodas": the goods whose code has the typed text.
+                                             Find(Of TextBox)(Dlg, "txtCode").Text = "P00"
+                                             Press("btnCode")
+                                             Shown = String.Join(", ", From Item As ToolStripItem In Menus("mnuCodeSearch").Items Select Item.Text)
+                                             Menus("mnuCodeSearch").Close()
+                                             ' The good picked in the selector's tree, then the client's discount from the menu.
+                                             Answer(Of BCViews.BCSelect)(Sub(Picker)
+                                                                             Dim Tree As TreeView = Find(Of TreeView)(Picker, "trvMain")
+                                                                             WaitUntil(Function() NodeByText(Tree.Nodes, "Prekės") IsNot Nothing)
+                                                                             CType(Picker.BCSideView, BCViews.BCSideView).RefreshNode(CType(NodeByText(Tree.Nodes, "Prekės"), BCViews.BCTreeNode))
+                                                                             WaitUntil(Function() NodeByText(Tree.Nodes, "P001 Kava") IsNot Nothing)
+                                                                             Tree.SelectedNode = NodeByText(Tree.Nodes, "P001 Kava")
+                                                                             Find(Of Button)(Picker, "btnSelect").PerformClick()
+                                                                         End Sub)
+                                             Find(Of Button)(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), "btnSelect").PerformClick()
+                                             Press("btnDiscount")
+                                             Dim Discount As ToolStripItem = Menus("mnuDiscounts").Items(1)
+                                             Shown &= " / " & Discount.Text
+                                             Menus("mnuDiscounts").Close()
+                                             Discount.PerformClick()
+                                             Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                         End Sub)
+        Try
+            MenuItem(Find(Of ListView)(View, "lvwGoods"), "&Pridėti").PerformClick()
+        Finally
+            BCSystem2007.BCMainUI.BCInterface = Host
+        End Try
+        Assert.Empty(Answers)
+        Assert.Equal("Kava [P001] / 5 %  Pastovaus kliento nuolaida", Shown.Replace(",0000", "").Replace(".0000", ""))
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
+        Assert.Equal({"Kava 1 kg 2 5 9.5"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture,
+                     "{0} {1:0} {2} {3} {4:0} {5:0.##}", Line("GoodName"), Line("AmountMeasure"), Line("MeasureCode"), Line("MeasureID"), Line("DiscountFactor"), Line("SumA")))
+    End Sub
+
+    <Fact>
+    Public Sub J98_PurchaseGoodsPickTakesTheMeasureAndLastPurchasePrice()
+        ' What GoodPurchaseView's pick of Kava does (the dialog holds WPF and can't open here): the good's measure, then the
+        ' price of its last purchase (PIR-0001) in that measure and the document's currency.
+        Dim View As Control = DebtShown(Open(ClickMenu(Groups, Node("Prekyba", "Pirkimai"), "Naujas dokumentas")))
+        Dim Document As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Dim Line As DataRow = CType(Document, TradeUI.DocumentsUIO).AddDocumentItem(True)
+        With LoggedIn.GetObjectUIOtemp("O00002002", False)
+            Line("MeasureID") = .Fields.Item("MeasureId").ToString
+            Line("MeasureCode") = .Fields.Item("MeasureCode").ToString
+            With Document.Properties("GetLastPurchasePrice", String.Format("'{0}','{1}',{2}", .OIDR, "O0001606" & Line("MeasureID").ToString, Document.Fields.Item("CurrencyID")))
+                Assert.Equal(0, .ErrCode)
+                Line("Price") = .Row.Item("Price")
+            End With
+        End With
+        Assert.Equal("kg 6", String.Format("{0} {1:0.##}", Line("MeasureCode"), Line("Price")))
+    End Sub
+
 End Class

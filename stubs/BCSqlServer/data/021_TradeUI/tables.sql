@@ -67,3 +67,8 @@ CREATE TABLE [DocumentPropertyItems] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueide
 -- J105 Discounts (O1000600): a discount of a type for a firm and/or a good, its percent and the sum range it applies to.
 CREATE TABLE [Discounts] ([ID] INTEGER PRIMARY KEY, [DiscountTypeID] int NOT NULL, [FirmID] int, [GoodID] int,
   [Percent] decimal(9,4) DEFAULT 0, [SumFrom] decimal(18,2) DEFAULT 0, [SumTo] decimal(18,2) DEFAULT 0, [Scale] decimal(18,6) DEFAULT 1);
+
+-- J98 the good card's fields that the goods dialogs read from a picked good: the amount a new line starts with and the
+-- lowest price it may be sold at (none: no limit).
+ALTER TABLE [Goods] ADD COLUMN [StandardSaleAmount] decimal(18,6);
+ALTER TABLE [Goods] ADD COLUMN [MinPrice] decimal(18,6);

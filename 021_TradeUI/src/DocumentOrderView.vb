@@ -292,6 +292,7 @@ Public Class DocumentOrderView
         frmGood.Row = Row
         frmGood.Rows = _DocumentUIO.GetDocumentMainTable.Rows
         frmGood.BCObjectUIO = BCObjectUIO
+        frmGood.tblCurrency = tblCurrency
         frmGood.ShowDialog()
         ' If the dialog is cancelled, nothing is recalculated or redrawn.
         If Not frmGood.boolOK Then Exit Sub

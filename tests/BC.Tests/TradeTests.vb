@@ -755,6 +755,17 @@ Public Class TradeTests
                                                                              Find(Of Button)(Picker, "btnSelect").PerformClick()
                                                                          End Sub)
                                              Find(Of Button)(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), "btnSelect").PerformClick()
+                                             ' The good's other unit from the unit menu shows the card's price in it; then back to its own unit.
+                                             For Each Unit As Integer In {1, 0}
+                                                 Press("btnMeasure")
+                                                 Dim Item As ToolStripItem = Menus("mnuMeasure").Items(Unit)
+                                                 Menus("mnuMeasure").Close()
+                                                 Item.PerformClick()
+                                                 If Unit = 0 Then Continue For
+                                                 Press("btnPrice")
+                                                 Shown &= " / " & Menus("mnuPrice").Items(0).Text
+                                                 Menus("mnuPrice").Close()
+                                             Next
                                              Press("btnDiscount")
                                              Dim Discount As ToolStripItem = Menus("mnuDiscounts").Items(1)
                                              Shown &= " / " & Discount.Text
@@ -768,7 +779,7 @@ Public Class TradeTests
             BCSystem2007.BCMainUI.BCInterface = Host
         End Try
         Assert.Empty(Answers)
-        Assert.Equal("Kava [P001] / 5 %  Pastovaus kliento nuolaida", Shown.Replace(",0000", "").Replace(".0000", ""))
+        Assert.Equal("Kava [P001] / 10.00 EUR/kg (kaina kortelėje)  = 5.00 EUR/vnt / 5 %  Pastovaus kliento nuolaida", Shown.Replace(",0000", "").Replace(".0000", ""))
         PressSave(View)
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
         Assert.Equal({"Kava 1 kg 2 5 9.5"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture,
@@ -792,5 +803,4 @@ Public Class TradeTests
         End With
         Assert.Equal("kg 6", String.Format("{0} {1:0.##}", Line("MeasureCode"), Line("Price")))
     End Sub
-
 End Class

@@ -803,4 +803,5 @@ Public Class TradeTests
         End With
         Assert.Equal("kg 6", String.Format("{0} {1:0.##}", Line("MeasureCode"), Line("Price")))
     End Sub
+
 End Class

@@ -779,7 +779,9 @@ Public Class TradeTests
             BCSystem2007.BCMainUI.BCInterface = Host
         End Try
         Assert.Empty(Answers)
-        Assert.Equal("Kava [P001] / 10.00 EUR/kg (kaina kortelėje)  = 5.00 EUR/vnt / 5 %  Pastovaus kliento nuolaida", Shown.Replace(",0000", "").Replace(".0000", ""))
+        ' The card's price (another test of the class may have changed it) per kg, and per vnt (half a kg).
+        Dim Price As Decimal = LoggedIn.GetObjectUIOtemp("O00002002", False).Fields("Price")
+        Assert.Equal(String.Format("Kava [P001] / {0:#0.00##} EUR/kg (kaina kortelėje)  = {1:#0.00##} EUR/vnt / 5 %  Pastovaus kliento nuolaida", Price, Price / 2), Shown.Replace(",0000", "").Replace(".0000", ""))
         PressSave(View)
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
         Assert.Equal({"Kava 1 kg 2 5 9.5"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture,

@@ -734,6 +734,8 @@ Public Class TradeTests
         Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pasiūlymai"), "Naujas dokumentas"))
         Assert.Equal("DocumentOfferView", View.GetType.Name)
         Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        ' The card's price (another test of the class may have changed it) per kg, per vnt (half a kg), and less 5 % on the saved line.
+        Dim Price As Decimal = LoggedIn.GetObjectUIOtemp("O00002002", False).Fields("Price")
         ' The card's window is the program's main window, whose height the dialog's goods selector reads.
         Dim Host As Object = BCSystem2007.BCMainUI.BCInterface, Shown As String = Nothing
         BCSystem2007.BCMainUI.BCInterface = View.FindForm
@@ -779,12 +781,10 @@ Public Class TradeTests
             BCSystem2007.BCMainUI.BCInterface = Host
         End Try
         Assert.Empty(Answers)
-        ' The card's price (another test of the class may have changed it) per kg, and per vnt (half a kg).
-        Dim Price As Decimal = LoggedIn.GetObjectUIOtemp("O00002002", False).Fields("Price")
         Assert.Equal(String.Format("Kava [P001] / {0:#0.00##} EUR/kg (kaina kortelėje)  = {1:#0.00##} EUR/vnt / 5 %  Pastovaus kliento nuolaida", Price, Price / 2), Shown.Replace(",0000", "").Replace(".0000", ""))
         PressSave(View)
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
-        Assert.Equal({"Kava 1 kg 2 5 9.5"}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture,
+        Assert.Equal({String.Format(Globalization.CultureInfo.InvariantCulture, "Kava 1 kg 2 5 {0:0.##}", Price * 0.95D)}, From Line As DataRow In Saved.Ds.Tables("Sales").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture,
                      "{0} {1:0} {2} {3} {4:0} {5:0.##}", Line("GoodName"), Line("AmountMeasure"), Line("MeasureCode"), Line("MeasureID"), Line("DiscountFactor"), Line("SumA")))
     End Sub
 

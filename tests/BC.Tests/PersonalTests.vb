@@ -104,6 +104,29 @@ Public Class PersonalTests
         Find(Of Button)(View, "btnAddMember").PerformClick()
     End Sub
 
+    ''' <summary>A new employee of department 1 and the main contract he or she is hired on from Start.</summary>
+    Private Shared Function EmployeeWithContract(ByVal Name As String, ByVal LastName As String, ByVal Number As String, ByVal Start As Date, ByVal MonthTariff As Decimal) As BCSystem2007.BCObjectUIO
+        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")
+        With Employee.Fields
+            .Item("OType") = "User" : .Item("DepartmentID") = 1 : .Item("Name") = Name : .Item("LastName") = LastName
+        End With
+        Assert.Equal(0, Employee.Save().ErrCode)
+        Dim Contract As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O0101200")
+        With Contract.Fields
+            .Item("UserID") = Employee.Fields("ID") : .Item("Number") = Number : .Item("MainContractIndication") = 1 : .Item("ContractDate") = Start
+            .Item("ValidFromDate") = Start : .Item("WorkFromDate") = Start : .Item("DepartmentID") = 1 : .Item("MonthTariff") = MonthTariff
+        End With
+        Assert.Equal(0, Contract.Save().ErrCode)
+        Return Employee
+    End Function
+
+    ''' <summary>"Naujas įsakymas" on an order kind of the orders' tree, not opened yet.</summary>
+    Private Shared Function NewOrder(ByVal Kind As String) As PersonalUI.frmPersonalOrder
+        Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
+        Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
+        Return CType(MenuView(New BCViews.BCTreeNode With {.Row = Types.Select(String.Format("Preview = '{0}'", Kind))(0)}, "Naujas įsakymas"), PersonalUI.frmPersonalOrder)
+    End Function
+
     <Fact>
     Public Sub J68_StaffListShowsDepartmentsAndANewEmployeeIsAddedAndDeleted()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
@@ -459,21 +482,9 @@ Public Class PersonalTests
     ''' which her dismissal order then closes.</summary>
     <Fact>
     Public Sub J74_EmploymentOrderTakesAMemberAddedFromItsDepartmentAndIsSavedAndADismissalClosesIt()
-        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")
-        With Employee.Fields
-            .Item("OType") = "User" : .Item("DepartmentID") = 1 : .Item("Name") = "Vida" : .Item("LastName") = "Vidaitė"
-        End With
-        Assert.Equal(0, Employee.Save().ErrCode)
-        Dim Contract As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O0101200")
-        With Contract.Fields
-            .Item("UserID") = Employee.Fields("ID") : .Item("Number") = "DS-11" : .Item("MainContractIndication") = 1 : .Item("ContractDate") = #3/3/2025#
-            .Item("ValidFromDate") = #3/3/2025# : .Item("WorkFromDate") = #3/3/2025# : .Item("DepartmentID") = 1 : .Item("MonthTariff") = 1600
-        End With
-        Assert.Equal(0, Contract.Save().ErrCode)
+        Dim Employee As BCSystem2007.BCObjectUIO = EmployeeWithContract("Vida", "Vidaitė", "DS-11", #3/3/2025#, 1600)
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
-        Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
-        Dim TypeNode As New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Priėmimas į darbą'")(0)}
-        Dim View As PersonalUI.frmPersonalOrder = Open(CType(MenuView(TypeNode, "Naujas įsakymas"), PersonalUI.frmPersonalOrder))
+        Dim View As PersonalUI.frmPersonalOrder = Open(NewOrder("Priėmimas į darbą"))
         AddMember(View, "Vidaitė Vida")
         Assert.Equal({"Vida Vidaitė"}, Texts(Find(Of ListView)(View, "lvwMembers")))
         Assert.True(Find(Of Button)(View, "btnSave").Enabled)
@@ -485,7 +496,7 @@ Public Class PersonalTests
         Assert.Equal(1600D, CDec(Norm("MonthTariff")))
         Assert.Equal("FD", LoggedIn.GetObjectUIO("O0100800" & CStr(Norm("SalaryTimeCodeID"))).Fields("Code"))
         ' Her dismissal order closes that work data (saved open, with no end date) on its day.
-        Dim Dismissal As PersonalUI.frmPersonalOrder = CType(MenuView(New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Atleidimas iš darbo'")(0)}, "Naujas įsakymas"), PersonalUI.frmPersonalOrder)
+        Dim Dismissal As PersonalUI.frmPersonalOrder = NewOrder("Atleidimas iš darbo")
         Dismissal.mUserID = CInt(Employee.Fields("ID"))
         Open(Dismissal)
         Find(Of DateTimePicker)(Dismissal, "dtpDateFrom").Value = Today.AddDays(1)
@@ -502,26 +513,10 @@ Public Class PersonalTests
     <Fact>
     Public Sub J74_EmploymentOrderOfTwoMembersSavesTheFirstFromHisOwnContractStartAfterAClickBackOnHim()
         Dim Starts As Date() = {#6/2/2025#, #6/9/2025#}
-        Dim Employees As New List(Of BCSystem2007.BCObjectUIO)
-        For Each Person As String() In {({"Mantas", "Mantauskas", "DS-21"}), ({"Rūta", "Rūtaitė", "DS-22"})}
-            Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")
-            With Employee.Fields
-                .Item("OType") = "User" : .Item("DepartmentID") = 1 : .Item("Name") = Person(0) : .Item("LastName") = Person(1)
-            End With
-            Assert.Equal(0, Employee.Save().ErrCode)
-            Dim Start As Date = Starts(Employees.Count)
-            Dim Contract As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O0101200")
-            With Contract.Fields
-                .Item("UserID") = Employee.Fields("ID") : .Item("Number") = Person(2) : .Item("MainContractIndication") = 1 : .Item("ContractDate") = Start
-                .Item("ValidFromDate") = Start : .Item("WorkFromDate") = Start : .Item("DepartmentID") = 1 : .Item("MonthTariff") = 1500
-            End With
-            Assert.Equal(0, Contract.Save().ErrCode)
-            Employees.Add(Employee)
-        Next
+        Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Mantas", "Mantauskas", "DS-21", Starts(0), 1500),
+                                                        EmployeeWithContract("Rūta", "Rūtaitė", "DS-22", Starts(1), 1500)}
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
-        Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
-        Dim TypeNode As New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Priėmimas į darbą'")(0)}
-        Dim View As PersonalUI.frmPersonalOrder = Open(CType(MenuView(TypeNode, "Naujas įsakymas"), PersonalUI.frmPersonalOrder))
+        Dim View As PersonalUI.frmPersonalOrder = Open(NewOrder("Priėmimas į darbą"))
         AddMember(View, "Mantauskas Mantas")
         AddMember(View, "Rūtaitė Rūta")
         Dim Members As ListView = Find(Of ListView)(View, "lvwMembers")

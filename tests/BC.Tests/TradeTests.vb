@@ -742,6 +742,14 @@ Public Class TradeTests
         Answer(Of TradeUI.GoodOrderView)(Sub(Dlg)
                                              Dim Menus = Function(Name As String) CType(GetType(TradeUI.frmEditGood).GetProperty(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg), ContextMenuStrip)
                                              Dim Press = Sub(Name As String) GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of Button)(Dlg, Name), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                                             ' A button's menu shown, and its item clicked once it is closed; the item's text.
+                                             Dim Choose = Function(Button As String, Menu As String, Index As Integer) As String
+                                                              Press(Button)
+                                                              Dim Item As ToolStripItem = Menus(Menu).Items(Index)
+                                                              Menus(Menu).Close()
+                                                              Item.PerformClick()
+                                                              Return Item.Text
+                                                          End Function
                                              ' "Kodas": the goods whose code has the typed text.
                                              Find(Of TextBox)(Dlg, "txtCode").Text = "P00"
                                              Press("btnCode")
@@ -758,21 +766,12 @@ Public Class TradeTests
                                                                          End Sub)
                                              Find(Of Button)(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), "btnSelect").PerformClick()
                                              ' The good's other unit from the unit menu shows the card's price in it; then back to its own unit.
-                                             For Each Unit As Integer In {1, 0}
-                                                 Press("btnMeasure")
-                                                 Dim Item As ToolStripItem = Menus("mnuMeasure").Items(Unit)
-                                                 Menus("mnuMeasure").Close()
-                                                 Item.PerformClick()
-                                                 If Unit = 0 Then Continue For
-                                                 Press("btnPrice")
-                                                 Shown &= " / " & Menus("mnuPrice").Items(0).Text
-                                                 Menus("mnuPrice").Close()
-                                             Next
-                                             Press("btnDiscount")
-                                             Dim Discount As ToolStripItem = Menus("mnuDiscounts").Items(1)
-                                             Shown &= " / " & Discount.Text
-                                             Menus("mnuDiscounts").Close()
-                                             Discount.PerformClick()
+                                             Choose("btnMeasure", "mnuMeasure", 1)
+                                             Press("btnPrice")
+                                             Shown &= " / " & Menus("mnuPrice").Items(0).Text
+                                             Menus("mnuPrice").Close()
+                                             Choose("btnMeasure", "mnuMeasure", 0)
+                                             Shown &= " / " & Choose("btnDiscount", "mnuDiscounts", 1)
                                              Find(Of Button)(Dlg, "btnSave").PerformClick()
                                          End Sub)
         Try

@@ -805,4 +805,34 @@ Public Class TradeTests
         Assert.Equal("kg 6", String.Format("{0} {1:0.##}", Line("MeasureCode"), Line("Price")))
     End Sub
 
+    <Fact>
+    Public Sub J98_PurchaseLineIsLockedOnceASaleTakesGoodsFromItAndShowsItsRest()
+        ' What GoodPurchaseView's Load does for a saved stock line (the dialog holds WPF and can't open here): its rest
+        ' (GetGoodRestByPurchase) and IsGoodSaled (CheckSales: a failed check or a sale line taking goods from it locks it).
+        Dim Purchase As Control = DebtShown(Open(ClickMenu(Groups, Node("Prekyba", "Pirkimai"), "Naujas dokumentas")))
+        Pick(Find(Of BCViews.txtSelect)(Purchase, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        DebtShown(Purchase)
+        AddLine(Purchase, 2, 3, 6)
+        LinesEdited(Purchase)
+        PressSave(Purchase)
+        Dim Document As BCSystem2007.BCObjectUIO = CType(Purchase, BCViews.BCBaseUC).BCObjectUIO
+        Dim ID As String = LoggedIn.GetObjectUI("O1000100").GetBCObject(Document.OIDR, "").Ds.Tables("Purchases").Rows(0)("ID").ToString
+        Dim Edited As Func(Of String) = Function()
+                                            Dim Rest As DalriVan.BOResult = Document.Properties("GetGoodRestByPurchase", ID), Sales As DalriVan.BOResult = Document.Properties("CheckSales", ID)
+                                            Return String.Format("{0} {1:0.##}", Sales.ErrCode <> 0 OrElse Sales.Rows.Count > 0, If(Rest.ErrCode = 0, CDec(Rest.Row("Rest")), -1D))
+                                        End Function
+        Assert.Equal("False 3", Edited())
+        ' A sale of 1 kg whose lot list has this purchase on top (GoodSaleView.SavePurchasesOrder).
+        Dim Sale As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+        Pick(Find(Of BCViews.txtSelect)(Sale, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        Dim SaleLine As DataRow = AddLine(Sale, 2, 1, 10)
+        CType(CType(Sale, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentSaleUIO).PurchaseOrderForSales(SaleLine("GUID").ToString) = "#" & ID & "#"
+        LinesEdited(Sale)
+        PressSave(Sale)
+        Dim Locked As String = Edited()
+        Assert.Equal(0, CType(Sale, BCViews.BCBaseUC).BCObjectUIO.DeleteBCObject(False).ErrCode)
+        Assert.Equal(0, Document.DeleteBCObject(False).ErrCode)
+        Assert.Equal("True 2", Locked)
+    End Sub
+
 End Class

@@ -833,4 +833,25 @@ Public Class CommonTests
         Assert.Equal({"Direktoriaus instrukcija 2030-12-31", "Įgaliojimų aprašas 2027-06-30"},
                      From r As DataRow In Rows.Rows Select r("Note").ToString & " " & CDate(r("ValidTo")).ToString("yyyy-MM-dd"))
     End Sub
+
+    <Fact>
+    Public Sub J16_NewFirmGroupFromTheTreeRootIsNamedAndSaved()
+        Dim Firms As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000100")
+        ' "Nauja grupė" on the firms' tree root opens the group card; its name is typed in the card's box and saved.
+        Dim View As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) View = CType(e.Form, Control)
+        AddHandler MainUI.AddBCObjectToDesktop, Handler
+        Dim Menu As New ContextMenuStrip
+        Firms.GetMenu(New BCViews.BCTreeNode, Menu.Items)
+        Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Nauja grupė").PerformClick()
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+        Assert.IsType(Of BCCommonUI.FirmGroupView)(Open(View))
+        Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("Name").Text = "Tiekėjai"
+        Dim Save As Button = Find(Of Button)(View, "btnSave")
+        Assert.True(Save.Enabled)
+        Save.PerformClick()
+        Assert.Empty(Messages)
+        Assert.Single(Firms.GetBCObjectList("").Table.Select("Preview = 'Tiekėjai' AND GroupFlag = 1"))
+    End Sub
+
 End Class

@@ -13,7 +13,7 @@ INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
   ('O0000100', 'Įmonės', 'Firms'), ('O0001401', 'Vartotojai', 'Users'), ('O0002200', 'Valiutos', 'Currencies');
 
 INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrder], [StandardFlag], [GroupFlag], [Length]) VALUES
-  ('O0000100', 'Name', 'Pavadinimas', 1, 1, 1, 0, 200), ('O0000100', 'Code', 'Kodas', 1, 2, 1, 0, 50),
+  ('O0000100', 'Name', 'Pavadinimas', 1, 1, 1, 1, 200), ('O0000100', 'Code', 'Kodas', 1, 2, 1, 0, 50),
   ('O0000100', 'VATCode', 'PVM kodas', 1, 3, 1, 0, 50);
 
 INSERT INTO [BC_DBVersion] ([Upgrade], [SP]) VALUES (1, 0);

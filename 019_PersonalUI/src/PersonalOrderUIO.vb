@@ -1001,15 +1001,16 @@ Public Class PersonalOrderUIO
             .Add(New documentTag With {.CellDescription = My.Resources.conTAG_PersonalOrder_Table_BuisnesTrip_CountryName, .FieldName = "CountryName"})
 
 
-            Rows = Nothing
+            ' The trip's own rows, so Rows keeps the members' rows that GetRowNumber counts.
+            Dim mTripRows As DataRow() = Nothing
             ' Reset here so the first business trip row is not compared with a row left over
             ' from an earlier print.
             PriveousRow = Nothing
             If Not dtOrderExtention_BusinessTrip Is Nothing AndAlso dtOrderExtention_BusinessTrip.Rows.Count > 0 Then
-                Rows = dtOrderExtention_BusinessTrip.Select()
+                mTripRows = dtOrderExtention_BusinessTrip.Select()
             End If
 
-            _PrintableDocumentTags.AddTableTags(My.Resources.conTAG_PersonalOrder_Table_BuisnesTrip, mCollectionTags, Rows, Ds)
+            _PrintableDocumentTags.AddTableTags(My.Resources.conTAG_PersonalOrder_Table_BuisnesTrip, mCollectionTags, mTripRows, Ds)
 
         End With
 
@@ -1017,7 +1018,7 @@ Public Class PersonalOrderUIO
 
     Private RowNumber As Integer = 1
     ''' <summary>
-    ''' Shared by both tables: it holds member rows first, then business trip rows.
+    ''' The members table's rows, which GetRowNumber numbers when the document is filled.
     ''' </summary>
     Private Rows As DataRow() = Nothing
     Private PriveousRow As DataRow

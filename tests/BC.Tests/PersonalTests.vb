@@ -127,6 +127,20 @@ Public Class PersonalTests
         Return CType(MenuView(New BCViews.BCTreeNode With {.Row = Types.Select(String.Format("Preview = '{0}'", Kind))(0)}, "Naujas įsakymas"), PersonalUI.frmPersonalOrder)
     End Function
 
+    ''' <summary>A print by Click, whose template picker is answered with Template; returns the Word editor it opens, shown.</summary>
+    Private Shared Function PrintedBy(ByVal Template As DataRow, ByVal Click As Action) As Control
+        AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
+                                            Find(Of TextBox)(Dlg, "txtSelect").Tag = Template
+                                            Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                        End Sub)
+        Dim Printed As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Printed = CType(e.Form, Control)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Click()
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Return Open(CType(Printed, BCCommonUI.frmWordDocument))
+    End Function
+
     <Fact>
     Public Sub J68_StaffListShowsDepartmentsAndANewEmployeeIsAddedAndDeleted()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
@@ -247,26 +261,9 @@ Public Class PersonalTests
         Dim Tags As BCSystem2007.documentTags = LoggedIn.GetObjectUIOtemp(CStr(Contracts.Items(0).Tag("OIDR"))).PrintableDocumentTags(True)
         Dim NumberTag As String = Tags.PlainTagsItem("PersonalContract").plainTags.First(Function(t) t.FieldName = "Number").TAG
         Dim NameTag As String = Tags.PlainTagsItem("PersonalCardCommon").plainTags.First(Function(t) t.FieldName = "LastName").TAG
-        Dim Export As BCCommonUI.ExportUIO = LoggedIn.GetObjectUI("O0005000")
-        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
-        With Template.Row
-            .Item("FOID") = "O0101200" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = "Darbo sutarties blankas"
-            .Item("ImageContent") = WordFile("Sutartis " & NumberTag & ", darbuotojas " & NameTag)
-        End With
-        Assert.Equal(0, Template.Save().ErrCode)
-        Dim Folder As DataRow = Export.GetBCObjectList("O0101200Templ").Table.Select("OIDR = 'O0005000T'")(0)
-        Dim Picked As DataRow = Export.GetBCObjectList(CStr(Folder("OIDR")), Folder).Table.Select("Preview = 'Darbo sutarties blankas'")(0)
-        AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
-                                            Find(Of TextBox)(Dlg, "txtSelect").Tag = Picked
-                                            Find(Of Button)(Dlg, "btnSelect").PerformClick()
-                                        End Sub)
+        Dim Template As DataRow = WordTemplate("O0101200", "Darbo sutarties blankas", WordFile("Sutartis " & NumberTag & ", darbuotojas " & NameTag))
         Contracts.Items(0).Selected = True
-        Dim Printed As Control = Nothing
-        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Printed = CType(e.Form, Control)
-        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
-        CType(Contracts.ContextMenuStrip.Items.Find("mnuPersonalContract_Print_Word", True)(0), ToolStripMenuItem).PerformClick()
-        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
-        Open(CType(Printed, BCCommonUI.frmWordDocument))
+        Dim Printed As Control = PrintedBy(Template, Sub() CType(Contracts.ContextMenuStrip.Items.Find("mnuPersonalContract_Print_Word", True)(0), ToolStripMenuItem).PerformClick())
         Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Find(Of BCCommonUI.WinWordControl)(Printed, "WinWordControl").filename, False)
             Assert.Contains("Sutartis DS-7, darbuotojas Petraitis", Doc.MainDocumentPart.Document.Body.InnerText)
         End Using
@@ -531,6 +528,28 @@ Public Class PersonalTests
             Assert.Equal(Starts(i), CDate(Saved.Ds.Tables("SalaryPersonalNorms").Select("PersonalID = " & ID)(0)("DateFrom")))
         Next
         Assert.Equal(0, Orders.DeleteBCObject(Saved.OIDR, True).ErrCode)
+        For Each Employee As BCSystem2007.BCObjectUIO In Employees
+            Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+        Next
+    End Sub
+
+    ''' <summary>J74: "Parodyti/Spausdinti" on an order of two members, by a Word template picked with the members' table, numbers
+    ''' the table's rows 1 and 2 under "Eil. Nr.".</summary>
+    <Fact>
+    Public Sub J74_OrderPrintedByATemplateNumbersItsMembersRows()
+        Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Tomas", "Tomaitis", "DS-31", #7/1/2025#, 1500),
+                                                        EmployeeWithContract("Eglė", "Eglaitė", "DS-32", #7/1/2025#, 1500)}
+        Dim View As PersonalUI.frmPersonalOrder = Open(NewOrder("Priėmimas į darbą"))
+        AddMember(View, "Tomaitis Tomas")
+        AddMember(View, "Eglaitė Eglė")
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Dim Template As DataRow = WordTemplate("O0100700", "Priėmimo įsakymo blankas", WordTableFile("{Įsakymo darbuotojai}<Eil. Nr.> <Pavardė>"))
+        Dim Printed As Control = PrintedBy(Template, Sub() Find(Of Button)(View, "btnPrint").PerformClick())
+        Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Find(Of BCCommonUI.WinWordControl)(Printed, "WinWordControl").filename, False)
+            Assert.Equal({"1 Tomaitis", "2 Eglaitė"}, From Row In Doc.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.TableRow) Select Row.InnerText)
+        End Using
+        Printed.FindForm.Dispose()
+        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
         For Each Employee As BCSystem2007.BCObjectUIO In Employees
             Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
         Next

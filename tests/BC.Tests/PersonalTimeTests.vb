@@ -323,18 +323,6 @@ Public Class PersonalTimeTests
         End Using
     End Sub
 
-    ''' <summary>A Word template whose one table row holds Text.</summary>
-    Private Shared Function WordTableFile(ByVal Text As String) As Byte()
-        Using Stream As New IO.MemoryStream
-            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
-                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
-                    New DocumentFormat.OpenXml.Wordprocessing.Table(New DocumentFormat.OpenXml.Wordprocessing.TableRow(New DocumentFormat.OpenXml.Wordprocessing.TableCell(
-                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text))))))))
-            End Using
-            Return Stream.ToArray
-        End Using
-    End Function
-
     ''' <summary>The staff tree's children of a node, as the tree asks for them.</summary>
     Private Shared Function Children(ByVal Staff As BCSystem2007.BCObjectUIO, ByVal Node As DataRow) As DataTable
         Return Staff.Properties("GetBCObjectList", CType(Staff, DalriVan.IAsyncGetObjectListParameters).GetBCObjectListParemeters("", Node).Params).Table

@@ -82,4 +82,29 @@ Friend Module TestCore
             Return Stream.ToArray
         End Using
     End Function
+
+    ''' <summary>A Word template whose one table row holds Text.</summary>
+    Friend Function WordTableFile(ByVal Text As String) As Byte()
+        Using Stream As New IO.MemoryStream
+            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
+                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
+                    New DocumentFormat.OpenXml.Wordprocessing.Table(New DocumentFormat.OpenXml.Wordprocessing.TableRow(New DocumentFormat.OpenXml.Wordprocessing.TableCell(
+                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Text))))))))
+            End Using
+            Return Stream.ToArray
+        End Using
+    End Function
+
+    ''' <summary>A Word template of the object type FOID, saved as "Naujas Word šablonas" saves one; returns its row in that
+    ''' type's templates folder.</summary>
+    Friend Function WordTemplate(ByVal FOID As String, ByVal Name As String, ByVal Content As Byte()) As DataRow
+        Dim Export As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0005000")
+        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = FOID : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = Name : .Item("ImageContent") = Content
+        End With
+        Xunit.Assert.Equal(0, Template.Save().ErrCode)
+        Dim Folder As DataRow = Export.GetBCObjectList(FOID & "Templ").Table.Select("OIDR = 'O0005000T'")(0)
+        Return Export.GetBCObjectList(CStr(Folder("OIDR")), Folder).Table.Select(String.Format("Preview = '{0}'", Name))(0)
+    End Function
 End Module

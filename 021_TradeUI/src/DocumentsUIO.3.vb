@@ -513,8 +513,8 @@ Partial Public Class DocumentsUIO
     End Function
 
     Public Overrides Sub TradeDocumentPrint(ByVal OIDR As String, ByVal Type As String, ByVal Params As String)
-        ' The report is run without being shown, and Type and Params are not used.
-        PreparePrintDocument(False)
+        ' The report is shown in its preview window; Type and Params are not used.
+        PreparePrintDocument(True)
     End Sub
 
     Public Overridable Function PreparePrintDocument(Optional ByVal boolShow As Boolean = False) As DataDynamics.ActiveReports.ActiveReport3

@@ -386,8 +386,8 @@ Public Class TradeTests
         Assert.Equal({"1", CStr(Contact.Row("ID"))}, From Row As DataRow In Documents.Properties("GetSaleContacts", Line("ID").ToString).Table.Rows Select CStr(Row("FirmContactID")))
     End Sub
 
-    ''' <summary>The report a print button shows, as text; its preview window is closed.</summary>
-    Private Shared Function Printed(ByVal Print As Button) As String
+    ''' <summary>The report a print button or menu item shows, as text; its preview window is closed.</summary>
+    Private Shared Function Printed(ByVal Print As Object) As String
         Print.PerformClick()
         Dim Preview As ReportUI.rptReport = Application.OpenForms.OfType(Of ReportUI.rptReport).Last
         Dim Text As String = Find(Of DataDynamics.ActiveReports.Viewer.Viewer)(Preview, "rptViewer").ReportViewer.Text
@@ -609,6 +609,16 @@ Public Class TradeTests
         Return CStr(Tags.PlainTagsItem("O1000100").plainTags.First(Function(t) t.FieldName = FieldName).TagValue)
     End Function
 
+    ''' <summary>The report that a document card's print menu (the print button's right click) shows from its first item.</summary>
+    Private Shared Function MenuPrinted(ByVal View As Control, ByVal Text As String) As String
+        Dim Print As Button = Find(Of Button)(View, "btnPrint")
+        GetType(TradeUI.DocumentOrderView).GetMethod("btnPrint_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(View, {Print, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
+        Dim Item As ToolStripItem = Print.ContextMenuStrip.Items(0)
+        Assert.Equal(Text, Item.Text)
+        Print.ContextMenuStrip.Close()
+        Return Printed(Item)
+    End Function
+
     <Fact>
     Public Sub J100_SaleIsPrintedFromThePrintMenuAndGivesItsTemplateTags()
         Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
@@ -616,15 +626,7 @@ Public Class TradeTests
         Dim View As Control = Open(CType(Documents.PrepareBCObjectForDesktop(CStr(Sale("OIDR"))), Control))
         CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("Sales").Rows(0)("Price") = 10.38D
         LinesEdited(View)
-        Dim Print As Button = Find(Of Button)(View, "btnPrint")
-        GetType(TradeUI.DocumentOrderView).GetMethod("btnPrint_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(View, {Print, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
-        Dim Item As ToolStripItem = Print.ContextMenuStrip.Items(0)
-        Assert.Equal("Sąskaita faktūra", Item.Text)
-        Print.ContextMenuStrip.Close()
-        Item.PerformClick()
-        Dim Preview As ReportUI.rptReport = Application.OpenForms.OfType(Of ReportUI.rptReport).Last
-        Dim Text As String = Find(Of DataDynamics.ActiveReports.Viewer.Viewer)(Preview, "rptViewer").ReportViewer.Text
-        Preview.Close()
+        Dim Text As String = MenuPrinted(View, "Sąskaita faktūra")
         Assert.Contains("BND PR-0001", Text)
         Assert.Contains("UAB ""Klientas""", Text)
         Assert.Contains("Kava", Text)
@@ -803,6 +805,20 @@ Public Class TradeTests
             End With
         End With
         Assert.Equal("kg 6", String.Format("{0} {1:0.##}", Line("MeasureCode"), Line("Price")))
+    End Sub
+
+    <Fact>
+    Public Sub J100_SavedOfferIsShownFromItsPrintMenu()
+        ' A new offer of 3 kg of Kava at 4 EUR, saved; the print menu's "Pasiūlymas" shows it with its line and sums.
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pasiūlymai"), "Naujas dokumentas"))
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        AddLine(View, 2, 3, 4)
+        LinesEdited(View)
+        PressSave(View)
+        Dim Text As String = MenuPrinted(View, "Pasiūlymas")
+        Assert.Contains("Kava", Text)
+        Assert.Contains("Suma: 12.00", Text)
+        Assert.Contains("Iš viso: 14.52 EUR", Text)
     End Sub
 
 End Class

@@ -33,9 +33,11 @@ Public Class BCTabControl
     End Function
 
     Public Sub RemoveTabPage(ByVal TabPage As TabPage)
-        ' The focus leaves the page first: Mono hands the focus of a removed page on to the tab control
-        ' while its selected index still points at that page, and fails there (with the last page gone).
-        If TabPage.ContainsFocus Then Me.Select()
+        ' The focus and the container's active control leave the page first: Mono hands them on from a removed page
+        ' to the tab control while its selected index still points at that page, and fails there (with the last page
+        ' gone). The active control can lie in the page without the focus, as after a dialog: Mono gives its focus back to none.
+        Dim Container As IContainerControl = GetContainerControl()
+        If TabPage.ContainsFocus OrElse (Container IsNot Nothing AndAlso TabPage.Contains(Container.ActiveControl)) Then Me.Select()
         TabPages.Remove(TabPage)
     End Sub
 

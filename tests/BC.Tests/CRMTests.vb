@@ -464,10 +464,7 @@ Public Class CRMTests
             Assert.Same(Servisas, Node("Remontas").Parent)
             Assert.Equal(1, CInt(CType(Node("Remontas"), BCViews.BCTreeNode).Row("StatusesCount")))
         Finally
-            ' The window stops handling the core's events (AddBCObjectToDesktop ...), as when the program ends.
-            Window.GetType.GetProperty("MainUI", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Window, Nothing, Nothing)
-            Window.Dispose()
-            Application.DoEvents()
+            Close(Window)
         End Try
     End Sub
 
@@ -525,6 +522,36 @@ Public Class CRMTests
         ' The task planned for 2026-02-05 10:00, as the client centre shows it.
         Assert.Equal("2026.02.05 10:00", Find(Of ListView)(View, "lvwTasks").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "Paskambinti dėl pasiūlymo").SubItems(3).Text)
         View.FindForm.Dispose()
+    End Sub
+
+    ''' <summary>The window stops handling the core's events (AddBCObjectToDesktop ...), as when the program ends, and is closed.</summary>
+    Private Shared Sub Close(ByVal Window As BCHost.MainWindow)
+        Window.GetType.GetProperty("MainUI", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Window, Nothing, Nothing)
+        Window.Dispose()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>J50: the client centre, the only tab on the program's desktop, closed from the tab menu: the desktop is empty, the program stays open.</summary>
+    <Fact>
+    Public Sub J50_ClientCentreAsTheOnlyTabIsClosedFromTheTabMenu()
+        Dim Window As New BCHost.MainWindow(LoggedIn)
+        Try
+            Window.Show()
+            BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+            Dim Menu As New ContextMenuStrip
+            LoggedIn.GetObjectUI("O3000100").GetMenu(New BCViews.BCTreeNode, Menu.Items)
+            Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Kliento centras").PerformClick()
+            WaitUntil(Function() Window.DTContainer.Enabled)
+            Dim Pages As TabControl = Find(Of TabControl)(Window.DTContainer, "DTtab")
+            Dim Rect As Rectangle = Pages.GetTabRect(0)
+            GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Pages, {New MouseEventArgs(MouseButtons.Right, 1, Rect.X + 3, Rect.Y + 3, 0)})
+            CType(Window.DTContainer.GetType.GetProperty("mnuCloseTab", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Window.DTContainer), ToolStripMenuItem).PerformClick()
+            Application.DoEvents()
+            Assert.False(Window.IsDisposed)
+            Assert.Equal(0, Pages.TabCount)
+        Finally
+            Close(Window)
+        End Try
     End Sub
 
 End Class

@@ -805,4 +805,37 @@ Public Class TradeTests
         Assert.Equal("kg 6", String.Format("{0} {1:0.##}", Line("MeasureCode"), Line("Price")))
     End Sub
 
+    ''' <summary>J97/J98: a new offer, the only card on the program's desktop, with a line from its goods dialog, saved by a click: it stays there under its new number.</summary>
+    <Fact>
+    Public Sub J98_NewOfferSavedAsTheOnlyCardStaysOnTheDesktop()
+        Dim Host As Object = BCSystem2007.BCMainUI.BCInterface
+        Dim Window As New BCHost.MainWindow(LoggedIn)
+        Try
+            Window.Show()
+            Dim View As Control = ClickMenu(Groups, Node("Prekyba", "Pasiūlymai"), "Naujas dokumentas")
+            WaitUntil(Function() Window.DTContainer.Enabled)
+            Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+            ' The goods dialog adds the line; under Mono the focus it took goes back to no control of the window.
+            Answer(Of TradeUI.GoodOrderView)(Sub(Dlg)
+                                                 AddLine(View, 2, 1, 6)
+                                                 Dlg.Close()
+                                             End Sub)
+            MenuItem(Find(Of ListView)(View, "lvwGoods"), "&Pridėti").PerformClick()
+            LinesEdited(View)
+            ' The click selects the button (the container's active control), then presses it.
+            Find(Of Button)(View, "btnSave").Select()
+            PressSave(View)
+            WaitUntil(Function() Window.DTContainer.Enabled)
+            Dim Offer As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+            Dim Tabs As TabControl = Find(Of TabControl)(Window.DTContainer, "DTtab")
+            Assert.Equal({Offer.OIDR}, From Page As TabPage In Tabs.TabPages Select Page.Name)
+            Assert.Same(View, CType(Tabs.SelectedTab, BCViews.BCTabPage).GetBCControl)
+            Assert.Equal(0, Offer.DeleteBCObject(False).ErrCode)
+        Finally
+            ' The window stops handling the core's events (AddBCObjectToDesktop ...), as when the program ends.
+            Window.GetType.GetProperty("MainUI", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Window, Nothing, Nothing)
+            BCSystem2007.BCMainUI.BCInterface = Host
+        End Try
+    End Sub
+
 End Class

@@ -729,57 +729,73 @@ Public Class TradeTests
         Assert.Equal("Nuotolinė konsultacija", Documents.GetBCObject("O10001003", "").Fields("Info"))
     End Sub
 
-    <Fact>
-    Public Sub J98_OfferLineIsAddedByPickingTheGoodInTheDialogsTreeWithItsMeasureAndDiscount()
-        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pasiūlymai"), "Naujas dokumentas"))
-        Assert.Equal("DocumentOfferView", View.GetType.Name)
+    ''' <summary>A context menu of the goods dialog (frmEditGood).</summary>
+    Private Shared Function DialogMenu(ByVal Dlg As Form, ByVal Name As String) As ContextMenuStrip
+        Return CType(GetType(TradeUI.frmEditGood).GetProperty(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg), ContextMenuStrip)
+    End Function
+
+    ''' <summary>A button of the goods dialog clicked with the mouse, as its menu buttons are.</summary>
+    Private Shared Sub Press(ByVal Dlg As Form, ByVal Name As String)
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of Button)(Dlg, Name), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+    End Sub
+
+    ''' <summary>A button's menu shown, and its item clicked once it is closed; the item's text.</summary>
+    Private Shared Function Choose(ByVal Dlg As Form, ByVal Button As String, ByVal Menu As String, ByVal Index As Integer) As String
+        Press(Dlg, Button)
+        Dim Item As ToolStripItem = DialogMenu(Dlg, Menu).Items(Index)
+        DialogMenu(Dlg, Menu).Close()
+        Item.PerformClick()
+        Return Item.Text
+    End Function
+
+    ''' <summary>A new document of the group for the client, whose goods dialog ('Pridėti') runs the steps; the document's card.</summary>
+    Private Function WithGoodsDialog(ByVal Group As String, ByVal Steps As Action(Of Form)) As Control
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", Group), "Naujas dokumentas"))
         Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
-        ' The card's price (another test of the class may have changed it) per kg, per vnt (half a kg), and less 5 % on the saved line.
-        Dim Price As Decimal = LoggedIn.GetObjectUIOtemp("O00002002", False).Fields("Price")
         ' The card's window is the program's main window, whose height the dialog's goods selector reads.
-        Dim Host As Object = BCSystem2007.BCMainUI.BCInterface, Shown As String = Nothing
+        Dim Host As Object = BCSystem2007.BCMainUI.BCInterface
         BCSystem2007.BCMainUI.BCInterface = View.FindForm
-        Answer(Of TradeUI.GoodOrderView)(Sub(Dlg)
-                                             Dim Menus = Function(Name As String) CType(GetType(TradeUI.frmEditGood).GetProperty(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg), ContextMenuStrip)
-                                             Dim Press = Sub(Name As String) GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of Button)(Dlg, Name), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-                                             ' A button's menu shown, and its item clicked once it is closed; the item's text.
-                                             Dim Choose = Function(Button As String, Menu As String, Index As Integer) As String
-                                                              Press(Button)
-                                                              Dim Item As ToolStripItem = Menus(Menu).Items(Index)
-                                                              Menus(Menu).Close()
-                                                              Item.PerformClick()
-                                                              Return Item.Text
-                                                          End Function
-                                             ' "Kodas": the goods whose code has the typed text.
-                                             Find(Of TextBox)(Dlg, "txtCode").Text = "P00"
-                                             Press("btnCode")
-                                             Shown = String.Join(", ", From Item As ToolStripItem In Menus("mnuCodeSearch").Items Select Item.Text)
-                                             Menus("mnuCodeSearch").Close()
-                                             ' The good picked in the selector's tree, then the client's discount from the menu.
-                                             Answer(Of BCViews.BCSelect)(Sub(Picker)
-                                                                             Dim Tree As TreeView = Find(Of TreeView)(Picker, "trvMain")
-                                                                             WaitUntil(Function() NodeByText(Tree.Nodes, "Prekės") IsNot Nothing)
-                                                                             CType(Picker.BCSideView, BCViews.BCSideView).RefreshNode(CType(NodeByText(Tree.Nodes, "Prekės"), BCViews.BCTreeNode))
-                                                                             WaitUntil(Function() NodeByText(Tree.Nodes, "P001 Kava") IsNot Nothing)
-                                                                             Tree.SelectedNode = NodeByText(Tree.Nodes, "P001 Kava")
-                                                                             Find(Of Button)(Picker, "btnSelect").PerformClick()
-                                                                         End Sub)
-                                             Find(Of Button)(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), "btnSelect").PerformClick()
-                                             ' The good's other unit from the unit menu shows the card's price in it; then back to its own unit.
-                                             Choose("btnMeasure", "mnuMeasure", 1)
-                                             Press("btnPrice")
-                                             Shown &= " / " & Menus("mnuPrice").Items(0).Text
-                                             Menus("mnuPrice").Close()
-                                             Choose("btnMeasure", "mnuMeasure", 0)
-                                             Shown &= " / " & Choose("btnDiscount", "mnuDiscounts", 1)
-                                             Find(Of Button)(Dlg, "btnSave").PerformClick()
-                                         End Sub)
+        Answer(Of TradeUI.GoodOrderView)(Steps)
         Try
             MenuItem(Find(Of ListView)(View, "lvwGoods"), "&Pridėti").PerformClick()
         Finally
             BCSystem2007.BCMainUI.BCInterface = Host
         End Try
         Assert.Empty(Answers)
+        Return View
+    End Function
+
+    <Fact>
+    Public Sub J98_OfferLineIsAddedByPickingTheGoodInTheDialogsTreeWithItsMeasureAndDiscount()
+        ' The card's price (another test of the class may have changed it) per kg, per vnt (half a kg), and less 5 % on the saved line.
+        Dim Price As Decimal = LoggedIn.GetObjectUIOtemp("O00002002", False).Fields("Price")
+        Dim Shown As String = Nothing
+        Dim View As Control = WithGoodsDialog("Pasiūlymai", Sub(Dlg)
+                                                                 ' "Kodas": the goods whose code has the typed text.
+                                                                 Find(Of TextBox)(Dlg, "txtCode").Text = "P00"
+                                                                 Press(Dlg, "btnCode")
+                                                                 Shown = String.Join(", ", From Item As ToolStripItem In DialogMenu(Dlg, "mnuCodeSearch").Items Select Item.Text)
+                                                                 DialogMenu(Dlg, "mnuCodeSearch").Close()
+                                                                 ' The good picked in the selector's tree, then the client's discount from the menu.
+                                                                 Answer(Of BCViews.BCSelect)(Sub(Picker)
+                                                                                                 Dim Tree As TreeView = Find(Of TreeView)(Picker, "trvMain")
+                                                                                                 WaitUntil(Function() NodeByText(Tree.Nodes, "Prekės") IsNot Nothing)
+                                                                                                 CType(Picker.BCSideView, BCViews.BCSideView).RefreshNode(CType(NodeByText(Tree.Nodes, "Prekės"), BCViews.BCTreeNode))
+                                                                                                 WaitUntil(Function() NodeByText(Tree.Nodes, "P001 Kava") IsNot Nothing)
+                                                                                                 Tree.SelectedNode = NodeByText(Tree.Nodes, "P001 Kava")
+                                                                                                 Find(Of Button)(Picker, "btnSelect").PerformClick()
+                                                                                             End Sub)
+                                                                 Find(Of Button)(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), "btnSelect").PerformClick()
+                                                                 ' The good's other unit from the unit menu shows the card's price in it; then back to its own unit.
+                                                                 Choose(Dlg, "btnMeasure", "mnuMeasure", 1)
+                                                                 Press(Dlg, "btnPrice")
+                                                                 Shown &= " / " & DialogMenu(Dlg, "mnuPrice").Items(0).Text
+                                                                 DialogMenu(Dlg, "mnuPrice").Close()
+                                                                 Choose(Dlg, "btnMeasure", "mnuMeasure", 0)
+                                                                 Shown &= " / " & Choose(Dlg, "btnDiscount", "mnuDiscounts", 1)
+                                                                 Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                             End Sub)
+        Assert.Equal("DocumentOfferView", View.GetType.Name)
         Assert.Equal(String.Format("Kava [P001] / {0:#0.00##} EUR/kg (kaina kortelėje)  = {1:#0.00##} EUR/vnt / 5 %  Pastovaus kliento nuolaida", Price, Price / 2), Shown.Replace(",0000", "").Replace(".0000", ""))
         PressSave(View)
         Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
@@ -803,6 +819,35 @@ Public Class TradeTests
             End With
         End With
         Assert.Equal("kg 6", String.Format("{0} {1:0.##}", Line("MeasureCode"), Line("Price")))
+    End Sub
+
+    <Fact>
+    Public Sub J98_OrderGoodsDialogsPriceButtonShowsItsMenuWithTheCardsPrice()
+        Dim Price As Decimal = LoggedIn.GetObjectUIOtemp("O00002002", False).Fields("Price")
+        Dim Shown As String = Nothing
+        WithGoodsDialog("Užsakymai", Sub(Dlg)
+                                        Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))
+                                        Press(Dlg, "btnPrice")
+                                        Shown = String.Format("{0} {1}", DialogMenu(Dlg, "mnuPrice").Visible, DialogMenu(Dlg, "mnuPrice").Items(0).Text)
+                                        DialogMenu(Dlg, "mnuPrice").Close()
+                                        Dlg.Close()
+                                    End Sub)
+        Assert.Equal(String.Format("True {0:#0.00##} EUR/kg (kaina kortelėje)  = {0:#0.00##} EUR/kg", Price), Shown)
+    End Sub
+
+    <Fact>
+    Public Sub J98_OfferAndOrderLinesWhoseUnitIsChangedReadBackInThatUnit()
+        ' An offer keeps its lines as sales, an order as purchases.
+        For Each Kind As KeyValuePair(Of String, String) In New Dictionary(Of String, String) From {{"Pasiūlymai", "Sales"}, {"Užsakymai", "Purchases"}}
+            Dim View As Control = WithGoodsDialog(Kind.Key, Sub(Dlg)
+                                                                Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))
+                                                                Choose(Dlg, "btnMeasure", "mnuMeasure", 1)
+                                                                Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                            End Sub)
+            PressSave(View)
+            Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
+            Assert.Equal({"Kava 1 vnt"}, From Line As DataRow In Saved.Ds.Tables(Kind.Value).Rows Select String.Format("{0} {1} {2}", Line("GoodName"), Line("MeasureID"), Line("MeasureCode")))
+        Next
     End Sub
 
 End Class

@@ -929,4 +929,27 @@ Public Class TradeTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub J98_OrderPriceMenuListsTheClientsContractPriceInTheContractsCurrency()
+        ' A contract's price of Kava for the client, kept as the contract's GoodView writes it: of a price type, with no currency of its own.
+        Dim Contract As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100").GetBCObject("O30101003", "")
+        Dim Price As DataRow = Contract.Ds.Tables("GoodPrices").Rows.Add
+        For Each Field As KeyValuePair(Of String, Object) In New Dictionary(Of String, Object) From {{"ContractGUID", Contract.Fields("GUID")}, {"GoodID", 2}, {"FirmID", 3}, {"GoodPriceTypeID", 1}, {"Price", 9.5D}, {"GUID", Guid.NewGuid}}
+            Price(Field.Key) = Field.Value
+        Next
+        Assert.Equal(0, Contract.Save().ErrCode)
+        Dim Items As String() = Nothing
+        WithGoodsDialog("Užsakymai", Sub(Dlg)
+                                        Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))
+                                        Press(Dlg, "btnPrice")
+                                        Items = (From Item As ToolStripItem In DialogMenu(Dlg, "mnuPrice").Items Select Item.Text).ToArray
+                                        DialogMenu(Dlg, "mnuPrice").Close()
+                                        Dlg.Close()
+                                    End Sub)
+        Contract = LoggedIn.GetObjectUI("O3010100").GetBCObject("O30101003", "")
+        Contract.Ds.Tables("GoodPrices").Select("Price = 9.5").Single.Delete()
+        Assert.Equal(0, Contract.Save().ErrCode)
+        Assert.Contains(Items, Function(Text) Text.StartsWith(String.Format("{0:#0.00##} EUR/kg (Sutartinė kaina)", 9.5D)) AndAlso Text.Contains("Klientas"))
+    End Sub
+
 End Class

@@ -194,25 +194,6 @@ Public Class NetHostingTests
         End Try
     End Function
 
-    ''' <summary>A Word template of the given object type, as "new Word template" makes it; returns its row in the
-    ''' templates folder.</summary>
-    Private Shared Function Template(ByVal FOID As String, ByVal Name As String) As DataRow
-        Dim Export As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0005000")
-        Dim NewTemplate As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
-        Using Stream As New IO.MemoryStream
-            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Create(Stream, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
-                Doc.AddMainDocumentPart().Document = New DocumentFormat.OpenXml.Wordprocessing.Document(New DocumentFormat.OpenXml.Wordprocessing.Body(
-                    New DocumentFormat.OpenXml.Wordprocessing.Paragraph(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text(Name)))))
-            End Using
-            With NewTemplate.Row
-                .Item("FOID") = FOID : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeWordTemplate : .Item("Name") = Name : .Item("ImageContent") = Stream.ToArray
-            End With
-        End Using
-        Assert.Equal(0, NewTemplate.Save().ErrCode)
-        Dim Folder As DataRow = Export.GetBCObjectList(FOID & "Templ").Table.Select("OIDR = 'O0005000T'")(0)
-        Return Export.GetBCObjectList(Folder("OIDR").ToString, Folder).Table.Select(String.Format("Preview = '{0}'", Name))(0)
-    End Function
-
     <Fact>
     Public Sub J3_SettingsGoToTheCoreByName()
         With BCSystem.BCSettings.ApplicationSettings
@@ -350,7 +331,7 @@ Public Class NetHostingTests
 
     <Fact>
     Public Sub J22_J34_J100_HostPrintsByTheTemplateThePickerOffers()
-        Dim Sale As DataRow = Template("O1000100", "J100 sąskaita"), Oper As DataRow = Template("O0201500", "J34 orderis")
+        Dim Sale As DataRow = WordTemplate("O1000100", "J100 sąskaita", WordFile("J100 sąskaita")), Oper As DataRow = WordTemplate("O0201500", "J34 orderis", WordFile("J34 orderis"))
         Answer(Of BCViews.BCSelect)(Sub(Dlg) Pick(Dlg, Sale))
         Assert.Equal(Sale("OIDR"), Host(Function() Wrapper.ExportUIO_SelectTemplate("O1000100")))
         Dim Announced As String = Nothing

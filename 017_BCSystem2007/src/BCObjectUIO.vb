@@ -819,6 +819,20 @@ Public MustInherit Class BCObjectUIO
                         .Relations.Add(source.Table, .Tables(source.ParentTable).Columns(source.PrimaryKey), .Tables(source.Table).Columns(source.ForeignKey), Not source.NotCreateConstraint)
                     End With
                 End If
+                If source.AutoincremetCreateConstraint AndAlso Not mvarDS.Tables(source.Table).Constraints.Contains(source.Table) Then
+                    ' New rows of the parent and of this table get negative keys, so that children can point at a
+                    ' new parent; the constraint cascades the parent's real key to them when the parent is saved.
+                    For Each keyTable As DataTable In {mvarDS.Tables(source.ParentTable), mvarDS.Tables(source.Table)}
+                        If keyTable.Columns.Contains(source.PrimaryKey) Then
+                            With keyTable.Columns(source.PrimaryKey)
+                                .AutoIncrementSeed = -1
+                                .AutoIncrementStep = -1
+                                .AutoIncrement = True
+                            End With
+                        End If
+                    Next
+                    mvarDS.Tables(source.Table).Constraints.Add(New ForeignKeyConstraint(source.Table, mvarDS.Tables(source.ParentTable).Columns(source.PrimaryKey), mvarDS.Tables(source.Table).Columns(source.ForeignKey)))
+                End If
             Catch ex As Exception
                 result.ErrCode = 16
                 result.ErrDescription = ex.Message & vbCrLf & source.Table

@@ -141,6 +141,21 @@ Public Class PersonalTests
         Return Open(CType(Printed, BCCommonUI.frmWordDocument))
     End Function
 
+    ''' <summary>"Naujas įsakymas" on a new order type of the category Komandiruotė named TypeName, shown.</summary>
+    Private Shared Function NewTripOrder(ByVal TypeName As String) As PersonalUI.frmPersonalOrder
+        Dim Types As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100600")
+        Dim View As PersonalUI.frmPersonalOrderType = CType(Types.PrepareBCObjectForDesktop("O0100600"), PersonalUI.frmPersonalOrderType)
+        With View.BCObjectUIO
+            .OType = "OrderType" : .Fields("OType") = "OrderType" : .Fields("GroupFlag") = 0 : .Fields("ParentID") = 1
+        End With
+        Open(View)
+        Dim Categories As ComboBox = Find(Of ComboBox)(View, "cmbOrderCategories")
+        Categories.SelectedIndex = Categories.FindStringExact("Komandiruotė")
+        Find(Of Control)(View, "txtName").Text = TypeName
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Return Open(NewOrder(TypeName))
+    End Function
+
     <Fact>
     Public Sub J68_StaffListShowsDepartmentsAndANewEmployeeIsAddedAndDeleted()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
@@ -549,6 +564,35 @@ Public Class PersonalTests
             Assert.Equal({"1 Tomaitis", "2 Eglaitė"}, From Row In Doc.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.TableRow) Select Row.InnerText)
         End Using
         Printed.FindForm.Dispose()
+        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
+        For Each Employee As BCSystem2007.BCObjectUIO In Employees
+            Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+        Next
+    End Sub
+
+    ''' <summary>J74: a business-trip order of two new members keeps each member's leg, with the days typed for him or her,
+    ''' after Įrašyti and reopening.</summary>
+    <Fact>
+    Public Sub J74_BusinessTripOrderOfTwoNewMembersKeepsEachMembersLegs()
+        Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Jonas", "Jonaitis", "DS-41", #8/1/2025#, 1500),
+                                                        EmployeeWithContract("Gintarė", "Gintaraitė", "DS-42", #8/1/2025#, 1500)}
+        Dim View As PersonalUI.frmPersonalOrder = NewTripOrder("Komandiruotė į Rygą")
+        Find(Of Control)(View, "txtNumber").Text = "KR-1"
+        Dim Members As ListView = Find(Of ListView)(View, "lvwMembers")
+        Dim Days As Control = Find(Of Control)(Find(Of Control)(View, "lvwDetails").Parent, "txtDays")
+        For Each Name As String In {"Jonaitis Jonas", "Gintaraitė Gintarė"}
+            AddMember(View, Name)
+            Members.Items(Members.Items.Count - 1).Selected = True
+            Days.Text = CStr(Members.Items.Count + 1)
+            Days.DataBindings(0).WriteValue()
+        Next
+        Members.Items(0).Selected = True
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Dim Saved As DataSet = LoggedIn.GetObjectUI("O0100700").GetBCObject(View.BCObjectUIO.OIDR).Ds
+        For i As Integer = 0 To 1
+            Dim Member As DataRow = Saved.Tables("PersonalOrderMembers").Select("UserID = " & CStr(Employees(i).Fields("ID")))(0)
+            Assert.Equal({i + 2}, From Leg In Saved.Tables("PersonalOrderMemberExtention_BusinessTrip").Select("PersonalOrderMemberID = " & CStr(Member("ID"))) Select CInt(Leg("Days")))
+        Next
         Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
         For Each Employee As BCSystem2007.BCObjectUIO In Employees
             Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)

@@ -434,12 +434,14 @@ Public Class frmEditGood
             With txtSGood.BCObjectUIO.Fields
                 txtMeasure.Text = .Item("MeasureName")
                 mvarRow.Item("MeasureID") = .Item("MeasureID")
+                mvarRow.Item("MeasureCode") = .Item("MeasureCode")
             End With
         Else
             For Each MeasureRow In tblMeasures.Rows
                 If MeasureRow.Item("OIDR") = CType(Sender, ToolStripMenuItem).Tag.ToString Then
                     txtMeasure.Text = MeasureRow.Item("MeasureName").ToString
                     mvarRow.Item("MeasureID") = MeasureRow.Item("MeasureID")
+                    mvarRow.Item("MeasureCode") = MeasureRow.Item("MeasureCode")
                 End If
             Next
         End If

@@ -952,4 +952,18 @@ Public Class TradeTests
         Assert.Contains(Items, Function(Text) Text.StartsWith(String.Format("{0:#0.00##} EUR/kg (Sutartinė kaina)", 9.5D)) AndAlso Text.Contains("Klientas"))
     End Sub
 
+    <Fact>
+    Public Sub J98_OfferLineWhoseUnitIsChangedShowsThatUnitOnTheOpenCardBeforeAndAfterSaving()
+        Dim View As Control = WithGoodsDialog("Pasiūlymai", Sub(Dlg)
+                                                                Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))
+                                                                Choose(Dlg, "btnMeasure", "mnuMeasure", 1)
+                                                                Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                            End Sub)
+        ' The open card's goods list (good, unit), read without reopening it: as the dialog closes, then once the card is saved.
+        Dim Listed As Func(Of String) = Function() String.Join(" / ", From Item As ListViewItem In Find(Of ListView)(View, "lvwGoods").Items Select Item.SubItems(1).Text & " " & Item.SubItems(2).Text)
+        Dim Before As String = Listed()
+        PressSave(View)
+        Assert.Equal({"Kava vnt", "Kava vnt"}, {Before, Listed()})
+    End Sub
+
 End Class

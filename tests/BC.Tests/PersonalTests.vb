@@ -555,4 +555,73 @@ Public Class PersonalTests
         Next
     End Sub
 
+    ''' <summary>Steps on a business-trip order (type Komandiruotė) of Petras Petraitis, saved with him as its member and opened (a
+    ''' new member takes no legs yet, issue 54.1), and on its legs' editor; the order is deleted after them.</summary>
+    Private Shared Sub OnBusinessTrip(ByVal Steps As Action(Of PersonalUI.frmPersonalOrder, Control))
+        Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
+        Dim Order As BCSystem2007.BCObjectUIO = Orders.GetBCObject("O0100700")
+        Order.OType = "Order"
+        With Order.Fields
+            .Item("OType") = "Order" : .Item("Name") = "Komandiruotė" : .Item("Number") = "KM-1" : .Item("OrderTypeID") = 6 : .Item("DateD") = #9/1/2025# : .Item("DateFrom") = #9/1/2025#
+        End With
+        With Order.Ds.Tables("PersonalOrderMembers").Rows.Add()
+            .Item("GUID") = Guid.NewGuid : .Item("OrderGUID") = Order.Fields("GUID") : .Item("UserID") = 701 : .Item("PersonalContractID") = 1 : .Item("DateFrom") = #9/1/2025#
+        End With
+        Assert.Equal(0, Order.Save().ErrCode)
+        Dim View As PersonalUI.frmPersonalOrder = Open(CType(Orders.PrepareBCObjectForDesktop(Order.OIDR), PersonalUI.frmPersonalOrder))
+        Steps(View, Find(Of Control)(View, "ucBusinessTrip"))
+        Assert.Equal(0, Orders.DeleteBCObject(Order.OIDR, True).ErrCode)
+    End Sub
+
+    ''' <summary>A leg's country or place picked in the legs' editor through its picker Picker of the reference OID.</summary>
+    Private Shared Sub Pick(ByVal Legs As Control, ByVal Picker As String, ByVal OID As String, ByVal Name As String)
+        AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
+                                            Find(Of TextBox)(Dlg, "txtSelect").Tag = LoggedIn.GetObjectUI(OID).GetBCObjectList(OID).Table.Select(String.Format("Preview = '{0}'", Name))(0)
+                                            Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                        End Sub)
+        Find(Of Button)(Find(Of Control)(Legs, Picker), "btnSelect").PerformClick()
+    End Sub
+
+    ''' <summary>Issue 55: a leg's country with a daily allowance norm (Latvija's 50) fills the leg's allowance.</summary>
+    <Fact>
+    Public Sub J74_BusinessTripLegTakesItsCountrysDailyAllowanceNorm()
+        OnBusinessTrip(Sub(View, Legs)
+                           Pick(Legs, "txtSCountry", "O0001618", "Latvija")
+                           Assert.Equal("Latvija", Find(Of Control)(Find(Of Control)(Legs, "txtSCountry"), "txtParent").Text)
+                           Assert.Equal(50D, Find(Of BCBaseViews.BCTextBox)(Legs, "txtDailyAllowance").NumericValue)
+                       End Sub)
+    End Sub
+
+    ''' <summary>Issue 55: a leg's place and country are saved with the order and listed under Gyvenvietė and Šalis when it is
+    ''' opened again.</summary>
+    <Fact>
+    Public Sub J74_BusinessTripLegKeepsItsPlaceAndCountry()
+        OnBusinessTrip(Sub(View, Legs)
+                           Pick(Legs, "txtSRegion", "O0001619", "Vilnius")
+                           Pick(Legs, "txtSCountry", "O0001618", "Lietuva")
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                           Dim Reopened As Control = Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control))
+                           Dim Leg As ListViewItem = Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails").Items(0)
+                           Assert.Equal({"Vilnius", "Lietuva"}, {Leg.SubItems(3).Text, Leg.SubItems(4).Text})
+                       End Sub)
+    End Sub
+
+    ''' <summary>Issue 55: the trip table of a business-trip order's print gives a leg's country, its end (three days from 1 September
+    ''' end on the 3rd) and its allowance sum (3 days of Latvija's 50), which {Dienpinigių suma} sums for the order.</summary>
+    <Fact>
+    Public Sub J74_BusinessTripPrintGivesALegsCountryEndAndAllowanceSum()
+        Dim Sum As String = 150D.ToString("#0.00")
+        Dim Template As DataRow = WordTemplate("O0100700", "Komandiruotės blankas", WordTableFile("{Komandiruotės}<Valstybė> <Iki datos> <Dienpinigių suma> {Dienpinigių suma}"))
+        OnBusinessTrip(Sub(View, Legs)
+                           Pick(Legs, "txtSCountry", "O0001618", "Latvija")
+                           Find(Of Control)(Legs, "txtDays").Text = "3"
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                           Dim Printed As Control = PrintedBy(Template, Sub() Find(Of Button)(View, "btnPrint").PerformClick())
+                           Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Find(Of BCCommonUI.WinWordControl)(Printed, "WinWordControl").filename, False)
+                               Assert.Equal({"Latvija " & #9/3/2025#.ToString("d") & " " & Sum & " " & Sum}, From Row In Doc.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.TableRow) Select Row.InnerText)
+                           End Using
+                           Printed.FindForm.Dispose()
+                       End Sub)
+    End Sub
+
 End Class

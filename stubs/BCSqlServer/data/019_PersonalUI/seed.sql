@@ -17,7 +17,7 @@ INSERT INTO [PersonalDepartments] ([ID], [ParentID], [GroupFlag], [OType], [Code
 INSERT INTO [PersonalContractTypes] ([ID], [ParentID], [GroupFlag], [OType], [Code], [Name]) VALUES
   (1, 0, 0, 'T', 'N', 'Neterminuota'), (2, 0, 0, 'T', 'T', 'Terminuota');
 INSERT INTO [PersonalWorkDurations] ([ID], [ParentID], [GroupFlag], [OType], [Code], [Name]) VALUES (1, 0, 0, 'T', '40', '40 val. per savaitę');
-INSERT INTO [Countries] ([ID], [Code], [Name]) VALUES (1, 'LT', 'Lietuva'), (2, 'LV', 'Latvija');
+INSERT INTO [Countries] ([ID], [Code], [Name], [DailyAllowanceNorm]) VALUES (1, 'LT', 'Lietuva', NULL), (2, 'LV', 'Latvija', 50);
 INSERT INTO [PersonalNationalities] ([ID], [Code], [Name], [NameForWomens]) VALUES (1, 'LT', 'lietuvis', 'lietuvė'), (2, 'LV', 'latvis', 'latvė');
 INSERT INTO [PersonalInvalidityTypes] ([ID], [Code], [Name]) VALUES (1, '1', 'I grupė'), (2, '2', 'II grupė');
 INSERT INTO [PersonalIllnessTypes] ([ID], [Code], [Name]) VALUES (1, '01', 'Liga'), (2, '02', 'Buitinė trauma');
@@ -59,7 +59,7 @@ INSERT INTO [PersonalOrderCategories] ([ID], [Code], [Name], [InterfaceType], [S
 INSERT INTO [PersonalOrderTypes] ([ID], [ParentID], [GroupFlag], [OType], [Name], [OrderCategoryID], [ANMask], [ANPrefix]) VALUES
   (1, 0, 1, 'Group', 'Personalo įsakymai', NULL, NULL, NULL), (2, 1, 0, 'OrderType', 'Priėmimas į darbą', 1, 'Prefix_AutoNumber', 'P'),
   (3, 1, 0, 'OrderType', 'Kasmetinės atostogos', 4, NULL, NULL), (4, 1, 0, 'OrderType', 'Kvalifikacijos kėlimas', 8, 'Prefix_AutoNumber', 'K'),
-  (5, 1, 0, 'OrderType', 'Atleidimas iš darbo', 3, 'Prefix_AutoNumber', 'A');
+  (5, 1, 0, 'OrderType', 'Atleidimas iš darbo', 3, 'Prefix_AutoNumber', 'A'), (6, 1, 0, 'OrderType', 'Komandiruotė', 7, NULL, NULL);
 
 INSERT INTO [PersonalOrders] ([ID], [GUID], [OType], [Name], [OrderTypeID], [Number], [AutoNumber], [DateD], [DateFrom]) VALUES
   (1, '70100000-0000-0000-0000-000000001001', 'Order', 'Priėmimas į darbą', 2, 'P-1', 1, '2019-01-28 00:00:00', '2019-02-01 00:00:00');

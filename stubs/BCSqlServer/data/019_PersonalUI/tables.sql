@@ -52,12 +52,13 @@ ALTER TABLE [Users] ADD COLUMN [Clothes_CasqueSize] nvarchar(10);
 CREATE TABLE [UserFotos] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE, [Foto] varbinary);
 
 -- References the card and contracts pick from: departments (O0001604) with their locking dates (block updating, J70),
--- contract types (O0001635), work durations (O0001636), countries (O0001618: the card's citizenship and state of residence).
+-- contract types (O0001635), work durations (O0001636), countries (O0001618: the card's citizenship and state of residence; a
+-- business trip leg's country, whose daily allowance norm, where set, fills the leg's allowance).
 -- Items have OType 'T', groups 'Group'. (Municipalities O0001617 are RenterUI's.)
 CREATE TABLE [PersonalDepartments] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200) COLLATE NOCASE, [DateMain] datetime, [DatePrimary] datetime);
 CREATE TABLE [Countries] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
-  [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200) COLLATE NOCASE);
+  [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200) COLLATE NOCASE, [DailyAllowanceNorm] decimal(18,2));
 CREATE TABLE [PersonalContractTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [OType] nvarchar(10) DEFAULT 'T', [Code] nvarchar(20), [Name] nvarchar(200));
 CREATE TABLE [PersonalWorkDurations] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
@@ -128,7 +129,8 @@ CREATE TABLE [PersonalOrderTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFA
   [DocumentExportTemplateOIDR] nvarchar(20), [DocumentExportGroupOIDR] nvarchar(20), [ANCycle] int, [ANMinimal] int,
   [ANPrefix] nvarchar(20), [ANTemplate] nvarchar(50), [ANGroupBy] int, [ANMask] nvarchar(100), [ANDateFrom] datetime,
   [ANDateFormat] nvarchar(20));
--- Orders (O0100700), their members, the salary norms (work data) the main orders give, business-trip rows.
+-- Orders (O0100700), their members, the salary norms (work data) the main orders give, business-trip legs (a leg's place is a
+-- region O0001619, RenterUI's table, and its country O0001618; the procedures give their names, the leg's end and allowance sum).
 CREATE TABLE [PersonalOrders] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [ParentCode] nvarchar(50), [OType] nvarchar(20), [Name] nvarchar(200), [OrderTypeID] int REFERENCES [PersonalOrderTypes] ([ID]),
   [Number] nvarchar(50), [AutoNumber] int, [DateD] datetime, [DateFrom] datetime, [OrderContext] ntext,
@@ -143,8 +145,7 @@ CREATE TABLE [SalaryPersonalNorms] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueident
   [HourTariff] decimal(18,2), [EtatKoeff] decimal(18,4), [Percentage] decimal(18,4), [TariffKoeff] decimal(18,4),
   [TariffKoeff2] decimal(18,4), [SalaryTimeCodeID] int, [SalaryCodeID] int);
 CREATE TABLE [PersonalOrderMemberExtention_BusinessTrip] ([ID] INTEGER PRIMARY KEY, [PersonalOrderMemberID] int,
-  [DateFrom] datetime, [DateTo] datetime, [Days] int, [DailyAllowance] decimal(18,2), [DailyAllowanceSum] decimal(18,2),
-  [RegionName] nvarchar(100), [CountryName] nvarchar(100));
+  [DateFrom] datetime, [Days] int, [DailyAllowance] decimal(18,2), [RegionID] int, [CountryID] int);
 
 -- Work schedule templates (O0100400) as a contract names its schedule (WorkRegimeID); the time accounting part owns and
 -- extends these two tables.

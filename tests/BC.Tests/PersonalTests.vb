@@ -156,6 +156,27 @@ Public Class PersonalTests
         Return Open(NewOrder(TypeName))
     End Function
 
+    ''' <summary>Steps on a new business-trip order (NewTripOrder) numbered KM-1, of a new employee added from his department,
+    ''' and on its legs' editor; the order, which they save, and the employee are deleted after them.</summary>
+    Private Shared Sub OnBusinessTrip(ByVal Steps As Action(Of PersonalUI.frmPersonalOrder, Control))
+        Dim Employee As BCSystem2007.BCObjectUIO = EmployeeWithContract("Tadas", "Tadauskas", "DS-51", #8/1/2025#, 1500)
+        Dim View As PersonalUI.frmPersonalOrder = NewTripOrder("Komandiruotė")
+        Find(Of Control)(View, "txtNumber").Text = "KM-1"
+        AddMember(View, "Tadauskas Tadas")
+        Steps(View, Find(Of Control)(View, "lvwDetails").Parent)
+        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
+        Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+    End Sub
+
+    ''' <summary>A leg's country or place picked in the legs' editor through its picker Picker of the reference OID.</summary>
+    Private Shared Sub Pick(ByVal Legs As Control, ByVal Picker As String, ByVal OID As String, ByVal Name As String)
+        AnswerNext(Of BCViews.BCSelect)(Sub(Dlg)
+                                            Find(Of TextBox)(Dlg, "txtSelect").Tag = LoggedIn.GetObjectUI(OID).GetBCObjectList(OID).Table.Select(String.Format("Preview = '{0}'", Name))(0)
+                                            Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                        End Sub)
+        Find(Of Button)(Find(Of Control)(Legs, Picker), "btnSelect").PerformClick()
+    End Sub
+
     <Fact>
     Public Sub J68_StaffListShowsDepartmentsAndANewEmployeeIsAddedAndDeleted()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
@@ -597,6 +618,49 @@ Public Class PersonalTests
         For Each Employee As BCSystem2007.BCObjectUIO In Employees
             Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
         Next
+    End Sub
+
+    ''' <summary>J74: a leg's country with a daily allowance norm (Latvija's 50) fills the leg's allowance.</summary>
+    <Fact>
+    Public Sub J74_BusinessTripLegTakesItsCountrysDailyAllowanceNorm()
+        OnBusinessTrip(Sub(View, Legs)
+                           Pick(Legs, "txtSCountry", "O0001618", "Latvija")
+                           Assert.Equal("Latvija", Find(Of Control)(Find(Of Control)(Legs, "txtSCountry"), "txtParent").Text)
+                           Assert.Equal(50D, Find(Of BCBaseViews.BCTextBox)(Legs, "txtDailyAllowance").NumericValue)
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                       End Sub)
+    End Sub
+
+    ''' <summary>J74: a leg's place and country are saved with the order and listed under Gyvenvietė and Šalis when it is
+    ''' opened again.</summary>
+    <Fact>
+    Public Sub J74_BusinessTripLegKeepsItsPlaceAndCountry()
+        OnBusinessTrip(Sub(View, Legs)
+                           Pick(Legs, "txtSRegion", "O0001619", "Vilnius")
+                           Pick(Legs, "txtSCountry", "O0001618", "Lietuva")
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                           Dim Reopened As Control = Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control))
+                           Dim Leg As ListViewItem = Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails").Items(0)
+                           Assert.Equal({"Vilnius", "Lietuva"}, {Leg.SubItems(3).Text, Leg.SubItems(4).Text})
+                       End Sub)
+    End Sub
+
+    ''' <summary>J74: the trip table of a business-trip order's print gives a leg's country, its end (three days from today
+    ''' end the day after tomorrow) and its allowance sum (3 days of Latvija's 50), which {Dienpinigių suma} sums for the order.</summary>
+    <Fact>
+    Public Sub J74_BusinessTripPrintGivesALegsCountryEndAndAllowanceSum()
+        Dim Sum As String = 150D.ToString("#0.00")
+        Dim Template As DataRow = WordTemplate("O0100700", "Komandiruotės blankas", WordTableFile("{Komandiruotės}<Valstybė> <Iki datos> <Dienpinigių suma> {Dienpinigių suma}"))
+        OnBusinessTrip(Sub(View, Legs)
+                           Pick(Legs, "txtSCountry", "O0001618", "Latvija")
+                           Find(Of Control)(Legs, "txtDays").Text = "3"
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                           Dim Printed As Control = PrintedBy(Template, Sub() Find(Of Button)(View, "btnPrint").PerformClick())
+                           Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Find(Of BCCommonUI.WinWordControl)(Printed, "WinWordControl").filename, False)
+                               Assert.Equal({"Latvija " & Today.AddDays(2).ToString("d") & " " & Sum & " " & Sum}, From Row In Doc.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.TableRow) Select Row.InnerText)
+                           End Using
+                           Printed.FindForm.Dispose()
+                       End Sub)
     End Sub
 
 End Class

@@ -17,7 +17,7 @@ INSERT INTO [PersonalDepartments] ([ID], [ParentID], [GroupFlag], [OType], [Code
 INSERT INTO [PersonalContractTypes] ([ID], [ParentID], [GroupFlag], [OType], [Code], [Name]) VALUES
   (1, 0, 0, 'T', 'N', 'Neterminuota'), (2, 0, 0, 'T', 'T', 'Terminuota');
 INSERT INTO [PersonalWorkDurations] ([ID], [ParentID], [GroupFlag], [OType], [Code], [Name]) VALUES (1, 0, 0, 'T', '40', '40 val. per savaitę');
-INSERT INTO [Countries] ([ID], [Code], [Name]) VALUES (1, 'LT', 'Lietuva'), (2, 'LV', 'Latvija');
+INSERT INTO [Countries] ([ID], [Code], [Name], [DailyAllowanceNorm]) VALUES (1, 'LT', 'Lietuva', NULL), (2, 'LV', 'Latvija', 50);
 INSERT INTO [PersonalNationalities] ([ID], [Code], [Name], [NameForWomens]) VALUES (1, 'LT', 'lietuvis', 'lietuvė'), (2, 'LV', 'latvis', 'latvė');
 INSERT INTO [PersonalInvalidityTypes] ([ID], [Code], [Name]) VALUES (1, '1', 'I grupė'), (2, '2', 'II grupė');
 INSERT INTO [PersonalIllnessTypes] ([ID], [Code], [Name]) VALUES (1, '01', 'Liga'), (2, '02', 'Buitinė trauma');

@@ -203,6 +203,7 @@ Public Class BROperDebtAdjustmentGroupView
                     Dim newRow2 As DataRow = Me.BCObjectUIO.Ds.Tables("BROperDebtAdjustmentGroupAccountSettings").Rows.Add()
                     newRow2("BROperDebtAdjustmentGroupID") = BCObjectUIO.Row("ID")
                     newRow2("Account") = dr("Account")
+                    newRow2("IsDebt") = dr("IsDebt")
 
                 End If
             Else

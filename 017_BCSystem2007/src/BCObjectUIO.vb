@@ -828,6 +828,10 @@ Public MustInherit Class BCObjectUIO
                                 .AutoIncrementSeed = -1
                                 .AutoIncrementStep = -1
                                 .AutoIncrement = True
+                                ' The object's own new row, read before its sources, takes one too.
+                                For Each keyRow As DataRow In keyTable.Select(.ColumnName & " IS NULL")
+                                    keyRow(.ColumnName) = .AutoIncrementSeed
+                                Next
                             End With
                         End If
                     Next

@@ -719,4 +719,18 @@ Public Class BookkeepTests
         End Using
     End Sub
 
+    ''' <summary>J39: a new acts group keeps the accounts ticked on its card (its settings rows point at the new group) once saved and reopened.</summary>
+    <Fact>
+    Public Sub J39_NewActsGroupKeepsItsAccountsWhenReopened()
+        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202500")
+        Dim View As Control = Open(ClickMenu(Groups, CType(Nothing, DataRow), "Nauja grupė"))
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Tiekėjų ir pirkėjų aktai"
+        Find(Of ListView)(View, "lvwOwnDebtAccounts").Items.Cast(Of ListViewItem).First(Function(i) i.Text = "4430").Checked = False
+        PressSave(View)
+        Dim Reopened As Control = Open(CType(Groups.PrepareBCObjectForDesktop(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR), Control))
+        Dim Ticked = Function(Name As String) (From Item As ListViewItem In Find(Of ListView)(Reopened, Name).Items Where Item.Checked Select Item.Text).ToArray
+        Assert.Equal({"2410"}, Ticked("lvwDebtAccounts"))
+        Assert.Empty(Ticked("lvwOwnDebtAccounts"))
+    End Sub
+
 End Class

@@ -70,13 +70,6 @@ CREATE TABLE [BROperDebtAdjustments] ([ID] INTEGER PRIMARY KEY, [BROperDebtAdjus
 CREATE TABLE [BROperDebtAdjustmentDetails] ([ID] INTEGER PRIMARY KEY, [BROperDebtAdjustmentID] int, [IsDocumentExist] int,
   [DocumentOIDR] nvarchar(20), [DocumentName] nvarchar(100), [Date] datetime, [CurrencyCodeD] nvarchar(3), [Debt] decimal(18,2),
   [CurrencyCodeC] nvarchar(3), [OwnDebt] decimal(18,2), [DebtBaseCurrency] decimal(18,2), [OwnDebtBaseCurrency] decimal(18,2));
--- The client saves a new act (or group) before its details (settings) and does not carry the new ID over to them: the
--- rows it then inserts without an owner belong to the act (group) just inserted.
-CREATE TRIGGER [BROperDebtAdjustmentDetails_Owner] AFTER INSERT ON [BROperDebtAdjustmentDetails] WHEN NEW.[BROperDebtAdjustmentID] IS NULL
-BEGIN UPDATE [BROperDebtAdjustmentDetails] SET [BROperDebtAdjustmentID] = (SELECT max([ID]) FROM [BROperDebtAdjustments]) WHERE [ID] = NEW.[ID]; END;
-CREATE TRIGGER [BROperDebtAdjustmentGroupAccountSettings_Owner] AFTER INSERT ON [BROperDebtAdjustmentGroupAccountSettings]
-WHEN NEW.[BROperDebtAdjustmentGroupID] IS NULL
-BEGIN UPDATE [BROperDebtAdjustmentGroupAccountSettings] SET [BROperDebtAdjustmentGroupID] = (SELECT max([ID]) FROM [BROperDebtAdjustmentGroups]) WHERE [ID] = NEW.[ID]; END;
 
 -- J41 Journals: the rows of the main journal, of an account's rests and turnover and of the sales and purchases journals
 -- pass through these tables, so that the client gets their sums as decimals (MainJournalUIO and AccountTurnOverLedgerUIO

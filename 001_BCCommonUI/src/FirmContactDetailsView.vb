@@ -64,6 +64,14 @@ Public Class FirmContactDetailsView
 
         Me.BindControl(Row.Table, Me.txtDetailValue, DetailName, AddressOf InputValidation, "", "")
         Me.BindControl(Row.Table, Me.chkIsPrivate, "IsPrivate", AddressOf InputValidation, "", "")
+        ' Mono's Binding drops the constructor's formattingEnabled, without which it raises no BindingComplete, and raises it
+        ' on itself only, not on its binding manager as .NET's does.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            For Each b As Binding In {Me.txtDetailValue.DataBindings(0), Me.chkIsPrivate.DataBindings(0)}
+                b.FormattingEnabled = True
+                AddHandler b.BindingComplete, AddressOf BindingComplete
+            Next
+        End If
 
     End Sub
 

@@ -854,4 +854,55 @@ Public Class CommonTests
         Assert.Single(Firms.GetBCObjectList("").Table.Select("Preview = 'Tiekėjai' AND GroupFlag = 1"))
     End Sub
 
+    ''' <summary>A contact's phones or e-mails dialog: each value typed into the list's last (blank) entry, then saved; with no values, what it lists is read.</summary>
+    Private Shared Function ContactDetails(ByVal Values As String(), Optional ByVal Listed As List(Of String) = Nothing) As Action(Of Form)
+        Return Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                             Dim Lvw As ListView = Find(Of ListView)(Dlg, "lvwDetails")
+                                             Try
+                                                 For Each Value As String In Values
+                                                     Lvw.SelectedItems.Clear()
+                                                     Lvw.Items(Lvw.Items.Count - 1).Selected = True
+                                                     Find(Of TextBox)(Dlg, "txtDetailValue").Text = Value
+                                                 Next
+                                                 If Listed Is Nothing Then PressSave(Dlg) Else Listed.AddRange(From i As ListViewItem In Lvw.Items Select i.Text)
+                                             Finally
+                                                 ' Closed also where it failed, so that the test ends.
+                                                 If Dlg.Visible Then Dlg.Close()
+                                             End Try
+                                         End Sub)
+    End Function
+
+    <Fact>
+    Public Sub J16_NewContactKeepsThePhonesAndTheEMailTypedInItsDialogs()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
+        ' "Naujas kontaktas": two phones and an e-mail typed in their dialogs, the name typed, saved.
+        Answers(GetType(BCCommonUI.FirmContactView)) =
+            Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                         Answers(GetType(BCCommonUI.FirmContactDetailsView)) = ContactDetails({"+370 600 11111", "+370 600 22222"})
+                                         Find(Of Button)(Dlg, "btnTelephons").PerformClick()
+                                         Answers(GetType(BCCommonUI.FirmContactDetailsView)) = ContactDetails({"ona@klientas.lt"})
+                                         Find(Of Button)(Dlg, "btnEmails").PerformClick()
+                                         Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtName").TextBox.Text = "Ona"
+                                         Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtLastName").TextBox.Text = "Onaitytė"
+                                         PressSave(Dlg)
+                                     End Sub)
+        Dim Contacts As ListView = List(View, "FirmContacts")
+        MenuOf(Contacts).Items("mnuContactNew").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        ' Reopened from the card's list: its phones and e-mails dialogs list what was typed.
+        Dim Phones As New List(Of String), Emails As New List(Of String)
+        Answers(GetType(BCCommonUI.FirmContactView)) =
+            Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                         Answers(GetType(BCCommonUI.FirmContactDetailsView)) = ContactDetails({}, Phones)
+                                         Find(Of Button)(Dlg, "btnTelephons").PerformClick()
+                                         Answers(GetType(BCCommonUI.FirmContactDetailsView)) = ContactDetails({}, Emails)
+                                         Find(Of Button)(Dlg, "btnEmails").PerformClick()
+                                         Dlg.Close()
+                                     End Sub)
+        DoubleClick(Contacts, Contacts.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Onaitytė"))
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Equal({"+370 600 11111", "+370 600 22222", "<naujas įrašas>"}, Phones)
+        Assert.Equal({"ona@klientas.lt", "<naujas įrašas>"}, Emails)
+    End Sub
+
 End Class

@@ -103,6 +103,12 @@ Public Class ucBusinessTrip
         Row.BeginEdit()
         Me.BindingContext(Row.Table).Position = Row.Table.Rows.IndexOf(Row)
         AddHandler Me.BindingContext(Row.Table).BindingComplete, AddressOf Me.BindingComplete
+        ' Mono's bindings raise no BindingComplete: the bound row's ColumnChanged, raised as a binding writes its value,
+        ' stands in for it there.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            RemoveHandler Row.Table.ColumnChanged, AddressOf RowColumnChanged
+            AddHandler Row.Table.ColumnChanged, AddressOf RowColumnChanged
+        End If
 
         BindControl(Row.Table, Me.dtpDateFrom, "DateFrom", AddressOf InputValidation)
         BindControl(Row.Table, Me.txtDays, "Days", AddressOf InputValidation)
@@ -113,6 +119,9 @@ Public Class ucBusinessTrip
         txtSCountry.BindingObjectOID = "O0001618"
         BindControl(Row.Table, Me.txtSCountry, "CountryID", AddressOf InputValidation)
 
+        ' Mono's binding drops formattingEnabled and writes the box's text back as soon as it is made: a box still showing
+        ' a number over an empty allowance would write "", refused by Decimal, before InputValidation is attached.
+        Me.txtDailyAllowance.Text = String.Empty
         BindControl(Row.Table, Me.txtDailyAllowance, "DailyAllowance", AddressOf InputValidation)
 
 
@@ -156,6 +165,9 @@ Public Class ucBusinessTrip
 
 
     Private Sub InputValidation(ByVal sender As Object, ByVal e As System.Windows.Forms.ConvertEventArgs)
+        ' An emptied allowance box is stored as null. Mono's binding converts "" to Decimal itself and throws (.NET writes
+        ' the binding's DataSourceNullValue "" and drops the error).
+        If e IsNot Nothing AndAlso "".Equals(e.Value) AndAlso e.DesiredType Is GetType(Decimal) Then e.Value = DBNull.Value
         ' Setting dtpDateTo below raises its ValueChanged again. That handler returns early while
         ' boolChanging is True, which stops the loop.
         If boolChanging Then Return
@@ -275,6 +287,10 @@ Public Class ucBusinessTrip
 
         RefreshTotalDays()
 
+    End Sub
+
+    Private Sub RowColumnChanged(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+        If e.Row Is Row Then BindingComplete(sender, New BindingCompleteEventArgs(Nothing, BindingCompleteState.Success, BindingCompleteContext.DataSourceUpdate))
     End Sub
 
     Private Sub RefreshTotalDays()

@@ -555,4 +555,50 @@ Public Class PersonalTests
         Next
     End Sub
 
+    ''' <summary>Issue 54: a business-trip order (of a new type of the Komandiruotė kind) for the employee Name (as "Pridėti"
+    ''' lists him), saved with him and opened again.</summary>
+    Private Shared Function TripOrder(ByVal Kind As String, ByVal Name As String) As PersonalUI.frmPersonalOrder
+        Dim TripType As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100600").GetBCObject("O0100600")
+        With TripType.Fields
+            .Item("OType") = "OrderType" : .Item("GroupFlag") = 0 : .Item("ParentID") = 1 : .Item("Name") = Kind : .Item("OrderCategoryID") = 7
+        End With
+        Assert.Equal(0, TripType.Save().ErrCode)
+        Dim View As PersonalUI.frmPersonalOrder = Open(NewOrder(Kind))
+        ' Until the core gives a new member an ID (issue 54 item 1), his legs throw as he is shown; the user closes the
+        ' message and saves the order with him.
+        Try
+            AddMember(View, Name)
+        Catch ex As SyntaxErrorException
+        End Try
+        Find(Of Control)(View, "txtNumber").Text = "K-" & Kind
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Return Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), PersonalUI.frmPersonalOrder))
+    End Function
+
+    <Fact>
+    Public Sub Issue54_TypedDaysOfATripLegShowInItsListRowAndTheTotal()
+        Dim Employee As BCSystem2007.BCObjectUIO = EmployeeWithContract("Jonas", "Keliauskas", "DS-41", #8/1/2025#, 1500)
+        Dim View As PersonalUI.frmPersonalOrder = TripOrder("Komandiruotė A", "Keliauskas Jonas")
+        Find(Of Control)(View, "txtDays").Text = "3"
+        Dim Legs As ListView = Find(Of ListView)(View, "lvwDetails")
+        Assert.Equal("3", Legs.Items(0).SubItems(2).Text)
+        Assert.Equal("3", Find(Of Label)(View, "lblDaysTotal").Text)
+        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
+        Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+    End Sub
+
+    <Fact>
+    Public Sub Issue54_SecondTripLegIsAddedWithTheAllowanceBoxEmpty()
+        Dim Employee As BCSystem2007.BCObjectUIO = EmployeeWithContract("Ona", "Keliauskaitė", "DS-42", #8/1/2025#, 1500)
+        Dim View As PersonalUI.frmPersonalOrder = TripOrder("Komandiruotė B", "Keliauskaitė Ona")
+        Find(Of Control)(View, "txtDailyAllowance").Text = "50"
+        Find(Of Button)(View, "btnNewRow").PerformClick()
+        Assert.Equal("", Find(Of Control)(View, "txtDailyAllowance").Text)
+        Dim Legs As ListView = Find(Of ListView)(View, "lvwDetails")
+        Assert.Equal(2, Legs.Items.Count)
+        Assert.True(Legs.Items(1).Selected)
+        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
+        Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+    End Sub
+
 End Class

@@ -155,6 +155,9 @@ Public Class BCBaseUCSimple
                                                                      FieldName, True, Windows.Forms.DataSourceUpdateMode.OnPropertyChanged)
                 If PropertyName = "BindingDateValue" Then AddHandler bindind.Format, AddressOf BCBaseViews.BCDate.BindingDateValue_Format
             End If
+            ' Mono's Binding drops the constructor's formattingEnabled: without it, a null field throws on a control
+            ' whose property can't take DBNull instead of showing the null value.
+            bindind.FormattingEnabled = True
             Control.DataBindings.Add(bindind)
 
             If Not BindingParse Is Nothing Then

@@ -114,6 +114,12 @@ Public Class ucBusinessTrip
         BindControl(Row.Table, Me.txtSCountry, "CountryID", AddressOf InputValidation)
 
         BindControl(Row.Table, Me.txtDailyAllowance, "DailyAllowance", AddressOf InputValidation)
+        ' Mono raises BindingComplete on each binding only, not on its binding manager as .NET does.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            For Each Box As Control In {Me.dtpDateFrom, Me.txtDays, Me.txtSRegion, Me.txtSCountry, Me.txtDailyAllowance}
+                AddHandler Box.DataBindings(0).BindingComplete, AddressOf Me.BindingComplete
+            Next
+        End If
 
 
     End Sub

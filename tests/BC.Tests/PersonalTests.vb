@@ -663,4 +663,30 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
+    ''' <summary>J74: days typed for a trip leg show in its list row and in the "iš viso" total.</summary>
+    <Fact>
+    Public Sub J74_TypedDaysOfATripLegShowInItsListRowAndTheTotal()
+        OnBusinessTrip(Sub(View, Legs)
+                           Find(Of Control)(Legs, "txtDays").Text = "3"
+                           Assert.Equal("3", Find(Of ListView)(Legs, "lvwDetails").Items(0).SubItems(2).Text)
+                           Assert.Equal("3", Find(Of Label)(Legs, "lblDaysTotal").Text)
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                       End Sub)
+    End Sub
+
+    ''' <summary>J74: "Naujas laikotarpis" after an allowance was typed for the first leg adds a second leg, selected, with the
+    ''' allowance box empty.</summary>
+    <Fact>
+    Public Sub J74_SecondTripLegIsAddedWithTheAllowanceBoxEmpty()
+        OnBusinessTrip(Sub(View, Legs)
+                           Find(Of Control)(Legs, "txtDailyAllowance").Text = "50"
+                           Find(Of Button)(Legs, "btnNewRow").PerformClick()
+                           Assert.Equal("", Find(Of Control)(Legs, "txtDailyAllowance").Text)
+                           Dim List As ListView = Find(Of ListView)(Legs, "lvwDetails")
+                           Assert.Equal(2, List.Items.Count)
+                           Assert.True(List.Items(1).Selected)
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                       End Sub)
+    End Sub
+
 End Class

@@ -620,17 +620,6 @@ Public Class PersonalTests
         Next
     End Sub
 
-    ''' <summary>J74: a leg's country with a daily allowance norm (Latvija's 50) fills the leg's allowance.</summary>
-    <Fact>
-    Public Sub J74_BusinessTripLegTakesItsCountrysDailyAllowanceNorm()
-        OnBusinessTrip(Sub(View, Legs)
-                           Pick(Legs, "txtSCountry", "O0001618", "Latvija")
-                           Assert.Equal("Latvija", Find(Of Control)(Find(Of Control)(Legs, "txtSCountry"), "txtParent").Text)
-                           Assert.Equal(50D, Find(Of BCBaseViews.BCTextBox)(Legs, "txtDailyAllowance").NumericValue)
-                           Find(Of Button)(View, "btnSave").PerformClick()
-                       End Sub)
-    End Sub
-
     ''' <summary>J74: a leg's place and country are saved with the order and listed under Gyvenvietė and Šalis when it is
     ''' opened again.</summary>
     <Fact>
@@ -645,32 +634,25 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
-    ''' <summary>J74: the trip table of a business-trip order's print gives a leg's country, its end (three days from today
-    ''' end the day after tomorrow) and its allowance sum (3 days of Latvija's 50), which {Dienpinigių suma} sums for the order.</summary>
+    ''' <summary>J74: a leg's country with a daily allowance norm (Latvija's 50) fills the leg's allowance; days typed for it show
+    ''' in its list row and in the "iš viso" total; the trip table of the order's print gives its country, its end (three days
+    ''' from today end the day after tomorrow) and its allowance sum, which {Dienpinigių suma} sums for the order.</summary>
     <Fact>
-    Public Sub J74_BusinessTripPrintGivesALegsCountryEndAndAllowanceSum()
+    Public Sub J74_BusinessTripLegTakesItsCountrysNormAndTypedDaysAndIsPrintedWithItsEndAndSum()
         Dim Sum As String = 150D.ToString("#0.00")
         Dim Template As DataRow = WordTemplate("O0100700", "Komandiruotės blankas", WordTableFile("{Komandiruotės}<Valstybė> <Iki datos> <Dienpinigių suma> {Dienpinigių suma}"))
         OnBusinessTrip(Sub(View, Legs)
                            Pick(Legs, "txtSCountry", "O0001618", "Latvija")
+                           Assert.Equal(50D, Find(Of BCBaseViews.BCTextBox)(Legs, "txtDailyAllowance").NumericValue)
                            Find(Of Control)(Legs, "txtDays").Text = "3"
+                           Assert.Equal("3", Find(Of ListView)(Legs, "lvwDetails").Items(0).SubItems(2).Text)
+                           Assert.Equal("3", Find(Of Label)(Legs, "lblDaysTotal").Text)
                            Find(Of Button)(View, "btnSave").PerformClick()
                            Dim Printed As Control = PrintedBy(Template, Sub() Find(Of Button)(View, "btnPrint").PerformClick())
                            Using Doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Find(Of BCCommonUI.WinWordControl)(Printed, "WinWordControl").filename, False)
                                Assert.Equal({"Latvija " & Today.AddDays(2).ToString("d") & " " & Sum & " " & Sum}, From Row In Doc.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.TableRow) Select Row.InnerText)
                            End Using
                            Printed.FindForm.Dispose()
-                       End Sub)
-    End Sub
-
-    ''' <summary>J74: days typed for a trip leg show in its list row and in the "iš viso" total.</summary>
-    <Fact>
-    Public Sub J74_TypedDaysOfATripLegShowInItsListRowAndTheTotal()
-        OnBusinessTrip(Sub(View, Legs)
-                           Find(Of Control)(Legs, "txtDays").Text = "3"
-                           Assert.Equal("3", Find(Of ListView)(Legs, "lvwDetails").Items(0).SubItems(2).Text)
-                           Assert.Equal("3", Find(Of Label)(Legs, "lblDaysTotal").Text)
-                           Find(Of Button)(View, "btnSave").PerformClick()
                        End Sub)
     End Sub
 

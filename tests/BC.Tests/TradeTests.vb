@@ -915,7 +915,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_OfferAndOrderLinesWhoseUnitIsChangedReadBackInThatUnit()
+    Public Sub J98_OfferAndOrderLinesWhoseUnitIsChangedShowAndReadBackInThatUnit()
         ' An offer keeps its lines as sales, an order as purchases.
         For Each Kind As KeyValuePair(Of String, String) In New Dictionary(Of String, String) From {{"Pasiūlymai", "Sales"}, {"Užsakymai", "Purchases"}}
             Dim View As Control = WithGoodsDialog(Kind.Key, Sub(Dlg)
@@ -923,7 +923,11 @@ Public Class TradeTests
                                                                 Choose(Dlg, "btnMeasure", "mnuMeasure", 1)
                                                                 Find(Of Button)(Dlg, "btnSave").PerformClick()
                                                             End Sub)
+            ' The open card's goods list (good, unit), read without reopening it: as the dialog closes, then once the card is saved.
+            Dim Listed As Func(Of String) = Function() String.Join(" / ", From Item As ListViewItem In Find(Of ListView)(View, "lvwGoods").Items Select Item.SubItems(1).Text & " " & Item.SubItems(2).Text)
+            Dim Before As String = Listed()
             PressSave(View)
+            Assert.Equal({"Kava vnt", "Kava vnt"}, {Before, Listed()})
             Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
             Assert.Equal({"Kava 1 vnt"}, From Line As DataRow In Saved.Ds.Tables(Kind.Value).Rows Select String.Format("{0} {1} {2}", Line("GoodName"), Line("MeasureID"), Line("MeasureCode")))
         Next
@@ -950,20 +954,6 @@ Public Class TradeTests
         Contract.Ds.Tables("GoodPrices").Select("Price = 9.5").Single.Delete()
         Assert.Equal(0, Contract.Save().ErrCode)
         Assert.Contains(Items, Function(Text) Text.StartsWith(String.Format("{0:#0.00##} EUR/kg (Sutartinė kaina)", 9.5D)) AndAlso Text.Contains("Klientas"))
-    End Sub
-
-    <Fact>
-    Public Sub J98_OfferLineWhoseUnitIsChangedShowsThatUnitOnTheOpenCardBeforeAndAfterSaving()
-        Dim View As Control = WithGoodsDialog("Pasiūlymai", Sub(Dlg)
-                                                                Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))
-                                                                Choose(Dlg, "btnMeasure", "mnuMeasure", 1)
-                                                                Find(Of Button)(Dlg, "btnSave").PerformClick()
-                                                            End Sub)
-        ' The open card's goods list (good, unit), read without reopening it: as the dialog closes, then once the card is saved.
-        Dim Listed As Func(Of String) = Function() String.Join(" / ", From Item As ListViewItem In Find(Of ListView)(View, "lvwGoods").Items Select Item.SubItems(1).Text & " " & Item.SubItems(2).Text)
-        Dim Before As String = Listed()
-        PressSave(View)
-        Assert.Equal({"Kava vnt", "Kava vnt"}, {Before, Listed()})
     End Sub
 
 End Class

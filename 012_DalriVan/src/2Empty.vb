@@ -283,8 +283,8 @@ Public Module Extensions
 
     ''' <summary>
     ''' Rows are paired by the "ID" column of both tables, and the filter assumes ID formats as a
-    ''' numeric literal. SecondTable is consumed: matched and unchanged rows are removed from it
-    ''' before the final Merge.
+    ''' numeric literal. SecondTable is consumed: matched, unchanged and deleted rows are removed
+    ''' from it before the final Merge.
     ''' </summary>
     <Extension()> _
     Public Sub TableMerge(ByVal FirstTable As System.Data.DataTable, ByVal SecondTable As System.Data.DataTable)
@@ -313,9 +313,11 @@ Public Module Extensions
             SecondTable.Rows.Remove(FoundRow)
         Next
 
-        ' Select returns an array, so rows can be removed from SecondTable inside this loop.
-        ' Afterwards only Added rows remain, and Merge appends just those.
-        For Each item In SecondTable.Select
+        ' Select returns an array, so rows can be removed from SecondTable inside this loop. Deleted
+        ' rows are taken too: the first loop has deleted their FirstTable rows already, and Merge,
+        ' with no primary key, would append them as second deletions. Afterwards only Added rows
+        ' remain, and Merge appends just those.
+        For Each item In SecondTable.Select(String.Empty, String.Empty, DataViewRowState.CurrentRows Or DataViewRowState.Deleted)
             If item.RowState <> DataRowState.Added Then
                 SecondTable.Rows.Remove(item)
             End If

@@ -854,17 +854,23 @@ Public Class CommonTests
         Assert.Single(Firms.GetBCObjectList("").Table.Select("Preview = 'Tiekėjai' AND GroupFlag = 1"))
     End Sub
 
-    ''' <summary>A contact's phones or e-mails dialog: each value typed into the list's last (blank) entry, then saved; with no values, what it lists is read.</summary>
-    Private Shared Function ContactDetails(ByVal Values As String(), Optional ByVal Listed As List(Of String) = Nothing) As Action(Of Form)
+    ''' <summary>A contact's phones or e-mails dialog: what it lists read into Listed, if given; the entry Deleted, if given, deleted
+    ''' with the list's menu; each value typed into the list's last (blank) entry; then saved, unless it was only read.</summary>
+    Private Shared Function ContactDetails(ByVal Values As String(), Optional ByVal Listed As List(Of String) = Nothing, Optional ByVal Deleted As String = Nothing) As Action(Of Form)
         Return Sub(Dlg) Dlg.BeginInvoke(Sub()
                                              Dim Lvw As ListView = Find(Of ListView)(Dlg, "lvwDetails")
                                              Try
+                                                 If Listed IsNot Nothing Then Listed.AddRange(From i As ListViewItem In Lvw.Items Select i.Text)
+                                                 If Deleted IsNot Nothing Then
+                                                     Lvw.Items.Cast(Of ListViewItem).First(Function(i) i.Text = Deleted).Selected = True
+                                                     MenuOf(Lvw).Items("mnuDelete").PerformClick()
+                                                 End If
                                                  For Each Value As String In Values
                                                      Lvw.SelectedItems.Clear()
                                                      Lvw.Items(Lvw.Items.Count - 1).Selected = True
                                                      Find(Of TextBox)(Dlg, "txtDetailValue").Text = Value
                                                  Next
-                                                 If Listed Is Nothing Then PressSave(Dlg) Else Listed.AddRange(From i As ListViewItem In Lvw.Items Select i.Text)
+                                                 If Listed Is Nothing OrElse Deleted IsNot Nothing Then PressSave(Dlg)
                                              Finally
                                                  ' Closed also where it failed, so that the test ends.
                                                  If Dlg.Visible Then Dlg.Close()
@@ -872,8 +878,10 @@ Public Class CommonTests
                                          End Sub)
     End Function
 
+    ''' <summary>J16: a new contact keeps the phones and the e-mail typed in its dialogs; "Redaguoti" on it, a saved phone deleted
+    ''' and another typed in one edit of its phones, saved: reopened, it lists the phone kept and the one typed.</summary>
     <Fact>
-    Public Sub J16_NewContactKeepsThePhonesAndTheEMailTypedInItsDialogs()
+    Public Sub J16_NewContactKeepsThePhonesAndTheEMailTypedInItsDialogsAndAnEditsDeletedAndAddedPhone()
         Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
         ' "Naujas kontaktas": two phones and an e-mail typed in their dialogs, the name typed, saved.
         Answers(GetType(BCCommonUI.FirmContactView)) =
@@ -889,20 +897,35 @@ Public Class CommonTests
         Dim Contacts As ListView = List(View, "FirmContacts")
         MenuOf(Contacts).Items("mnuContactNew").PerformClick()
         Assert.Empty(Answers) : Assert.Empty(Messages)
-        ' Reopened from the card's list: its phones and e-mails dialogs list what was typed.
+        ' "Redaguoti" on it: its phones and e-mails dialogs list what was typed; the first phone is deleted with the list's menu
+        ' and a third typed in the same edit, saved.
         Dim Phones As New List(Of String), Emails As New List(Of String)
+        Answers(GetType(BCCommonUI.FirmContactView)) =
+            Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                         Answers(GetType(BCCommonUI.FirmContactDetailsView)) = ContactDetails({"+370 600 33333"}, Phones, "+370 600 11111")
+                                         Find(Of Button)(Dlg, "btnTelephons").PerformClick()
+                                         Answers(GetType(BCCommonUI.FirmContactDetailsView)) = ContactDetails({}, Emails)
+                                         Find(Of Button)(Dlg, "btnEmails").PerformClick()
+                                         PressSave(Dlg)
+                                         ' A save that fails leaves the dialog open: it is closed, so that the test ends.
+                                         If Dlg.Visible Then Dlg.Close()
+                                     End Sub)
+        Contacts.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Onaitytė").Selected = True
+        MenuOf(Contacts).Items("mnuContactEdit").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Equal({"+370 600 11111", "+370 600 22222", "<naujas įrašas>"}, Phones)
+        Assert.Equal({"ona@klientas.lt", "<naujas įrašas>"}, Emails)
+        ' Reopened from the card's list: the phone kept and the one typed.
+        Phones.Clear()
         Answers(GetType(BCCommonUI.FirmContactView)) =
             Sub(Dlg) Dlg.BeginInvoke(Sub()
                                          Answers(GetType(BCCommonUI.FirmContactDetailsView)) = ContactDetails({}, Phones)
                                          Find(Of Button)(Dlg, "btnTelephons").PerformClick()
-                                         Answers(GetType(BCCommonUI.FirmContactDetailsView)) = ContactDetails({}, Emails)
-                                         Find(Of Button)(Dlg, "btnEmails").PerformClick()
                                          Dlg.Close()
                                      End Sub)
         DoubleClick(Contacts, Contacts.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Onaitytė"))
         Assert.Empty(Answers) : Assert.Empty(Messages)
-        Assert.Equal({"+370 600 11111", "+370 600 22222", "<naujas įrašas>"}, Phones)
-        Assert.Equal({"ona@klientas.lt", "<naujas įrašas>"}, Emails)
+        Assert.Equal({"+370 600 22222", "+370 600 33333", "<naujas įrašas>"}, Phones)
     End Sub
 
 End Class

@@ -671,4 +671,23 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
+    ''' <summary>J74: of two legs saved with the order, the first is deleted with the legs' menu of the reopened order and
+    ''' Įrašyti pressed: opened again, the order lists the other leg only.</summary>
+    <Fact>
+    Public Sub J74_SavedTripLegDeletedWithTheLegsMenuIsGoneAndTheOtherStays()
+        OnBusinessTrip(Sub(View, Legs)
+                           Pick(Legs, "txtSCountry", "O0001618", "Latvija")
+                           Find(Of Button)(Legs, "btnNewRow").PerformClick()
+                           Pick(Legs, "txtSCountry", "O0001618", "Lietuva")
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                           Dim Reopened As Control = Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control))
+                           Dim List As ListView = Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails")
+                           List.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(4).Text = "Latvija").Selected = True
+                           List.ContextMenuStrip.Items("mnuDelete").PerformClick()
+                           Find(Of Button)(Reopened, "btnSave").PerformClick()
+                           Reopened = Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control))
+                           Assert.Equal({"Lietuva"}, From i As ListViewItem In Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails").Items Select i.SubItems(4).Text)
+                       End Sub)
+    End Sub
+
 End Class

@@ -158,6 +158,9 @@ Public Class BCBaseUCSimple
             ' Mono's Binding drops the constructor's formattingEnabled: without it, a null field throws on a control
             ' whose property can't take DBNull instead of showing the null value.
             bindind.FormattingEnabled = True
+            ' Mono's Binding can't convert DBNull to txtSelect's Integer? BindingObjectID and leaves the last record
+            ' shown; 0 means "no record" there too.
+            If PropertyName = "BindingObjectID" AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then bindind.NullValue = 0
             Control.DataBindings.Add(bindind)
 
             If Not BindingParse Is Nothing Then

@@ -621,16 +621,20 @@ Public Class PersonalTests
     End Sub
 
     ''' <summary>J74: a leg's place and country are saved with the order and listed under Gyvenvietė and Šalis when it is
-    ''' opened again.</summary>
+    ''' opened again; "Naujas laikotarpis" on the saved order shows the new leg's pickers empty, and it is saved with no place.</summary>
     <Fact>
-    Public Sub J74_BusinessTripLegKeepsItsPlaceAndCountry()
+    Public Sub J74_BusinessTripLegKeepsItsPlaceAndCountryAndANewLegHasNone()
         OnBusinessTrip(Sub(View, Legs)
                            Pick(Legs, "txtSRegion", "O0001619", "Vilnius")
                            Pick(Legs, "txtSCountry", "O0001618", "Lietuva")
                            Find(Of Button)(View, "btnSave").PerformClick()
+                           Dim Saved As Control = Find(Of Control)(View, "lvwDetails").Parent
+                           Find(Of Button)(Saved, "btnNewRow").PerformClick()
+                           Assert.Equal({"", ""}, From Picker In {"txtSRegion", "txtSCountry"} Select Find(Of BCViews.txtSelect)(Saved, Picker).textBox.Text)
+                           Find(Of Control)(Saved, "txtDays").Text = "2"
+                           Find(Of Button)(View, "btnSave").PerformClick()
                            Dim Reopened As Control = Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control))
-                           Dim Leg As ListViewItem = Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails").Items(0)
-                           Assert.Equal({"Vilnius", "Lietuva"}, {Leg.SubItems(3).Text, Leg.SubItems(4).Text})
+                           Assert.Equal({"Vilnius Lietuva", " "}, From Leg As ListViewItem In Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails").Items Select Leg.SubItems(3).Text & " " & Leg.SubItems(4).Text)
                        End Sub)
     End Sub
 

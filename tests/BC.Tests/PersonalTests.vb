@@ -164,9 +164,21 @@ Public Class PersonalTests
         Find(Of Control)(View, "txtNumber").Text = "KM-1"
         AddMember(View, "Tadauskas Tadas")
         Steps(View, Find(Of Control)(View, "lvwDetails").Parent)
-        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
-        Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+        DeleteOrderAndEmployees(View.BCObjectUIO.OIDR, Employee)
     End Sub
+
+    ''' <summary>The personal order OIDR and then its employees deleted, each with no error.</summary>
+    Private Shared Sub DeleteOrderAndEmployees(ByVal OIDR As String, ByVal ParamArray Employees As BCSystem2007.BCObjectUIO())
+        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(OIDR, True).ErrCode)
+        For Each Employee As BCSystem2007.BCObjectUIO In Employees
+            Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+        Next
+    End Sub
+
+    ''' <summary>The legs' list of View's order, opened again.</summary>
+    Private Shared Function ReopenedLegs(ByVal View As PersonalUI.frmPersonalOrder) As ListView
+        Return Find(Of ListView)(Find(Of Control)(Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control)), "ucBusinessTrip"), "lvwDetails")
+    End Function
 
     ''' <summary>A leg's country or place picked in the legs' editor through its picker Picker of the reference OID.</summary>
     Private Shared Sub Pick(ByVal Legs As Control, ByVal Picker As String, ByVal OID As String, ByVal Name As String)
@@ -563,10 +575,7 @@ Public Class PersonalTests
             Assert.Equal(Starts(i), CDate(Saved.Ds.Tables("PersonalOrderMembers").Select("UserID = " & ID)(0)("DateFrom")))
             Assert.Equal(Starts(i), CDate(Saved.Ds.Tables("SalaryPersonalNorms").Select("PersonalID = " & ID)(0)("DateFrom")))
         Next
-        Assert.Equal(0, Orders.DeleteBCObject(Saved.OIDR, True).ErrCode)
-        For Each Employee As BCSystem2007.BCObjectUIO In Employees
-            Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
-        Next
+        DeleteOrderAndEmployees(Saved.OIDR, Employees)
     End Sub
 
     ''' <summary>J74: "Parodyti/Spausdinti" on an order of two members, by a Word template picked with the members' table, numbers
@@ -585,10 +594,7 @@ Public Class PersonalTests
             Assert.Equal({"1 Tomaitis", "2 Eglaitė"}, From Row In Doc.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.TableRow) Select Row.InnerText)
         End Using
         Printed.FindForm.Dispose()
-        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
-        For Each Employee As BCSystem2007.BCObjectUIO In Employees
-            Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
-        Next
+        DeleteOrderAndEmployees(View.BCObjectUIO.OIDR, Employees)
     End Sub
 
     ''' <summary>J74: a business-trip order of two new members keeps each member's leg, with the days typed for him or her,
@@ -614,10 +620,7 @@ Public Class PersonalTests
             Dim Member As DataRow = Saved.Tables("PersonalOrderMembers").Select("UserID = " & CStr(Employees(i).Fields("ID")))(0)
             Assert.Equal({i + 2}, From Leg In Saved.Tables("PersonalOrderMemberExtention_BusinessTrip").Select("PersonalOrderMemberID = " & CStr(Member("ID"))) Select CInt(Leg("Days")))
         Next
-        Assert.Equal(0, LoggedIn.GetObjectUI("O0100700").DeleteBCObject(View.BCObjectUIO.OIDR, True).ErrCode)
-        For Each Employee As BCSystem2007.BCObjectUIO In Employees
-            Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
-        Next
+        DeleteOrderAndEmployees(View.BCObjectUIO.OIDR, Employees)
     End Sub
 
     ''' <summary>J74: a leg's place and country are saved with the order and listed under Gyvenvietė and Šalis when it is
@@ -633,8 +636,7 @@ Public Class PersonalTests
                            Assert.Equal({"", ""}, From Picker In {"txtSRegion", "txtSCountry"} Select Find(Of BCViews.txtSelect)(Saved, Picker).textBox.Text)
                            Find(Of Control)(Saved, "txtDays").Text = "2"
                            Find(Of Button)(View, "btnSave").PerformClick()
-                           Dim Reopened As Control = Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control))
-                           Assert.Equal({"Vilnius Lietuva", " "}, From Leg As ListViewItem In Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails").Items Select Leg.SubItems(3).Text & " " & Leg.SubItems(4).Text)
+                           Assert.Equal({"Vilnius Lietuva", " "}, From Leg As ListViewItem In ReopenedLegs(View).Items Select Leg.SubItems(3).Text & " " & Leg.SubItems(4).Text)
                        End Sub)
     End Sub
 
@@ -684,13 +686,11 @@ Public Class PersonalTests
                            Find(Of Button)(Legs, "btnNewRow").PerformClick()
                            Pick(Legs, "txtSCountry", "O0001618", "Lietuva")
                            Find(Of Button)(View, "btnSave").PerformClick()
-                           Dim Reopened As Control = Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control))
-                           Dim List As ListView = Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails")
+                           Dim List As ListView = ReopenedLegs(View)
                            List.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(4).Text = "Latvija").Selected = True
                            List.ContextMenuStrip.Items("mnuDelete").PerformClick()
-                           Find(Of Button)(Reopened, "btnSave").PerformClick()
-                           Reopened = Open(CType(LoggedIn.GetObjectUI("O0100700").PrepareBCObjectForDesktop(View.BCObjectUIO.OIDR), Control))
-                           Assert.Equal({"Lietuva"}, From i As ListViewItem In Find(Of ListView)(Find(Of Control)(Reopened, "ucBusinessTrip"), "lvwDetails").Items Select i.SubItems(4).Text)
+                           Find(Of Button)(List.FindForm, "btnSave").PerformClick()
+                           Assert.Equal({"Lietuva"}, From i As ListViewItem In ReopenedLegs(View).Items Select i.SubItems(4).Text)
                        End Sub)
     End Sub
 

@@ -258,6 +258,8 @@ Public Class ucBusinessTrip
             boolChanging = True
             BindingContext(Row.Table).Position = Row.Table.Rows.IndexOf(Row)
             Me.PrepareControls()
+            ' Under Mono the move raises each binding's BindingComplete, which wrote the previous end date into this row.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then Me.lvwDetails.SelectedItems(0).SubItems(1).Text = dtpDateTo.DateTimePicker.Value.ToShortDateString
             Row.BeginEdit()
             boolChanging = False
         End If

@@ -677,17 +677,25 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
-    ''' <summary>J74: of two legs saved with the order, the first is deleted with the legs' menu of the reopened order and
-    ''' Įrašyti pressed: opened again, the order lists the other leg only.</summary>
+    ''' <summary>J74: of two legs saved with the order (2 and 3 days), each clicked in the reopened order's list (the second, then the first)
+    ''' keeps its row's dates as listed; the first is deleted with the legs' menu and Įrašyti pressed: opened again, the
+    ''' order lists the other leg only.</summary>
     <Fact>
     Public Sub J74_SavedTripLegDeletedWithTheLegsMenuIsGoneAndTheOtherStays()
         OnBusinessTrip(Sub(View, Legs)
                            Pick(Legs, "txtSCountry", "O0001618", "Latvija")
+                           Find(Of Control)(Legs, "txtDays").Text = "2"
                            Find(Of Button)(Legs, "btnNewRow").PerformClick()
                            Pick(Legs, "txtSCountry", "O0001618", "Lietuva")
+                           Find(Of Control)(Legs, "txtDays").Text = "3"
                            Find(Of Button)(View, "btnSave").PerformClick()
                            Dim List As ListView = ReopenedLegs(View)
-                           List.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(4).Text = "Latvija").Selected = True
+                           Dim Dates As Func(Of String()) = Function() (From i As ListViewItem In List.Items Select i.Text & " " & i.SubItems(1).Text).ToArray
+                           Dim Listed As String() = Dates()
+                           For Each Index As Integer In {1, 0}
+                               List.Items(Index).Selected = True
+                               Assert.Equal(Listed, Dates())
+                           Next
                            List.ContextMenuStrip.Items("mnuDelete").PerformClick()
                            Find(Of Button)(List.FindForm, "btnSave").PerformClick()
                            Assert.Equal({"Lietuva"}, From i As ListViewItem In ReopenedLegs(View).Items Select i.SubItems(4).Text)

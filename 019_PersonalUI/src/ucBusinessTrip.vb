@@ -101,7 +101,7 @@ Public Class ucBusinessTrip
         If Me.Row Is Nothing Then Exit Sub
 
         Row.BeginEdit()
-        Me.BindingContext(Row.Table).Position = Row.Table.Rows.IndexOf(Row)
+        Me.BindingContext(Row.Table).Position = Row.Table.DefaultView.Cast(Of DataRowView).ToList.FindIndex(Function(RowView) RowView.Row Is Row)
         AddHandler Me.BindingContext(Row.Table).BindingComplete, AddressOf Me.BindingComplete
 
         BindControl(Row.Table, Me.dtpDateFrom, "DateFrom", AddressOf InputValidation)
@@ -256,7 +256,7 @@ Public Class ucBusinessTrip
             ' This stops the rebinding and PrepareControls from raising ValueChanged or
             ' recalculating the days.
             boolChanging = True
-            BindingContext(Row.Table).Position = Row.Table.Rows.IndexOf(Row)
+            BindingContext(Row.Table).Position = Row.Table.DefaultView.Cast(Of DataRowView).ToList.FindIndex(Function(RowView) RowView.Row Is Row)
             Me.PrepareControls()
             ' Under Mono the move raises each binding's BindingComplete, which wrote the previous end date into this row.
             If Type.GetType("Mono.Runtime") IsNot Nothing Then Me.lvwDetails.SelectedItems(0).SubItems(1).Text = dtpDateTo.DateTimePicker.Value.ToShortDateString

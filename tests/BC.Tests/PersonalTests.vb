@@ -677,9 +677,9 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
-    ''' <summary>J74: of two legs saved with the order (2 and 3 days), each clicked in the reopened order's list (the second, then the first)
-    ''' keeps its row's dates as listed; the first is deleted with the legs' menu and Įrašyti pressed: opened again, the
-    ''' order lists the other leg only.</summary>
+    ''' <summary>J74: of three legs saved with the order (2, 3 and 4 days), each clicked in the reopened order's list (the second, then the first)
+    ''' keeps its row's dates as listed; the first is deleted with the legs' menu, the next one clicked and given 6 days, and Įrašyti
+    ''' pressed: opened again, the order lists the other two legs, the clicked one with 6 days.</summary>
     <Fact>
     Public Sub J74_SavedTripLegDeletedWithTheLegsMenuIsGoneAndTheOtherStays()
         OnBusinessTrip(Sub(View, Legs)
@@ -688,6 +688,9 @@ Public Class PersonalTests
                            Find(Of Button)(Legs, "btnNewRow").PerformClick()
                            Pick(Legs, "txtSCountry", "O0001618", "Lietuva")
                            Find(Of Control)(Legs, "txtDays").Text = "3"
+                           Find(Of Button)(Legs, "btnNewRow").PerformClick()
+                           Pick(Legs, "txtSCountry", "O0001618", "Latvija")
+                           Find(Of Control)(Legs, "txtDays").Text = "4"
                            Find(Of Button)(View, "btnSave").PerformClick()
                            Dim List As ListView = ReopenedLegs(View)
                            Dim Dates As Func(Of String()) = Function() (From i As ListViewItem In List.Items Select i.Text & " " & i.SubItems(1).Text).ToArray
@@ -697,8 +700,10 @@ Public Class PersonalTests
                                Assert.Equal(Listed, Dates())
                            Next
                            List.ContextMenuStrip.Items("mnuDelete").PerformClick()
+                           List.Items(0).Selected = True
+                           Find(Of Control)(List.Parent, "txtDays").Text = "6"
                            Find(Of Button)(List.FindForm, "btnSave").PerformClick()
-                           Assert.Equal({"Lietuva"}, From i As ListViewItem In ReopenedLegs(View).Items Select i.SubItems(4).Text)
+                           Assert.Equal({"Lietuva 6", "Latvija 4"}, From i As ListViewItem In ReopenedLegs(View).Items Select i.SubItems(4).Text & " " & i.SubItems(2).Text)
                        End Sub)
     End Sub
 

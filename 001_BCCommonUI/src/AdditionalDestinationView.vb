@@ -117,8 +117,10 @@ Public Class AdditionalDestinationView
         frmTamplate.TemplatesRow = row
         ' On cancel the list is left as it is; otherwise it is reloaded.
         If frmTamplate.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
+            frmTamplate.Dispose()
             Exit Sub
         End If
+        frmTamplate.Dispose()
         RefreshTemplates()
         frmTamplate = Nothing
     End Sub

@@ -178,19 +178,19 @@ Public Class AdministrationUIO
         ' The "Actions" suffix gives this view an OIDR distinct from the settings form of the same
         ' object.
         frm.BCObjectUIO = Me.GetBCObject(OIDR)
+        If frm.BCObjectUIO Is Nothing Then Return
         frm.BCObjectUIO.OIDR = frm.BCObjectUIO.OIDR & "Actions"
         frm.BCObjectUIO.Preview = My.Resources.con_Administration_mnuPeriodicalProcedures
-        If frm.BCObjectUIO Is Nothing Then Return
         Me.BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = frm})
     End Sub
 
     Private Sub mnuCheckDBContentConsistency_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCheckDBContentConsistency.Click
         Dim frm As New CheckConsistencyView
         frm.BCObjectUIO = Me.GetBCObject(OIDR)
+        If frm.BCObjectUIO Is Nothing Then Return
         ' The "Consistency" suffix keeps this view's OIDR distinct from the other views.
         frm.BCObjectUIO.OIDR = frm.BCObjectUIO.OIDR & "Consistency"
         frm.BCObjectUIO.Preview = My.Resources.con_Administration_mnu_CheckDBContentConsistency
-        If frm.BCObjectUIO Is Nothing Then Return
         Me.BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = frm})
     End Sub
 

@@ -51,7 +51,7 @@ Public Class CurrencyInternetRatesView
 
     Private Sub RefreshCurrencyRates()
         ' tblCurrency is cached for the current date and is only rebuilt after
-        ' dtpDate_ValueChanged sets it to Nothing.
+        ' dtpDate_ValueChanged or a failed service call sets it to Nothing.
         lvwRates.Items.Clear()
         If tblCurrency IsNot Nothing Then
             RefreshFromTable()
@@ -66,11 +66,13 @@ Public Class CurrencyInternetRatesView
         End If
         If BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency = "EUR" Then
             If Not GetCurreniesFromLB_EURO() Then
+                tblCurrency = Nothing
                 SetCursorDefault()
                 Exit Sub
             End If
         Else
             If Not GetCurreniesFromLB() Then
+                tblCurrency = Nothing
                 SetCursorDefault()
                 Exit Sub
             End If

@@ -147,7 +147,9 @@ Public Class CurrencyUIO
 
         Dim CurrencyRateView As New CurrencyRateView With {.Row = rowCurrRate, .ParentRow = CurrencyUIO.Row, .TableSource = tabCurrRate, .BCObjectUIO = CurrencyUIO}
         ' Cancel returns ErrCode 4 so callers can tell it apart from success (0).
-        If CurrencyRateView.ShowDialog() = DialogResult.Cancel Then Return New BOResultCommon With {.ErrCode = 4}
+        Dim dlgResult As DialogResult = CurrencyRateView.ShowDialog()
+        CurrencyRateView.Dispose()
+        If dlgResult = DialogResult.Cancel Then Return New BOResultCommon With {.ErrCode = 4}
         CurrencyRateView = Nothing
 
         Return New BOResultCommon With {.ErrCode = 0}

@@ -139,6 +139,11 @@ Public Class CurrencyView
             Me.chkFixedRate.Enabled = Me.txtFixedRate.NumericValue > 0
             lblBaseCurrency.Visible = True
             Me.txtFixedRate.ReadOnlyTextBox = Not Me.chkFixedRate.Checked
+        Else
+            Me.txtCode.ReadOnlyTextBox = False
+            Me.chkActive.Enabled = True
+            Me.chkFixedRate.Enabled = True
+            lblBaseCurrency.Visible = False
         End If
     End Sub
 
@@ -210,7 +215,9 @@ Public Class CurrencyView
         ObjView1.ParentRow = BCObjectUIO.Row
         ObjView1.TableSource = tblCurrencyRates
         ObjView1.BCObjectUIO = BCObjectUIO
-        If ObjView1.ShowDialog() = DialogResult.Cancel Then Exit Sub
+        Dim dlgResult As DialogResult = ObjView1.ShowDialog()
+        ObjView1.Dispose()
+        If dlgResult = DialogResult.Cancel Then Exit Sub
         RefreshCurrencyRates()
     End Sub
 

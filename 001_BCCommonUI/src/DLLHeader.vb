@@ -106,7 +106,7 @@ Public Class DLLHeader
             MyBase.AddBCObjectIcon("O0002200Web", My.Resources.CurrencyWeb, My.Resources.CurrencyWeb)
 
             '-------------------------- Base Currency ---------------------------------------------
-            MyBase.AddBCObjectIcon("O0002200Base", My.Resources.CurrencyBase, My.Resources.CurrencyBase16)
+            MyBase.AddBCObjectIcon("O0002200Base", My.Resources.CurrencyBase16, My.Resources.CurrencyBase)
 
         End With
 

@@ -38,9 +38,9 @@ Public Class EMailSendingUIO
             If IsOnlyDescription AndAlso mPrintableDocumentTags.ContainsPlainTags(conEmailingTags) Then Return mPrintableDocumentTags
             Dim ext As IBCCommonExtenderView
             Dim cv = BCCommonViews.GetBCCommonView("O0002700", "O0002700") ' Здесь ищется только представление по умолчанию. Но если таковых имеется несколько ...
-            ' Without a registered common view there are no extenders, so Nothing is returned
-            ' while the cache keeps the base tags.
-            If cv Is Nothing Then Return Nothing
+            ' Without a registered common view there are no extenders, so the cached base tags
+            ' are returned.
+            If cv Is Nothing Then Return mPrintableDocumentTags
             For Each cve As BCCommonViewExtender In cv.RegisteredExtenders
                 ext = TryCast(BCMainUI.GetObjectUI(cve.ExtenderOID), IBCCommonExtenderView)
                 If Not ext Is Nothing Then

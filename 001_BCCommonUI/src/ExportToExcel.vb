@@ -122,7 +122,7 @@ Public Class ExportToExcel
 
             For Each ei As DocumentFormat.OpenXml.Validation.ValidationErrorInfo In validator.Validate(myDoc)
                 count += 1
-                errors = "Error " + count.ToString() + vbCrLf
+                errors += "Error " + count.ToString() + vbCrLf
                 errors += "Description: " + ei.Description + vbCrLf
                 errors += "ErrorType: " & ei.ErrorType & vbCrLf
                 errors += "Node: " & ei.Node.ToString() + vbCrLf
@@ -377,6 +377,7 @@ Public Class ExportToExcel
                         cellCurrTagText.CellValue = New CellValue(cellIndex.ToString)
                         cellCurrTagText.DataType = New EnumValue(Of CellValues)(CellValues.SharedString)
                         ' The style follows the last tag applied in this cell.
+                        If cellCurrTagText.StyleIndex Is Nothing Then cellCurrTagText.StyleIndex = New UInt32Value(0UI)
                         cellCurrTagText.StyleIndex.Value = GetCellStyle(Me.StyleParts, cellCurrTagText, DocumnetTag)
                     End If
                 Next
@@ -392,7 +393,7 @@ Public Class ExportToExcel
 
         ' A background colour whose Name is "0" leaves the cell's current style.
         If MachedDocumentTag Is Nothing OrElse MachedDocumentTag.BackgroundColor.Name = "0" Then Return cl.StyleIndex
-        Dim ClColor As ExportToExcel.clColors() = (From c As clColors In Me.ColorsList Where c.color = MachedDocumentTag.Color Select c).ToArray
+        Dim ClColor As ExportToExcel.clColors() = (From c As clColors In Me.ColorsList Where c.color = MachedDocumentTag.BackgroundColor Select c).ToArray
         If ClColor.Length = 0 Then
             Dim tmpClColor As clColors
             ' One fill and one cell format are created per colour not yet cached in ColorsList.
@@ -518,7 +519,7 @@ Public Class ExportToExcel
                             ' After CopyToLine the clone holds rowIndex and the template holds
                             ' rowIndex + 1. References to the old number are renamed so each
                             ' validation keeps following the template.
-                            item.Value = item.Value.Replace(clonedRow.RowIndex.ToString(), oldRow.RowIndex.ToString())
+                            item.Value = Regex.Replace(item.Value, "(?<=[A-Za-z$])" & clonedRow.RowIndex.ToString() & "(?!\d)", oldRow.RowIndex.ToString())
                         Next
                     Next
                 End If

@@ -254,7 +254,7 @@ Public Class ExportUIO
         ' Same '#' layout as GetBCObject. A non-empty part 2 becomes the document FUIO, and part 4
         ' is a template ID appended to "O0005000".
         If OIDR.Contains("#") Then oParams = OIDR.Split(CChar("#"))
-        If Not oParams Is Nothing Then
+        If Not oParams Is Nothing AndAlso obj IsNot Nothing Then
             If oParams.Length > 2 AndAlso oParams(2).Length > 0 Then obj.DocumentFUIO = BCMainUI.GetObjectUIO(oParams(2))
             If oParams.Length > 4 AndAlso oParams(4).Length > 0 Then obj.TemplateUIO = BCMainUI.GetObjectUIO("O0005000" & oParams(4))
         End If
@@ -485,8 +485,10 @@ Public Class ExportUIO
 
                 If Not oParams Is Nothing AndAlso oParams.Length > 1 Then
                     .Row("TYPE") = oParams(1)
-                    .Row("FOID") = oParams(2).Substring(0, 8)
-                    .Row("FOIDR") = oParams(2)
+                    If oParams.Length > 2 Then
+                        .Row("FOID") = oParams(2).Substring(0, 8)
+                        .Row("FOIDR") = oParams(2)
+                    End If
                     If oParams.Length > 3 AndAlso oParams(3).Length > 0 Then .Row("ParentID") = oParams(3)
                     If oParams.Length > 5 Then .Row("Name") = oParams(5)
                 End If
@@ -793,10 +795,10 @@ Public Class ExportUIO
         ' becomes "DOCWORD".
         DocumentUIO.Row("TYPE") = templateUIO.Row("TYPE").ToString.Replace(conTypeTemplate, conTypeDocument)
 
-        If DocumentName.Length = 0 Then DocumentName = documentBO.Preview
+        If DocumentName.Length = 0 AndAlso documentBO IsNot Nothing Then DocumentName = documentBO.Preview
 
         DocumentUIO.Fields("Name") = DocumentName
-        DocumentUIO.Preview = documentBO.Preview
+        If documentBO IsNot Nothing Then DocumentUIO.Preview = documentBO.Preview
         ' The characters after the first 8 are the group's ID. If the conversion fails, ParentID
         ' is left as it was.
         If DocumentsGroupOIDR.Length > 8 Then
@@ -925,6 +927,7 @@ Public Class ExportUIO
                 End If
             Catch ex As Exception
                 BCMainUI.MessageError(ex.Message)
+                If BCCOMServer IsNot Nothing Then BCCOMServer.Quit()
                 ' Even after an error, the unfilled template copy is returned when it exists on
                 ' disk.
                 Return If(_DocumentPathName.Length > 0 AndAlso System.IO.File.Exists(_DocumentPathName), _DocumentPathName, String.Empty)
@@ -971,7 +974,7 @@ Public Class ExportUIO
             Return String.Empty
         End If
 
-        Return ExportToWord.Word_OpenXML_FillTags(ExportUIO, documentTags)
+        Return Word_OpenXML_FillTags(ExportUIO, documentTags)
 
     End Function
 
@@ -1113,7 +1116,10 @@ Public Class ExportUIO
         If col.DataType Is System.Type.GetType("System.DateTime") Then
             Return String.Format("'{0}'", CDate(row(col.ColumnName)).ToUniversalSQLDateString(""))
         End If
-        Return String.Format("{0}", row(col.ColumnName))
+        If col.DataType Is System.Type.GetType("System.Boolean") Then
+            Return If(CBool(row(col.ColumnName)), "1", "0")
+        End If
+        Return String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0}", row(col.ColumnName))
     End Function
 
     Private Function prepareImageToText(img As Object) As String

@@ -20,7 +20,7 @@ Public Class FirmAddressUIO
     End Function
 
     Public Sub ShowNewAddressForm(ByVal ObjectID As Integer)
-        Dim frmGenRef As New frmFirmProperty()
+        Using frmGenRef As New frmFirmProperty()
         With frmGenRef
             ' Under 9 characters means an unsaved address, matching the test in frmFirmProperty.
             If Me.OIDR.Length < 9 Then
@@ -32,5 +32,6 @@ Public Class FirmAddressUIO
             frmGenRef.BCGrid.BCObjectUIO.Fields("FirmID") = ObjectID
             .ShowDialog()
         End With
+        End Using
     End Sub
 End Class

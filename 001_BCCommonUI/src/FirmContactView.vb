@@ -89,7 +89,7 @@ Public Class FirmContactView
         btnSave.Enabled = txtSTitleName.IsValid And txtName.IsValid And txtLastName.IsValid
     End Sub
 
-    Private Sub txtName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.ValueChanged, txtEmail.ValueChanged, txtPhone.ValueChanged, txtLastName.ValueChanged, txtFax.ValueChanged
+    Private Sub txtName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.ValueChanged, txtEmail.ValueChanged, txtPhone.ValueChanged, txtLastName.ValueChanged, txtFax.ValueChanged, txtNote.ValueChanged, chkMain.CheckedChanged
         ValidateInput()
     End Sub
 

@@ -475,6 +475,7 @@ Public Class FirmGroupView
         ' This is assigned through MyBase, so the overriding setter does not run. The grid is
         ' rebound on the next line instead.
         MyBase.BCObjectUIO = objUIO
+        boolNew = True
         BcGrid.BCObjectUIO = Me.BCObjectUIO
         BcGrid.Refresh()
 

@@ -144,7 +144,7 @@ Public Class FirmUIO
         ' Under a group, the new firm goes into that group. On a firm it goes into the firm's
         ' parent group, or at top level (ParentID 0) when the parent node is missing or has no
         ' row.
-        If mvarClickedDataRow("GroupFlag") = 1 Then
+        If Not mvarClickedDataRow.IsNull("GroupFlag") AndAlso mvarClickedDataRow("GroupFlag") = 1 Then
             AddNewItem(mvarClickedDataRow("ID"), 0, My.Resources.con_FirmNew)
         Else
             Dim bcTNode = DirectCast(mvarClickedBCNode.Parent, BCTreeNode)
@@ -221,6 +221,7 @@ Public Class FirmUIO
     Public Overrides Function PrepareBCObjectForDesktop(ByVal BCObjectUIO As BCObjectUIO) As Object
         Dim baseUC As BCBaseUC
         ' GroupFlag 1 selects the group view; any other value selects the firm view.
+        If BCObjectUIO Is Nothing Then Return Nothing
         If BCObjectUIO.Row("GroupFlag") = 1 Then
             baseUC = New FirmGroupView()
         Else
@@ -389,11 +390,15 @@ Public Class FirmUIO
             End If
             If boResult.ErrCode <> DalriVan.ErrorCode.ERROR_NOT_ERROR Then Return boResult
 
-            Return Prepare_MyDebtResult(boResult.Table)
+            Return Prepare_MyDebtResult(boResult.Table, OurFirm)
         End With
     End Function
 
     Private Function Prepare_MyDebtResult(dt As DataTable) As BOResult
+        Return Prepare_MyDebtResult(dt, ResultMyDebtAsync.boolOurFirm)
+    End Function
+
+    Private Function Prepare_MyDebtResult(dt As DataTable, boolOurFirm As Boolean) As BOResult
         Dim FirmAccount As Decimal
 
         Dim OurDebt As Decimal
@@ -417,7 +422,7 @@ Public Class FirmUIO
                     OurDebt = .Item("Sum240")
                     FirmDebt = .Item("Sum450")
                     OurCredit = .Item("Sum460")
-                    If Not ResultMyDebtAsync.boolOurFirm Then
+                    If Not boolOurFirm Then
                         ' Credit arrives signed so that adding it reduces debt. For example,
                         ' OurDebt 500 and OurCredit -200 give Debt 300, and Advance (set
                         ' below) becomes 200.
@@ -493,7 +498,7 @@ Public Class FirmUIO
         dr("Advance") = -OurCredit
 
 
-        If Not ResultMyDebtAsync.boolOurFirm Then
+        If Not boolOurFirm Then
             ' Only a debt strictly above Limit turns red; a debt equal to the limit is not
             ' flagged.
             If Limit < Debt Then
@@ -510,7 +515,7 @@ Public Class FirmUIO
         ' Credit text is shown only when Limit is below 1000000 and the company is not our
         ' own. The limit gets two decimals and no digit grouping, so 2500 shows as 2500.00
         ' with the current culture's decimal mark.
-        If Limit < 1000000 And Not ResultMyDebtAsync.boolOurFirm Then
+        If Limit < 1000000 And Not boolOurFirm Then
             dr("CreditText") = String.Format(My.Resources.con_DebtText5, FormatNumber(Limit, 2, TriState.UseDefault, TriState.UseDefault, TriState.False), LimitDays)
         End If
 

@@ -220,7 +220,7 @@ Public Class FirmView
     Private Function CheckChangePermission() As Boolean
         Dim boolDublicateCode As Boolean
 
-        If boolNew Then
+        If Not boolNew Then
             Dim BOR As DalriVan.BOResult
             BOR = BCObjectUIO.Properties("GetFirmIsUsedInDocuments", String.Format("'{0}'", BCObjectUIO.OIDR))
 
@@ -451,7 +451,7 @@ Public Class FirmView
     Private Sub FillDocuments(Optional ByVal bRefresh As Boolean = False)
         Dim LVW As BCBaseViews.BCListView
         LVW = BcGrid.GetListView(KEY_TRAFFIC)
-        If LVW.Items.Count = 0 Then
+        If LVW.Columns.Count = 0 Then
             LVW.ShowTotalRow = True
             LVW.SmallImageList = BCMainUI.ImageList16
 

@@ -172,6 +172,8 @@ Public Class GoodGroupView
 
         BCObjectUIO = GoodUIO
 
+        boolNew = True
+
         BcGrid.BCObjectUIO = BCObjectUIO
 
         GenerateUnicalStructuredCode()
@@ -597,6 +599,7 @@ Public Class GoodGroupView
 
         If Not _lvwDiscount Is Nothing Then
             _lvwDiscount.Items.Clear()
+            Discounts_Fill()
         Else
             _lvwDiscount = BcGrid.AddListView(KEY_DISCOUNTS, TXT_DISCOUNTS)
 
@@ -864,6 +867,8 @@ Public Class GoodGroupView
             End If
 
         End With
+
+        frm.Dispose()
 
 
 

@@ -189,7 +189,7 @@ Public Class GoodUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPara
     Private Sub mnuNewGood_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuNewGood.Click
         ' On a group, the new good goes inside it; on a good, it becomes a sibling under the
         ' same parent, or under root when ParentID is missing or null.
-        If mvarClickedDataRow("GroupFlag") = 1 Then
+        If Not mvarClickedDataRow.IsNull("GroupFlag") AndAlso mvarClickedDataRow("GroupFlag") = 1 Then
             AddNewItem(mvarClickedDataRow("ID"), 0, My.Resources.con_GoodNew)
         Else
             Dim BCNodeParent As BCTreeNode = mvarClickedBCNode.Parent
@@ -269,7 +269,7 @@ Public Class GoodUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPara
         ' Otherwise it becomes a sibling of the clicked row, while mnuNewSubGroup puts it
         ' under the row.
         If mvarClickedDataRow Is Nothing OrElse mvarClickedDataRow.IsNull("ParentID") Then
-            AddNewItem(0, 1, My.Resources.con_FirmNewGroup)
+            AddNewItem(0, 1, My.Resources.con_GoodNewGroup)
         Else
             AddNewItem(mvarClickedDataRow("ParentID"), 1, My.Resources.con_GoodNewGroup)
         End If
@@ -385,6 +385,7 @@ Public Class GoodUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPara
     Public Overrides Function PrepareBCObjectForDesktop(ByVal BCObjectUIO As BCObjectUIO) As Object
         Dim UC As BCBaseUC
         '
+        If BCObjectUIO Is Nothing Then Return Nothing
         If Not BCObjectUIO.Row.IsNull("GroupFlag") AndAlso BCObjectUIO.Row("GroupFlag") = 1 Then
             UC = New GoodGroupView
         Else

@@ -359,6 +359,7 @@ Public Class GoodView
             Call SetCursorWait()
             With BCObjectUIO.Properties("GetRests", BCObjectUIO.OIDR)
                 If .ErrCode <> 0 Then
+                    Call SetCursorDefault()
                     MsgBox(.ErrDescription)
                     Exit Sub
                 End If
@@ -384,7 +385,7 @@ Public Class GoodView
                             LI.SubItems.Add(" ")
                             ' Reservations are appended only when present. Example: 12 in stock
                             ' with 3 reserved shows "12/3".
-                            If .Item(KEY_RESERVED) < 1 Then
+                            If .Item(KEY_RESERVED) <= 0 Then
                                 LI.SubItems.Add(String.Format("{0:#0.######}", .Item("Amount")))
                             Else
                                 LI.SubItems.Add(String.Format("{0:#0.######}/{1:#0.######}", .Item("Amount"), .Item(KEY_RESERVED)))
@@ -418,7 +419,7 @@ Public Class GoodView
                         ' shows 6.
                         LI.SubItems.Add(String.Format("{0:#0.######}", .Item("Amount") - .Item("Rest")))
 
-                        If .Item(KEY_RESERVED) < 1 Then
+                        If .Item(KEY_RESERVED) <= 0 Then
                             LI.SubItems.Add(String.Format("{0:#0.######}", .Item("Rest")))
                         Else
                             LI.SubItems.Add(String.Format("{0:#0.######}/{1:#0.######}", .Item("Rest"), .Item(KEY_RESERVED)))
@@ -783,7 +784,7 @@ Public Class GoodView
                         LI = lvw.Items.Add(.Item("Preview").ToString)
                         LI.SubItems.Add(.Item("Code").ToString)
                         LI.SubItems.Add(String.Format("{0:0.00###}", .Item("Price")))
-                        LI.SubItems.Add(.Item("FirmName"))
+                        LI.SubItems.Add(.Item("FirmName").ToString)
                         LI.Tag = row
                     Catch ex As Exception
                     End Try
@@ -1129,6 +1130,7 @@ Public Class GoodView
             With BCObjectUIO.Properties("GetReservedGoods", BCObjectUIO.OIDR)
                 If .ErrCode <> 0 Then
                     SetCursorDefault()
+                    Call BCMainUI.MessageError(.ErrDescription)
                     Exit Sub
                 End If
 
@@ -1266,6 +1268,8 @@ Public Class GoodView
                 ' Packs are reloaded only on a successful delete.
                 If (.ErrCode = 0) Then
                     FillPacks()
+                Else
+                    Call BCMainUI.MessageError(.ErrDescription)
                 End If
             End With
 

@@ -24,8 +24,8 @@ Partial Public Class Permission
     ''' </summary>
     Public WriteOnly Property e() As TreeViewEventArgs
         Set(ByVal [Event] As TreeViewEventArgs)
+            If CType([Event].Node, BCTreeNode).Row Is Nothing Then Exit Property
             Node = CType([Event].Node, BCTreeNode)
-            If Node.Row Is Nothing Then Exit Property
             PermisionType = Node.Row("Type")
             If PermisionType = BCSecurity.BCComponentPermissionType.Public Then
                 Node = Nothing

@@ -86,7 +86,7 @@ Public Class PersonalGroupView
         newOIDR = CStr(e.Data.GetData(GetType(String)))
         ' Only strings of at least 9 characters that start with "O00014" are accepted. Any other
         ' drop is ignored.
-        If newOIDR.Length < 9 Then Exit Sub
+        If newOIDR Is Nothing OrElse newOIDR.Length < 9 Then Exit Sub
         If Not newOIDR Like "O00014*" Then Exit Sub
 
         ' A new group has no ID yet, so nothing can be moved into it.

@@ -458,6 +458,7 @@ Public Class PersonalView
         With Me.BCObjectUIO
             ' Recomputed because the screen now holds a different, unsaved object.
             boolNew = .Fields.IsNull("ID")
+            Me.boolValidateName = Not ((.Fields.IsNull("Name")) OrElse (Trim(CStr(.Fields.Item("Name"))).Length = 0))
 
             txtSGroup.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
             txtSGroup.Fields = .Fields

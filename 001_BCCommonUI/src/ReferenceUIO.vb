@@ -407,7 +407,7 @@ Public Class ReferenceUIO
         If Row("OIDR").ToString.Length = 8 Then
             Dim l_BCIcons As New BCIcons With {.EIcon = "Reference", .Icon = "Reference"}
             Return l_BCIcons
-        ElseIf Row("GroupFlag") = 1 OrElse Row("GroupFlag") Then
+        ElseIf Row.Table.Columns.Contains("GroupFlag") AndAlso (Row("GroupFlag") = 1 OrElse Row("GroupFlag")) Then
             Return MyBase.GetIconKey(String.Empty)
         Else
             Dim l_BCIcons As New BCIcons

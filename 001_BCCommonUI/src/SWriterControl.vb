@@ -87,7 +87,7 @@ Public Class SWriterControl
             ' An empty name opens a new blank Writer document, which the XML then fills.
             document.Range().InsertXML(XML)
         Catch ex As Exception
-            BCMainUI.MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, ex.InnerException.ToString))
+            BCMainUI.MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, If(ex.InnerException, ex).ToString))
         End Try
     End Sub
 
@@ -105,7 +105,7 @@ Public Class SWriterControl
                 LoadDocument("")
             End If
         Catch ex As Exception
-
+            BCMainUI.MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, ex.Message))
         End Try
 
     End Sub
@@ -132,14 +132,15 @@ Public Class SWriterControl
             Catch ex As Exception
 
             End Try
+            Wnd = 0
         End If
         If Wnd = 0 Then ' is not search allready
             Dim cArgs() As Object
             ReDim cArgs(0)
-            ' Hidden is False so the frame gets a real window that can be embedded and shown
-            ' inside this control.
-            cArgs(0) = MakePropertyValue("Hidden", False)
             Try
+                ' Hidden is False so the frame gets a real window that can be embedded and shown
+                ' inside this control.
+                cArgs(0) = MakePropertyValue("Hidden", False)
                 If t_filename.Length = 0 Then
                     ' "_blank" always opens a new frame for a new Writer document, while
                     ' "_default" may reuse a frame that already shows the same file.
@@ -158,8 +159,8 @@ Public Class SWriterControl
             Catch ex As Exception
             End Try
         End If
-        ' Wnd is only looked up while it is 0. Once found, it is kept, and later loads reparent
-        ' the same window handle.
+        ' Wnd is only looked up while it is 0. Once found, it is kept until a later load closes
+        ' the previous document.
         If Wnd = 0 Then BCMainUI.MessageError("Can't set parent because ""Opusapp"" not found!") : Return
 
         ' After reparenting, the editor's coordinates are relative to this control's client area,

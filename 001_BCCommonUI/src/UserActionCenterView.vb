@@ -80,6 +80,8 @@ Public Class UserActionCenterView
                 CustomFilter = Nothing
                 bcPeriod.Visible = True
                 gbCommonFilter.Height = conFilterStandardHeight
+                lvwDocuments.Top = conListViewStandardTop
+                lvwDocuments.Height = btnFillDocumentList.Top - lvwDocuments.Top - 15
             End If
 
             CustomFilter = CurrentBCCommonExtenderView.GetFilterControl("O0002800")

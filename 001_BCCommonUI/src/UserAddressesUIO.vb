@@ -33,6 +33,7 @@ Public Class UserAddressesUIO
             .BcGrid.BCObjectUIO = Me
             .BcGrid.BCObjectUIO.Fields.Item("User02ID") = ObjectID
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 

@@ -422,6 +422,7 @@ Public Class UserUIO
                 If UserView IsNot Nothing Then
                     v_BCObjectView = UserView.PrepareBCObjectForDesktop(String.Empty)
                     If v_BCObjectView IsNot Nothing Then
+                        BCObjectView = v_BCObjectView
                         BCObjectUIO = v_BCObjectView.BCObjectUIO
                     End If
                 End If
@@ -557,7 +558,11 @@ Public Class UserUIO
         If _BOResult.ErrCode <> 0 Then
             Return _BOResult
         End If
-        Return Prepare_MyDebtResult(_BOResult.Table)
+        Dim savedOurFirm As Boolean = ResultMyDebtAsync.boolOurFirm
+        ResultMyDebtAsync.boolOurFirm = boolOurFirm
+        Dim _DebtResult As DalriVan.BOResult = Prepare_MyDebtResult(_BOResult.Table)
+        ResultMyDebtAsync.boolOurFirm = savedOurFirm
+        Return _DebtResult
     End Function
 
     Public Function GetMyDebt() As DalriVan.BOResult Implements IGetDebt.GetMyDebt

@@ -78,7 +78,10 @@ ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
             deactivateevents = True
             If Not Workbook Is Nothing Then
                 ' SaveChanges = False discards unsaved edits. Call Save first to keep them.
-                Workbook.Close(parFalse, parNothing, parNothing)
+                Try
+                    Workbook.Close(parFalse, parNothing, parNothing)
+                Catch ex As Exception
+                End Try
             End If
             If Not Excel Is Nothing Then
                 Excel.Quit()
@@ -129,7 +132,7 @@ ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
             Me.LoadWorkbook(String.Empty)
             Me.Workbook.Range().InsertXML(XML)
         Catch ex As Exception
-            MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, ex.InnerException.ToString))
+            MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, If(ex.InnerException, ex).ToString))
         End Try
     End Sub
     Sub LoadWorkbook(ByVal ExportUIO As ExportUIO)
@@ -153,7 +156,9 @@ ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
         filename = t_filename
         ' oldCulture is captured only here. Save and ForceResize restore it, so LoadWorkbook must
         ' have run before either is called.
-        oldCulture = Thread.CurrentThread.CurrentCulture
+        If oldCulture Is Nothing OrElse Thread.CurrentThread.CurrentCulture.Name <> "en-US" Then
+            oldCulture = Thread.CurrentThread.CurrentCulture
+        End If
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         ' Start Excel and get Application object.
         If Excel Is Nothing Then
@@ -439,7 +444,7 @@ ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
             o_cmdbar = Excel.ActiveWindow.Application.CommandBars("cell")
             ' The popup is found by its tag, so repeated loads add it only once. Temporary:=True
             ' keeps it out of Excel's saved settings.
-            cmd = TryCast(o_cmdbar.FindControl(Type:=Microsoft.Office.Core.MsoControlType.msoControlButtonPopup, Id:=0, Tag:="INSERTTAGS"), Microsoft.Office.Core.CommandBarPopup)
+            cmd = TryCast(o_cmdbar.FindControl(Type:=Microsoft.Office.Core.MsoControlType.msoControlPopup, Id:=0, Tag:="INSERTTAGS"), Microsoft.Office.Core.CommandBarPopup)
             If cmd Is Nothing Then
                 ' Before = Count + 1 appends it after the last existing control.
                 cmd = o_cmdbar.Controls.Add(Type:=Microsoft.Office.Core.MsoControlType.msoControlPopup, Temporary:=True, Before:=o_cmdbar.Controls.Count + 1)

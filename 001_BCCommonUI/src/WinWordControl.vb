@@ -351,7 +351,7 @@ Partial Public Class WinWordControl
     Public Sub RestoreWord()
         Try
             Dim count As Integer = wd.ActiveWindow.Application.CommandBars.Count
-            For i As Integer = 0 To count - 1
+            For i As Integer = 1 To count
                 Try
                     wd.ActiveWindow.Application.CommandBars(i).Enabled = True
                 Catch
@@ -431,7 +431,7 @@ Partial Public Class WinWordControl
             ' adding duplicates. The Tag set below must match this search.
             Dim cmExpandText As Microsoft.Office.Core.CommandBarPopup = _
             TryCast(txtBar.FindControl( _
-            Microsoft.Office.Core.MsoControlType.msoControlButtonPopup, _
+            Microsoft.Office.Core.MsoControlType.msoControlPopup, _
             0, "INSERTTAGS", System.Reflection.Missing.Value, _
             System.Reflection.Missing.Value), _
             Microsoft.Office.Core.CommandBarPopup)

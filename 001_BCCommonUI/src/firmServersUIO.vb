@@ -2,7 +2,7 @@ Public Class firmServersUIO
     Inherits BCSystem2007.BCObjectUIO
 
     Public Overrides Function GetBCObject(ByVal OIDR As String, ByVal OType As String, ByVal boolWithoutDependedSources As Boolean) As BCSystem2007.BCObjectUIO
-        Dim BOL As New FirmAddressUIO
+        Dim BOL As New firmServersUIO
         With BOL
             .OID = Me.OID
             If OIDR.Length > 0 Then

@@ -91,7 +91,7 @@ Public Class frmContacts
         End If
     End Sub
 
-    Private Sub txtName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.ValueChanged, txtEmail.ValueChanged, txtPhone.ValueChanged, txtFax.ValueChanged, txtLastName.ValueChanged
+    Private Sub txtName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.ValueChanged, txtEmail.ValueChanged, txtPhone.ValueChanged, txtFax.ValueChanged, txtLastName.ValueChanged, txtNote.ValueChanged, chkMain.CheckedChanged
         ValidateInput()
     End Sub
 

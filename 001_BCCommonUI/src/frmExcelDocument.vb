@@ -333,7 +333,7 @@ Partial Public Class frmExcelDocument
             ' object's OID when it is empty.
             If boolNew AndAlso DocumentUIO.Fields("TYPE").ToString.StartsWith("DOC") Then
                 DocumentUIO.Fields("FOIDR") = DocumentFUIO.OIDR
-                If DocumentFOID.Length = 0 Then
+                If String.IsNullOrEmpty(DocumentFOID) Then
                     DocumentFOID = DocumentFUIO.OID
                 End If
                 DocumentUIO.Fields("FOID") = DocumentFOID
@@ -375,9 +375,11 @@ Partial Public Class frmExcelDocument
         ' entry for the new one.
         Dim pOIDR As String = Me.BCObjectUIO.OIDR
         Me.BCObjectUIO = newBCObjectUIO
+        DocumentUIO = CType(BCObjectUIO, ExportUIO)
         Me.ToolTipText = String.Empty
         If ClearContent Then
             Me.WinExcelControl.LoadWorkbook(CType(BCObjectUIO, ExportUIO))
+            _Workbook = Me.WinExcelControl.Workbook
         End If
         Me.RaiseEventRefreshObjectOnDesktop(pOIDR, newBCObjectUIO.OIDR)
     End Sub
@@ -412,6 +414,8 @@ Partial Public Class frmExcelDocument
             End If
         Catch ex As Exception
 
+        Finally
+            Thread.CurrentThread.CurrentCulture = WinExcelControl.oldCulture
         End Try
         ' Only the first tick runs this. It restores the previous culture and shortens polling
         ' from 5000 ms to 1000 ms.

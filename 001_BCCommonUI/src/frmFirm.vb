@@ -562,6 +562,7 @@ Public Class frmFirm
             If .Items.Count = 0 AndAlso Not bRefresh Then
                 .ShowTotalRow = True
                 .SmallImageList = BCMainUI.ImageList16
+                If .Columns.Count = 0 Then
                 .AddColumn("DocName", "Dok. grupė", HorizontalAlignment.Left, 200)
                 .AddColumn("Number", "Dok. Nr.", HorizontalAlignment.Left, 200)
                 .AddColumn("Date", "Data", HorizontalAlignment.Left, 200, True, "yyyy.MM.dd")
@@ -572,6 +573,7 @@ Public Class frmFirm
                     .CalculateSum = True
                     .CalculateSumFormula = "Sum(Debt)"
                 End With
+                End If
 
                 With .Items.Add(My.Resources.con_Caption_Refresh, "More")
                     .SubItems.Add(String.Empty)
@@ -608,7 +610,7 @@ Public Class frmFirm
                 ' made positive. For example, 120.00 with Sign 1 plus 50.00 with Sign -1 gives
                 ' 70.00, and -50.00 plus 20.00 gives 30.00. If this throws, the previous total is
                 ' kept.
-                TotallDocumentDebt = Math.Abs(Aggregate r As DataRow In Table.Select()
+                TotallDocumentDebt = Math.Abs(Aggregate r As DataRow In Table.Select("[Debt] IS NOT NULL AND [Sign] IS NOT NULL")
                                               Into Sum(DalriVan.Extensions.RoundDecimal(CDec(r("Debt") * r("Sign")), 2)))
             Catch ex As Exception
 
@@ -807,6 +809,7 @@ Public Class frmFirm
                             End If
 
                             lvw.SubItems.Add(DiscountVariant)
+                            DiscountVariant = ""
                             lvw.SubItems.Add(r("FirmName"))
                         Catch ex As Exception
 
@@ -1418,7 +1421,7 @@ Public Class frmFirm
 
                         Try
                             If show = False Then
-                                If r.IsNull("DateTo") Or (Not r.IsNull("DateTo") And r("DateTo").ToString >= Now.ToShortDateString) Then
+                                If r.IsNull("DateTo") OrElse (Not r.IsNull("DateTo") AndAlso CDate(r("DateTo")).Date >= Date.Today) Then
                                     CreateInfoLabel()
                                     lblInfo.Text = r("Info") & " (" & r("UserName") & ")"
                                     show = True
@@ -1795,7 +1798,7 @@ Public Class frmFirm
         Dim fUIO As FirmUIO = CType(BCObjectUIO.GetBCObject("", "", False), FirmUIO)
         With BCObjectUIO
 
-            fUIO.Fields("ParentID") = ZeroToNull(CInt(.Fields("ParentID")))
+            fUIO.Fields("ParentID") = ZeroToNull(If(.Fields.IsNull("ParentID"), 0, CInt(.Fields("ParentID"))))
 
             fUIO.Fields("GroupFlag") = .Fields("GroupFlag")
 

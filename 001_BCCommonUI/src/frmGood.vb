@@ -321,7 +321,7 @@ Public Class frmGood
         btnNew.Enabled = boolInsert AndAlso Not boolNew
 
         ShowButtons(False)
-        btnNew.Enabled = BCMainUI.BCSecurity.IsInsert("CGoods", "")
+        btnNew.Enabled = boolInsert AndAlso Not boolNew
 
     End Sub
 
@@ -448,6 +448,7 @@ Public Class frmGood
             BCMainUI.MessageError(bo.ErrDescription)
             Return False
         End If
+        SetCursorDefault()
         Return True
     End Function
 #End Region
@@ -959,6 +960,7 @@ Public Class frmGood
 
         If boResult.ErrCode <> BOResult.RES_SUCCEEDED Then
             MsgBox(boResult.ErrDescription)
+            SetCursorDefault()
             Exit Sub
         End If
 
@@ -1711,7 +1713,7 @@ Public Class frmGood
                             dblRate = CDbl(drn("CurrencyRate"))
                         End If
 
-                        LI.SubItems.Add(String.Format(("{0:#0.00######}"), .Item("Price") * dblRate))
+                        LI.SubItems(5).Text = String.Format(("{0:#0.00######}"), .Item("Price") * dblRate)
 
                         If boolGetRate Then
 
@@ -1949,8 +1951,12 @@ Public Class frmGood
             boolGroup = .Fields("GroupFlag") = 1
             ViewMode = BCSystem2007.ViewMode.GetViewMode()
 
-            ' Unlike InitForm, this always appends ParentID to the OID.
-            TxtParentSelect.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
+            ' As in InitForm, a missing or zero ParentID gives an object built from the OID alone.
+            If .Fields.IsNull("ParentID") OrElse .Fields("ParentID") = 0 Then
+                TxtParentSelect.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID, False)
+            Else
+                TxtParentSelect.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
+            End If
             TxtParentSelect.Fields = .Fields
             TxtParentSelect.Refresh()
         End With
@@ -2044,7 +2050,7 @@ Public Class frmGood
                         LI.SubItems.Add(String.Format(("{0:#0.######}"), .Item("Amount")))
                         LI.SubItems.Add(String.Format(("{0:#0.00######}"), .Item("Price")))
                         LI.SubItems.Add(String.Format(("{0:#0.00}"), .Item("Suma")))
-                        LI.SubItems.Add(.Item("PayDate").ToShortDateString)
+                        If .IsNull("PayDate") Then LI.SubItems.Add(String.Empty) Else LI.SubItems.Add(.Item("PayDate").ToShortDateString)
                         ' Running total of reserved amounts for the bold summary row added after
                         ' the loop. Example: 3 and 2 give 5.
                         Srez += .Item("Amount")

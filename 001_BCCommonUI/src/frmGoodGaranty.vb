@@ -7,11 +7,11 @@ Public Class frmGoodGaranty
     Public BCObjectUIO As BCSystem2007.BCObjectUIO
 
     Private Sub ShowButtons(ByVal bool As Boolean)
-        ' Both buttons stay disabled while the box is empty, and they always start disabled on
-        ' load.
+        ' Save stays disabled while the box is empty, and it always starts disabled on
+        ' load. Cancel is always available.
         bool = bool And Len(txtGaranty.Text) > 0
         btnSave.Enabled = bool
-        btnCancel.Enabled = bool
+        btnCancel.Enabled = True
     End Sub
 
     Private Sub txtGaranty_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGaranty.TextChanged

@@ -60,8 +60,8 @@ Partial Public Class frmHistory
 
         For Each TrafficRow In TrafficTable.Rows
             With TrafficRow
-                ' A row that throws keeps the cells already added, and the loop goes on with the
-                ' next row.
+                ' A row that throws keeps the cells already added, the error is shown, and the loop
+                ' goes on with the next row.
                 Try
                     Lvw = lvwHistory.Items.Add(.Item("Name").ToString)
                     Lvw.ImageKey = CType(.Item("OType"), String)
@@ -105,6 +105,7 @@ Partial Public Class frmHistory
                         Lvw.SubItems.Add(String.Empty)
                     End If
                 Catch ex As System.Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End With
         Next

@@ -267,8 +267,8 @@ Public Class frmPersonal
                     item = lvw.Items.Add(.Item("DocName").ToString)
                     item.Tag = r("OIDR").ToString
                     item.ImageKey = .Item("OType").ToString
-                    item.SubItems.Add(.Item("Number"))
-                    item.SubItems.Add(.Item("Date"))
+                    item.SubItems.Add(If(.IsNull("Number"), "", CStr(.Item("Number"))))
+                    item.SubItems.Add(If(.IsNull("Date"), "", CStr(.Item("Date"))))
                     item.SubItems.Add(Format(.Item("Suma"), "#0.00"))
                     ' Each row shows its debt as a positive number, but the total weights it by
                     ' Sign. Debts 100 (Sign 1) and 40 (Sign -1) give 60, and the total is also

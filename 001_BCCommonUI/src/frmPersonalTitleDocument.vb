@@ -73,7 +73,7 @@ Public Class frmPersonalTitleDocument
     End Sub
 
     Private Sub btnPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPath.Click
-        Dim frm As New OpenFileDialog
+        Using frm As New OpenFileDialog
 
         Dim binaryData() As Byte
 
@@ -89,6 +89,7 @@ Public Class frmPersonalTitleDocument
         Me.Row("Content") = binaryData
 
         Me.ValidateInput(Nothing, Nothing)
+        End Using
     End Sub
 
     Private Sub dtpValidTo_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpValidTo.ValueChanged

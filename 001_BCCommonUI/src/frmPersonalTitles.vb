@@ -119,9 +119,10 @@ Public Class frmPersonalTitles
         frmEdit = New frmPersonalTitleDocument
         frmEdit.BCObjectUIO = BCObjectUIO
         frmEdit.Row = Row
-        frmEdit.ShowDialog()
+        Dim dlgResult As System.Windows.Forms.DialogResult = frmEdit.ShowDialog()
+        frmEdit.Dispose()
         ' The list is reloaded only when the document dialog returns OK.
-        If frmEdit.DialogResult <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+        If dlgResult <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         lvwDocuments.RefreshFromDelegate()
     End Sub
 

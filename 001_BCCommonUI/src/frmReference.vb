@@ -149,6 +149,8 @@ Public Class frmReference
         ElseIf BCObjectUIO.OIDR.StartsWith("O0001604") Then
             OIDRs = "O0001604" ' Offices
             Return retResult
+        Else
+            Return retResult
         End If
 
         With objPermission
@@ -204,7 +206,11 @@ Public Class frmReference
         BcGrid.Refresh()
         With BCObjectUIO
             Me.boolNew = .Fields.IsNull("ID")
-            txtParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
+            If .Fields("ParentID").ToString = "0" Then
+                txtParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID, False)
+            Else
+                txtParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
+            End If
             txtParent.Fields = .Fields
             txtParent.Refresh()
 

@@ -64,7 +64,7 @@ Partial Public Class frmSWriterDocument
             SWriterControl.PreActivate()
             Application.DoEvents()
         Catch ex As Exception
-            BCSystem2007.BCMainUI.MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, ex.InnerException.ToString))
+            BCSystem2007.BCMainUI.MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, If(ex.InnerException, ex).ToString))
             Me.Enabled = False
             Exit Sub
         End Try
@@ -110,9 +110,8 @@ Partial Public Class frmSWriterDocument
         End If
         aDocument = SWriterControl.document
 
-        vTmpDocument = SWriterControl.document.isModified
-
         If aDocument IsNot Nothing Then
+            vTmpDocument = SWriterControl.document.isModified
         Else
             btnSave.Visible = False
         End If
@@ -206,7 +205,7 @@ Partial Public Class frmSWriterDocument
         If boolNew AndAlso DocumentUIO.Fields("TYPE").ToString.StartsWith("DOC") Then
             DocumentUIO.Fields("FOIDR") = DocumentFUIO.OIDR
 
-            If DocumentFOID.Length = 0 Then
+            If String.IsNullOrEmpty(DocumentFOID) Then
                 DocumentFOID = DocumentFUIO.OID
             End If
             DocumentUIO.Fields("FOID") = DocumentFOID
@@ -241,6 +240,7 @@ Partial Public Class frmSWriterDocument
         boolNew = True
         Dim aOldOIDR As String = BCObjectUIO.OIDR
         BCObjectUIO = aBCObjectUIO_New
+        DocumentUIO = BCObjectUIO
         ToolTipText = String.Empty
         SWriterControl.LoadDocument(BCObjectUIO)
 

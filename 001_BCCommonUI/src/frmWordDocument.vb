@@ -115,7 +115,7 @@ Public Class frmWordDocument
 
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
-            BCMainUI.MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, ex.InnerException.ToString()))
+            BCMainUI.MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, If(ex.InnerException, ex).ToString()))
             Me.Enabled = False
             Return
 
@@ -529,7 +529,7 @@ Public Class frmWordDocument
             For Each aTag As BCSystem2007.documentTag In Tagss.plainTags
                 rng = aDocument.Application.ActiveDocument.Content
                 With rng.Find
-                    .Execute(aTag.TAG, ReplaceWith:=Replace(aTag.TagValue(Tagss.plainTagsRow, Nothing), Chr(10), Chr(13)))
+                    .Execute(aTag.TAG, ReplaceWith:=Replace(aTag.TagValue(Tagss.plainTagsRow, Nothing), Chr(10), Chr(13)), Replace:=Word.WdReplace.wdReplaceAll)
                 End With
             Next
         Next
@@ -575,7 +575,7 @@ Find_Next_Table:
                                     position.tableIndex = a
                                     position.tagRowIndex = i
                                     With aDocument.Tables.Item(a).Rows(i).Cells(ii).Range.Find
-                                        .Execute(table.Key, ReplaceWith:=String.Empty)
+                                        .Execute(table.Key, ReplaceWith:=String.Empty, Replace:=Word.WdReplace.wdReplaceOne)
                                     End With
                                     Return position
                                 End If
@@ -636,7 +636,7 @@ Find_Next_Table:
                         Else
                             With aDocument.Tables.Item(tableIndex).Cell(currentRowIndex, columnIndex).Range.Find
                                 Try
-                                    .Execute(documentTag.TAG.ToString(), ReplaceWith:=documentTag.TagValue(tableRow, tableTags.ds))
+                                    .Execute(documentTag.TAG.ToString(), ReplaceWith:=documentTag.TagValue(tableRow, tableTags.ds), Replace:=Word.WdReplace.wdReplaceAll)
                                 Catch ex As Exception
                                 End Try
                             End With
@@ -675,6 +675,7 @@ Find_Next_Table:
                 Dim startIndex As Integer = rangeText.IndexOf("<")
                 rangeText = rangeText.Substring(startIndex)
                 Dim endIndex As Integer = rangeText.IndexOf(">", 0)
+                If endIndex < 0 Then Exit While
 
                 Dim tagText As String = rangeText.Substring(0, endIndex + 1)
 

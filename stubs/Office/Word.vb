@@ -29,6 +29,11 @@ Namespace Microsoft.Office.Interop.Word
     Public Enum WdTableFormat
         wdTableFormatGrid1 = 16
     End Enum
+    Public Enum WdReplace
+        wdReplaceNone = 0
+        wdReplaceOne = 1
+        wdReplaceAll = 2
+    End Enum
 
     <ComVisible(True), ProgId("Word.Application")>
     Public Class Application

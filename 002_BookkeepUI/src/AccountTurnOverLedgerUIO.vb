@@ -277,9 +277,11 @@ Public Class AccountTurnOverLedgerUIO
             End If
 
         Next
-        values = New String() {dateText, number, comment, account, accountCorresp, sumD, sumCurrD, currCodeD, _
-        sumC, sumCurrC, currCodeC, AddresseesByAccountStr, AddresseesByCorrAccountStr, currentBROperOIDR}
-        createRowFromAccountTurnOverSet(values, result)
+        If brId > 0 Then
+            values = New String() {dateText, number, comment, account, accountCorresp, sumD, sumCurrD, currCodeD, _
+            sumC, sumCurrC, currCodeC, AddresseesByAccountStr, AddresseesByCorrAccountStr, currentBROperOIDR}
+            createRowFromAccountTurnOverSet(values, result)
+        End If
         If Me.isTotalByOper Then
             createTotalByBROper(result, dt, currentBROperOIDR)
         End If
@@ -329,6 +331,8 @@ Public Class AccountTurnOverLedgerUIO
                         Dim oldValue As String = .Item("SumCurrD").ToString
                         Dim res As String() = oldValue.Split(New Char() {" "c})
                         .Item("SumCurrD") = (Convert.ToDecimal(res(0)) + Convert.ToDecimal(values(6))).ToString & " " & values(7)
+                    ElseIf CDbl(values(6)) > 0 Then
+                        .Item("SumCurrD") = values(6) & " " & values(7)
                     Else
                         .Item("SumCurrD") = String.Empty
                     End If
@@ -341,6 +345,8 @@ Public Class AccountTurnOverLedgerUIO
                         Dim oldValue As String = .Item("SumCurrC").ToString
                         Dim res As String() = oldValue.Split(New Char() {" "c})
                         .Item("SumCurrC") = (Convert.ToDecimal(res(0)) + Convert.ToDecimal(values(9))).ToString & " " & values(10)
+                    ElseIf CDbl(values(9)) > 0 Then
+                        .Item("SumCurrC") = values(9) & " " & values(10)
                     Else
                         .Item("SumCurrC") = String.Empty
                     End If
@@ -534,14 +540,14 @@ Public Class AccountTurnOverLedgerUIO
                 Dim result As Decimal = 0
                 Dim resultCurr As Decimal = 0
 
-                ' For the base currency both cells use RestLt. For any other currency both the sum
-                ' column and the currency cell take RestCurr. No row is added when the rest table
+                ' For the base currency both cells use RestLt. For any other currency the sum
+                ' column takes RestLt and the currency cell RestCurr. No row is added when the rest table
                 ' has no row for the currency.
                 If currencyCode = BCSettings.ApplicationSettings.BaseCurrency Then
                     result = results(0).Item("RestLt")
                     resultCurr = result
                 Else
-                    result = results(0).Item("RestCurr")
+                    result = results(0).Item("RestLt")
                     resultCurr = results(0).Item("RestCurr")
                 End If
                 If result > 0 Then
@@ -593,7 +599,7 @@ Public Class AccountTurnOverLedgerUIO
         Account = If(Account, String.Empty).Replace("'", "''")
         Addressee = If(Addressee, String.Empty).Replace("'", "''")
         str = "'{0}','{1}','{2}','{3}'"
-        Return String.Format(str, Account, DateFrom.ToShortDateString, DateTo.ToShortDateString, Addressee)
+        Return String.Format(str, Account, DateFrom.ToUniversalSQLDateString(""), DateTo.ToUniversalSQLDateString(""), Addressee)
 
     End Function
     Private Sub PrepareReportSettings()
@@ -640,13 +646,15 @@ Public Class AccountTurnOverLedgerUIO
             .ForeColor = Color.Blue
             .UseSameStyleForAllItems = True
         End With
-        boldRow = New DataRowFormatInfo
-        With boldRow
-            .StyleType = CType(1, FormatStyle)
-            .Font = New Font("Arial", 9, FontStyle.Bold)
-            .ForeColor = Color.Black
-            .UseSameStyleForAllItems = True
-        End With
+        If boldRow Is Nothing Then
+            boldRow = New DataRowFormatInfo
+            With boldRow
+                .StyleType = CType(1, FormatStyle)
+                .Font = New Font("Arial", 9, FontStyle.Bold)
+                .ForeColor = Color.Black
+                .UseSameStyleForAllItems = True
+            End With
+        End If
     End Sub
     ''' <summary>
     ''' All visible amount cells are strings, so a zero can be blanked with an empty string and
@@ -880,6 +888,8 @@ Public Class AccountTurnOverLedgerUIO
              .SumD = Group.Max(Function(p) p.Field(Of Decimal)("SumD")),
              .SumCurrC = Group.Max(Function(p) p.Field(Of Decimal)("SumCurrC")),
              .SumC = Group.Max(Function(p) p.Field(Of Decimal)("SumC")),
+             .CurrCodeD = Group.Max(Function(p) Trim(p("CurrCodeD"))),
+             .CurrCodeC = Group.Max(Function(p) Trim(p("CurrCodeC"))),
              .CurrCode = Group.Max(Function(p) p("CurrCodeD")) + Group.Max(Function(p) p("CurrCodeC"))
             }).OrderBy(Function(p) p.CurrCode).ToArray
         Dim currCode As String = String.Empty
@@ -889,11 +899,10 @@ Public Class AccountTurnOverLedgerUIO
         Dim sumC As Decimal = 0
         Dim baseCurr As String = BCSettings.ApplicationSettings.BaseCurrency
         If currentMode = ReportMode.showOneCurrency Then
-            ' CurrCode joins the debit and credit codes. A posting with EUR on one side and
-            ' nothing on the other gives EUR and matches that currency. One with both codes empty
-            ' counts for the base currency.
-            groupTurnOver = (From t In groupTurnOver Where t.CurrCode = Me.currencyCode _
-                                OrElse (t.CurrCode = String.Empty AndAlso baseCurr = Me.currencyCode)).ToArray
+            ' A posting matches when its debit or credit code is that currency. One with both
+            ' codes empty counts for the base currency.
+            groupTurnOver = (From t In groupTurnOver Where t.CurrCodeD = Me.currencyCode OrElse t.CurrCodeC = Me.currencyCode _
+                                OrElse (t.CurrCodeD = String.Empty AndAlso t.CurrCodeC = String.Empty AndAlso baseCurr = Me.currencyCode)).ToArray
 
             sumCurrD = groupTurnOver.Sum(Function(p) p.SumCurrD)
             sumCurrC = groupTurnOver.Sum(Function(p) p.SumCurrC)
@@ -934,6 +943,8 @@ Public Class AccountTurnOverLedgerUIO
              .SumD = Group.Max(Function(p) p.Field(Of Decimal)("SumD")),
              .SumCurrC = Group.Max(Function(p) p.Field(Of Decimal)("SumCurrC")),
              .SumC = Group.Max(Function(p) p.Field(Of Decimal)("SumC")),
+             .CurrCodeD = Group.Max(Function(p) Trim(p("CurrCodeD"))),
+             .CurrCodeC = Group.Max(Function(p) Trim(p("CurrCodeC"))),
              .CurrCode = Group.Max(Function(p) p("CurrCodeD")) + Group.Max(Function(p) p("CurrCodeC"))
             }).OrderBy(Function(p) p.CurrCode).ToArray
         Dim currCode As String = String.Empty
@@ -944,8 +955,8 @@ Public Class AccountTurnOverLedgerUIO
         Dim totalLine As Integer = 0
         Dim baseCurr As String = BCSettings.ApplicationSettings.BaseCurrency
         If currentMode = ReportMode.showOneCurrency Then
-            groupTurnOver = (From t In groupTurnOver Where t.CurrCode = Me.currencyCode _
-                                OrElse (t.CurrCode = String.Empty AndAlso baseCurr = Me.currencyCode)).ToArray
+            groupTurnOver = (From t In groupTurnOver Where t.CurrCodeD = Me.currencyCode OrElse t.CurrCodeC = Me.currencyCode _
+                                OrElse (t.CurrCodeD = String.Empty AndAlso t.CurrCodeC = String.Empty AndAlso baseCurr = Me.currencyCode)).ToArray
 
             sumCurrD = groupTurnOver.Sum(Function(p) p.SumCurrD)
             sumCurrC = groupTurnOver.Sum(Function(p) p.SumCurrC)

@@ -87,6 +87,7 @@ Public Class BRAccountPlanAccountView
         DT = objResult.Ds.Tables(0)
 
         objResult = Me.BCObjectUIO.Properties("GetBRASettings", Me.BCObjectUIO.OIDR)
+        If objResult.ErrCode Then Exit Sub
         DTSettings = objResult.Ds.Tables(0)
 
         If DT.Rows.Count > 0 Then

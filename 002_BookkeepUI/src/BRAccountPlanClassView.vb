@@ -96,6 +96,6 @@ Public Class BRAccountPlanClassView
         End With
     End Sub
     Private Sub IsCanDelete(ByVal Sender As Object, ByVal e As BCViews.BCBaseUC.BCDeleteEventArgs)
-        e.Cancel = Not mSec.InsertPermission
+        e.Cancel = Not mSec.DeletePermission
     End Sub
 End Class

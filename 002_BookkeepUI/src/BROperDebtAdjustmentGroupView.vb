@@ -161,6 +161,9 @@ Public Class BROperDebtAdjustmentGroupView
             RefreshActual()
             Me.btnNew.Enabled = If(boolNew OrElse Not BCMainUI.BCSecurity.IsInsert("CBROperDebtAdjustmentGroups"), False, True)
             boolChanging = False
+        Else
+            ' Rolls back the merged ticks so the next Save merges them again from the lists.
+            BCObjectUIO.Ds.Tables("BROperDebtAdjustmentGroupAccountSettings").RejectChanges()
         End If
     End Sub
     '----------------------------------------------------------------------------------------

@@ -94,6 +94,7 @@ Public Class BROperDebtAdjustmentListView
         If resultBO.ErrCode <> 0 Then
             BCMainUI.MessageError(resultBO.ErrDescription)
             sqlCmd = Nothing
+            BcElapsed.StopTimer(False)
             Return
         End If
         ' The command is kept so that btnCancel can cancel it. Results arrive later through
@@ -152,6 +153,8 @@ Public Class BROperDebtAdjustmentListView
 
         RefreshAccounts()
         lvwDebts.Items.Clear()
+        tblDebts = Nothing
+        btnCreate.Enabled = False
     End Sub
     Private Sub txtSClientGroup_BCTreeViewNodeAdd(sender As Object, e As ViewEventNodeArgs) Handles txtSClientGroup.BCTreeViewNodeAdd
         ' Only nodes with a nonzero GroupFlag are offered in the client group picker.
@@ -267,7 +270,7 @@ Public Class BROperDebtAdjustmentListView
     ''' <param name="Rows">Eilutes turincios informacija apie sukurimui reikalingus duomenis</param>
     ''' <remarks></remarks>
     Private Sub createAdjustments(Rows() As DataRow)
-        ProgressBar.Maximum = tblDebts.Rows.Count
+        ProgressBar.Maximum = Rows.Length
         ProgressBar.Visible = True
         lblProgressCaption.Visible = True
         BcElapsed.Visible = False

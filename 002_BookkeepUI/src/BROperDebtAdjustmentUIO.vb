@@ -140,9 +140,11 @@ Public Class BROperDebtAdjustmentUIO
         Dim BROperDebtAdjustmentView As New BROperDebtAdjustmentView
         Dim BROperDebtAdjustments As BROperDebtAdjustmentUIO
         BROperDebtAdjustments = GetBCObject(String.Empty, False)
-        ' The new document takes the group of the clicked row, and the numbering and account
-        ' settings come from that group.
-        BROperDebtAdjustments.Row("BROperDebtAdjustmentGroupID") = mvarClickedDataRow("BROperDebtAdjustmentGroupID")
+        ' The new document takes the group of the clicked row, when a row was clicked, and the
+        ' numbering and account settings come from that group.
+        If mvarClickedDataRow IsNot Nothing Then
+            BROperDebtAdjustments.Row("BROperDebtAdjustmentGroupID") = mvarClickedDataRow("BROperDebtAdjustmentGroupID")
+        End If
         BROperDebtAdjustmentView.BCObjectUIO = BROperDebtAdjustments
         BROperDebtAdjustments.Preview = My.Resources.BROper_DebtAdjustment_obj_Name
         Me.BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = BROperDebtAdjustmentView})

@@ -113,6 +113,8 @@ Public Class BROperPaymentPlan
 
         dlg.ShowDialog()
 
-        Return dlg.boolOK
+        Dim boolOK As Boolean = dlg.boolOK
+        dlg.Dispose()
+        Return boolOK
     End Function
 End Class

@@ -69,7 +69,7 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
 		Dim objBCBROperPermission As BCSystem2007.BCSecurity.BCPermissionShort
 		' The permission key is "CBROperRights" followed by the row's Settings value, so each
 		' group setting can carry its own rights.
-		objBCBROperPermission = BCMainUI.BCSecurity.GetPermissionShort("CBROperRights" & mvarClickedDataRow("Settings"), "")
+		If mvarClickedDataRow IsNot Nothing Then objBCBROperPermission = BCMainUI.BCSecurity.GetPermissionShort("CBROperRights" & mvarClickedDataRow("Settings"), "")
 
 		' Items are inserted at the top of the caller's menu. The running offset keeps them in the
 		' order they are added here.
@@ -129,7 +129,7 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
 
 
 	Friend Sub FindBROper()
-		Dim BCFind As New BCViews.BCFind
+		Using BCFind As New BCViews.BCFind
 		With BCFind
 			.BCObjectUIO = Me
 			.ShowCheckBoxes = False
@@ -147,6 +147,7 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
 
 			BCMainUI.RaiseEventRefreshNode(Nothing, mvarBo.Ds.Tables(0), .FindString)
 		End With
+		End Using
 	End Sub
 
 	Friend Sub AddNewItem(ByVal GroupID As Integer, ByVal Preview As String, Optional ByVal OType As String = "")
@@ -598,6 +599,9 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
 				GetIconKey.Icon = "BRoper"
 				Exit Function
 			End If
+		Else
+			GetIconKey.Icon = "BRoper"
+			Exit Function
 		End If
 
         Select Case Row("FOIDR").ToString.Substring(0, 8)

@@ -124,7 +124,7 @@ Public Class BRTemplateUIO
     Private Sub mnuFind_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles mnuFind.Click
 
-        Dim Finder As New BCViews.BCFind
+        Using Finder As New BCViews.BCFind
         With Finder
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
@@ -151,6 +151,7 @@ Public Class BRTemplateUIO
 
             VID.RefreshNode(Nothing, res.Ds.Tables(0), .FindString)
         End With
+        End Using
 
     End Sub
 
@@ -171,8 +172,10 @@ Public Class BRTemplateUIO
 
         ' Clicking a group puts the new template inside that group. Clicking a template adds a
         ' sibling under the same parent. This item is only offered when a row was clicked.
-        If mvarClickedDataRow.Item("GroupFlag") = 1 Then
+        If Not mvarClickedDataRow.IsNull("GroupFlag") AndAlso mvarClickedDataRow.Item("GroupFlag") = 1 Then
             AddNewItem(mvarClickedDataRow.Item("ID"), 0, My.Resources.BRTemplate_mnuNewTemplate)
+        ElseIf mvarClickedDataRow.IsNull("ParentID") Then
+            AddNewItem(0, 0, My.Resources.BRTemplate_mnuNewTemplate)
         Else
             AddNewItem(mvarClickedDataRow.Item("ParentID"), 0, My.Resources.BRTemplate_mnuNewTemplate)
         End If
@@ -346,7 +349,7 @@ Public Class BRTemplateUIO
         End If
         Dim v = New Object
         ' GroupFlag picks the editor. Only templates let either side use an unknown account.
-        If CBool(BCObjectUIO.Row.Item("GroupFlag")) Then
+        If Not BCObjectUIO.Row.IsNull("GroupFlag") AndAlso CBool(BCObjectUIO.Row.Item("GroupFlag")) Then
             v = New BRTemplateGroupView
         Else
             v = New BookkeepUI.BRTemplateView

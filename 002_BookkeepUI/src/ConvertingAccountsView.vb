@@ -23,7 +23,7 @@ Public Class ConvertingAccountsView
     Private Sub FillAccountList()
         SetCursorWait()
         lvwAccounts.Items.Clear()
-        btnConvert.Enabled = True
+        btnConvert.Enabled = False
         Dim Result As BOResult = BCObjectUIO.Properties("GetConvertingTable")
         If Result.ErrCode <> 0 Then
             BCMainUI.MessageError(Result.ErrDescription)
@@ -67,7 +67,7 @@ Public Class ConvertingAccountsView
 
 #Region "Main Menu"
     Private Sub mnuOpenForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenForm.Click
-        Dim f As New Converting_AccountAccordanceView
+        Using f As New Converting_AccountAccordanceView
         With f
             .BCObjectUIO = Me.BCObjectUIO
             ' This needs a selected item. Double-click checks for one, and MouseUp disables this
@@ -78,6 +78,7 @@ Public Class ConvertingAccountsView
                 btnConvert.Enabled = IsCovertEnable()
             End If
         End With
+        End Using
     End Sub
     Private Sub mnuRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRefresh.Click
         Call FillAccountList()

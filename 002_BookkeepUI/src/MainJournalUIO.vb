@@ -235,8 +235,8 @@ Public Class MainJournalUIO
         End If
         ' The values are embedded in SQL string literals, so single quotes are doubled.
         GetParams = String.Format("'{0}','{1}','{2}','{3}',{4}", _
-                                  dvFrom.ToShortDateString, _
-                                   dvTo.ToShortDateString, _
+                                  dvFrom.ToUniversalSQLDateString(""), _
+                                   dvTo.ToUniversalSQLDateString(""), _
                                    accounts.Replace("'", "''"), _
                                    addessees.Replace("'", "''"), _
                                    hideEmptyAccount)
@@ -266,9 +266,9 @@ Public Class MainJournalUIO
         With GetParameter(2) : accounts = .Value : End With
         With GetParameter(3) : addessees = .Value : End With
         With GetParameter(5) : currencyCode = .Value : End With
-        With GetParameter(6) : currencyType = .Value : End With
+        With GetParameter(4) : currencyType = .Value : End With
 
-        ' The currency code is sent empty in the combined mode or when parameter 6 is empty. In
+        ' The currency code is sent empty in the combined mode or when parameter 4 is empty. In
         ' one-currency mode with no code chosen, the base currency is used.
         If currentMode = ReportMode.showBaseCurrencyWithCurencies OrElse currencyType.Length = 0 Then
             currencyCode = String.Empty
@@ -276,8 +276,7 @@ Public Class MainJournalUIO
             currencyCode = BCSystem.BCSettings.ApplicationSettings.BaseCurrency
         End If
 
-        ' The dates are written with ToUniversalSQLDateString here, while GetParams uses
-        ' ToShortDateString.
+        ' The dates are written with ToUniversalSQLDateString here, as in GetParams.
         GetParamsWithCurrency = String.Format("'{0}','{1}','{2}','{3}','{4}'", _
                                                                     dvFrom.ToUniversalSQLDateString(""), _
                                                                     dvTo.ToUniversalSQLDateString(""), _

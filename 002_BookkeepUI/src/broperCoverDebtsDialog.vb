@@ -35,7 +35,7 @@ Public Class broperCoverDebtsDialog
     End Sub
 
     Private Sub txtSCorrespoondentAccout_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSCorrespoondentAccout.AfterSelect
-        Me.btnSave.Enabled = Me.txtSAddressee.IsValid
+        Me.btnSave.Enabled = Me.txtSCorrespoondentAccout.IsValid
         BCSystem.BCSettings.SaveBCSettings("Bookkeeping", conSettings_DebitSelect_CorrAccount, txtSCorrespoondentAccout.SelectedOIDR, IBCSettings.conSaveSettings.conSaveLocally)
     End Sub
 

@@ -93,7 +93,12 @@ Public Class frmBRAccountPlanAccountBase
 
         Dim dt As DataTable = BRes.Ds.Tables(0)
 
-        Dim dtSel As DataTable = BCObjectUIO.Properties("GetBRASettings", BCObjectUIO.OIDR).Ds.Tables(0)
+        Dim BResSel As DalriVan.BOResult = BCObjectUIO.Properties("GetBRASettings", BCObjectUIO.OIDR)
+        If BResSel.ErrCode <> 0 Then
+            Exit Sub
+        End If
+
+        Dim dtSel As DataTable = BResSel.Ds.Tables(0)
         If dt.Rows.Count > 0 Then
             For Each rec As DataRow In dt.Rows
                 Dim lvi As ListViewItem

@@ -105,7 +105,7 @@ Public Class frmBROperGeneral
                 End If
             Else
                 If Catalogue.StringToDecimal(BrRow("CurrSumD").ToString) > 0 OrElse (BrRow("CurrCodeD").ToString.Trim.Length > 0) Then
-                    If BrRow("CurrCodeC").ToString <> "   " Then
+                    If BrRow("CurrCodeD").ToString <> "   " Then
                         LstViewItem.SubItems.Add(String.Format("{0} {1}", BrRow("CurrSumD"), BrRow("CurrCodeD")))
                     Else
                         LstViewItem.SubItems.Add(String.Empty)
@@ -358,6 +358,7 @@ Public Class frmBROperGeneral
         ' are appended.
         Dim dtSumm As DataTable = BCObjectUIO.Ds.Tables("BR").Copy
         dtSumm.Columns.Add("PSign", GetType(Integer))
+        If Not dtRelatedBR Is Nothing Then
         For Each row As DataRow In dtRelatedBR.Rows
             ' Related entries already among this operation's own rows are skipped, so they are not
             ' counted twice. dtRelatedBR must already be loaded by FillRelatedBR.
@@ -371,6 +372,7 @@ Public Class frmBROperGeneral
                 .Item("PSign") = row("PSign")
             End With
         Next
+        End If
         CreateBalanceTable()
         FillBalanceTable(dtSumm)
         FillBalance(dtBalance)
@@ -402,6 +404,7 @@ Public Class frmBROperGeneral
     Private Sub FillBalanceTable(ByVal dt As DataTable)
         Dim RowFind() As DataRow
         For Each row As DataRow In dt.Rows
+            If row.RowState = DataRowState.Deleted Then Continue For
             ' A null PSign marks this operation's own entries, which count on both sides. Related
             ' entries count only on the side their PSign gives: 1 for debit, -1 for credit.
             If row.IsNull("PSign") OrElse row("PSign") = 1 Then
@@ -828,8 +831,8 @@ Public Class frmBROperGeneral
             If .rbLastMonthDay.Checked Then
                 _Date = BCSystem2007.BCFunctions.DateLastDay(row("DateD"))
             Else
-                ' A day beyond the length of the entry's month makes the Date constructor throw.
-                _Date = New Date(CDate(row("DateD")).Year, CDate(row("DateD")).Month, CInt(.udDay.Value))
+                ' A day beyond the length of the entry's month is limited to the month's last day.
+                _Date = New Date(CDate(row("DateD")).Year, CDate(row("DateD")).Month, Math.Min(CInt(.udDay.Value), Date.DaysInMonth(CDate(row("DateD")).Year, CDate(row("DateD")).Month)))
             End If
             Dim comment As String = String.Empty
 
@@ -838,7 +841,7 @@ Public Class frmBROperGeneral
             Else
                 comment = String.Empty
             End If
-            Me.CreateCopiedRecords(row, .rbMonthSum.Checked, TotalSum, CInt(.udMonths.Value), MonthSum, _Date, comment)
+            Me.CreateCopiedRecords(row, .rbMonthSum.Checked, TotalSum, CInt(.udMonths.Value), MonthSum, _Date, comment, If(.rbLastMonthDay.Checked, 31, CInt(.udDay.Value)))
         End With
 
     End Sub
@@ -849,7 +852,7 @@ Public Class frmBROperGeneral
                                                 ByVal _TotalSum As Decimal, _
                                                 ByVal _MonthCount As Integer, _
                                                 ByVal _monthSum As Decimal, _
-                                                ByVal _Date As Date, ByVal _comment As String)
+                                                ByVal _Date As Date, ByVal _comment As String, ByVal _Day As Integer)
 
         Dim summPropert As Decimal = 0
 
@@ -873,8 +876,10 @@ Public Class frmBROperGeneral
                     ' avoided: the last part is 1000 - 666.66 = 333.34.
                     _monthSum = _TotalSum - summPropert
                 End If
+                ' Each copy falls in the next month, on the chosen day or that month's last day.
+                Dim _month As Date = _Date.AddMonths(count - 1)
                 Try
-                    CType(BCObjectUIO, BROperUIO).CreateNewBR(CType(_brRecord("AccountD"), String), CType(_brRecord("AccountC"), String), _monthSum, _Date, _comment)
+                    CType(BCObjectUIO, BROperUIO).CreateNewBR(CType(_brRecord("AccountD"), String), CType(_brRecord("AccountC"), String), _monthSum, New Date(_month.Year, _month.Month, Math.Min(_Day, Date.DaysInMonth(_month.Year, _month.Month))), _comment)
                     If Not _dr Is Nothing AndAlso _dr.Length > 0 Then
                         CType(BCObjectUIO, BROperUIO).BROperBRRecord.PropertyAdd(_brRecord, CStr(_dr(0)("FOIDR")), CStr(_dr(0)("ShowString")), CShort(_dr(0)("Sign")))
                     End If

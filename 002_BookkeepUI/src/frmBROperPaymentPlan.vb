@@ -60,8 +60,8 @@ Public Class frmBROperPaymentPlan
         lvwPaymentsPlan.SelectedItems(0).Tag.Delete()
         FillPaymentPlan()
 
-        ' Deleting can only lower the planned total, so Save is enabled again.
-        btnSave.Enabled = True
+        ' Deleting lowers the planned total, so the total is checked again before Save is enabled.
+        btnSave.Enabled = CheckTotalSum()
     End Sub
 
     Private Sub lvwPaymentsPlan_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwPaymentsPlan.MouseDoubleClick

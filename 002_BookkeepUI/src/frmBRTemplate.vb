@@ -60,6 +60,7 @@ Public Class frmBRTemplate
         If mvarBRTemplateUIO.Fields("GroupFlag") = 1 Then
             lvwRows.Visible = False
             gbBRDetails.Visible = False
+            boolChanging = False
             Exit Sub
         End If
 

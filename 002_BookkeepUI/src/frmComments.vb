@@ -35,6 +35,8 @@ Public Class frmComments
         Dim comments As DalriVan.BOResult = BCObjectUIO.Properties("GetCommentList", String.Format("'{0}',{1},'{2}'", BCObjectUIO.OID, commentID, Replace(commentText, "'", "''")))
         If Not comments.ErrCode = 0 Then
             BCSystem2007.BCMainUI.MessageError(comments.ErrDescription)
+            boolChanging = False
+            Exit Sub
         End If
         Dim dtComments As DataTable = comments.Ds.Tables(0)
         comments = Nothing

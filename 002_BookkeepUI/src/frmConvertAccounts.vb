@@ -90,6 +90,7 @@ Public Class frmConvertAccounts
                 Me.FillAccountList()
             End If
         End With
+        form.Dispose()
 
     End Sub
 
@@ -123,12 +124,16 @@ Public Class frmConvertAccounts
             Exit Sub
         End If
         ' 2. konvertuoti
-        If Me.BCObjectUIO.Methods("Convert").ErrCode = 0 Then
-            BCMainUI.MessageInformation(conMsg_CONVERT_OK)
-            Me.FillAccountList()
-            ' Restore only becomes available after a successful conversion in this screen.
-            btnRestore.Enabled = True
-        End If
+        With Me.BCObjectUIO.Methods("Convert")
+            If .ErrCode = 0 Then
+                BCMainUI.MessageInformation(conMsg_CONVERT_OK)
+                Me.FillAccountList()
+                ' Restore only becomes available after a successful conversion in this screen.
+                btnRestore.Enabled = True
+            Else
+                BCMainUI.MessageError(.ErrDescription)
+            End If
+        End With
         Cursor.Current = Cursors.Default
 
     End Sub

@@ -52,7 +52,9 @@ Public Class frmTemplateSelect
             stdNode = Nothing
             ' Filling starts from the first row's parent code and adds straight under the tree
             ' view. The label node above is a sibling of these nodes, not their parent.
-            FillRecursiveNodes(dtList.Rows(0).Item("ParentCode"), Me.trvTemplatesList)
+            If dtList.Rows.Count > 0 Then
+                FillRecursiveNodes(dtList.Rows(0).Item("ParentCode"), Me.trvTemplatesList)
+            End If
             .ExpandAll()
             .EndUpdate()
         End With
@@ -128,19 +130,19 @@ Public Class frmTemplateSelect
     ''' Only non-template nodes switch folder images. Template nodes keep their own image.
     ''' </summary>
     Private Sub trvTemplatesList_AfterCollapse(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvTemplatesList.AfterCollapse
-        If sender.selectednode Is Nothing Then Exit Sub
-        If sender.selectednode.tag > 0 Then Exit Sub
-        With sender.selectednode
-            .imagekey = "stdClose"
+        If e.Node Is Nothing Then Exit Sub
+        If e.Node.Tag > 0 Then Exit Sub
+        With e.Node
+            .ImageKey = "stdClose"
             .selectedimagekey = "stdClose"
         End With
     End Sub
 
     Private Sub trvTemplatesList_AfterExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvTemplatesList.AfterExpand
-        If sender.selectednode Is Nothing Then Exit Sub
-        If sender.selectednode.tag > 0 Then Exit Sub
-        With sender.selectednode
-            .imagekey = "stdOpen"
+        If e.Node Is Nothing Then Exit Sub
+        If e.Node.Tag > 0 Then Exit Sub
+        With e.Node
+            .ImageKey = "stdOpen"
             .selectedimagekey = "stdOpen"
         End With
     End Sub
@@ -207,9 +209,6 @@ Public Class frmTemplateSelect
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         boolOK = True
-        ' Listeners get boolDeleteAllRecords before any record is added, so they can clear
-        ' existing records first.
-        RaiseEvent BeforeInsertingRecords(boolDeleteAllRecords)
         FillBRFromTemplate()
         Me.Close()
     End Sub
@@ -227,6 +226,10 @@ Public Class frmTemplateSelect
         tmpResult = Nothing
 
         BROper = BCObjectUIO
+
+        ' Listeners get boolDeleteAllRecords before any record is added, so they can clear
+        ' existing records first.
+        RaiseEvent BeforeInsertingRecords(boolDeleteAllRecords)
 
         ' The amount is passed as the raw text of the box.
         BROper.AddBRRecordsViaTemplate(dt, txtSum.TextBox.Text)

@@ -369,6 +369,7 @@ Public Class ucBROperLedgerFilter
   Private Sub txtSumFrom_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSumFrom.Validating
     If txtSumTo.NumericValue < txtSumFrom.NumericValue Then
       txtSumTo.NumericValue = txtSumFrom.NumericValue
+      RaiseEventValueChanged(True)
     Else
       RaiseEventValueChanged(True)
     End If
@@ -380,6 +381,7 @@ Public Class ucBROperLedgerFilter
   Private Sub txtSumTo_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSumTo.Validating
     If txtSumTo.NumericValue < txtSumFrom.NumericValue Then
       txtSumFrom.NumericValue = txtSumTo.NumericValue
+      RaiseEventValueChanged(True)
     Else
       RaiseEventValueChanged(True)
     End If

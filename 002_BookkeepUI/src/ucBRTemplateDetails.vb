@@ -35,6 +35,8 @@ Public Class ucBRTemplateDetails
 
         If bo.ErrCode <> 0 Then
             BCSystem2007.BCMainUI.MessageError(bo.ErrDescription)
+            lvwAddrD.EndUpdate()
+            lvwAddrC.EndUpdate()
             Exit Sub
         End If
 
@@ -175,7 +177,9 @@ Public Class ucBRTemplateDetails
             refreshItem(sender, ro)
         Else
             deleteAddressee(e.Item.Name, -1)
-            refreshItem(sender, Nothing)
+            e.Item.SubItems(1).Text = String.Empty
+            e.Item.SubItems(1).Tag = Nothing
+            e.Item.Font = CType(sender, ListView).Font
         End If
     End Sub
     '' для списка минуса
@@ -187,7 +191,9 @@ Public Class ucBRTemplateDetails
             refreshItem(sender, ro)
         Else
             deleteAddressee(e.Item.Name, 1)
-            refreshItem(sender, Nothing)
+            e.Item.SubItems(1).Text = String.Empty
+            e.Item.SubItems(1).Tag = Nothing
+            e.Item.Font = CType(sender, ListView).Font
         End If
     End Sub
 
@@ -198,7 +204,7 @@ Public Class ucBRTemplateDetails
         End If
         Dim r As DataRow
         Dim rs() As DataRow
-        rs = BCObjectUIO.Ds.Tables("BRTemplateAddr").Select(String.Format("Sign={0} and FOID='{1}'", Sign, FOID), String.Empty)
+        rs = BCObjectUIO.Ds.Tables("BRTemplateAddr").Select(String.Format("BRTemplateAccGUID='{0}' and Sign={1} and FOID='{2}'", _Row("GUID"), Sign, FOID), String.Empty)
         ' A FOIDR of exactly 8 characters is stored as empty.
         If FOIDR.Length = 8 Then
             FOIDR = String.Empty
@@ -223,7 +229,7 @@ Public Class ucBRTemplateDetails
     Private Sub deleteAddressee(ByVal FOID As String, ByVal Sign As Integer)
         If boolChanging Then Exit Sub
         Dim rs() As DataRow
-        rs = BCObjectUIO.Ds.Tables("BRTemplateAddr").Select(String.Format("Sign={0} and FOID='{1}'", Sign, FOID), String.Empty)
+        rs = BCObjectUIO.Ds.Tables("BRTemplateAddr").Select(String.Format("BRTemplateAccGUID='{0}' and Sign={1} and FOID='{2}'", _Row("GUID"), Sign, FOID), String.Empty)
         If rs.Length = 0 Then Exit Sub
         ' Delete marks the row for removal when the template is saved. A row added since the last
         ' AcceptChanges is removed at once.
@@ -298,6 +304,7 @@ mnuAddressees.Opening
         ' O0201500, but the row is still stored under the original FOID.
         SelectedOID = OIDAddressee
         If OIDAddressee.Equals("O0201500") Then OIDAddressee = "O0201400"
+        If bcSelect IsNot Nothing Then bcSelect.Dispose()
         bcSelect = New BCSelect
 
         bcSelect.BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp(OIDAddressee, False)
@@ -321,7 +328,7 @@ mnuAddressees.Opening
         With e
             ' Nodes whose FOIDR does not start with the chosen kind are rejected, and so are group
             ' nodes (GroupFlag = 1).
-            .Cancel = Row.Table.Columns.Contains("FOIDR") AndAlso Not e.Row.IsNull("FOIDR") AndAlso Not e.Row("FOIDR").ToString.StartsWith(SelectedOID)
+            .Cancel = .Row.Table.Columns.Contains("FOIDR") AndAlso Not e.Row.IsNull("FOIDR") AndAlso Not e.Row("FOIDR").ToString.StartsWith(SelectedOID)
 
             If e.Cancel Then Exit Sub
             .Cancel = e.Row.Table.Columns.Contains("GroupFlag") AndAlso _

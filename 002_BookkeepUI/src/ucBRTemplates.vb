@@ -62,7 +62,7 @@ Public Class ucBRTemplates
   ''' AddTemplate.
   ''' </summary>
   Public Sub FillControl()
-    If TemplateSection.Length = 0 Then Exit Sub
+    If TemplateSection Is Nothing Then Exit Sub
     If TemplateSection.Length = 0 Then Exit Sub
     If mvarBCObjectUIO Is Nothing Then Exit Sub
     If lvwTemplates.Items.Count = 0 Then Exit Sub

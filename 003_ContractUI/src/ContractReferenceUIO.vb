@@ -149,7 +149,7 @@ Public Class ContractReferenceUIO
             ' already holds.
             mnuMain.Insert(i, mnuNewGroup) : i += 1
             mnuMain.Insert(i, mnuNewItem) : i += 1
-        ElseIf mvarClickedDataRow IsNot Nothing AndAlso mvarClickedDataRow.Item("OType").ToUpper = "GROUP" Then
+        ElseIf mvarClickedDataRow IsNot Nothing AndAlso mvarClickedDataRow.Item("OType").ToString.ToUpper = "GROUP" Then
             i = 0
             mnuMain.Insert(i, mnuToDeskTop) : i += 1
             mnuMain.Insert(i, New ToolStripSeparator) : i += 1
@@ -159,7 +159,7 @@ Public Class ContractReferenceUIO
             mnuMain.Insert(i, mnuFind) : i += 1
             mnuMain.Insert(i, New ToolStripSeparator) : i += 1
             mnuMain.Insert(i, mnuDelete) : i += 1
-        ElseIf mvarClickedDataRow IsNot Nothing AndAlso mvarClickedDataRow.Item("OType").ToUpper = "T" Then
+        ElseIf mvarClickedDataRow IsNot Nothing AndAlso mvarClickedDataRow.Item("OType").ToString.ToUpper = "T" Then
             i = 0
             mnuMain.Insert(i, mnuToDeskTop) : i += 1
             mnuMain.Insert(i, mnuNewItem) : i += 1
@@ -269,7 +269,7 @@ Public Class ContractReferenceUIO
         Dim Form As Object
         ' Contract types open in ContractTypeView. Groups and every other type open in the generic
         ' reference form.
-        If BCObjectUIO.Row.Item("OType").ToUpper = "T" Then
+        If BCObjectUIO.Row.Item("OType").ToString.ToUpper = "T" Then
             Form = New ContractTypeView
         Else
             Form = New BCCommonUI.frmReference

@@ -40,8 +40,9 @@ Public Class ContractStatusView
     Private Sub SetUpDateTO()
         If cmbStatus.SelectedItem Is Nothing Then
             DateTo.Visible = False
+        Else
+            DateTo.Visible = True
         End If
-        DateTo.Visible = True
 
         Dim BState As Boolean = DateTo.Checked
         ' Setting MinDate can move the value up to it; Checked is kept so the user's choice of a

@@ -255,6 +255,7 @@ Partial Public Class ContractView
             .Delete()
         End With
         FillGoods()
+        ValidateInput()
     End Sub
 #End Region
 
@@ -323,6 +324,7 @@ Partial Public Class ContractView
             If .boolOK Then
                 FillOtherDocuments()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -396,8 +398,6 @@ Partial Public Class ContractView
                                                                           .Sum(Function(row As DataRow) CDec(row("SumA")))
 
                     .Add(String.Format("{0:#0.00}", dSum))
-                    .Add("")
-                    .Add("")
                     .Add(RowDoc("info").ToString)
                     If RowDoc.IsNull("PayDate") Then
                         dDate = CDate(Now.ToShortDateString)

@@ -404,7 +404,7 @@ Partial Public Class ContractView
         mnuSideNew.Enabled = boolNew AndAlso lvwSides.SelectedItems.Count > 0 AndAlso lvwSides.SelectedItems(0).Name.Length > 0 AndAlso Not TypeOf (lvwSides.SelectedItems(0).Tag) Is DataRow
         mnuSideOwn.Enabled = mnuSideNew.Enabled
         mnuSideEdit.Enabled = lvwSides.SelectedItems.Count > 0 AndAlso lvwSides.SelectedItems(0).Name.Length > 0 AndAlso TypeOf (lvwSides.SelectedItems(0).Tag) Is DataRow
-        mnuSideDelete.Enabled = mnuSideNew.Enabled
+        mnuSideDelete.Enabled = boolNew AndAlso mnuSideEdit.Enabled
         mnuSideToDeskTop.Enabled = mnuSideEdit.Enabled
     End Sub
 

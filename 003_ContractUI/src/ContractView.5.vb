@@ -24,7 +24,7 @@ Partial Public Class ContractView
         Dim dtDocuments As DataTable = RelatedTradeDocumentsTable(IsRefresh)
         ' Works on a copy so that removing the contract's own rows below leaves the shared table
         ' intact for FillDocuments, which still lists every linked document.
-        Dim dtAllLinkedTradeDocuments As DataTable = TradeDocumentsTable(IsRefresh).Copy
+        Dim dtAllLinkedTradeDocuments As DataTable = TradeDocumentsTable(IsRefresh)?.Copy
 
         Dim decTradeBuySum As Decimal = 0
         Dim decTradeSellSum As Decimal = 0
@@ -207,6 +207,7 @@ Partial Public Class ContractView
         If dlg.ShowDialog = DialogResult.OK Then
             FillContractStatuses()
         End If
+        dlg.Dispose()
     End Sub
 
     Private Sub SetUpContractDateTo()
@@ -370,7 +371,7 @@ Partial Public Class ContractView
 
         ' The "Prijungti dokumentai" header is added only before the first row, so an empty table
         ' gets no header.
-        For Each dr In TradeDocumentsTable(IsRefresh).Select()    'Her 5.3.0
+        For Each dr In If(TradeDocumentsTable(IsRefresh), New DataTable).Select()    'Her 5.3.0
             If lvwDocuments.Items.Count = 0 Then
                 LW = lvwDocuments.Items.Add("Prijungti dokumentai")
                 LW.Font = ActualInfoHeaderFont

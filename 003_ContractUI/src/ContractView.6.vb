@@ -39,10 +39,15 @@ Partial Public Class ContractView
       With frmSelect
          .BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O1000200", False) '// Document Groups
          AddHandler .BCTreeViewNodeClick, AddressOf PrepareConnectDocument
-         .ShowDialog()
-         If .boolOK Then
-            ConnectSelectedDocument(.SelectedItem("ID").ToString())
-         End If
+         Try
+            .ShowDialog()
+            If .boolOK Then
+               ConnectSelectedDocument(.SelectedItem("ID").ToString())
+            End If
+         Finally
+            RemoveHandler .BCTreeViewNodeClick, AddressOf PrepareConnectDocument
+            .Dispose()
+         End Try
       End With
    End Sub
 

@@ -45,9 +45,6 @@ Public Class ExternalFileView
                     If txtDescription.TextLength = 0 Then
                         txtDescription.Text = file.Name
                     End If
-                    If Row IsNot Nothing Then
-                        Row("Name") = file.Name
-                    End If
                 End If
             End If
             ValidateInput()
@@ -91,6 +88,7 @@ Public Class ExternalFileView
         ' row keeps its stored content.
         If file IsNot Nothing AndAlso file.Exists Then
             Row("Content") = BCFunctions.GetFileImage(txtFileName.Text)
+            Row("Name") = file.Name
         End If
 
         Row("Description") = txtDescription.Text

@@ -32,9 +32,9 @@ Public Class GoodView
             txtCurrency.TextBox.Text = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0002200" & Row("FCurrencyID").ToString, False).Preview
 
         End If
-        ' This runs in both modes, so the field always ends up showing the contract's own
+        ' For a new row, or a price without its own currency, the field shows the contract's own
         ' currency.
-        txtCurrency.TextBox.Text = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0002200" & BCObjectUIO.Fields("CurrencyID").ToString, False).Preview
+        If boolNew OrElse Row.IsNull("FCurrencyID") Then txtCurrency.TextBox.Text = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0002200" & BCObjectUIO.Fields("CurrencyID").ToString, False).Preview
         boolChanging = False
     End Sub
 #End Region
@@ -76,8 +76,8 @@ Public Class GoodView
             .Item("Price") = txtPrice.TextBox.Text
             .Item("Description") = txtDescription.Text
             .Item("ContractGUID") = BCObjectUIO.Fields("GUID")
-            ' A new GUID is assigned on every write, including edits.
-            .Item("GUID") = System.Guid.NewGuid
+            ' A new row gets a new GUID; an edited row keeps its own.
+            If boolNew Then .Item("GUID") = System.Guid.NewGuid
         End With
     End Sub
     Private Sub ValidateInput()

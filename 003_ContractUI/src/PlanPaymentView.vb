@@ -94,14 +94,15 @@ Public Class PlanPaymentView
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' A new row is added only on save, so cancelling a new entry leaves the plan table
         ' unchanged.
-        If Row Is Nothing Then Row = BCObjectUIO.Ds.Tables("ContractPaymentPlans").Rows.Add()
+        Dim boolNew As Boolean = (Row Is Nothing)
+        If boolNew Then Row = BCObjectUIO.Ds.Tables("ContractPaymentPlans").Rows.Add()
         With Row
             .Item("PaymentDate") = Me.dtpDate.DateTimePicker.Value
             .Item("Paymentsum") = Me.txtSum.TextBox.Text
             .Item("PaymentDescription") = Me.txtDescription.Text
             .Item("ContractGUID") = BCObjectUIO.Fields("GUID")
             .Item("CurrencyID") = Me.cmbCurrency.SelectedItem.item("ID")
-            .Item("GUID") = Guid.NewGuid()
+            If boolNew Then .Item("GUID") = Guid.NewGuid()
 
         End With
 

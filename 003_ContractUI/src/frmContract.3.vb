@@ -151,6 +151,7 @@ Partial Public Class frmContract
             If .boolOK Then
                 FillContractStatuses()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -168,7 +169,7 @@ Partial Public Class frmContract
     ''' </summary>
     Private Sub GetAvailableStatuses()
         With BCObjectUIO.Ds.Tables("ContractStatuses")
-            Select Case .Rows.Count
+            Select Case .Select("").Length
                 Case 0
                     ' With no status rows only project or signed can be chosen, and only through
                     ' edit.
@@ -263,15 +264,18 @@ Partial Public Class frmContract
         End With
         Dim item As ListViewItem
         ' Only contract documents that still carry debt above zero are listed.
-        For Each Row As DataRow In TradeDocumentsTable.Select("DocumentDebt > 0")
-            item = lvwActualInfo.Items.Add(Row.Item("Preview").ToString())
-            With item
-                .SubItems.Add(String.Format("Suma: {0}; Skola: {1}", BCFunctions.Round(CDec(Row.Item("DocumentSum")), 2), BCFunctions.Round(CDec(Row.Item("DocumentDebt")), 2)))
-                ' The source row is kept in the Tag so the document can be opened from its OIDR
-                ' column.
-                .Tag = Row
-            End With
-        Next
+        Dim dtTradeDocuments As DataTable = TradeDocumentsTable()
+        If dtTradeDocuments IsNot Nothing Then
+            For Each Row As DataRow In dtTradeDocuments.Select("DocumentDebt > 0")
+                item = lvwActualInfo.Items.Add(Row.Item("Preview").ToString())
+                With item
+                    .SubItems.Add(String.Format("Suma: {0}; Skola: {1}", BCFunctions.Round(CDec(Row.Item("DocumentSum")), 2), BCFunctions.Round(CDec(Row.Item("DocumentDebt")), 2)))
+                    ' The source row is kept in the Tag so the document can be opened from its OIDR
+                    ' column.
+                    .Tag = Row
+                End With
+            Next
+        End If
         ' Kiti kompanijos dokumentai (ne pagal sutarties sąlygas) sietini su sutartimi
         Dim result As BOResult = BCObjectUIO.Properties("GetRelatedDocuments", String.Format("'{0}'", BCObjectUIO.OIDR))
         For Each Row As DataRow In result.Ds.Tables(0).Select("DocumentDebt > 0")

@@ -41,7 +41,7 @@ Partial Public Class frmContract
         decVATSum = 0
 
         'irasomi dokumentai
-        For Each rowDoc As DataRow In TradeDocumentsTable.Rows
+        For Each rowDoc As DataRow In If(TradeDocumentsTable(), New DataTable).Rows
             Dim lviItem As System.Windows.Forms.ListViewItem
             ' The header is added only before the first document, so an empty table leaves the
             ' list without it. The header has no Tag, which keeps the context menu disabled while
@@ -156,6 +156,7 @@ Partial Public Class frmContract
             If .boolOK Then
                 Me.ConnectSelectedDocument(.SelectedItem)
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -188,6 +189,7 @@ Partial Public Class frmContract
             If .boolOK Then
                 Me.CreateNewTradeDocument(.SelectedItem)
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -284,18 +286,21 @@ Partial Public Class frmContract
             If .boolOK Then
                 Me.CreateNewTradeDocument(.SelectedItem, BaseDocUIO)
             End If
+            .Dispose()
         End With
 
     End Sub
 
     Private Sub mnuTradeDocDisconnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTradeDocDisconnect.Click
         Dim rowDoc() As DataRow
-        ' The DocumentID is cut from the OIDR tail. A link row is deleted only when exactly one
-        ' matches. Rows from the related-documents section have no link row here, so they stay in
+        ' The DocumentID is cut from the OIDR tail. Every matching link row is deleted. Rows from
+        ' the related-documents section have no link row here, so they stay in
         ' the list.
         rowDoc = BCObjectUIO.Ds.Tables("ContractDocuments").Select("DocumentID=" & CType(lvwDocuments.SelectedItems(0).Tag, DataRow)("OIDR").ToString.Substring(8))
-        If rowDoc.Length = 1 Then
-            rowDoc(0).Delete()
+        If rowDoc.Length > 0 Then
+            For Each rowLink As DataRow In rowDoc
+                rowLink.Delete()
+            Next
             FillDocuments()
         End If
     End Sub
@@ -416,6 +421,7 @@ Partial Public Class frmContract
             If .boolOK Then
                 FillOtherDocuments()
             End If
+            .Dispose()
         End With
     End Sub
 

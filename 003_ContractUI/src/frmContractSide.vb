@@ -62,7 +62,11 @@ Public Class frmContractSide
 
   Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
     If Row Is Nothing Then Row = BCObjectUIO.Ds.Tables("ContractSides").Rows.Add()
-    Row("ManagerOIDR") = txtSManager.SelectedOIDR
+    If txtSManager.SelectedOIDR.Length > 8 Then
+      Row("ManagerOIDR") = txtSManager.SelectedOIDR
+    Else
+      Row("ManagerOIDR") = txtSManager.textBox.Tag
+    End If
     Row("FOIDR") = txtSFirm.SelectedOIDR
     With Row
       .Item("Sign") = iSign

@@ -27,6 +27,7 @@ Public Class frmContractStatus
 
   Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
     ' A new row is added to the table only on save, so cancelling leaves the table unchanged.
+    If cmbStatus.SelectedItem Is Nothing Then Exit Sub
     If Row Is Nothing Then Row = BCObjectUIO.Ds.Tables("ContractStatuses").Rows.Add()
     With Row
       .Item("StatusID") = CType(cmbStatus.SelectedItem, ContractStatus).StatusID

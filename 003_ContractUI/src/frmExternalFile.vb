@@ -39,10 +39,10 @@ Public Class frmExternalFile
     Private Sub btnSave_Click( _
         ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim fi As IO.FileInfo = New IO.FileInfo(Me.txtFileName.Text)
-        If Row Is Nothing Then
-            Row = BCObjectUIO.Ds.Tables("ContractImages").Rows.Add()
-        End If
         If fi.Exists Then
+            If Row Is Nothing Then
+                Row = BCObjectUIO.Ds.Tables("ContractImages").Rows.Add()
+            End If
             Try
                 Row("ContractGUID") = BCObjectUIO.Fields("GUID")
                 Row("Content") = BCSystem2007.BCFunctions.GetFileImage(Me.txtFileName.Text)

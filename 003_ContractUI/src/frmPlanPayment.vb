@@ -94,8 +94,8 @@ Public Class frmPlanPayment
             .Item("Paymentsum") = txtSum.TextBox.Text
             .Item("PaymentDescription") = txtDescription.Text
             .Item("ContractGUID") = BCObjectUIO.Fields("GUID")
-            .Item("CurrencyID") = 13
-            .Item("GUID") = Guid.NewGuid
+            .Item("CurrencyID") = cmbCurrency.SelectedValue
+            If IsDBNull(.Item("GUID")) Then .Item("GUID") = Guid.NewGuid
         End With
 
         boolOK = True

@@ -16,7 +16,7 @@ Partial Public Class ContactCenterView
     Inherits BCViews.BCBaseUCSimple
 
 #Region "Declaration"
-
+    Private fntActualBackground As Font
 #End Region
 #Region "Form"
     '===== Load ============================================================================================================
@@ -66,6 +66,8 @@ Partial Public Class ContactCenterView
             boolChanging = False
 
         Catch ex As Exception
+            boolChanging = False
+            BCSystem2007.BCMainUI.MessageError(ex.Message)
         End Try
 
         txtFind.WaterMark = My.Resources.con_ContactCenterView_WaterMark_Firm_Or_CRM_Number
@@ -252,7 +254,8 @@ Partial Public Class ContactCenterView
         lvwActuals.BackgroundTextBrush = Brushes.Pink
         lvwActuals.BackgroundTextX = 10
         lvwActuals.BackgroundTextY = 5
-        lvwActuals.BackgroundTextFont = New Font("Arial", 20, FontStyle.Bold)
+        If fntActualBackground Is Nothing Then fntActualBackground = New Font("Arial", 20, FontStyle.Bold)
+        lvwActuals.BackgroundTextFont = fntActualBackground
         lvwActuals.Invalidate()
         Application.DoEvents()
 
@@ -342,6 +345,7 @@ Partial Public Class ContactCenterView
             End If
 
         Catch ex As System.Exception
+            BCSystem2007.BCMainUI.MessageError(ex.Message)
         End Try
 
         lvwActuals.Tag = ActualListViewMode.Client

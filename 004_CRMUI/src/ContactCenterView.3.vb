@@ -242,6 +242,7 @@ Partial Public Class ContactCenterView
             .ClearItems()
         End With
     End Sub
+    Private sqlCmdContract As SqlCommand
     Private Sub lvwContracts_Refresh()
         ' An OIDR of 8 characters or fewer counts as no firm chosen, the same limit as the >8
         ' checks elsewhere.
@@ -254,9 +255,9 @@ Partial Public Class ContactCenterView
             ' On success, Fill_lvwContracts stops the timer. This branch stops it itself when the
             ' call fails.
             ElapsedTimerContract.StopTimer(False)
-            sqlCmd = Nothing
+            sqlCmdContract = Nothing
         Else
-            sqlCmd = CType(crmContracts.BCProperty, SqlCommand)
+            sqlCmdContract = CType(crmContracts.BCProperty, SqlCommand)
         End If
     End Sub
     Protected Sub Fill_lvwContracts(ByVal tbl As DataTable)
@@ -268,8 +269,8 @@ Partial Public Class ContactCenterView
         If txtSFirm.SelectedOIDR.Length > 8 Then lvwContracts_Refresh()
     End Sub
     Private Sub btnContractRefreshCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnContractRefreshCancel.Click
-        Me.CancelAsynchSQLCommand(sqlCmd)
-        sqlCmd = Nothing
+        Me.CancelAsynchSQLCommand(sqlCmdContract)
+        sqlCmdContract = Nothing
         ElapsedTimerContract.StopTimer(False)
     End Sub
     Private Function GetContractsParameters() As String
@@ -301,6 +302,7 @@ Partial Public Class ContactCenterView
 #End Region
 
 #Region "   Documents"
+    Private sqlCmdDocument As SqlCommand
     Private Sub InitDocuments()
         DocumentsPrimaryRefresh()
     End Sub
@@ -341,9 +343,9 @@ Partial Public Class ContactCenterView
             BCMainUI.MessageExclamation(objResult.ErrDescription)
             ' Same as for contracts: Fill_lvwDocument stops the timer on success.
             ElapsedTimerDocument.StopTimer(False)
-            sqlCmd = Nothing
+            sqlCmdDocument = Nothing
         Else
-            sqlCmd = CType(objResult.BCProperty, SqlCommand)
+            sqlCmdDocument = CType(objResult.BCProperty, SqlCommand)
         End If
     End Sub
     Protected Sub Fill_lvwDocument(ByVal tbl As DataTable)
@@ -359,8 +361,8 @@ Partial Public Class ContactCenterView
         If txtSFirm.SelectedOIDR.Length > 8 Then lvwDocument_Refresh()
     End Sub
     Private Sub btnDocumentRefreshCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDocumentRefreshCancel.Click
-        Me.CancelAsynchSQLCommand(sqlCmd)
-        sqlCmd = Nothing
+        Me.CancelAsynchSQLCommand(sqlCmdDocument)
+        sqlCmdDocument = Nothing
         ElapsedTimerDocument.StopTimer(False)
     End Sub
     Private Function GetDocumentParameters() As String

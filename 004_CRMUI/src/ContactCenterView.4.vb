@@ -22,15 +22,16 @@ Partial Public Class ContactCenterView
             End If
         End With
     End Sub
+    Private sqlCmdFirms As SqlClient.SqlCommand
     Private Sub lvwFirms_Refresh()
         ElapsedTimerFirms.StartTimerWithDisabling(btnFirmRefreshCancel, Nothing)
         Dim Result As BOResultCommon = Me.txtSFirm.BCObjectUIO.PropertiesA("GetFirmsList", GetFirmsParameters, Me, AddressOf Fill_lvwFirms)
         If Result.ErrCode <> 0 Then
             ElapsedTimerFirms.StopTimer(False)
             BCMainUI.MessageExclamation(Result.ErrDescription)
-            sqlCmd = Nothing
+            sqlCmdFirms = Nothing
         Else
-            sqlCmd = CType(Result.BCProperty, SqlClient.SqlCommand)
+            sqlCmdFirms = CType(Result.BCProperty, SqlClient.SqlCommand)
         End If
     End Sub
     Protected Sub Fill_lvwFirms(ByVal tbl As DataTable)
@@ -44,8 +45,8 @@ Partial Public Class ContactCenterView
         End If
     End Sub
     Private Sub btnFirmRefreshCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFirmRefreshCancel.Click
-        Me.CancelAsynchSQLCommand(sqlCmd)
-        sqlCmd = Nothing
+        Me.CancelAsynchSQLCommand(sqlCmdFirms)
+        sqlCmdFirms = Nothing
         ElapsedTimerFirms.StopTimer(False)
     End Sub
     Private Function GetFirmsParameters() As String
@@ -100,6 +101,7 @@ Partial Public Class ContactCenterView
     Public Function ColumnCoverter_Name(ByVal Item As System.Object, ByVal Row As System.Data.DataRow) As String
         Return Item.ToString()
     End Function
+    Private sqlCmdRepair As SqlClient.SqlCommand
     Private Sub lvwRepairs_Refresh()
         If txtSFirm.SelectedOIDR.Length < 9 Then Exit Sub
         ElapsedTimerRepair.StartTimerWithDisabling(btnRepairRefreshCancel, Nothing)
@@ -107,9 +109,9 @@ Partial Public Class ContactCenterView
         If Result.ErrCode <> 0 Then
             ElapsedTimerRepair.StopTimer(False)
             BCMainUI.MessageExclamation(Result.ErrDescription)
-            sqlCmd = Nothing
+            sqlCmdRepair = Nothing
         Else
-            sqlCmd = CType(Result.BCProperty, SqlClient.SqlCommand)
+            sqlCmdRepair = CType(Result.BCProperty, SqlClient.SqlCommand)
         End If
     End Sub
     Protected Sub Fill_lvwRepairs(ByVal tbl As DataTable)
@@ -123,8 +125,8 @@ Partial Public Class ContactCenterView
     End Sub
 
     Private Sub btnRepairRefreshCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRepairRefreshCancel.Click
-        Me.CancelAsynchSQLCommand(sqlCmd)
-        sqlCmd = Nothing
+        Me.CancelAsynchSQLCommand(sqlCmdRepair)
+        sqlCmdRepair = Nothing
         ElapsedTimerRepair.StopTimer(False)
     End Sub
     Private Function GetRepairsParameters() As String
@@ -151,7 +153,6 @@ Partial Public Class ContactCenterView
         If Row Is Nothing Then
             Exit Sub
         End If
-        BCMainUI.PutBCObjectToDesktop(String.Format("{0}#{1}#{2}", "O3020100", Row.Item("ID"), txtSFirm.SelectedOIDR), False)
         BCMainUI.PutBCObjectToDesktop(String.Format("{0}#{1}#{2}", "O3020100", Row.Item("ID"), txtSFirm.SelectedOIDR), AddressOf TradeDocumentSaved, "AfterSaveObject")
     End Sub
     Private Sub TradeDocumentSaved(ByVal BCObjectUIO As IBCObjectEvents, ByVal e As BCObjectEventArgs)
@@ -310,12 +311,12 @@ Partial Public Class ContactCenterView
             End If
             If e.Row.Item("Rejected") Then
                 e.Item.Font = fntTaskStrikeout
-            ElseIf e.Row.IsNull("CompleteDate") AndAlso e.Row.Item("PlanDate") < Now() Then
+            ElseIf e.Row.IsNull("CompleteDate") AndAlso e.Row.IsNull("PlanDate") = False AndAlso e.Row.Item("PlanDate") < Now() Then
                 e.Item.ForeColor = Color.Red
             ElseIf Not e.Row.IsNull("CompleteDate") Then
                 e.Item.ForeColor = Color.DarkGray
             End If
-            i = e.Row.Item("PlanDate")
+            i = If(e.Row.IsNull("PlanDate"), Date.MinValue, CDate(e.Row.Item("PlanDate")))
             If i.Year = Today.Year AndAlso i.Month = Today.Month AndAlso i.Day = Today.Day Then
                 e.Item.ForeColor = Color.Blue
             ElseIf i.Year = TomorrowDate.Year AndAlso i.Month = TomorrowDate.Month AndAlso i.Day = TomorrowDate.Day Then

@@ -245,12 +245,15 @@ Public Class ContactTaskView
     ' Without any stage row the task cannot be saved from this dialog.
     If CurrentRow Is Nothing Then
       btnSave.Visible = False
+      Return
     End If
     txtSTargetStepManager.BindingObjectOID = "O0001401"
     BindControl(CurrentRow.Table, txtSTargetStepManager, "TargetManagerID", AddressOf InputValidation, "", "")
     BindControl(CurrentRow.Table, dtpStatusDate, "Date", AddressOf InputValidation, "", "")
     BindControl(CurrentRow.Table, txtStatusDescription, "Description", AddressOf InputValidation, "", "")
-    lvwSatuses.Items(CurrentRow.Table.Rows.IndexOf(CurrentRow)).Selected = True
+    For Each Item As ListViewItem In lvwSatuses.Items
+      If Item.Tag Is CurrentRow Then Item.Selected = True
+    Next
     ' Moving the binding position points the stage controls at CurrentRow.
     GroupBox1.BindingContext(CurrentRow.Table).Position = CurrentRow.Table.Rows.IndexOf(CurrentRow)
     CurrentRow.BeginEdit()
@@ -361,7 +364,7 @@ Public Class ContactTaskView
       ' The parent is the row whose ID equals this row's LinkedTaskID. A parent that links
       ' straight back to this row is skipped, so two tasks linked to each other do not recurse
       ' forever.
-      Dim arrR As DataRow() = Row.Table.Select(String.Format(" ID={0} and LinkedTaskID<>{1}", Row("LinkedTaskID"), Row("ID")), "PlanDate")
+      Dim arrR As DataRow() = Row.Table.Select(String.Format(" ID={0} and isnull(LinkedTaskID,0)<>{1}", Row("LinkedTaskID"), Row("ID")), "PlanDate")
       If arrR.Length = 0 Then Return String.Empty
       Return conShift & GetShift(arrR(0))
     End Function
@@ -472,7 +475,7 @@ Public Class ContactTaskView
   Private Sub lvwSatuses_ItemSelectionChanged(sender As Object, e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles lvwSatuses.ItemSelectionChanged
     Dim boolEnable As Boolean = False
     ' The stage editors are enabled only while an editable stage is selected.
-    If e.IsSelected Then boolEnable = e.IsSelected AndAlso BCObjectUIO.IsUpdateableStatus(tblCRMContactTaskStatuses.Rows.Item(e.ItemIndex))
+    If e.IsSelected Then boolEnable = e.IsSelected AndAlso BCObjectUIO.IsUpdateableStatus(DirectCast(e.Item.Tag, DataRow))
     txtSTargetStepManager.SelectEnable = boolEnable
     dtpStatusDate.Enabled = boolEnable
     txtStatusDescription.Enabled = boolEnable

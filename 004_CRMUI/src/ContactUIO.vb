@@ -272,7 +272,7 @@ Public Class ContactUIO
         '   Then
         '               Show FindBCObject form
         '===================================================================
-        Dim frm As New BCViews.BCFind
+        Using frm As New BCViews.BCFind
         With frm
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
@@ -313,7 +313,7 @@ Public Class ContactUIO
         End If
         snd.RefreshNode(Nothing, br.Ds.Tables(0), frm.FindString)
 
-        frm = Nothing
+        End Using
     End Sub
 
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
@@ -904,7 +904,7 @@ Public Class ContactUIO
     Public Function TagConverter_ClientContactPerson(ByVal FieldName As String, ByVal Params As Object, ByVal Row As DataRow, ByVal ds As DataSet) As String
         ' With no person id, the free-text ClientContactPerson column is used.
         If Row.IsNull("ClientContactPersonID") Then
-            Return Row("ClientContactPerson")
+            Return Row("ClientContactPerson").ToString
         Else
             Dim UIO As BCSystem2007.BCObjectUIO = BCMainUI.GetObjectUIOtemp("O0002100" & Row("ClientContactPersonID"), False)
             If UIO Is Nothing Then Return String.Empty

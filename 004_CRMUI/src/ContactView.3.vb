@@ -202,10 +202,10 @@ Partial Public Class ContactView
 
             rsData = .Properties("DO0000100_GetFirmCONTACTS", .OIDR)
             If rsData.ErrCode = 0 Then
-                ' The key IsMain + (1000 - SortOrder * 10) is turned into a string with CStr, so
-                ' rows are compared as text, not as numbers. For example, IsMain 1 with SortOrder
-                ' 2 gives "981".
-                Dim rowContactPerson = (From row In rsData.Rows Select DRow = CType(row, DataRow) Order By CStr(DRow("IsMain") + (1000 - DRow("SortOrder") * 10)) Descending Select DRow).ToArray
+                ' The key IsMain + (1000 - SortOrder * 10) is compared as a number, highest
+                ' first. For example, IsMain 1 with SortOrder
+                ' 2 gives 981.
+                Dim rowContactPerson = (From row In rsData.Rows Select DRow = CType(row, DataRow) Order By DRow("IsMain") + (1000 - DRow("SortOrder") * 10) Descending Select DRow).ToArray
 
                 If rowContactPerson.Length > 0 Then
                     txtSClientContactPerson.SelectedRow = rowContactPerson(0)
@@ -527,7 +527,10 @@ Partial Public Class ContactView
             If Not BCSystem.BCSecurity.IsUpdate("CCRMContacts") Then Exit Sub
         End If
         '------------------------------------------------------------------------------
-        If chkReject.Checked AndAlso Not txtSRejectReason.IsValid Then Exit Sub
+        If chkReject.Checked AndAlso Not txtSRejectReason.IsValid Then
+            ShowButtons(False)
+            Exit Sub
+        End If
         '------------------------------------------------------------------------------
         ShowButtons(txtSSource.IsValid AndAlso txtSClient.IsValid)
         '------------------------------------------------------------------------------

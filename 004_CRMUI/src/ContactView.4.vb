@@ -195,7 +195,7 @@ Partial Public Class ContactView
         Return "CONTRACTTEMPLATES"
     End Function
     Private Function GetContactAttachments(Optional ByVal boolRefresh As Boolean = False) As DalriVan.BOResult
-        If Not boolRefresh AndAlso tlbContactTasks IsNot Nothing Then
+        If Not boolRefresh AndAlso tlbContactAttachments IsNot Nothing Then
             Dim boResCached As New DalriVan.BOResult
             boResCached.ErrCode = 0
             boResCached.Table = Me.tlbContactAttachments

@@ -72,7 +72,7 @@ Partial Public Class ContactView
     Private Sub ShowAttachment(ByVal row As DataRow)
         SetCursorWait()
         Dim rsltProc As BOResult = BCObjectUIO.Properties("GetCRMImage", row("ID").ToString)
-        If rsltProc.ErrCode <> 0 Then BCMainUI.MessageError(rsltProc.ErrDescription) : Exit Sub
+        If rsltProc.ErrCode <> 0 Then SetCursorDefault() : BCMainUI.MessageError(rsltProc.ErrDescription) : Exit Sub
         BCFunctions.ShowFileImage(rsltProc.Row("Content"), row("Name"))
         rsltProc = Nothing
         SetCursorDefault()

@@ -41,7 +41,7 @@ Partial Public Class ContactView
 #Disable Warning ES0007 ' Painus kintamasis esančiam DataRow objektui
         ' The LinkedTaskID<>ID condition stops two tasks that link to each other from recursing
         ' back and forth.
-        Dim row1() As DataRow = Row.Table.Select(String.Format(" ID={0} and LinkedTaskID<>{1}", Row("LinkedTaskID"), Row("ID")), "PlanDate")
+        Dim row1() As DataRow = Row.Table.Select(String.Format(" ID={0} and (LinkedTaskID IS NULL OR LinkedTaskID<>{1})", Row("LinkedTaskID"), Row("ID")), "PlanDate")
 #Enable Warning ES0007 ' Painus kintamasis esančiam DataRow objektui
         If row1.Length = 0 Then Return String.Empty
         Return conShift & GetShift(row1(0))
@@ -155,9 +155,11 @@ Partial Public Class ContactView
         frmTask.TableContactTasks = GetContactTasks(False).Table
         frmTask.BCObjectUIO = BCMainUI.GetObjectUIO(OIDR)
         If frmTask.BCObjectUIO Is Nothing Then
+            frmTask.Dispose()
             Exit Sub
         End If
         Dim DR As DialogResult = frmTask.ShowDialog
+        frmTask.Dispose()
         ' Only Cancel skips the refresh.
         If DR = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         RefreshActual(True)

@@ -10,6 +10,7 @@ Partial Public Class frmContactAttachment
 
     Private TableCRMImages As DataTable = Nothing
     Private FullPathToImage As String
+    Private OriginalValues As Object()
 
     Private Sub Dialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitForm()
@@ -50,6 +51,7 @@ Partial Public Class frmContactAttachment
         End If
 
         ' BeginEdit lets Cancel undo note edits through CancelEdit.
+        OriginalValues = Row.ItemArray
         Row.BeginEdit()
 
         ' The binding position must point at this row, or txtNote would edit another row.
@@ -86,6 +88,10 @@ Partial Public Class frmContactAttachment
         If (BOResult.ErrCode <> 0) Then
             ' On failure the dialog stays open so the user can retry.
             BCMainUI.RollbackTransaction(0)
+            Dim EditedValues As Object() = Row.ItemArray
+            Row.ItemArray = OriginalValues
+            Row.BeginEdit()
+            Row.ItemArray = EditedValues
             BCMainUI.MessageError(BOResult.ErrDescription)
             SetCursorDefault()
             Exit Sub
@@ -113,7 +119,7 @@ Partial Public Class frmContactAttachment
                 .Title = "Pasirinkite reikiamą failą"
                 If .ShowDialog = DialogResult.OK Then
                     ' This stores the folder only, so C:\Docs\a.pdf gives C:\Docs\.
-                    BCSystem.BCSettings.SaveBCSettings("O3000100", "AttachmentDirectory", .FileName.Replace(.SafeFileName, ""), 0)
+                    BCSystem.BCSettings.SaveBCSettings("O3000100", "AttachmentDirectory", .FileName.Substring(0, .FileName.Length - .SafeFileName.Length), 0)
                     txtFileName.TextBox.Text = .SafeFileName
                     FullPathToImage = .FileName
                 End If

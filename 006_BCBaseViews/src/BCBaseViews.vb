@@ -281,12 +281,13 @@ Public Class BCTextBoxWithLabel
     Private Sub BCTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BCTextBox.TextChanged
         ' This exits during InputFormat's internal reassignment.
         If boolChange Then Exit Sub
-        ' Any exception from ForceResize or from a ValueChanged handler is caught and discarded
-        ' here.
+        ' Any exception from ForceResize or from a ValueChanged handler is passed on to the
+        ' caller.
         Try
             ForceResize()
             RaiseEvent ValueChanged(sender, e)
         Catch Ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -298,7 +299,7 @@ End Class
 Module CueProvider
 
     Private Const EM_SETCUEBANNER_textbox As Integer = &H1501
-    Private Const EM_SETCUEBANNER_Combobox As Integer = &H1503
+    Private Const EM_SETCUEBANNER_Combobox As Integer = &H1703
 
     Private Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As System.IntPtr, ByVal msg As Integer, ByVal wParam As Integer, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPWStr)> ByVal lParam As String) As Integer
 

@@ -210,7 +210,6 @@ Imports System.Runtime.InteropServices
             grObj.DrawIcon(icConnect, (Me.Width - icConnect.Width) / 2, (Me.Height - icConnect.Height) / 2)
 
 
-            DestroyIcon(icConnect.Handle)
             icConnect.Dispose()
             icConnect = Nothing
         Catch ex As Exception
@@ -254,6 +253,7 @@ Imports System.Runtime.InteropServices
             icOriginal = Nothing
         Catch ex As Exception
         End Try
+        pnUnderLine.Dispose()
     End Sub
     ''' <summary>
     ''' Builds a 100x100 transparent bitmap with a frame whose corners are cut by 1 px. The frame
@@ -312,6 +312,7 @@ Imports System.Runtime.InteropServices
         gObj.FillPolygon(bgrb, points)
         gObj.DrawPolygon(penBorder, points)
         penBorder.Dispose()
+        bgrb.Dispose()
 
         Dim penFore As New Pen(colForeColor, mvarPenWidth)
         penFore.StartCap = Drawing2D.LineCap.Round
@@ -497,6 +498,7 @@ Imports System.Runtime.InteropServices
         g.DrawLine(pn, CInt(Me.Width / 2) - 6, CInt(Me.Height / 2), CInt(Me.Width / 2) - 6 + mvarPenWidth, CInt(Me.Height / 2))
         g.DrawLine(pn, CInt(Me.Width / 2) - 1, CInt(Me.Height / 2), CInt(Me.Width / 2) - 1 + mvarPenWidth, CInt(Me.Height / 2))
         g.DrawLine(pn, CInt(Me.Width / 2) + 4, CInt(Me.Height / 2), CInt(Me.Width / 2) + 4 + mvarPenWidth, CInt(Me.Height / 2))
+        pn.Dispose()
     End Sub
     Private Sub PaintMinus(e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
@@ -510,6 +512,7 @@ Imports System.Runtime.InteropServices
         Dim pn As New Pen(ThisColor, mvarPenWidth)
         ' The bar leaves 4 px free at each end.
         g.DrawLine(pn, 4, CInt(Me.Height / 2), Me.Width - 4, CInt(Me.Height / 2))
+        pn.Dispose()
     End Sub
     Private Sub PaintPlius(e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
@@ -545,13 +548,16 @@ Imports System.Runtime.InteropServices
             Dim pn As New Pen(ThisColor, mvarPenWidth * fator)
             w = fator
             h = 3
+            gg.SmoothingMode = mvarSmoothingMode
             gg.DrawLine(pn, w, CInt(bmp.Height / 2), bmp.Width - w, CInt(bmp.Height / 2))
             ' The offset uses the unscaled pen width, for example 240/2 - 2/2 = 119.
             gg.DrawLine(pn, CInt(bmp.Width / 2 - mvarPenWidth / 2), w, CInt(bmp.Width / 2 - mvarPenWidth / 2), bmp.Height - w)
-            gg.SmoothingMode = mvarSmoothingMode
             ' This mode sets how the 8x bitmap is filtered when it is shrunk to the button.
             g.InterpolationMode = mvarInterpolationMode
             g.DrawImage(bmp, New Rectangle(h, h, Width - (h * 2), Height - (h * 2)), 0, 0, bmp.Width, bmp.Height, GraphicsUnit.Pixel)
+            pn.Dispose()
+            gg.Dispose()
+            bmp.Dispose()
         End With
 
     End Sub
@@ -578,6 +584,7 @@ Imports System.Runtime.InteropServices
             pn.StartCap = Drawing2D.LineCap.ArrowAnchor
             g.DrawLine(pn, CInt(Me.Width / 2), 5, CInt(Me.Width / 2), 6)
         End If
+        pn.Dispose()
     End Sub
 
     Private Sub PaintHorizontalArrow(e As System.Windows.Forms.PaintEventArgs, boolLeftArrow As Boolean)
@@ -603,6 +610,7 @@ Imports System.Runtime.InteropServices
             pn.StartCap = Drawing2D.LineCap.ArrowAnchor
             g.DrawLine(pn, Me.Width - 5, CInt(Me.Height / 2), Me.Width - 6, CInt(Me.Height / 2))
         End If
+        pn.Dispose()
     End Sub
 
     Private Sub PaintVerticalSmoothingArrow(e As System.Windows.Forms.PaintEventArgs, boolDownArrow As Boolean)
@@ -648,6 +656,7 @@ Imports System.Runtime.InteropServices
             ' Miter joins instead.
             pn.LineJoin = Drawing2D.LineJoin.Round
             gg.DrawPath(pn, GP)
+            GP.Dispose()
             ' AddLine joins each new line to the end of the previous one in the same figure. So
             ' the two strokes below form one V that shares the tip at x = 3*cut, and the Miter
             ' join keeps that tip pointed.
@@ -665,6 +674,10 @@ Imports System.Runtime.InteropServices
             ' The double-size bitmap is shrunk into the client area minus a 3 px margin on each
             ' side, for example Rectangle(3, 3, 14, 18) on a 20x24 button.
             g.DrawImage(bmp, New Rectangle(h, h, Width - (h * 2), Height - (h * 2)), 0, 0, bmp.Width, bmp.Height, GraphicsUnit.Pixel)
+            GP.Dispose()
+            pn.Dispose()
+            gg.Dispose()
+            bmp.Dispose()
         End With
 
     End Sub

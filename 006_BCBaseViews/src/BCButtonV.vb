@@ -98,6 +98,7 @@ Imports System.Runtime.InteropServices
         Catch ex As Exception
 
         End Try
+        p.Dispose()
 
 
 
@@ -175,6 +176,7 @@ Imports System.Runtime.InteropServices
         g.SmoothingMode = SmoothingMode.AntiAlias
         pb = New LinearGradientBrush(New Point(0, 0), New Point(0, 15), Gr0, Gr1)
         g.FillPolygon(pb, Points)
+        pb.Dispose()
         p = New Pen(Border)
         g.DrawPolygon(p, Points)
         ' Antialiasing is used only for the background shape, so the small arrow keeps hard pixel
@@ -355,9 +357,13 @@ Imports System.Runtime.InteropServices
         ' Parent must be set while UseBackgroundColorFromParent is True, which is the default, or
         ' this line throws.
         If Me.mvarUseBackgroundColorFromParent Then
-            g.FillRectangle(New SolidBrush(Me.Parent.BackColor), e.ClipRectangle)
+            Using bg As New SolidBrush(Me.Parent.BackColor)
+                g.FillRectangle(bg, e.ClipRectangle)
+            End Using
         Else
-            g.FillRectangle(New SolidBrush(Me.BackColor), e.ClipRectangle)
+            Using bg As New SolidBrush(Me.BackColor)
+                g.FillRectangle(bg, e.ClipRectangle)
+            End Using
         End If
 
 
@@ -387,16 +393,22 @@ Imports System.Runtime.InteropServices
         pth.SurroundColors = gr
         pth.CenterColor = Color.White
         g.FillPath(pth, path)
-        g.DrawEllipse(New Pen(Color.DarkGray, 1), 0, 0, Me.Width - 1, Me.Height - 1)
+        pth.Dispose()
+        path.Dispose()
+        Using ep As New Pen(Color.DarkGray, 1)
+            g.DrawEllipse(ep, 0, 0, Me.Width - 1, Me.Height - 1)
+        End Using
 
         ' ArrowDown False, the default, draws the upward pair.
-        If mvarArrowDown Then
-            g.DrawLines(New Pen(Me.MyColor, 1), appearance1)
-            g.DrawLines(New Pen(Me.MyColor, 1), appearance2)
-        Else
-            g.DrawLines(New Pen(Me.MyColor, 1), appearance3)
-            g.DrawLines(New Pen(Me.MyColor, 1), appearance4)
-        End If
+        Using ap As New Pen(Me.MyColor, 1)
+            If mvarArrowDown Then
+                g.DrawLines(ap, appearance1)
+                g.DrawLines(ap, appearance2)
+            Else
+                g.DrawLines(ap, appearance3)
+                g.DrawLines(ap, appearance4)
+            End If
+        End Using
     End Sub
 
 
@@ -414,9 +426,13 @@ Imports System.Runtime.InteropServices
 
         Dim g As Graphics = pe.Graphics
         If Me.mvarUseBackgroundColorFromParent Then
-            g.FillRectangle(New SolidBrush(Me.Parent.BackColor), pe.ClipRectangle)
+            Using bg As New SolidBrush(Me.Parent.BackColor)
+                g.FillRectangle(bg, pe.ClipRectangle)
+            End Using
         Else
-            g.FillRectangle(New SolidBrush(Me.BackColor), pe.ClipRectangle)
+            Using bg As New SolidBrush(Me.BackColor)
+                g.FillRectangle(bg, pe.ClipRectangle)
+            End Using
         End If
 
 
@@ -440,8 +456,14 @@ Imports System.Runtime.InteropServices
         pth.SurroundColors = gr
         pth.CenterColor = Color.White
         g.FillPath(pth, path)
-        g.DrawEllipse(New Pen(Color.DarkGray, 1), 0, 0, Me.Width - 1, Me.Height - 1)
-        g.DrawLines(New Pen(Me.MyColor, 2), appearance1)
+        pth.Dispose()
+        path.Dispose()
+        Using ep As New Pen(Color.DarkGray, 1)
+            g.DrawEllipse(ep, 0, 0, Me.Width - 1, Me.Height - 1)
+        End Using
+        Using ap As New Pen(Me.MyColor, 2)
+            g.DrawLines(ap, appearance1)
+        End Using
     End Sub
 
     Private Sub PaintPlus(ByVal pe As PaintEventArgs)
@@ -462,9 +484,13 @@ Imports System.Runtime.InteropServices
 
         Dim g As Graphics = pe.Graphics
         If Me.mvarUseBackgroundColorFromParent Then
-            g.FillRectangle(New SolidBrush(Me.Parent.BackColor), pe.ClipRectangle)
+            Using bg As New SolidBrush(Me.Parent.BackColor)
+                g.FillRectangle(bg, pe.ClipRectangle)
+            End Using
         Else
-            g.FillRectangle(New SolidBrush(Me.BackColor), pe.ClipRectangle)
+            Using bg As New SolidBrush(Me.BackColor)
+                g.FillRectangle(bg, pe.ClipRectangle)
+            End Using
         End If
 
 
@@ -489,9 +515,15 @@ Imports System.Runtime.InteropServices
         pth.SurroundColors = gr
         pth.CenterColor = Color.White
         g.FillPath(pth, path)
-        g.DrawEllipse(New Pen(Color.DarkGray, 1), 0, 0, Me.Width - 1, Me.Height - 1)
-        g.DrawLines(New Pen(Me.MyColor, 2), appearance1)
-        g.DrawLines(New Pen(Me.MyColor, 2), appearance2)
+        pth.Dispose()
+        path.Dispose()
+        Using ep As New Pen(Color.DarkGray, 1)
+            g.DrawEllipse(ep, 0, 0, Me.Width - 1, Me.Height - 1)
+        End Using
+        Using ap As New Pen(Me.MyColor, 2)
+            g.DrawLines(ap, appearance1)
+            g.DrawLines(ap, appearance2)
+        End Using
     End Sub
 
 
@@ -641,12 +673,14 @@ Imports System.Runtime.InteropServices
         Me.MyColor = Me.HoverC
         boolMouseOver = True
         Me.Invalidate()
+        MyBase.OnMouseEnter(eventargs)
     End Sub
 
     Protected Overrides Sub OnMouseLeave(ByVal eventargs As System.EventArgs)
         Me.MyColor = Me.mvarDrawingColor
         boolMouseOver = False
         Me.Invalidate()
+        MyBase.OnMouseLeave(eventargs)
     End Sub
 #End Region
 

@@ -62,6 +62,7 @@ Partial Public Class BCComboBox
         BoxBounds = e.Bounds
 
         Dim ComboItem As ComboBoxIconItem, imageindex As Integer
+        Dim ForeBrush As New SolidBrush(e.ForeColor)
         Try
             ' Index is -1 when the edit area is drawn with nothing selected. Nothing is drawn by
             ' this branch then.
@@ -69,8 +70,8 @@ Partial Public Class BCComboBox
                 ' The cast throws for items that are not ComboBoxIconItem, and the catch below
                 ' then draws their ToString text.
                 ComboItem = CType(Me.Items(e.Index), ComboBoxIconItem)
-                imageindex = imageindex
-                If imageindex <> -1 AndAlso ComboItem.ImageKey.Length > 0 Then
+                imageindex = ComboItem.ImageIndex
+                If ComboItem.ImageKey.Length > 0 Then
                     ' IndexOfKey returns -1 for an unknown key, which selects the text-only
                     ' branch.
                     imageindex = ImageList.Images.IndexOfKey(ComboItem.ImageKey)
@@ -79,11 +80,11 @@ Partial Public Class BCComboBox
                 If imageindex <> -1 Then
 
                     ImageList.Draw(e.Graphics, BoxBounds.Left, BoxBounds.Top, imageindex)
-                    e.Graphics.DrawString(ComboItem.Text, e.Font, New SolidBrush(e.ForeColor), _
+                    e.Graphics.DrawString(ComboItem.Text, e.Font, ForeBrush, _
                        BoxBounds.Left + imagesize.Width, BoxBounds.Top)
                 Else
                     e.Graphics.DrawString( _
-                       ComboItem.Text, e.Font, New SolidBrush(e.ForeColor), _
+                       ComboItem.Text, e.Font, ForeBrush, _
                        BoxBounds.Left, BoxBounds.Top)
                 End If
             End If
@@ -92,13 +93,15 @@ Partial Public Class BCComboBox
             ' control's Text when there is no item.
             If e.Index <> -1 Then
                 e.Graphics.DrawString( _
-                     Me.Items(e.Index).ToString, e.Font, New SolidBrush(e.ForeColor), _
+                     Me.Items(e.Index).ToString, e.Font, ForeBrush, _
                      BoxBounds.Left, BoxBounds.Top)
             Else
                 e.Graphics.DrawString( _
-                     Text, e.Font, New SolidBrush(e.ForeColor), _
+                     Text, e.Font, ForeBrush, _
                      BoxBounds.Left, BoxBounds.Top)
             End If
+        Finally
+            ForeBrush.Dispose()
         End Try
 
         ' Calling the base raises DrawItem, so external handlers still run after this drawing.
@@ -110,7 +113,7 @@ End Class
 
 ''' <summary>
 ''' A combo item with text and an optional image. -1 and an empty key mean no image. OnDrawItem
-''' above reads only Text and ImageKey.
+''' above reads Text, ImageIndex and ImageKey.
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class ComboBoxIconItem

@@ -125,12 +125,12 @@ Public Class BCElapsedTimer
                 If Not boolEnable AndAlso c.Enabled = False Then
                     colDisabledControls.Add(c)
                 End If
-                c.Enabled = boolEnable
                 If _ExcludeControl IsNot Nothing AndAlso c Is _ExcludeControl Then
                 ElseIf c IsNot Me Then
+                    c.Enabled = boolEnable
                     Continue For
                 End If
-                c.Enabled = boolEnable
+                c.Enabled = True
                 c.Cursor = Cursors.Default
             Next
             'Unlock Controls

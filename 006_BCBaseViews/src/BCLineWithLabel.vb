@@ -35,6 +35,7 @@ Public Class BCLineWithLabel
         g.DrawLine(p, mvarLineMargin, CInt(Height / 2), Label1.Left - 1, CInt(Height / 2))
         ' The right segment stops at twice LineMargin from the right edge.
         g.DrawLine(p, Label1.Right + 1, CInt(Height / 2), Width - mvarLineMargin * 2, CInt(Height / 2))
+        p.Dispose()
 
     End Sub
 
@@ -62,7 +63,7 @@ Public Class BCLineWithLabel
                 ' Example: Width 240 and label width 39 give CInt(100.5) = 100.
                 Label1.Left = CInt((Width - Label1.Width) / 2)
             Case Else
-                Label1.Left = mvarLineMargin + 2
+                Label1.Left = Width - mvarLineMargin * 2 - LabelMargin - Label1.Width
         End Select
     End Sub
 
@@ -124,6 +125,8 @@ Public Class BCLineWithLabel
         Set(ByVal value As String)
             mvarLabelText = value
             Label1.Text = mvarLabelText
+            SetLableLeft()
+            Invalidate()
         End Set
     End Property
 

@@ -625,8 +625,8 @@ Public Class BCListView
         Dim iLine As Integer = 0
         Dim li As ListViewItem = Nothing
         ' An empty RowKey or DependentRowForingKey means no child rows are added.
-        If Me.RowKey.Length = 0 Then Exit Sub
-        If Me.DependentRowForingKey.Length = 0 Then Exit Sub
+        If String.IsNullOrEmpty(Me.RowKey) Then Exit Sub
+        If String.IsNullOrEmpty(Me.DependentRowForingKey) Then Exit Sub
         Try
             Dim aRows() As DataRow = (From r As DataRow In DependentRows _
                                       Where r(Me.DependentRowForingKey).ToString = ParentRow(Me.RowKey).ToString).ToArray
@@ -1498,7 +1498,9 @@ Public Class BCListView
         ' The text is drawn after the base control has painted, so it lies on top of the items at
         ' BackgroundTextX/BackgroundTextY. An empty BackgroundText skips the drawing.
         If m.Msg = WM_PAINT AndAlso _BackgroundText.Length > 0 Then
-            Me.CreateGraphics.DrawString(_BackgroundText, _BackgroundTextFont, _BackgroundTextBrush, _BackgroundTextX, _BackgroundTextY)
+            Using g As Graphics = Me.CreateGraphics
+                g.DrawString(_BackgroundText, _BackgroundTextFont, _BackgroundTextBrush, _BackgroundTextX, _BackgroundTextY)
+            End Using
 
         End If
     End Sub
@@ -1634,7 +1636,7 @@ Public Class BCListView
             For Each l As ListViewItem In bcsender.Items
                 ' Numbers are 1-based positions, so the item at index 2 gets "3". Dependent items
                 ' count toward positions.
-                If l.Index <> CInt(l.Text) Then
+                If l.Text.Length > 0 AndAlso l.Text <> (l.Index + 1).ToString Then
                     l.Text = (l.Index + 1).ToString
                 End If
             Next
@@ -2304,12 +2306,15 @@ Public Class BCListView
     ''' All three overrides reposition the bars.
     ''' </summary>
     Protected Overrides Sub OnColumnWidthChanged(ByVal e As System.Windows.Forms.ColumnWidthChangedEventArgs)
+        MyBase.OnColumnWidthChanged(e)
         PbarSize_changed()
     End Sub
     Protected Overrides Sub OnColumnWidthChanging(ByVal e As System.Windows.Forms.ColumnWidthChangingEventArgs)
+        MyBase.OnColumnWidthChanging(e)
         PbarSize_changed()
     End Sub
     Protected Overrides Sub OnColumnReordered(ByVal e As System.Windows.Forms.ColumnReorderedEventArgs)
+        MyBase.OnColumnReordered(e)
         PbarSize_changed()
     End Sub
     ''' <summary>

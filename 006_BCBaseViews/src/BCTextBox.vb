@@ -134,6 +134,7 @@ Partial Public Class BCTextBox
                 boolChange = True
                 Me.Text = _DefaultValue
                 boolChange = False
+                If Decimal.TryParse(_DefaultValue, _DefaultNumericValue) Then _NumericValue = _DefaultNumericValue
 
                 Me.FillTextBoxWithNumericValue()
                 Me.Validate()
@@ -422,6 +423,7 @@ Partial Public Class BCTextBox
         Select Case _InputType
             Case enumInputType.ControlTypeNumeric
                 e.Handled = Not CheckKeyPress(Asc(e.KeyChar), Me.Text)
+                If Not e.Handled AndAlso (e.KeyChar = ","c OrElse e.KeyChar = "."c) Then e.KeyChar = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator.Chars(0)
         End Select
     End Sub
     Private Function CheckKeyPress(ByVal KeyCode As Object, ByVal strText As String) As Boolean
@@ -461,12 +463,12 @@ Partial Public Class BCTextBox
     Private Sub BCTextBox_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If Me.DesignMode Then Return 'если это не редактор, то
         ' Drag-out is offered only from a read-only box, with the left button held, and a Tag of
-        ' at least 9 characters. The drag starts only once the pointer coordinates fall outside
-        ' Bounds.
+        ' at least 9 characters. The drag starts only once the pointer leaves the box's client
+        ' area.
         If Me.ReadOnly AndAlso (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then 'если щелчок левой кнопкой мышки
             If Me.Tag Is Nothing Then Return
             If Me.Tag.ToString.Length < 9 Then Return
-            If Me.Bounds.Contains(e.X, e.Y) Then Return
+            If Me.ClientRectangle.Contains(e.X, e.Y) Then Return
             Try
                 Me.DoDragDrop(Me.Tag.ToString, DragDropEffects.Copy) 'поместить в структуру drag-drop
             Catch
@@ -530,10 +532,10 @@ Partial Public Class BCTextBox
             boolChange = True
             ValidateAllNumericType()
             SetValidationErrors()
-            ValidateAdditionally()
 
             FillTextBoxWithNumericValue()
             boolChange = False
+            ValidateAdditionally()
         End If
     End Sub
 
@@ -563,7 +565,8 @@ Partial Public Class BCTextBox
             ' The displayed text is parsed back so NumericValue matches what the format rounded
             ' to. For example, 2.349 with "#0.00" shows "2.35" and the value becomes 2.35. A
             ' format that throws leaves both the text and the value unchanged.
-            Decimal.TryParse(Me.Text, _NumericValue)
+            Dim parsedValue As Decimal
+            If Decimal.TryParse(Me.Text, parsedValue) Then _NumericValue = parsedValue
         Catch ex As Exception
         End Try
         boolChange = False

@@ -313,8 +313,8 @@ Public Class ListViewItemComparer
             If owner IsNot Nothing Then
 
 
-                ' While the totals row is shown, any comparison involving it returns -1 before
-                ' the sorted column is read.
+                ' While the totals row is shown, any comparison involving it orders it before
+                ' the other item, before the sorted column is read.
                 If owner.ShowTotalRow Then
 
                     Dim itemx2 = TryCast(itemx, BCListViewItem)
@@ -323,7 +323,7 @@ Public Class ListViewItemComparer
                     If itemx2 IsNot Nothing AndAlso itemx2.RowType = BCListViewItem.enumSpecialRowTypes.enumSpecialRowTypes_TotalRow Then
                         Return -1
                     ElseIf itemy2 IsNot Nothing AndAlso itemy2.RowType = BCListViewItem.enumSpecialRowTypes.enumSpecialRowTypes_TotalRow Then
-                        Return -1
+                        Return 1
                     End If
 
                 End If

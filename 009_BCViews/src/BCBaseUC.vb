@@ -170,7 +170,7 @@ Public Class BCBaseUC
     End If
     With mvarBCObjectUIO
       .OIDR = .OID & .Row.Item("ID").ToString
-      BCObjectUIO.Preview = Preview
+      .Preview = Preview
       Call RaiseEventRefreshObjectOnDesktop(FormID_OnDeskTop, .OIDR)
       FormID_OnDeskTop = mvarBCObjectUIO.OIDR
     End With
@@ -198,7 +198,10 @@ Public Class BCBaseUC
       If Not mvarBCObjectUIO.Fields.IsNull("ID") Then
         Dim args As BCDeleteEventArgs = New BCDeleteEventArgs
         RaiseEvent RequestForDelete(Me, args)
-        If args.Cancel Then Exit Sub
+        If args.Cancel Then
+          Me.ContextMenuStrip = mnuParentContextMenu
+          Exit Sub
+        End If
 
         Me.Enabled = False
         SetCursorWait()
@@ -443,8 +446,9 @@ Public Class BCBaseUC
     Else
       If Me.BWorker Is Nothing Then Me.BWorker = New BCWorker
       system.Windows.Forms.Application.DoEvents
-      ' There is one shared slot, so a second start before completion replaces the pending post
-      ' action. BackgroundWorker also throws if started while still busy.
+      ' There is one shared slot, so a second start before completion would replace the pending post
+      ' action; it is refused first.
+      If Me.BWorker.IsBusy Then Throw New InvalidOperationException("The background worker is busy.")
       _PostAction = PostAction
       RaiseEvent BWorkerStart(Me, New LoadAsyncEventArgs With {.ForceBusyIndicator = ForceIndicator})
       Me.BWorker.ProcedureAsync = ProcedureAsync

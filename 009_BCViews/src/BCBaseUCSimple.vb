@@ -137,8 +137,7 @@ Public Class BCBaseUCSimple
 
         End If
 
-        ' Failures such as an unknown FieldName are swallowed. Because Clear already ran, the
-        ' control is left with no binding.
+        ' Failures such as an unknown FieldName are passed on to the caller.
         Try
             'cpt.info 338 Incorrect behavior of action  Added Data Source Update Mode to recognize automatic changes in a datatable bound control
             Dim bindind As Windows.Forms.Binding
@@ -167,7 +166,7 @@ Public Class BCBaseUCSimple
                 AddHandler bindind.Parse, New System.Windows.Forms.ConvertEventHandler(AddressOf BindingParse.Invoke)
             End If
         Catch ex As System.Exception
-
+            Throw
         End Try
 
     End Sub
@@ -257,6 +256,7 @@ Public Class BCBaseUCSimple
 
             If Me.BWorker Is Nothing Then Me.BWorker = New BCWorker
             System.Windows.Forms.Application.DoEvents()
+            If Me.BWorker.IsBusy Then Throw New InvalidOperationException("The background worker is busy.")
             _PostAction = PostAction
             ' ForceBusyIndicator lets listeners show a busy indicator when asked to.
             RaiseEvent BWorkerStart(Me, New DalriVan.LoadAsyncEventArgs With {.ForceBusyIndicator = ForceIndicator})

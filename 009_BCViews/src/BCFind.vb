@@ -61,10 +61,10 @@ Public Class BCFind
 
     Private Sub BCFind_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        If BCObjectUIO Is Nothing Then Exit Sub
-
         chkActive.Visible = ShowCheckBoxes
         chkNotActive.Visible = ShowCheckBoxes
+
+        If BCObjectUIO Is Nothing Then Exit Sub
 
         Dim mvarTmp As String
         ' This local shadows the field, so loading history leaves FindString unchanged.
@@ -127,14 +127,16 @@ Public Class BCFind
 
                     ' Counts every element read, including the dropped duplicate and empty ones.
                     mvarCnt += 1
-                    If mvarCnt > iMaxHistoryCount Then
+                    If mvarCnt >= iMaxHistoryCount - 1 Then
                         Exit For
                     End If
                 Next mvarTmp
             End If
 
             'Išsaugom šios formos Search String istoriją 
-            BCObjectUIO.BCSettings.SaveBCSettings(BCObjectUIO.OID, "FindHistory", sbHistory.ToString, IBCSettings.conSaveSettings.BCUserSettings)
+            If Not BCObjectUIO Is Nothing Then
+                BCObjectUIO.BCSettings.SaveBCSettings(BCObjectUIO.OID, "FindHistory", sbHistory.ToString, IBCSettings.conSaveSettings.BCUserSettings)
+            End If
         End If
 
         ' Closes the dialog; PressOk is set only when a phrase was entered.

@@ -554,10 +554,13 @@ Public Class BCGrid
                 If obj.Tag.GetType.Name = "DataColumn" Then
 
                     Column = CType(obj.tag, DataColumn)
-                    ' And binds tighter than Or here. Enabled string editors and any Int32 editor
-                    ' get new text; Int16, Decimal and Byte boxes keep what they show.
+                    ' And binds tighter than Or here. Enabled string editors and any Int32, Int16,
+                    ' Decimal or Byte editor get new text.
                     If (obj.Enabled And Column.DataType Is Type.GetType("System.String")) _
-                    Or Column.DataType Is Type.GetType("System.Int32") Then
+                    Or Column.DataType Is Type.GetType("System.Int32") _
+                    Or Column.DataType Is Type.GetType("System.Int16") _
+                    Or Column.DataType Is Type.GetType("System.Decimal") _
+                    Or Column.DataType Is Type.GetType("System.Byte") Then
                         ' для текстбоксов обновляем текст
                         Try
                             obj.Text = Row.Item(Column.ColumnName).ToString
@@ -618,7 +621,7 @@ Public Class BCGrid
     Public Overrides Sub Refresh()
 
         'Проверка на Null
-        If mvarBCObjectUIO Is Nothing Then Exit Sub
+        If mvarBCObjectUIO Is Nothing OrElse tblStructure Is Nothing Then Exit Sub
         If boolEnabledChanging Then
             MyBase.Refresh()
             Exit Sub
@@ -716,7 +719,7 @@ Public Class BCGrid
                     CurrentColumn.DataType.Name = "Int16" OrElse _
                     CurrentColumn.DataType.Name = "Decimal" OrElse _
                     CurrentColumn.DataType.Name = "Byte" OrElse _
-                    CurrentColumn.DataType.Name = "DateTimePicker" OrElse _
+                    CurrentColumn.DataType.Name = "DateTime" OrElse _
                     CurrentColumn.DataType.Name = "CheckBox" OrElse _
                     CurrentColumn.DataType.Name = "Boolean" _
                     Then
@@ -737,6 +740,7 @@ Public Class BCGrid
             Rows = tblStructure.Select(String.Format("Name='{0}'", Replace(FieldName, "'", "''")))
             If Rows.Length <> 1 Then Return False
             Rows(0).Item(conExPropertyReadOnly) = True
+            Return True
         Catch ex As Exception
         End Try
     End Function
@@ -848,7 +852,7 @@ Public Class BCGrid
             .ShowDialog()
             If .boolOK Then
                 If .SelectedItem Is Nothing Then
-                    RaiseEvent Changed(sender, New BCGridEventArgs(mvarSelectFieldName, Nothing, Nothing))
+                    mvarBCObjectUIO.Ds.Tables(0).Rows(0).Item(mvarSelectFieldName) = DBNull.Value
                 Else
                     ' The key after the 8-character OIDR prefix is written straight into the row.
                     mvarBCObjectUIO.Ds.Tables(0).Rows(0).Item(mvarSelectFieldName) = .SelectedItem.Item("OIDR").ToString.Substring(8)
@@ -910,7 +914,7 @@ Public Class BCGrid
     Private Sub txtSelect_AfterSelect(ByVal sender As Object, ByVal e As EventArgs)
         Dim e_ As txtSelectEventArgs
         e_ = CType(e, txtSelectEventArgs)
-        RaiseEvent AfterSelect(sender, e)
+        RaiseEvent AfterSelect(sender.ColumnName, e)
 
         If sender.GetType.Name = "txtSelect" Then
             ' Changed for a lookup carries its column name, selected row and object.
@@ -947,7 +951,7 @@ Public Class BCGrid
             Exit Sub
         End If
 
-        RaiseEvent BCTreeViewNodeClick(Me.mvarSelectFieldName, e.Row, e.Cancel)
+        RaiseEvent BCTreeViewNodeClick(sender.ColumnName, e.Row, e.Cancel)
 
     End Sub
 

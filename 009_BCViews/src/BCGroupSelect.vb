@@ -317,7 +317,7 @@ Public Class BCGroupSelect
         Me.Close()
         _SelectedItem = CType(txtSelect.Tag, DataRow)
         _boolOK = True
-        If _TextBox IsNot Nothing Then _TextBox.Text = CStr(_SelectedItem.Item("Preview"))
+        If _TextBox IsNot Nothing AndAlso _SelectedItem IsNot Nothing Then _TextBox.Text = CStr(_SelectedItem.Item("Preview"))
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
@@ -361,7 +361,7 @@ Public Class BCGroupSelect
         Dim BCListViewEventArgs As New BCListViewEventArgs
         BCListViewEventArgs.Item = e.Item
         BCListViewEventArgs.Row = TryCast(e.Item.Tag, DataRow)
-        RaiseEvent BCGroupBoxItemCheck(sender, BCListViewEventArgs)
+        RaiseEvent BCGroupBoxItemChecked(sender, BCListViewEventArgs)
         ValidateInput()
     End Sub
 

@@ -82,7 +82,7 @@ Public Class BCListBoxUPDown
         moveUpDown(True, sender, e)
     End Sub
 
-    Private mvarItems As Collection
+    Private mvarItems As System.Collections.IEnumerable
     Private Sub CheckedListBox_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles CheckedListBox.ItemCheck
 
         ' ItemCheck fires before the check state changes, so the report is deferred to the timer
@@ -115,6 +115,7 @@ Public Class BCListBoxUPDown
 
         ' Moving past either end does nothing. Example: moving index 2 up uses Incremento -1 and
         ' swaps entries 2 and 1.
+        If Me.CheckedListBox.SelectedIndex < 0 Then Exit Sub
         If boolUp Then
             If Me.CheckedListBox.SelectedIndex = 0 Then Exit Sub
             Incremento = -1

@@ -15,7 +15,7 @@ Public Class BCSelect
 
     Private mvarSelectedItem As DataRow
 
-    Private mvarTextBox As TextBox
+    Private mvarTextBox As TextBoxBase
 
     Private mvarParentControl As Control
 

@@ -152,6 +152,9 @@
             ShowSelectedItem(ListItems.ListItems.Items(0), False)
             If BCSideItemMenuBehavior = enumBCSideItemMenuBehavior.MenuList Then
                 Dim t1 As ToolStripMenuItem = Me.mnuItems.Items(0)
+                For Each x As ToolStripMenuItem In Me.mnuItems.Items
+                    x.Checked = False
+                Next
                 t1.Checked = True
                 RaiseEvent SelectItem(t1)
             End If

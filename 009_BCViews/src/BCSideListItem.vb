@@ -33,6 +33,7 @@ Public Class BCSideListItem
 
     Friend Sub Clear()
         ListItems.Items.Clear()
+        Me.imgLst.Images.Clear()
     End Sub
 
     Public Function AddListItem(ByVal Key As String, _

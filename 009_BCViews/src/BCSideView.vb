@@ -229,8 +229,8 @@ System.ComponentModel.Description("Варианты вобора окружен�
     End Sub
     'Востанавливаем обычные иконки при collapse
     Private Sub trvMain_AfterCollapse(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles trvMain.AfterCollapse
-        If sender.selectednode Is Nothing Then Exit Sub
-        With sender.selectednode
+        If e.Node Is Nothing Then Exit Sub
+        With CObj(e.Node)
             .imagekey = .StandardImage
             .selectedimagekey = .StandardImage
         End With
@@ -242,8 +242,8 @@ System.ComponentModel.Description("Варианты вобора окружен�
     End Sub
     'Востанавливаем expand иконки при expand
     Private Sub trvMain_AfterExpand(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles trvMain.AfterExpand
-        If sender.selectednode Is Nothing Then Exit Sub
-        With sender.selectednode
+        If e.Node Is Nothing Then Exit Sub
+        With CObj(e.Node)
             .imagekey = .ExpandImage
             .selectedimagekey = .ExpandImage
         End With
@@ -399,17 +399,18 @@ System.ComponentModel.Description("Варианты вобора окружен�
             Dim CatalogueDescriptions As Collection = Layout.Catalogues
             trvMain.Tag = Nothing
             For Each Catalogue In CatalogueDescriptions
-                ' The first catalogue of the layout becomes the tree's catalogue before the rights
-                ' check below.
-                If trvMain.Tag Is Nothing Then trvMain.Tag = Catalogue
+                ' The first catalogue of the layout that passes the rights check becomes the
+                ' tree's catalogue.
                 If Catalogue.SCName.ToString.Length Then
                     If Not _BCMainUI.BCSecurity.IsPermission(Catalogue.SCName) AndAlso Not _BCMainUI.BCSecurity.IsSelect(Catalogue.SCName) Then Continue For
                 End If
+                If trvMain.Tag Is Nothing Then trvMain.Tag = Catalogue
                 Dim t As Object = AddTab(Catalogue.ID, Catalogue.Name, Catalogue.Icon)
                 t.Tag = Catalogue
             Next
             BCTab.GenerateItemDoubleClick()
         Catch ex As Exception
+            BCMainUI.MessageError(ex.Message)
 
         End Try
     End Sub
@@ -520,11 +521,13 @@ System.ComponentModel.Description("Варианты вобора окружен�
     Private Sub RefreshNodeEpilog(resultTable As DataTable)
         Me.Enabled = True
         If resultTable Is Nothing Then
+            trvMain.EndUpdate()
             Cursor.Current = Cursors.Default
             trvMain.StopBusyIndicator()
             Exit Sub
         End If
         If Not FillTreeView(resultTable, RefreshSelectedItem) Then
+            trvMain.EndUpdate()
             Cursor.Current = Cursors.Default
             trvMain.StopBusyIndicator()
             Exit Sub
@@ -840,6 +843,7 @@ System.ComponentModel.Description("Варианты вобора окружен�
         ' A drag starts on any move with the left button held. MouseDown has already selected the
         ' node under the pointer.
         If ((e.Button And MouseButtons.Left) = MouseButtons.Left) AndAlso (trvMain.SelectedNode IsNot Nothing) Then
+            Dim hIcon As IntPtr = IntPtr.Zero
             Try
                 ' Перетаскивание начинается после нажатия кноки мыши
 
@@ -848,7 +852,8 @@ System.ComponentModel.Description("Варианты вобора окружен�
                 ' Any failure here, such as a node without an image or without a row, cancels the
                 ' drag silently.
                 Dim mnuObjectIcon As Bitmap = CType(CType(trvMain.ImageList.Images(trvMain.SelectedNode.ImageKey), Object), Bitmap)
-                DragCursor = New Cursor(mnuObjectIcon.GetHicon())
+                hIcon = mnuObjectIcon.GetHicon()
+                DragCursor = New Cursor(hIcon)
                 Dim dragData As DataObject = New DataObject
 
 
@@ -861,12 +866,22 @@ System.ComponentModel.Description("Варианты вобора окружен�
                 trvMain.DoDragDrop(dragData, DragDropEffects.Copy)
 
             Catch Ex As Exception
+            Finally
+                Cursor.Current = Cursors.Default
+                If DragCursor IsNot Nothing Then
+                    DragCursor.Dispose()
+                    DragCursor = Nothing
+                End If
+                ' Mono has no user32.dll to free the handle with.
+                If hIcon <> IntPtr.Zero AndAlso Type.GetType("Mono.Runtime") Is Nothing Then DestroyIcon(hIcon)
             End Try
         End If
 
     End Sub
 
     Private DragCursor As Cursor
+
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
     Private Sub trvMain_GiveFeedback(ByVal sender As Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles trvMain.GiveFeedback
         ' Replaces the system drag cursors with the dragged node's icon.

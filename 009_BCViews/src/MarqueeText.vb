@@ -45,10 +45,9 @@ Public Class MarqueeText
         Set(ByVal value As System.Drawing.Font)
             MyBase.Font = value
             ' Only family name, size and italic carry over; bold and underline are dropped. Size
-            ' is taken as a plain number, so 12 points becomes WPF's 12 device-independent pixels,
-            ' about 9 points.
+            ' is converted from points to WPF's device-independent pixels (96 per inch).
             Me.MarqueeTextWPF.FontFamily = New System.Windows.Media.FontFamily(value.FontFamily.Name)
-            Me.MarqueeTextWPF.FontSize = value.Size
+            Me.MarqueeTextWPF.FontSize = value.SizeInPoints * 96.0 / 72.0
             If value.Italic Then
                 Me.MarqueeTextWPF.FontStyle = Windows.FontStyles.Italic
             Else

@@ -1,4 +1,5 @@
 Imports System.Windows.Forms
+Imports System.Collections.Generic
 
 Public Class frmAutoComplete
 
@@ -15,14 +16,16 @@ Public Class frmAutoComplete
     Public Event CancelSelect As CancelSelectEventHandler
 
     Dim mvarTable As DataTable
+    Dim mvarRows As New List(Of DataRow)
 
     ''' <summary>
     ''' Clears the list and adds one item per row unless a BCTreeViewNodeAdd handler sets Cancel.
-    ''' The selection handlers use the list index as the row index into this table.
+    ''' The selection handlers use the list index to find the matching row among the rows that were added.
     ''' </summary>
     WriteOnly Property Table() As DataTable
         Set(ByVal value As DataTable)
             Me.lsbAutoComplete.Items.Clear()
+            mvarRows.Clear()
             Dim lrow As DataRow
             Dim boolCancel As Boolean = False
             For Each lrow In value.Rows
@@ -30,6 +33,7 @@ Public Class frmAutoComplete
                 boolCancel = False
                 RaiseEvent BCTreeViewNodeAdd(lrow, boolCancel)
                 If Not boolCancel Then
+                    mvarRows.Add(lrow)
                     ' A non-empty Preview0 is prefixed with a space, so Preview0 "12" and Preview
                     ' "Smith" give "12 Smith". The Preview column must exist.
                     If lrow.Table.Columns.Contains("Preview0") AndAlso lrow.Item("Preview0").ToString.Length > 0 Then
@@ -78,9 +82,9 @@ Public Class frmAutoComplete
         If Me.lsbAutoComplete.SelectedIndex = -1 Then Exit Sub
         Dim boolCancel As Boolean = False
         ' A BCTreeViewNodeClick handler can set Cancel to stop AfterSelect.
-        RaiseEvent BCTreeViewNodeClick(mvarTable.Rows.Item(Me.lsbAutoComplete.SelectedIndex), boolCancel)
+        RaiseEvent BCTreeViewNodeClick(mvarRows(Me.lsbAutoComplete.SelectedIndex), boolCancel)
         If boolCancel Then Exit Sub
-        RaiseEvent AfterSelect(mvarTable.Rows.Item(Me.lsbAutoComplete.SelectedIndex))
+        RaiseEvent AfterSelect(mvarRows(Me.lsbAutoComplete.SelectedIndex))
     End Sub
 
     Private Sub lsbAutoComplete_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lsbAutoComplete.KeyUp
@@ -89,9 +93,9 @@ Public Class frmAutoComplete
         Dim boolCancel As Boolean = False
         Select Case e.KeyCode
             Case Keys.Enter
-                RaiseEvent BCTreeViewNodeClick(mvarTable.Rows.Item(Me.lsbAutoComplete.SelectedIndex), boolCancel)
+                RaiseEvent BCTreeViewNodeClick(mvarRows(Me.lsbAutoComplete.SelectedIndex), boolCancel)
                 If boolCancel Then Exit Sub
-                RaiseEvent AfterSelect(mvarTable.Rows.Item(Me.lsbAutoComplete.SelectedIndex))
+                RaiseEvent AfterSelect(mvarRows(Me.lsbAutoComplete.SelectedIndex))
             Case Keys.Escape
                 RaiseEvent CancelSelect()
         End Select

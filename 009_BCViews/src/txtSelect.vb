@@ -151,7 +151,7 @@ Partial Public Class txtSelect
                 ' explicit return default value
                 Return _BindingObjectOIDRDefault
 
-            ElseIf Me._SelectedRow IsNot Nothing AndAlso Me._SelectedRow.Table.Columns.Contains("ID") Then
+            ElseIf Me._SelectedRow IsNot Nothing AndAlso Me._SelectedRow.Table.Columns.Contains("OIDR") Then
                 Return Me.GetBindingOIDR(Me._SelectedRow)
 
             Else
@@ -879,6 +879,7 @@ Partial Public Class txtSelect
                         End If
                     ElseIf .Contains("ID") Then
                         Me._SelectedOIDR = Me._SelectedRow("ID").ToString
+                        Me._SelectedObject = Nothing
                     Else
                         Me._SelectedOIDR = String.Empty
                     End If
@@ -1271,7 +1272,7 @@ Partial Public Class txtSelect
                 .Sender = sender
                 .Row = e.Row
             End With
-            RaiseEvent BCTreeViewNodeAdd(Me, BCViewEventNodeArgs)
+            RaiseEvent BCTreeViewNodeClick(Me, BCViewEventNodeArgs)
             e.Cancel = BCViewEventNodeArgs.Cancel
         Catch ex As Exception
 
@@ -1369,7 +1370,7 @@ Partial Public Class txtSelect
             Exit Sub
         End If
 
-        If Not Me._Fields Is Nothing AndAlso Me._ColumnName.Length > 0 Then
+        If Not Me._Fields Is Nothing AndAlso Me._ColumnName.Length > 0 AndAlso Me._Fields.Table.Columns.Contains(Me._ColumnName) Then
             Me._Fields(Me._ColumnName) = DBNull.Value
         End If
 
@@ -1501,7 +1502,7 @@ Partial Public Class txtSelect
         If Me.SelectedOIDR.Length < 9 Then Exit Sub
 
         ' Verify if mouse is over the text box
-        If Me.txtParent.Bounds.Contains(e.X, e.Y) Then Exit Sub
+        If Me.txtParent.ClientRectangle.Contains(e.X, e.Y) Then Exit Sub
 
         Try
             ' Leave runs first to end type-ahead editing before the drag starts. The drag payload
@@ -1703,7 +1704,7 @@ Partial Public Class txtSelect
             .Row = Row
         End With
 
-        RaiseEvent BCTreeViewNodeAdd(Me, BCViewEventNodeArgs)
+        RaiseEvent BCTreeViewNodeClick(Me, BCViewEventNodeArgs)
         Cancel = BCViewEventNodeArgs.Cancel
     End Sub
 

@@ -236,6 +236,7 @@ Public Class BCReportUIO
                 End With
             End If
         End With
+        frm.Dispose()
 
         ' FOID stays empty only when the template dialog was not confirmed. In that case no form
         ' is opened.

@@ -851,10 +851,10 @@ Public Module Catalogue
                 .MatchWholeWord = True
                 .MatchCase = False
 
-                ' With no Replace argument, Execute only finds and selects the table tag. If the
-                ' tag is absent, the sub ends here with the tags filled but no table inserted or
-                ' formatted.
-                If Not .Execute(FindText:=DOC_TABLE, ReplaceWith:="") Then Exit Sub
+                ' Replace 1 (wdReplaceOne) removes the table tag, so the table goes in where the tag
+                ' was. If the tag is absent, the sub ends here with the tags filled but no table
+                ' inserted or formatted.
+                If Not .Execute(FindText:=DOC_TABLE, ReplaceWith:="", Replace:=1) Then Exit Sub
             End With
             .Collapse()
             ' The text goes in at the collapsed selection, and the inserted text becomes the
@@ -862,7 +862,7 @@ Public Module Catalogue
             .InsertBefore(sTable)
             ' The closing paragraph mark ends the last row before conversion.
             .InsertParagraphAfter()
-            .ParagraphFormat.Alignment = vbCenter
+            .ParagraphFormat.Alignment = 1
 
             ' "#" separates cells and each paragraph becomes a row, so cell text must not contain
             ' "#".

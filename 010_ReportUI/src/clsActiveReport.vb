@@ -257,6 +257,7 @@ Imports DocumentFormat.OpenXml.Spreadsheet
             System.Threading.Thread.CurrentThread.CurrentCulture = oCurrentCulture
             Return False
         End Try
+        Try
         Dim oExcel As Object = vApp.Workbooks.Add
 
         With oExcel
@@ -667,6 +668,16 @@ Imports DocumentFormat.OpenXml.Spreadsheet
 
         System.Threading.Thread.CurrentThread.CurrentCulture = oCurrentCulture
         Return True
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = oCurrentCulture
+            If Not vApp Is Nothing Then
+                Try
+                    vApp.Calculation = -4105
+                    vApp.Visible = True
+                Catch exRestore As Exception
+                End Try
+            End If
+        End Try
     End Function
 #End Region
 
@@ -890,9 +901,9 @@ Imports DocumentFormat.OpenXml.Spreadsheet
     ''' </summary>
     Public Function ExportToExcelNew(ExportSections As clsReportSections, Optional boolSilent As Boolean = False) As Boolean
         If DalriVan.RootBCSystem.IsLegacyInterface = True Then
-            ExportToExcelUsingCom(ExportSections, boolSilent)
+            Return CBool(ExportToExcelUsingCom(ExportSections, boolSilent))
         Else
-            ExportToExcelLocally(ExportSections, boolSilent)
+            Return ExportToExcelLocally(ExportSections, boolSilent)
         End If
     End Function
 

@@ -701,7 +701,7 @@ Public Class dsrBCReport
         Dim oControl As DataDynamics.ActiveReports.TextBox
         For Each oControl In Detail.Controls
             With oControl
-                If .Visible Then
+                If .Visible AndAlso ThisColIndex < iUpper Then
                     ' ThisColIndex counts only visible controls. This matches arrColumns only
                     ' because PrepareTableColumns left exactly the first N controls visible, in
                     ' column order.
@@ -848,25 +848,25 @@ Public Class dsrBCReport
                 .Width = CSng(arrColumns(ColIndex).Width)
                 .Height = CSng(RowHeight)
 
-                .Font = Catalogue.GetFont(myReportFontName, MyFontSizeReferred, bFontBold, False, False)
+                .Font = Catalogue.GetFont(arrColumns(ColIndex).FieldFontName, MyFontSizeReferred, bFontBold, False, False)
 
                 If Align = Align.Right OrElse Align = Align.Center OrElse Align = Align.Left Then
                     .Alignment = Align
 
                 End If
 
-                If VAligment = VAligment.Bottom OrElse Align = Align.Left Then .VerticalAlignment = VAligment
+                If VAligment = VAligment.Bottom OrElse VAligment = VAligment.Top Then .VerticalAlignment = VAligment
 
                 Dim color As Drawing.Color
 
                 If arrColumns(ColIndex).FieldForeColor <> CType(objForeColor, Drawing.Color) Then
-                    .ForeColor = arrColumns(ColIndex).FieldForeColor
+                    .ForeColor = objForeColor
                 Else
                     .ForeColor = objForeColor
                 End If
 
                 If arrColumns(ColIndex).FieldBackColor <> CType(objBackColor, Drawing.Color) Then
-                    .BackColor = arrColumns(ColIndex).FieldBackColor
+                    .BackColor = objBackColor
                 Else
                     .BackColor = objBackColor
                 End If

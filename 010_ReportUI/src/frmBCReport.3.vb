@@ -260,7 +260,7 @@ Partial Public Class frmBCReport
             dtReportTypeCatalogue = .Ds.Tables(0)
 
             ' The report name is read from the first template row.
-            txtReportType.Text = dtReportTypeCatalogue.Rows(0).Item("ReportName")
+            If dtReportTypeCatalogue.Rows.Count > 0 Then txtReportType.Text = dtReportTypeCatalogue.Rows(0).Item("ReportName")
         End With
 
     End Sub

@@ -141,6 +141,7 @@ Partial Public Class frmBCReport
                             LI.SubItems.Add("").Tag = mControlID
                             LI.SubItems.Add("")
                         End If
+                        LI.SubItems(1).Tag = mControlID
                         LI.Tag = mTemplateID
                         LI.SubItems(2).Text = mFilterPreview
                         LI.SubItems(2).Tag = mFilterValue

@@ -22,8 +22,10 @@ Partial Public Class frmBCReport
         lvwRows.ListViewItemSorter = Nothing
         Dim ParametersList As String = GetParametersList()
         mParametersList = ParametersList
+        dtReportSource = Nothing
         If Err.Number <> 0 Then
             BCMainUI.MessageError(Err.Description)
+            EnableControlsForParent(True, Me)
             Exit Sub
         End If
         ResultProperty.Ds = Nothing
@@ -32,6 +34,11 @@ Partial Public Class frmBCReport
         ' Brackets are stripped from the report type, so "[Sales]" is sent as "Sales". The result
         ' table arrives later in AsynchronousActionForFill.
         Dim res As BOResultCommon = BCObjectUIO.BCMainUI.PropertiesA(Replace(Replace(CStr(BCObjectUIO.Fields("ReportType")), "[", ""), "]", ""), ParametersList, Me, AddressOf AsynchronousActionForFill)
+        If Err.Number <> 0 Then
+            BCMainUI.MessageError(Err.Description)
+            EnableControlsForParent(True, Me)
+            Exit Sub
+        End If
         If res.ErrCode Then
             BCMainUI.MessageError(res.ErrDescription)
             EnableControlsForParent(True, Me)

@@ -465,7 +465,11 @@ Partial Public Class frmBCReport
                         arrKey = Split(CStr(nv), "_")
                         If arrKey(0) = "#" Then
                             If strGroupRows.Length > 0 Then strGroupRows = strGroupRows & "@"
-                            strGroupRows += nv & "|" & dtr.Item(arrKey(1))
+                            If dtr.Item(arrKey(1)).GetType.Name = "DateTime" Then
+                                strGroupRows += nv & "|" & dtr.Item(arrKey(1)).ToShortDateString
+                            Else
+                                strGroupRows += nv & "|" & dtr.Item(arrKey(1))
+                            End If
                         End If
                     Next
                     If strGroupRows.Length > 0 Then

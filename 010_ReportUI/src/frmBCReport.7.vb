@@ -46,6 +46,7 @@ Partial Public Class frmBCReport
                         Try
                             TotalValue = FormatSum(dictTotals("$_" & .Item("Name")), Catalogue.Null2Int(.Item("Decimals")))
                         Catch ex As Exception
+                            TotalValue = " "
                         End Try
                     ElseIf Firstcolumn Then
                         Firstcolumn = False
@@ -67,7 +68,7 @@ Partial Public Class frmBCReport
                         Try
                             TotalValue = FormatSum(dictTotals(FieldName & "_" & .Item("Name")), Catalogue.Null2Int(.Item("Decimals")))
                         Catch ex As Exception
-
+                            TotalValue = " "
                         End Try
                     Else
                         If .Item("GroupBy") And FieldCritery = False Then
@@ -397,7 +398,7 @@ Partial Public Class frmBCReport
         With mRow
             mFilterName = CStr(.Item("Name"))
             mFilterCaption = CStr(.Item("FilterCaption"))
-            mStandardFlag = CInt(.Item("StandardFlag"))
+            mStandardFlag = Catalogue.Null2Int(.Item("StandardFlag"))
             mStandardFlagExt = Catalogue.Null2Int(.Item("StandardFlagExt"))
             If Not (.Item("StandardFlag") Is System.DBNull.Value) Then
                 If (.Item("StandardFlag") <> 6) Then
@@ -434,11 +435,12 @@ Partial Public Class frmBCReport
 
     Private Sub btnFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFont.Click
         Dim FontName As String = txtFontName.Text
-        ' txtFontSize must hold a number here, because this conversion runs before On Error Resume
-        ' Next takes effect.
-        Dim FontSize As Decimal = CDec(txtFontSize.Text)
+        ' txtFontSize is converted after On Error Resume Next takes effect, so text that is not a
+        ' number leaves the size at 0.
+        Dim FontSize As Decimal
 
         On Error Resume Next
+        FontSize = CDec(txtFontSize.Text)
         FontDialog1.Font = New Font(FontName, FontSize)
         ' The dialog only offers font sizes from 6 to 14.
         FontDialog1.MinSize = 6

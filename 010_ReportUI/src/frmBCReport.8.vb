@@ -109,6 +109,7 @@ Partial Public Class frmBCReport
 
         If Not ResulCommon.ErrCode = 0 Then
             Call MessageError(ResulCommon.ErrDescription)
+            dtReportSource = Nothing
             Call EnableControlsForParent(True, Me)
 
             Exit Sub
@@ -339,6 +340,7 @@ Partial Public Class frmBCReport
 
         If Not ResulCommon.ErrCode = 0 Then
             Call MessageError(ResulCommon.ErrDescription)
+            dtReportSource = Nothing
             Call EnableControlsForParent(True, Me)
 
             Exit Sub
@@ -807,6 +809,8 @@ Partial Public Class frmBCReport
                 End If
             End If
         End If
+
+        Call IsChanged()
     End Sub
 
     Private Sub mnuFilters_Select_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFilters_Select.Click

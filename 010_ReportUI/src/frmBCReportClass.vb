@@ -203,11 +203,15 @@ Partial Public Class frmBCReport
 
             arrCurrentGroupTotalFields = tblTotals.Select("GroupName = '" & sCurrentGroupFieldName & "'")
 
-            If Not bFirstRow Then
+            If Not bFirstRow AndAlso arrCurrentGroupTotalFields.Length > 0 Then
                 'Värtused bold üks grupp tagant
                 If arrCurrentGroupTotalFields(0).Item("RowCount") > 1 Then
                     If boolReport Then
                         SectionRow = NewRowReport(ReportSection)
+                        For Each dr As DataRow In tblGroupFieldsValues.Rows
+                            If dr.Item("Name") = sCurrentGroupFieldName Then Exit For
+                            SectionRow.Item(dr.Item("Name")).Value = dr.Item("PreviousValue")
+                        Next
 
                         With SectionRow.Item(sCurrentGroupFieldName)
                             .Value = drTemp.Item("PreviousValue") & ", viso:"

@@ -38,6 +38,7 @@ Public Class frmBCReportFind
         End If
         lblComment.Visible = laik < 0
         If laik >= 0 Then
+            LVW.SelectedItems.Clear()
             With LVW.Items(laik)
                 .Selected = True
                 .EnsureVisible()
@@ -57,6 +58,6 @@ Public Class frmBCReportFind
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        LVW.Items(0).Tag = txtFind.Text
+        If LVW.Items.Count > 0 Then LVW.Items(0).Tag = txtFind.Text
     End Sub
 End Class

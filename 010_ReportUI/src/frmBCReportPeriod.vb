@@ -70,7 +70,7 @@ Public Class frmBCReportPeriod
 
         Dim mPeriod As Catalogue.typePeriod
 
-        mPeriod = Catalogue.GetPeriod(FilterString, Catalogue.enumPeriod.PO_Today, 0, #1/1/1900#, #12/31/2999#)
+        mPeriod = Catalogue.GetPeriod(FilterString, IIf(FilterString.Length > 0, Catalogue.enumPeriod.PO_Today, Catalogue.enumPeriod.PO_Custom), 0, #1/1/1900#, #12/31/2999#)
 
         Select Case mPeriod.PeriodOption
             Case Catalogue.enumPeriod.PO_Days

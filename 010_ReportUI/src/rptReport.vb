@@ -99,8 +99,11 @@ Public Class rptReport
                 Exporter.Export(rptViewer.Document, ArSvD.FileName)
                 SetCursorDefault()
             End If
+            ArSvD.Dispose()
             ArSvD = Nothing
         Catch ex As Exception
+            SetCursorDefault()
+            BCMainUI.MessageError(ex.Message)
         End Try
     End Sub
 

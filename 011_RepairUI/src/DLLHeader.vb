@@ -55,7 +55,7 @@ Public Class DLLHeader
         CatDesc = Nothing
 
         CatDesc = LayoutDesc.AddCatalogue("O3020200", "Reference", My.Resources.Resources.con_obj_ReferencesName, "CRepairReference", "O3020200")
-        CatDesc.AddObject("O0001600")
+        CatDesc.AddObject("O3020200")
         CatDesc = Nothing
 
 

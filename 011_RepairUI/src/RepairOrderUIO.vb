@@ -106,7 +106,7 @@ Public Class RepairOrderUIO
         ' string is sent.
         If DataRow IsNot Nothing Then
             If DataRow.Table.Columns.Contains("Settings") Then
-                ViewModeSettings = DataRow("Settings").ToString
+                ViewModeSettings = DataRow("Settings").ToString.Replace("'", "''")
             End If
         End If
 
@@ -173,7 +173,7 @@ Public Class RepairOrderUIO
     End Sub
 
     Private Sub mnuFind_Click(sender As Object, e As EventArgs) Handles mnuFind.Click
-        Dim F As BCViews.BCFind = New BCViews.BCFind()
+        Using F As BCViews.BCFind = New BCViews.BCFind()
         F.BCObjectUIO = Me
         F.ShowCheckBoxes = True
         F.ShowDialog()
@@ -191,7 +191,7 @@ Public Class RepairOrderUIO
             obl = sender.Owner.Sourcecontrol.parent
         End If
         obl.RefreshNode(Nothing, Result.Ds.Tables(0), F.FindString)
-        F = Nothing
+        End Using
     End Sub
 
     Private Sub mnuNewGroup_Click(sender As Object, e As EventArgs) Handles mnuNewGroup.Click

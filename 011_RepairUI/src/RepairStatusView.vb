@@ -131,7 +131,11 @@ Public Class RepairStatusView
         repairStatusPriceView.ParentRow = Me.BCObjectUIO.Row
         repairStatusPriceView.TableSource = Me.tblPriceList
         ' After Cancel the list is not reloaded.
-        If repairStatusPriceView.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If repairStatusPriceView.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+            repairStatusPriceView.Dispose()
+            Exit Sub
+        End If
+        repairStatusPriceView.Dispose()
         RefreshActual()
         repairStatusPriceView = Nothing
     End Sub

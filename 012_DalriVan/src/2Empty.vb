@@ -258,6 +258,8 @@ Public Module Extensions
         Return 0
     End Function
 
+    Private Declare Function DeleteObject Lib "gdi32" (ByVal hObject As IntPtr) As Boolean
+
     <Extension()> _
     Public Function ToWFFImage(ByVal Value As System.Drawing.Image) As System.Windows.Controls.Image
         If Value Is Nothing Then Return Nothing
@@ -267,6 +269,8 @@ Public Module Extensions
         Dim bi = New System.Drawing.Bitmap(Value)
         Dim bm = bi.GetHbitmap()
         Dim imgSource As System.Windows.Media.ImageSource = System.Windows.Interop.Imaging.CreateBitmapSourceFromHBitmap(bm, IntPtr.Zero, System.Windows.Int32Rect.Empty, System.Windows.Media.Imaging.BitmapSizeOptions.FromEmptyOptions)
+        DeleteObject(bm)
+        bi.Dispose()
         Result.Source = imgSource
         Return Result
     End Function
@@ -278,6 +282,8 @@ Public Module Extensions
         Dim bi = New System.Drawing.Bitmap(Value)
         Dim bm = bi.GetHbitmap()
         Dim imgSource As System.Windows.Media.ImageSource = System.Windows.Interop.Imaging.CreateBitmapSourceFromHBitmap(bm, IntPtr.Zero, System.Windows.Int32Rect.Empty, System.Windows.Media.Imaging.BitmapSizeOptions.FromEmptyOptions)
+        DeleteObject(bm)
+        bi.Dispose()
         Return imgSource
     End Function
 
@@ -340,6 +346,7 @@ Public Module Extensions
         Next
 
         For Each item In arrFirstTable
+            If item.RowState = DataRowState.Deleted Then Continue For
             Dim FoundRow = (From tableRows In arrSecondTable _
                             Where (tableRows.RowState = DataRowState.Modified AndAlso tableRows("ID") = item("ID")) _
                             Select tableRows).FirstOrDefault
@@ -356,7 +363,7 @@ Public Module Extensions
         Next
 
         For Each item In arrSecondTable
-            If item.RowState <> DataRowState.Added Then
+            If item.RowState <> DataRowState.Added AndAlso item.RowState <> DataRowState.Detached Then
                 item.Table.Rows.Remove(item)
             End If
         Next
@@ -370,24 +377,25 @@ Public Module Extensions
 
         If DefaultDate = #12:00:00 AM# Then DefaultDate = Today
 
-        ' A string too short to hold a full date gives Today.
-        If Value.Length < 10 Then Return Today
+        ' A string too short to hold a full date gives DefaultDate.
+        If Value.Length < 10 Then Return DefaultDate
 
         ' A separator at index 4 means year first, and one at index 2 means day first. Either form
         ' is rearranged into the other order and parsed again.
         Dim index As Integer = Value.IndexOfAny(" .-")
+        Dim Rest As String = Value.Substring(10)
 
         If index = 4 Then
             Value = Value.Substring(8, 2) & Value.Substring(4, 4) & Value.Substring(0, 4)
-            If Value.Length > 10 Then Value = Value & Value.Substring(10)
+            If Rest.Length > 0 Then Value = Value & Rest
         ElseIf index = 2 Then
             Value = Value.Substring(6, 4) & Value.Substring(2, 4) & Value.Substring(0, 2)
-            If Value.Length > 10 Then Value = Value & Value.Substring(10)
+            If Rest.Length > 0 Then Value = Value & Rest
         End If
 
         If IsDate(Value) Then Return CDate(Value)
 
-        Return Today
+        Return DefaultDate
     End Function
 
     ''' <summary>

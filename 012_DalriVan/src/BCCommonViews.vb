@@ -15,7 +15,7 @@ Public Class BCCommonViews
         Try
             oViewOwner.PutViewToDeskTop(ViewName, ExtenderOID)
         Catch ex As Exception
-
+            System.Diagnostics.Trace.TraceError("PutViewToDeskTop failed for view '" & ViewName & "': " & ex.ToString())
         End Try
     End Sub
 

@@ -52,7 +52,7 @@ Public Class MarqueeText
     End Property
     Private Sub StartAnimation()
         tbmarquee.Text = _MarqueeText
-        tbmarquee.BeginAnimation(Canvas.RightProperty, Nothing)
+        tbmarquee.BeginAnimation(Canvas.LeftProperty, Nothing)
         ' Empty text shows nothing and starts no animation.
         If _MarqueeText.Length = 0 Then Return
 

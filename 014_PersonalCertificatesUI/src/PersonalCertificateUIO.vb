@@ -109,6 +109,7 @@ Public Class PersonalCertificateUIO
     End Function
     Private Sub mnuFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFind.Click
         Dim objFrmFind As New BCViews.BCFind
+        Try
         objFrmFind.BCObjectUIO = Me
         objFrmFind.ShowCheckBoxes = False
         objFrmFind.ShowDialog()
@@ -124,6 +125,9 @@ Public Class PersonalCertificateUIO
         ' source control parent.
         If TypeOf sender IsNot BCSideView Then objSender = sender.Owner.Sourcecontrol.parent
         objSender.RefreshNode(Nothing, boRet.Ds.Tables(0), objFrmFind.FindString)
+        Finally
+            objFrmFind.Dispose()
+        End Try
         objFrmFind = Nothing
     End Sub
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
@@ -138,7 +142,7 @@ Public Class PersonalCertificateUIO
 
     Private Sub mnuPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPreview.Click
 
-        Dim frm As New frmPreviewSettings
+        Using frm As New frmPreviewSettings
         With frm
             .ViewMode = previewMode
             .DateFrom = previewDateFrom
@@ -156,6 +160,7 @@ Public Class PersonalCertificateUIO
                 sender.Owner.Sourcecontrol.parent.RefreshNode(Nothing, boRet.Ds.Tables(0), "")
             End If
         End With
+        End Using
     End Sub
 #End Region
 

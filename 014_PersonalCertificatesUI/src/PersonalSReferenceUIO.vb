@@ -272,7 +272,7 @@ Public Class PersonalSReferenceUIO : Inherits BCSystem2007.BCObjectUIO
         ' parent node's ID; otherwise it goes under 0, the root.
         If mvarClickedDataRow.Table.Columns.Contains("GroupFlag") AndAlso mvarClickedDataRow.Item("GroupFlag") = 1 Then
             AddNewItem(mvarClickedDataRow.Item("ID"), 0, strPreview)
-        ElseIf Parent.Row IsNot Nothing AndAlso Parent.Row.Table.Columns.Contains("ID") AndAlso mvarClickedDataRow.Item("GroupFlag") = 0 Then
+        ElseIf Parent IsNot Nothing AndAlso Parent.Row IsNot Nothing AndAlso Parent.Row.Table.Columns.Contains("ID") AndAlso mvarClickedDataRow.Table.Columns.Contains("GroupFlag") AndAlso mvarClickedDataRow.Item("GroupFlag") = 0 Then
             AddNewItem(Parent.Row.Item("ID"), 0, strPreview)
         Else
             AddNewItem(0, 0, strPreview)
@@ -285,7 +285,7 @@ Public Class PersonalSReferenceUIO : Inherits BCSystem2007.BCObjectUIO
     End Sub
     '===============================================================================
     Private Sub mnuFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim frmFind As New BCFind
+        Using frmFind As New BCFind
         Dim BCResult As DalriVan.BOResult
         With frmFind
             .BCObjectUIO = Me
@@ -301,6 +301,7 @@ Public Class PersonalSReferenceUIO : Inherits BCSystem2007.BCObjectUIO
             ' member chain fails only when a search succeeds.
             sender.Owner.Sourcecontrol.parent.RefreshNode(Nothing, BCResult.Ds.Tables(0), .FindString)
         End With
+        End Using
     End Sub
     '===============================================================================
     Private Function FindItem(ByVal strFind As String) As DalriVan.BOResult

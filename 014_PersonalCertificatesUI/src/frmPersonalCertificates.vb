@@ -575,7 +575,7 @@ Public Class frmPersonalCertificates
         ' In "show all" mode, an actual row is black only when its QualificationID differs from
         ' the previous actual row's. Example: actual rows with IDs 5, 5, 7 show black, grey,
         ' black. This relies on _qualificationID being reset to 0 before each fill.
-        If _qualificationID <> e.Row("QualificationID") Then
+        If Not e.Row.IsNull("QualificationID") AndAlso _qualificationID <> e.Row("QualificationID") Then
             e.Item.ForeColor = System.Drawing.Color.Black
             _qualificationID = CInt(e.Row("QualificationID"))
         Else

@@ -80,7 +80,11 @@ Public Class frmPersonalSReference
             Exit Sub
         End If
         BcGrid.Refresh()
-        txtSParent.BCObjectUIO = Me.BCObjectUIO.BCMainUI.GetObjectUIOtemp(Me.BCObjectUIO.OID & Me.BCObjectUIO.Fields("ParentID").ToString, False)
+        If Me.BCObjectUIO.Fields("ParentID") = 0 Then
+            txtSParent.BCObjectUIO = Me.BCObjectUIO.BCMainUI.GetObjectUIOtemp(Me.BCObjectUIO.OID, False)
+        Else
+            txtSParent.BCObjectUIO = Me.BCObjectUIO.BCMainUI.GetObjectUIOtemp(Me.BCObjectUIO.OID & Me.BCObjectUIO.Fields("ParentID").ToString, False)
+        End If
         MyBase.ShowButtons(False)
     End Sub
 
@@ -150,7 +154,11 @@ Public Class frmPersonalSReference
         BcGrid.Refresh()
         With Me.BCObjectUIO
             Me.boolNew = .Fields.IsNull("ID")
-            txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
+            If .Fields("ParentID") = 0 Then
+                txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID, False)
+            Else
+                txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
+            End If
             txtSParent.Fields = .Fields
             txtSParent.Refresh()
             .Preview = My.Resources.Resources.con_ItemNew

@@ -221,7 +221,7 @@ Public Class BCEditableListView
 
         Dim MustDecimal As Boolean
 
-        If LI.Checked = False Then Exit Sub
+        If LI Is Nothing OrElse LI.Checked = False Then Exit Sub
 
         subItemSelected = 0
         Dim r As Rectangle
@@ -445,7 +445,7 @@ Public Class BCEditableListView
             ' Calculate the viewable portion of the Item
             newBounds = item.GetBounds(ItemBoundsPortion.Entire)
             subIdx = newBounds.Left
-            For ii As Integer = 0 To Columns.Count
+            For ii As Integer = 0 To Columns.Count - 1
                 col = Columns(ii)
                 If (x < subIdx + col.Width) Then
                     Return col.Index

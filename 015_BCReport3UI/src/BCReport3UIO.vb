@@ -557,13 +557,17 @@ Partial Public Class BCReport3UIO
         frm.sortString = "ReportName"
         frm.ShowCheckBox = False
 
-        frm.ShowDialog()
-        ' Returns the chosen template row, or Nothing when the dialog is closed without OK.
-        If frm.boolOK Then
-            Return frm.SelectedItem
-        Else
-            Return Nothing
-        End If
+        Try
+            frm.ShowDialog()
+            ' Returns the chosen template row, or Nothing when the dialog is closed without OK.
+            If frm.boolOK Then
+                Return frm.SelectedItem
+            Else
+                Return Nothing
+            End If
+        Finally
+            frm.Dispose()
+        End Try
     End Function
 
 
@@ -1421,6 +1425,8 @@ Partial Public Class BCReport3UIO
 
             .Item("CheckUserPermissions") = SourceUIO.Fields.Item("CheckUserPermissions")
             .Item("DocumentExportTemplateOIDR") = SourceUIO.Fields.Item("DocumentExportTemplateOIDR")
+            .Item("ActionsFOID") = SourceUIO.Fields.Item("ActionsFOID")
+            .Item("ActionsMethod") = SourceUIO.Fields.Item("ActionsMethod")
 
             .Item("PrintSettings") = SourceUIO.Fields.Item("PrintSettings")
 
@@ -1487,6 +1493,9 @@ Partial Public Class BCReport3UIO
                 .Item("CaptionValue_ru-RU") = RowSource.Item("CaptionValue_ru-RU")
                 .Item("ParameterType") = RowSource.Item("ParameterType")
                 .Item("IsCanGroupSelect") = RowSource.Item("IsCanGroupSelect")
+                .Item("FilterRequired") = RowSource.Item("FilterRequired")
+                .Item("ParameterTypeExt") = RowSource.Item("ParameterTypeExt")
+                .Item("RelatedOID") = RowSource.Item("RelatedOID")
 
             End With
             dtTrgtFilters.Rows.Add(RowTarget)
@@ -1626,7 +1635,7 @@ Partial Public Class BCReport3UIO
 
             ' The row-number column comes first and is only included when the report numbers its
             ' rows.
-            If CBool(Row.Item("RowNumbers")) Then
+            If Not Row.IsNull("RowNumbers") AndAlso CBool(Row.Item("RowNumbers")) Then
                 tableTags.Add(New documentTag With {.CellDescription = "Nr.", .FieldName = "RowNumber", .DefaultWith = CDec(Row.Item("RowNumberWidth"))})
             End If
 
@@ -1665,6 +1674,7 @@ Partial Public Class BCReport3UIO
                                 Try
                                     decSum = rTotal.Item(rTotalColumn.Item("Name"))
                                 Catch ex As Exception
+                                    decSum = 0
                                 End Try
                                 mSum = mObjUIO.Sum2Text(decSum, 0, False)
                                 strText = mSum
@@ -1826,8 +1836,7 @@ Partial Public Class BCReport3UIO
             Return
         End If
 
-        ' Kept so CancelQuery can stop the running command. It is set only after the call returns,
-        ' and AsynchronousActionForFill builds nothing while it is Nothing.
+        ' Kept so CancelQuery can stop the running command. It is set only after the call returns.
         cmdCancel = CType(Result.BCProperty, SqlClient.SqlCommand)
 
     End Sub
@@ -1861,7 +1870,7 @@ Partial Public Class BCReport3UIO
 
             _originalTable = CType(Result.BCProperty, DataTable)
 
-            If cmdCancel Is Nothing Then Return
+            If _callbackObject Is Nothing Then Return
 
             ' An eight-character ActionsFOID sends the raw table to that object's method before
             ' grouping. The method may return a replacement table.
@@ -1916,6 +1925,7 @@ Partial Public Class BCReport3UIO
 
         If res.ErrCode <> 0 Then
             BCMainUI.MessageError(res.ErrDescription)
+            IsCanCancel = True
             Return
         End If
 
@@ -1939,7 +1949,7 @@ Partial Public Class BCReport3UIO
             groupMode = CType(Fields("GroupMode"), GroupingMode)
         End If
 
-        HasRowNumbers = CBool(Fields("RowNumbers"))
+        HasRowNumbers = Not Fields.IsNull("RowNumbers") AndAlso CBool(Fields("RowNumbers"))
         ' Group order follows Position. Level 0 is the outermost group in every grouping routine
         ' below.
         rowNumberForGroupableRows = 1

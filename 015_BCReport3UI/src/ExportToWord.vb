@@ -72,6 +72,7 @@ Public Class ExportToWord
             ''create a table object from the template table#1
             Dim Table As Wordprocessing.Table = GetTable(document, "{table1}")
             If Table Is Nothing Then
+                Cursor.Current = Cursors.Default
                 Exit Sub
             End If
             ' This runs before the tag scan, so the "{table1}" marker is already stripped from the
@@ -210,9 +211,8 @@ Public Class ExportToWord
             ePos = localCellContent.IndexOf(">")
             sTag = localCellContent.Substring(0, ePos + 1)
             localCellContent = localCellContent.Substring(sTag.Length)
-            ' Without a closing ">" the content still starts with "<" on the next pass, where this
-            ' exit is taken.
-            If sPos = 0 And ePos < 0 Then
+            ' Without a closing ">" no tag is added and this exit is taken.
+            If ePos < 0 Then
                 'no opening or closing brace 
                 Exit While
             End If
@@ -255,11 +255,11 @@ Public Class ExportToWord
             If qryText.Count > 0 Then
                 ' Has to be at least one text element to call Replace method on
                 For Each tb As Wordprocessing.Text In tr.Descendants(Of Wordprocessing.Text)()
-                    ' Only the first Text element of the row is rewritten before the row is
+                    ' Every Text element of the row is rewritten before the row is
                     ' returned.
-                    tb.Text = Replace(tb.Text.ToLower, "{table1}", String.Empty)
-                    Return tr
+                    tb.Text = Regex.Replace(tb.Text, Regex.Escape("{table1}"), String.Empty, RegexOptions.IgnoreCase)
                 Next
+                Return tr
 
             End If
 

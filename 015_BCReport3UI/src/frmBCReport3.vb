@@ -310,10 +310,6 @@ Public Class frmBCReport3
             BCSystem2007.BCMainUI.MessageError(br.ErrDescription)
             Exit Sub
         End If
-        BCObjectUIO.Preview = BCObjectUIO.Row("Name").ToString
-        RaiseEventRefreshObjectOnDesktop(tmpOldOIDR, BCObjectUIO.OIDR)
-
-        lvwReport.Header = BCObjectUIO.Preview
 
         ' Update_Component runs inside the same transaction, so if it fails the report save is
         ' rolled back too.
@@ -349,6 +345,10 @@ Public Class frmBCReport3
         End If
         BCSystem2007.BCMainUI.CommitTransaction(0)
         boolNew = False
+        BCObjectUIO.Preview = BCObjectUIO.Row("Name").ToString
+        RaiseEventRefreshObjectOnDesktop(tmpOldOIDR, BCObjectUIO.OIDR)
+
+        lvwReport.Header = BCObjectUIO.Preview
 
         SetCursorDefault()
         ' Save stays disabled after a commit until the next edit calls ValidateInput.
@@ -366,6 +366,9 @@ Public Class frmBCReport3
                     ' ImportRow keeps the source RowState, and SetAdded is valid only on Unchanged
                     ' rows. Marking them Added makes Save insert the default columns as this
                     ' report's own.
+                    If .RowState = DataRowState.Modified Then
+                        .AcceptChanges()
+                    End If
                     If .RowState = DataRowState.Unchanged Then
                         .SetAdded()
                     End If
@@ -506,7 +509,7 @@ Public Class frmBCReport3
         ' emptyRow turns True as soon as any cell has text. Cell 0 is ignored when row numbers are
         ' shown, because the number is always filled. A row whose cells are all blank is removed.
         For i As Integer = 0 To item.SubItems.Count - 1
-            emptyRow = If(i = 0 AndAlso CBool(BCObjectUIO.Fields("RowNumbers")), False, item.SubItems(i).Text.Length > 0)
+            emptyRow = If(i = 0 AndAlso Not IsDBNull(BCObjectUIO.Fields("RowNumbers")) AndAlso CBool(BCObjectUIO.Fields("RowNumbers")), False, item.SubItems(i).Text.Length > 0)
             If emptyRow Then
                 Exit For
             End If
@@ -673,14 +676,14 @@ Public Class frmBCReport3
 
     Private Sub ExtButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The button is disabled during the call so it cannot be clicked again. Exceptions are
-        ' swallowed so that it is always re-enabled.
+        ' caught and shown so that it is always re-enabled.
         sender.enabled = False
 
         SetCursorWait()
         Try
             FormExtension.Button_Click(sender, BCObjectUIO)
         Catch ex As Exception
-
+            BCSystem2007.BCMainUI.MessageError(ex.Message)
         End Try
 
         SetCursorDefault()

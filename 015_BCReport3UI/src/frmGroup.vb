@@ -17,7 +17,7 @@ Public Class frmGroup
 
         ' ID is null until the group has been saved once.
         boolNew = BCObjectUIO.Fields.IsNull("ID")
-        btnNew.Enabled = boolNew
+        btnNew.Enabled = Not boolNew
     End Sub
 
     Private Sub txtName_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.ValueChanged

@@ -49,7 +49,7 @@ Public Class frmReport3Settings
         End If
 
         ' Grouping options only make sense when the column source has a GroupBy column.
-        If dtColumns.Columns.Contains("GroupBy") Then
+        If dtColumns IsNot Nothing AndAlso dtColumns.Columns.Contains("GroupBy") Then
             chkOnlyGroupingRows.Enabled = True
             cmbGroupMode.Enabled = True
         Else
@@ -69,8 +69,9 @@ Public Class frmReport3Settings
     Private Sub btnFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFont.Click
         Dim sFontName As String = txtFontName.Text
         ' The current name and size seed the dialog so it opens on the font already in use.
-        Dim dFontSize As Decimal = CDec(txtFontSize.Text)
+        Dim dFontSize As Decimal
         Try
+            dFontSize = CDec(txtFontSize.Text)
             With FontDialog1
                 .Font = New Font(sFontName, CSng(dFontSize))
                 ' The dialog only offers sizes from 6 to 14 points.

@@ -339,4 +339,28 @@ Public Class ContractTests
         Next
     End Sub
 
+    ''' <summary>J43: a good's price deleted from a saved contract leaves the card to be saved, and Save drops it.</summary>
+    <Fact>
+    Public Sub J43_GoodDeletedFromASavedContractIsSaved()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
+        Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
+        Fill(GetType(ContractUI.GoodView)) = Sub(d)
+                                                 Find(Of BCViews.txtSelect)(d, "txtSGood").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00002002", False)
+                                                 PickNode = "Sutartinė kaina"
+                                                 Find(Of Button)(Find(Of BCViews.txtSelect)(d, "txtSType"), "btnSelect").PerformClick()
+                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtPrice").TextBox.Text = "9"
+                                             End Sub
+        Click(Find(Of ListView)(View, "lvwGoods"), "mnuGoodNew")
+        Find(Of Button)(View, "btnSave").PerformClick()
+        View.FindForm.Dispose()
+        View = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
+        Dim Goods As ListView = Find(Of ListView)(View, "lvwGoods")
+        Goods.Items(0).Selected = True
+        Click(Goods, "mnuGoodDelete")
+        Assert.True(Find(Of Button)(View, "btnSave").Enabled)
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Assert.Empty(Contracts.GetBCObject("O30101004").Ds.Tables("GoodPrices").Rows)
+    End Sub
+
 End Class

@@ -363,4 +363,24 @@ Public Class ContractTests
         Assert.Empty(Contracts.GetBCObject("O30101004").Ds.Tables("GoodPrices").Rows)
     End Sub
 
+    ''' <summary>J43: a new contract's side can be deleted, and an empty party's line offers no Delete.</summary>
+    <Fact>
+    Public Sub J43_SideOfANewContractIsDeletedButNotAnEmptyParty()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
+        Dim View As Control = Open(Desktop(Sub() Contracts.GetMenu(New BCViews.BCTreeNode, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Nauja sutartis").PerformClick()))
+        Dim Sides As ListView = Find(Of ListView)(View, "lvwSides")
+        Dim Delete As ToolStripItem = Sides.ContextMenuStrip.Items.Find("mnuSideDelete", True)(0)
+        ' Line 0 is the customer party with no side yet; line 1 is the own company, the new contract's executor.
+        For Each Line As Integer In {0, 1}
+            Sides.SelectedItems.Clear()
+            Sides.Items(Line).Selected = True
+            Sides.ContextMenuStrip.Show(Sides, Drawing.Point.Empty)
+            Sides.ContextMenuStrip.Close()
+            Assert.Equal(Line = 1, Delete.Enabled)
+        Next
+        Delete.PerformClick()
+        Assert.Null(Sides.Items(1).Tag)
+    End Sub
+
 End Class

@@ -733,4 +733,39 @@ Public Class BookkeepTests
         Assert.Empty(Ticked("lvwOwnDebtAccounts"))
     End Sub
 
+    ''' <summary>J38: an addressee kind ticked on a template's new line is that line's own; the first line keeps its row of the kind.</summary>
+    <Fact>
+    Public Sub J38_AddresseeKindTickedOnANewLineIsThatLines()
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0201600").PrepareBCObjectForDesktop("O02016003"), Control))
+        Find(Of ListView)(View, "lvwRows").ContextMenuStrip.Items("mnuAdd").PerformClick()
+        Find(Of ListView)(View, "lvwAddrC").Items("O0000100").Checked = True
+        Dim Addr As DataTable = CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("BRTemplateAddr")
+        Assert.Equal(2, Addr.Select("FOID = 'O0000100' AND Sign = -1").Length)
+    End Sub
+
+    ''' <summary>J39: the acts' tree menu where no row is clicked offers "Naujas skolų suderinimo aktas", which opens a new act.</summary>
+    <Fact>
+    Public Sub J39_NewActFromTheMenuWithoutARowOpens()
+        Dim View As Control = Open(ClickMenu(LoggedIn.GetObjectUI("O0202600"), CType(Nothing, DataRow), "Naujas skolų suderinimo aktas"))
+        Assert.IsType(Of BookkeepUI.BROperDebtAdjustmentView)(View)
+    End Sub
+
+    ''' <summary>J32: a line copied over three months ("Įrašo kopijavimas", on the month's last day) gets a line on the last day of each next month.</summary>
+    <Fact>
+    Public Sub J32_LineCopiedOverMonthsFallsOnEachMonthsLastDay()
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0201500").PrepareBCObjectForDesktop("O02015001", "O0201500"), Control))
+        Dim Lines As ListView = Find(Of ListView)(View, "lvwBRRecord")
+        Lines.Items(0).Selected = True
+        Dim Day As Date = BCSystem2007.BCFunctions.DateLastDay(CDate(CType(Lines.Items(0).Tag, DataRow)("DateD")))
+        Answer(Of BookkeepUI.frmCopyBR)(Sub(Dlg)
+                                            Find(Of NumericUpDown)(Dlg, "udMonths").Value = 3
+                                            Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                        End Sub)
+        Lines.ContextMenuStrip.Items("mnuRecordCopy").PerformClick()
+        Assert.Empty(Answers)
+        Dim BR As DataTable = CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("BR")
+        Assert.Equal({BCSystem2007.BCFunctions.DateLastDay(Day.AddDays(1)), BCSystem2007.BCFunctions.DateLastDay(Day.AddDays(1).AddMonths(1))},
+                     From Row As DataRow In BR.Rows.Cast(Of DataRow).Skip(BR.Rows.Count - 2) Select CDate(Row("DateD")))
+    End Sub
+
 End Class

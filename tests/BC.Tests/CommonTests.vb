@@ -928,4 +928,48 @@ Public Class CommonTests
         Assert.Equal({"+370 600 22222", "+370 600 33333", "<naujas įrašas>"}, Phones)
     End Sub
 
+    ''' <summary>J17: "Naujas" on the base currency's card: the new currency's code can be typed and its active box ticked.</summary>
+    <Fact>
+    Public Sub J17_NewCurrencyFromTheBaseCurrencysCardTakesACode()
+        Dim Currencies As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0002200")
+        Dim Base As DataRow = Currencies.GetBCObjectList("").Table.Select("BaseCurrency = 1")(0)
+        Dim View As Control = Open(Currencies.PrepareBCObjectForDesktop(Base("OIDR").ToString))
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Application.DoEvents()
+        Assert.False(Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtCode").ReadOnlyTextBox)
+        Assert.True(Find(Of CheckBox)(View, "chkActive").Enabled)
+        Assert.Empty(Messages)
+    End Sub
+
+    ''' <summary>J16: a firm's contact opened with "Redaguoti" whose note alone is changed can be saved.</summary>
+    <Fact>
+    Public Sub J16_ContactWithOnlyItsNoteChangedCanBeSaved()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
+        Dim SaveOn As Boolean
+        Answers(GetType(BCCommonUI.FirmContactView)) =
+            Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                         Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtNote").TextBox.Text = "Skambinti po pietų"
+                                         SaveOn = Find(Of Button)(Dlg, "btnSave").Enabled
+                                         Dlg.Close()
+                                     End Sub)
+        Dim Contacts As ListView = List(View, "FirmContacts")
+        Contacts.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Petraitis").Selected = True
+        MenuOf(Contacts).Items("mnuContactEdit").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.True(SaveOn)
+    End Sub
+
+    ''' <summary>J23: "Naujas" on a person's card: Save stays off while only the new person's last name is typed.</summary>
+    <Fact>
+    Public Sub J23_NewPersonFromACardIsNotSavedWithoutAName()
+        Dim Persons As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001402")
+        Dim Group As DataRow = Persons.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
+        Dim Person As DataRow = Persons.GetBCObjectList(Group("OIDR").ToString, Group).Table.Rows(0)
+        Dim View As Control = Open(Persons.PrepareBCObjectForDesktop(Person("OIDR").ToString))
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("LastName").Text = "Rimkutė"
+        Assert.False(Find(Of Button)(View, "btnSave").Enabled)
+        Assert.Empty(Messages)
+    End Sub
+
 End Class

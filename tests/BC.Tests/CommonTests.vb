@@ -972,4 +972,16 @@ Public Class CommonTests
         Assert.Empty(Messages)
     End Sub
 
+    ''' <summary>J18: a price typed on a good's card and cancelled gives way to the stored price again.</summary>
+    <Fact>
+    Public Sub J18_CancelOnTheGoodCardShowsTheStoredPriceAgain()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002003"))
+        Dim Price As Control = Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("Price")
+        Dim Stored As String = Price.Text
+        Price.Text = "987"
+        Find(Of Button)(View, "btnCancel").PerformClick()
+        Assert.Empty(Messages)
+        Assert.Equal(Stored, Price.Text)
+    End Sub
+
 End Class

@@ -768,4 +768,19 @@ Public Class BookkeepTests
                      From Row As DataRow In BR.Rows.Cast(Of DataRow).Skip(BR.Rows.Count - 2) Select CDate(Row("DateD")))
     End Sub
 
+    ''' <summary>J35: once the card is reread (the numbering parts refilled, none selected), the parts' up arrow moves nothing.</summary>
+    <Fact>
+    Public Sub J35_NumberingPartsUpArrowAfterCancelMovesNothing()
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0201400").PrepareBCObjectForDesktop("O02014003"), Control))
+        Dim Page As TabPage = Find(Of TabPage)(View, "AutoNumber")
+        CType(Page.Parent, TabControl).SelectedTab = Page
+        Dim Parts As CheckedListBox = Find(Of CheckedListBox)(Page, "CheckedListBox")
+        Parts.SelectedIndex = 1
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Kasos operacijos (EUR)"
+        Find(Of Button)(View, "btnCancel").PerformClick()
+        Dim Before As String() = Parts.Items.Cast(Of Object).Select(Function(i) i.ToString).ToArray
+        Find(Of Button)(Page, "btnUp").PerformClick()
+        Assert.Equal(Before, Parts.Items.Cast(Of Object).Select(Function(i) i.ToString))
+    End Sub
+
 End Class

@@ -82,6 +82,7 @@ Partial Public Class ContactCenterView
         taskView.TableContactTasks = tableContactTasks
         taskView.BCObjectUIO = CType(BCMainUI.GetObjectUIO(taskOIDR), ContactTaskUIO)
         If taskView.BCObjectUIO Is Nothing Then
+            taskView.Dispose()
             Exit Sub
         End If
 
@@ -90,7 +91,9 @@ Partial Public Class ContactCenterView
             lvwTasks.SelectedItems(0).Font = lvwTasks.Font
         End If
 
-        If taskView.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
+        Dim DR As Windows.Forms.DialogResult = taskView.ShowDialog()
+        taskView.Dispose()
+        If DR = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
 

@@ -554,4 +554,16 @@ Public Class CRMTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J48_RejectedContactWithoutAReasonCannotBeSaved()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3000100").PrepareBCObjectForDesktop("O30001001"), Control))
+        Pick(Find(Of BCViews.txtSelect)(View, "txtSSource"), "Internetas")
+        Dim Save As Button = Find(Of Button)(View, "btnSave")
+        Assert.True(Save.Enabled)
+        Find(Of CheckBox)(View, "chkReject").Checked = True
+        Assert.False(Save.Enabled)
+        View.FindForm.Dispose()
+    End Sub
+
 End Class

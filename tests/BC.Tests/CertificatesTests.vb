@@ -190,4 +190,22 @@ Public Class CertificatesTests
         Assert.Equal(0, Qualifications.DeleteBCObject(Added, False).ErrCode)
     End Sub
 
+    <Fact>
+    Public Sub J62_NewItemFromAFoundItemIsMadeAtTheReferencesTop()
+        ' A found item is listed at the side view's top, as a node without a parent.
+        Dim Qualifications As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601603")
+        Dim Node As New BCViews.BCTreeNode With {.Row = Qualifications.FindObject("Elektrikas").Table.Rows(0)}
+        Dim Menu As New ContextMenuStrip
+        Qualifications.GetMenu(Node, Menu.Items)
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Try
+            Menu.Items(2).PerformClick()
+        Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        End Try
+        Assert.Equal(0, CInt(CType(Shown, PersonalCertificatesUI.frmPersonalSReference).BCObjectUIO.Fields("ParentID")))
+    End Sub
+
 End Class

@@ -208,4 +208,15 @@ Public Class CertificatesTests
         Assert.Equal(0, CInt(CType(Shown, PersonalCertificatesUI.frmPersonalSReference).BCObjectUIO.Fields("ParentID")))
     End Sub
 
+    <Fact>
+    Public Sub J62_CancelOnATopLevelItemKeepsItsGroupSelectorOnTheReference()
+        Dim View As New PersonalCertificatesUI.frmPersonalSReference With {.BCObjectUIO = LoggedIn.GetObjectUI("O0601603").GetBCObject("O06016033")}
+        Open(View)
+        Dim Cancel As Button = Find(Of Button)(View, "btnCancel")
+        Cancel.Enabled = True
+        Cancel.PerformClick()
+        Assert.Equal("O0601603", Find(Of BCViews.txtSelect)(View, "txtSParent").BCObjectUIO.OIDR)
+        View.FindForm.Dispose()
+    End Sub
+
 End Class

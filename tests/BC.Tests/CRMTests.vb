@@ -566,4 +566,33 @@ Public Class CRMTests
         View.FindForm.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub J50_ClientCentresNewRepairIsOpenedOnce()
+        Dim Centre As Control = ClientCentre()
+        FindInCentre(Centre, "UAB ""Klientas""")
+        WaitUntil(Function() Find(Of ListView)(Centre, "lvwActuals").Items.Count > 3)
+        ' "Naujas" in the repairs list's menu: the order type picked, the client's new order is put on the desktop.
+        Answers(GetType(BCViews.BCSelect)) = Sub(Dlg)
+                                                 Dim Tree As TreeView = Find(Of TreeView)(Dlg, "trvMain")
+                                                 Dim Group As Func(Of TreeNode) = Function() Tree.Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(n.Nodes.Cast(Of TreeNode))).FirstOrDefault(Function(n) n.Text.StartsWith("Garantiniai"))
+                                                 WaitUntil(Function() Group() IsNot Nothing)
+                                                 Tree.SelectedNode = Group()
+                                                 Find(Of Button)(Dlg, "btnSelect").PerformClick()
+                                             End Sub
+        Dim Opened As New List(Of Control)
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened.Add(CType(e.Form, Control))
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Try
+            Find(Of ListView)(Centre, "lvwRepairs").ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Name = "mnuRepairNew").PerformClick()
+            Application.DoEvents()
+        Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        End Try
+        Assert.Single(Opened)
+        For Each View As Control In Opened
+            View.Dispose()
+        Next
+        Centre.FindForm.Dispose()
+    End Sub
+
 End Class

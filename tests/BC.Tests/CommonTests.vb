@@ -984,4 +984,27 @@ Public Class CommonTests
         Assert.Equal(Stored, Price.Text)
     End Sub
 
+    ''' <summary>J22: while a template opens in the Excel editor and after it, the desktop keeps its own culture.</summary>
+    <Fact>
+    Public Sub J22_ExcelEditorKeepsTheDesktopsCultureWhileItIsOpen()
+        LithuanianDesktop()
+        Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")
+        Dim Folder As DataRow = Export.GetBCObjectList("O3010100Templ").Table.Select("OIDR = 'O0005000T'")(0)
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler MainUI.AddBCObjectToDesktop, Handler
+        Export.GetMenu(New BCViews.BCTreeNode With {.Row = Folder}, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Naujas dokumento šablonas(Excel)").PerformClick()
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+        Dim Editor As Control = Open(Opened)
+        ' The saved-state timer ticks after 5 seconds, then every second.
+        Dim Until As Date = Now.AddSeconds(8.5)
+        While Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Dim Culture As String = Threading.Thread.CurrentThread.CurrentCulture.Name
+        CType(Editor, BCViews.BCBaseUC).QueryRemove()
+        Assert.Equal("lt-LT", Culture)
+    End Sub
+
 End Class

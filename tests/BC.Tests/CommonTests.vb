@@ -1007,4 +1007,26 @@ Public Class CommonTests
         Assert.Equal("lt-LT", Culture)
     End Sub
 
+    ''' <summary>J18: a pack weight typed with a dot on a Lithuanian desktop is saved as typed.</summary>
+    <Fact>
+    Public Sub J18_PackWeightTypedWithADotOnALithuanianDesktopIsSavedAsTyped()
+        LithuanianDesktop()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
+        Dim Packs As ListView = List(View, "GoodPacks")
+        Answers(GetType(BCCommonUI.frmGoodPack)) = Sub(Dlg)
+                                                       Find(Of BCViews.txtSelect)(Dlg, "txtPackCategory").SelectedRow = MainUI.GetObjectUI("O0001632").GetBCObjectList("O0001632").Table.Rows(0)
+                                                       Find(Of BCViews.txtSelect)(Dlg, "txtPackType").SelectedRow = MainUI.GetObjectUI("O0001633").GetBCObjectList("O0001633").Table.Rows(0)
+                                                       ' The keys as typed (WM_CHAR), then the box is left.
+                                                       Dim Box As BCBaseViews.BCTextBox = Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtWeight").TextBox
+                                                       For Each Key As Char In "250.5"
+                                                           GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {Message.Create(Box.Handle, &H102, New IntPtr(AscW(Key)), IntPtr.Zero)})
+                                                       Next
+                                                       Dlg.ValidateChildren()
+                                                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                   End Sub
+        Packs.ContextMenuStrip.Items("mnuPack_Add").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Contains(250.5D, From Item As ListViewItem In Packs.Items Where TypeOf Item.Tag Is DataRow Select CDec(CType(Item.Tag, DataRow)("Weight")))
+    End Sub
+
 End Class

@@ -78,6 +78,8 @@ Public Class EmailCenterView
                 CustomFilter = Nothing
                 bcPeriod.Visible = True
                 gbCommonFilter.Height = conFilterStandardHeight
+                lvwDocuments.Top = conListViewStandardTop
+                lvwDocuments.Height = Me.btnFillDocumentList.Top - lvwDocuments.Top - 5
             End If
             CustomFilter = CurrentBCCommonExtenderView.GetFilterControl("O0002700")
             If CustomFilter Is Nothing Then

@@ -360,6 +360,7 @@ Public Class ReportTests
         Try
             ClickMenu(Uio, Tree.Nodes(0), "Nauja grupė")
             Dim Group As Control = Open(Desktop.Last)
+            Assert.False(Find(Of Button)(Group, "btnNew").Enabled)
             Find(Of BCBaseViews.BCTextBoxWithLabel)(Group, "txtName").TextBox.Text = "Mano grupė"
             PressSave(Group)
             ClickMenu(Uio, Tree.Nodes(0), "Nauja ataskaita")
@@ -599,6 +600,32 @@ Public Class ReportTests
         Assert.Single(Steps)
         Assert.Equal("Iš viso:", Column(Rows, "Name").Last)
         Assert.Equal(CStr(Rows.Items.Count - 1), Column(Rows, "Cnt").Last)
+    End Sub
+
+    ''' <summary>J64 of a report whose "Nr." setting is not stored (null): it fills its rows.</summary>
+    <Fact>
+    Public Sub J64_ReportWithoutARowNumbersSettingIsFilled()
+        Dim View As Control = CType(Reports("O0003000").PrepareBCObjectForDesktop("O00030003"), Control)
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Fields("RowNumbers") = DBNull.Value
+        Dim Rows As ListView = Find(Of ListView)(Open(View), "lvwReport")
+        Find(Of Button)(View, "btnFill").PerformClick()
+        WaitUntil(Function() Rows.Items.Count > 0)
+        Assert.Contains("UAB ""Bandymas""", Column(Rows, "Name"))
+    End Sub
+
+    ''' <summary>Find goes on from the row found, the first row selected before: the total row once, then no further row.</summary>
+    <Fact>
+    Public Sub RowsAreFoundOnFromTheRowFound()
+        Dim Rows As ListView = Find(Of ListView)(Filled("O00019002"), "lvwRows")
+        Rows.Items(0).Selected = True
+        Dim Search As New ReportUI.frmBCReportFind With {.LVW = Rows}
+        Search.Show()
+        Find(Of TextBox)(Search, "txtFind").Text = "Iš viso"
+        Find(Of RadioButton)(Search, "optFromNext").Checked = True
+        Find(Of Button)(Search, "btnSave").PerformClick()
+        Find(Of Button)(Search, "btnSave").PerformClick()
+        Assert.True(Find(Of Label)(Search, "lblComment").Visible)
+        Search.Close()
     End Sub
 
 End Class

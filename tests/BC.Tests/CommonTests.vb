@@ -214,12 +214,18 @@ Public Class CommonTests
         Assert.True(CBool(MainUI.GetObjectUIO("O00018021").Fields("StructuredCode")))
     End Sub
 
+    ''' <summary>The card of the first person of the "Klientai" group, as the tree opens it; Group is that group's row.</summary>
+    Private Shared Function FirstClientsCard(ByVal Persons As BCSystem2007.BCObjectUIO, ByRef Group As DataRow) As Object
+        Group = Persons.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
+        Dim Person As DataRow = Persons.GetBCObjectList(Group("OIDR").ToString, Group).Table.Rows(0)
+        Return Persons.PrepareBCObjectForDesktop(Person("OIDR").ToString)
+    End Function
+
     <Fact>
     Public Sub J23_PersonCardShowsAccountsAndANewPersonIsSavedInTheGroup()
         Dim Persons As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001402")
-        Dim Group As DataRow = Persons.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
-        Dim Person As DataRow = Persons.GetBCObjectList(Group("OIDR").ToString, Group).Table.Rows(0)
-        Dim View As Control = Open(Persons.PrepareBCObjectForDesktop(Person("OIDR").ToString))
+        Dim Group As DataRow = Nothing
+        Dim View As Control = Open(FirstClientsCard(Persons, Group))
         Assert.IsType(Of BCCommonUI.PersonalView)(View)
         Assert.Equal("LT120000000000000099", List(View, "ACC").Items(0).Text)
         ' A new person in the group, as the tree's "new person" item opens it.
@@ -962,10 +968,7 @@ Public Class CommonTests
     ''' <summary>J23: "Naujas" on a person's card: Save stays off while only the new person's last name is typed.</summary>
     <Fact>
     Public Sub J23_NewPersonFromACardIsNotSavedWithoutAName()
-        Dim Persons As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001402")
-        Dim Group As DataRow = Persons.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
-        Dim Person As DataRow = Persons.GetBCObjectList(Group("OIDR").ToString, Group).Table.Rows(0)
-        Dim View As Control = Open(Persons.PrepareBCObjectForDesktop(Person("OIDR").ToString))
+        Dim View As Control = Open(FirstClientsCard(Ready.GetObjectUI("O0001402"), Nothing))
         Find(Of Button)(View, "btnNew").PerformClick()
         Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("LastName").Text = "Rimkutė"
         Assert.False(Find(Of Button)(View, "btnSave").Enabled)

@@ -66,6 +66,16 @@ Public Class ContractTests
         CType(List.ContextMenuStrip.Items.Find(Item, True)(0), ToolStripMenuItem).PerformClick()
     End Sub
 
+    ''' <summary>The good's price dialog, when it opens, takes good O00002002, the type "Sutartinė kaina" and the price 9.</summary>
+    Private Shared Sub FillGoodPrice()
+        Fill(GetType(ContractUI.GoodView)) = Sub(d)
+                                                 Find(Of BCViews.txtSelect)(d, "txtSGood").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00002002", False)
+                                                 PickNode = "Sutartinė kaina"
+                                                 Find(Of Button)(Find(Of BCViews.txtSelect)(d, "txtSType"), "btnSelect").PerformClick()
+                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtPrice").TextBox.Text = "9"
+                                             End Sub
+    End Sub
+
     Private Shared Function Texts(ByVal List As ListView) As String()
         Return (From i As ListViewItem In List.Items Where i.Tag IsNot Nothing Select i.SubItems(1).Text).ToArray
     End Function
@@ -130,12 +140,7 @@ Public Class ContractTests
                                                      Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtDiscountValue").TextBox.Text = "5"
                                                  End Sub
         Click(Find(Of ListView)(View, "lvwDiscount"), "mnuDiscountNew")
-        Fill(GetType(ContractUI.GoodView)) = Sub(d)
-                                                 Find(Of BCViews.txtSelect)(d, "txtSGood").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00002002", False)
-                                                 PickNode = "Sutartinė kaina"
-                                                 Find(Of Button)(Find(Of BCViews.txtSelect)(d, "txtSType"), "btnSelect").PerformClick()
-                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtPrice").TextBox.Text = "9"
-                                             End Sub
+        FillGoodPrice()
         Click(Find(Of ListView)(View, "lvwGoods"), "mnuGoodNew")
         Dim File As String = IO.Path.Combine(IO.Path.GetTempPath, "sutarties-priedas.txt")
         IO.File.WriteAllText(File, "Priedas")
@@ -345,12 +350,7 @@ Public Class ContractTests
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
-        Fill(GetType(ContractUI.GoodView)) = Sub(d)
-                                                 Find(Of BCViews.txtSelect)(d, "txtSGood").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00002002", False)
-                                                 PickNode = "Sutartinė kaina"
-                                                 Find(Of Button)(Find(Of BCViews.txtSelect)(d, "txtSType"), "btnSelect").PerformClick()
-                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtPrice").TextBox.Text = "9"
-                                             End Sub
+        FillGoodPrice()
         Click(Find(Of ListView)(View, "lvwGoods"), "mnuGoodNew")
         Find(Of Button)(View, "btnSave").PerformClick()
         View.FindForm.Dispose()

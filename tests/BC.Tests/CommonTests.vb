@@ -214,12 +214,18 @@ Public Class CommonTests
         Assert.True(CBool(MainUI.GetObjectUIO("O00018021").Fields("StructuredCode")))
     End Sub
 
+    ''' <summary>The card of the first person of the "Klientai" group, as the tree opens it; Group is that group's row.</summary>
+    Private Shared Function FirstClientsCard(ByVal Persons As BCSystem2007.BCObjectUIO, ByRef Group As DataRow) As Object
+        Group = Persons.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
+        Dim Person As DataRow = Persons.GetBCObjectList(Group("OIDR").ToString, Group).Table.Rows(0)
+        Return Persons.PrepareBCObjectForDesktop(Person("OIDR").ToString)
+    End Function
+
     <Fact>
     Public Sub J23_PersonCardShowsAccountsAndANewPersonIsSavedInTheGroup()
         Dim Persons As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001402")
-        Dim Group As DataRow = Persons.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
-        Dim Person As DataRow = Persons.GetBCObjectList(Group("OIDR").ToString, Group).Table.Rows(0)
-        Dim View As Control = Open(Persons.PrepareBCObjectForDesktop(Person("OIDR").ToString))
+        Dim Group As DataRow = Nothing
+        Dim View As Control = Open(FirstClientsCard(Persons, Group))
         Assert.IsType(Of BCCommonUI.PersonalView)(View)
         Assert.Equal("LT120000000000000099", List(View, "ACC").Items(0).Text)
         ' A new person in the group, as the tree's "new person" item opens it.
@@ -926,6 +932,104 @@ Public Class CommonTests
         DoubleClick(Contacts, Contacts.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Onaitytė"))
         Assert.Empty(Answers) : Assert.Empty(Messages)
         Assert.Equal({"+370 600 22222", "+370 600 33333", "<naujas įrašas>"}, Phones)
+    End Sub
+
+    ''' <summary>J17: "Naujas" on the base currency's card: the new currency's code can be typed and its active box ticked.</summary>
+    <Fact>
+    Public Sub J17_NewCurrencyFromTheBaseCurrencysCardTakesACode()
+        Dim Currencies As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0002200")
+        Dim Base As DataRow = Currencies.GetBCObjectList("").Table.Select("BaseCurrency = 1")(0)
+        Dim View As Control = Open(Currencies.PrepareBCObjectForDesktop(Base("OIDR").ToString))
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Application.DoEvents()
+        Assert.False(Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtCode").ReadOnlyTextBox)
+        Assert.True(Find(Of CheckBox)(View, "chkActive").Enabled)
+        Assert.Empty(Messages)
+    End Sub
+
+    ''' <summary>J16: a firm's contact opened with "Redaguoti" whose note alone is changed can be saved.</summary>
+    <Fact>
+    Public Sub J16_ContactWithOnlyItsNoteChangedCanBeSaved()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
+        Dim SaveOn As Boolean
+        Answers(GetType(BCCommonUI.FirmContactView)) =
+            Sub(Dlg) Dlg.BeginInvoke(Sub()
+                                         Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtNote").TextBox.Text = "Skambinti po pietų"
+                                         SaveOn = Find(Of Button)(Dlg, "btnSave").Enabled
+                                         Dlg.Close()
+                                     End Sub)
+        Dim Contacts As ListView = List(View, "FirmContacts")
+        Contacts.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Petraitis").Selected = True
+        MenuOf(Contacts).Items("mnuContactEdit").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.True(SaveOn)
+    End Sub
+
+    ''' <summary>J23: "Naujas" on a person's card: Save stays off while only the new person's last name is typed.</summary>
+    <Fact>
+    Public Sub J23_NewPersonFromACardIsNotSavedWithoutAName()
+        Dim View As Control = Open(FirstClientsCard(Ready.GetObjectUI("O0001402"), Nothing))
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("LastName").Text = "Rimkutė"
+        Assert.False(Find(Of Button)(View, "btnSave").Enabled)
+        Assert.Empty(Messages)
+    End Sub
+
+    ''' <summary>J18: a price typed on a good's card and cancelled gives way to the stored price again.</summary>
+    <Fact>
+    Public Sub J18_CancelOnTheGoodCardShowsTheStoredPriceAgain()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002003"))
+        Dim Price As Control = Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("Price")
+        Dim Stored As String = Price.Text
+        Price.Text = "987"
+        Find(Of Button)(View, "btnCancel").PerformClick()
+        Assert.Empty(Messages)
+        Assert.Equal(Stored, Price.Text)
+    End Sub
+
+    ''' <summary>J22: while a template opens in the Excel editor and after it, the desktop keeps its own culture.</summary>
+    <Fact>
+    Public Sub J22_ExcelEditorKeepsTheDesktopsCultureWhileItIsOpen()
+        LithuanianDesktop()
+        Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")
+        Dim Folder As DataRow = Export.GetBCObjectList("O3010100Templ").Table.Select("OIDR = 'O0005000T'")(0)
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler MainUI.AddBCObjectToDesktop, Handler
+        Export.GetMenu(New BCViews.BCTreeNode With {.Row = Folder}, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Naujas dokumento šablonas(Excel)").PerformClick()
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+        Dim Editor As Control = Open(Opened)
+        ' The saved-state timer ticks after 5 seconds, then every second.
+        Dim Until As Date = Now.AddSeconds(8.5)
+        While Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Dim Culture As String = Threading.Thread.CurrentThread.CurrentCulture.Name
+        CType(Editor, BCViews.BCBaseUC).QueryRemove()
+        Assert.Equal("lt-LT", Culture)
+    End Sub
+
+    ''' <summary>J18: a pack weight typed with a dot on a Lithuanian desktop is saved as typed.</summary>
+    <Fact>
+    Public Sub J18_PackWeightTypedWithADotOnALithuanianDesktopIsSavedAsTyped()
+        LithuanianDesktop()
+        Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
+        Dim Packs As ListView = List(View, "GoodPacks")
+        Answers(GetType(BCCommonUI.frmGoodPack)) = Sub(Dlg)
+                                                       Find(Of BCViews.txtSelect)(Dlg, "txtPackCategory").SelectedRow = MainUI.GetObjectUI("O0001632").GetBCObjectList("O0001632").Table.Rows(0)
+                                                       Find(Of BCViews.txtSelect)(Dlg, "txtPackType").SelectedRow = MainUI.GetObjectUI("O0001633").GetBCObjectList("O0001633").Table.Rows(0)
+                                                       ' The keys as typed (WM_CHAR), then the box is left.
+                                                       Dim Box As BCBaseViews.BCTextBox = Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtWeight").TextBox
+                                                       For Each Key As Char In "250.5"
+                                                           GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {Message.Create(Box.Handle, &H102, New IntPtr(AscW(Key)), IntPtr.Zero)})
+                                                       Next
+                                                       Dlg.ValidateChildren()
+                                                       Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                   End Sub
+        Packs.ContextMenuStrip.Items("mnuPack_Add").PerformClick()
+        Assert.Empty(Answers) : Assert.Empty(Messages)
+        Assert.Contains(250.5D, From Item As ListViewItem In Packs.Items Where TypeOf Item.Tag Is DataRow Select CDec(CType(Item.Tag, DataRow)("Weight")))
     End Sub
 
 End Class

@@ -66,6 +66,16 @@ Public Class ContractTests
         CType(List.ContextMenuStrip.Items.Find(Item, True)(0), ToolStripMenuItem).PerformClick()
     End Sub
 
+    ''' <summary>The good's price dialog, when it opens, takes good O00002002, the type "Sutartinė kaina" and the price 9.</summary>
+    Private Shared Sub FillGoodPrice()
+        Fill(GetType(ContractUI.GoodView)) = Sub(d)
+                                                 Find(Of BCViews.txtSelect)(d, "txtSGood").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00002002", False)
+                                                 PickNode = "Sutartinė kaina"
+                                                 Find(Of Button)(Find(Of BCViews.txtSelect)(d, "txtSType"), "btnSelect").PerformClick()
+                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtPrice").TextBox.Text = "9"
+                                             End Sub
+    End Sub
+
     Private Shared Function Texts(ByVal List As ListView) As String()
         Return (From i As ListViewItem In List.Items Where i.Tag IsNot Nothing Select i.SubItems(1).Text).ToArray
     End Function
@@ -130,12 +140,7 @@ Public Class ContractTests
                                                      Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtDiscountValue").TextBox.Text = "5"
                                                  End Sub
         Click(Find(Of ListView)(View, "lvwDiscount"), "mnuDiscountNew")
-        Fill(GetType(ContractUI.GoodView)) = Sub(d)
-                                                 Find(Of BCViews.txtSelect)(d, "txtSGood").BCObjectUIO = LoggedIn.GetObjectUIOtemp("O00002002", False)
-                                                 PickNode = "Sutartinė kaina"
-                                                 Find(Of Button)(Find(Of BCViews.txtSelect)(d, "txtSType"), "btnSelect").PerformClick()
-                                                 Find(Of BCBaseViews.BCTextBoxWithLabel)(d, "txtPrice").TextBox.Text = "9"
-                                             End Sub
+        FillGoodPrice()
         Click(Find(Of ListView)(View, "lvwGoods"), "mnuGoodNew")
         Dim File As String = IO.Path.Combine(IO.Path.GetTempPath, "sutarties-priedas.txt")
         IO.File.WriteAllText(File, "Priedas")
@@ -337,6 +342,45 @@ Public Class ContractTests
             Assert.Equal({Based(1)}, From Line As DataRow In Sale.Ds.Tables("Sales").Rows Select String.Format("{0} {1} {2:0} {3}", Sale.Row("AddresseeOIDR"), Line("GoodName"), Line("Amount"), Line("PurchaseID")))
             Click(Docs, "mnuTradeDocDisconnect")
         Next
+    End Sub
+
+    ''' <summary>J43: a good's price deleted from a saved contract leaves the card to be saved, and Save drops it.</summary>
+    <Fact>
+    Public Sub J43_GoodDeletedFromASavedContractIsSaved()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
+        Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
+        FillGoodPrice()
+        Click(Find(Of ListView)(View, "lvwGoods"), "mnuGoodNew")
+        Find(Of Button)(View, "btnSave").PerformClick()
+        View.FindForm.Dispose()
+        View = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
+        Dim Goods As ListView = Find(Of ListView)(View, "lvwGoods")
+        Goods.Items(0).Selected = True
+        Click(Goods, "mnuGoodDelete")
+        Assert.True(Find(Of Button)(View, "btnSave").Enabled)
+        Find(Of Button)(View, "btnSave").PerformClick()
+        Assert.Empty(Contracts.GetBCObject("O30101004").Ds.Tables("GoodPrices").Rows)
+    End Sub
+
+    ''' <summary>J43: a new contract's side can be deleted, and an empty party's line offers no Delete.</summary>
+    <Fact>
+    Public Sub J43_SideOfANewContractIsDeletedButNotAnEmptyParty()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
+        Dim View As Control = Open(Desktop(Sub() Contracts.GetMenu(New BCViews.BCTreeNode, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Nauja sutartis").PerformClick()))
+        Dim Sides As ListView = Find(Of ListView)(View, "lvwSides")
+        Dim Delete As ToolStripItem = Sides.ContextMenuStrip.Items.Find("mnuSideDelete", True)(0)
+        ' Line 0 is the customer party with no side yet; line 1 is the own company, the new contract's executor.
+        For Each Line As Integer In {0, 1}
+            Sides.SelectedItems.Clear()
+            Sides.Items(Line).Selected = True
+            Sides.ContextMenuStrip.Show(Sides, Drawing.Point.Empty)
+            Sides.ContextMenuStrip.Close()
+            Assert.Equal(Line = 1, Delete.Enabled)
+        Next
+        Delete.PerformClick()
+        Assert.Null(Sides.Items(1).Tag)
     End Sub
 
 End Class

@@ -558,11 +558,7 @@ Public Class UserUIO
         If _BOResult.ErrCode <> 0 Then
             Return _BOResult
         End If
-        Dim savedOurFirm As Boolean = ResultMyDebtAsync.boolOurFirm
-        ResultMyDebtAsync.boolOurFirm = boolOurFirm
-        Dim _DebtResult As DalriVan.BOResult = Prepare_MyDebtResult(_BOResult.Table)
-        ResultMyDebtAsync.boolOurFirm = savedOurFirm
-        Return _DebtResult
+        Return Prepare_MyDebtResult(_BOResult.Table, boolOurFirm)
     End Function
 
     Public Function GetMyDebt() As DalriVan.BOResult Implements IGetDebt.GetMyDebt
@@ -615,13 +611,17 @@ Public Class UserUIO
     End Sub
 
 
+    Private Function Prepare_MyDebtResult(ByVal dt As DataTable) As DalriVan.BOResult
+        Return Prepare_MyDebtResult(dt, ResultMyDebtAsync.boolOurFirm)
+    End Function
+
     ''' <summary>
     ''' Only the last row's values survive, because each row overwrites the sums. A row missing
     ''' a column stops at that column and keeps whatever was already read. Debt, CreditLimit and
     ''' both terms are filled only when boolOurFirm is False; otherwise they stay 0. Example:
     ''' Sum240 = 500 and Sum460 = -200 give Debt 300 and Advance 200.
     ''' </summary>
-    Private Function Prepare_MyDebtResult(ByVal dt As DataTable) As DalriVan.BOResult
+    Private Function Prepare_MyDebtResult(ByVal dt As DataTable, ByVal boolOurFirm As Boolean) As DalriVan.BOResult
         Dim Debt As Decimal, CreditLimit As Decimal, MaxTermDebt As Long, MaxTermCredit As Long
         Dim Sum220, Sum240, Sum450, Sum460 As Decimal
         For Each r As DataRow In dt.Rows
@@ -631,7 +631,7 @@ Public Class UserUIO
                     Sum240 = .Item("Sum240")
                     Sum450 = .Item("Sum450")
                     Sum460 = .Item("Sum460")
-                    If Not ResultMyDebtAsync.boolOurFirm Then
+                    If Not boolOurFirm Then
                         Debt = Sum240 + Sum460
                         CreditLimit = .Item("Limit")
                         MaxTermDebt = .Item("LimitTerm")
@@ -694,7 +694,7 @@ Public Class UserUIO
                 row.Item("Color") = Drawing.Color.Black.ToArgb
                 row.Item("Debt") = Debt
                 row.Item("Advance") = Sum460 * (-1)
-                If Not ResultMyDebtAsync.boolOurFirm Then
+                If Not boolOurFirm Then
                     ' A zero limit with any positive debt counts as over the limit. Example:
                     ' Limit 1000 and Debt 1500 turn the text red and append the limit.
                     If CreditLimit < Debt Then
@@ -711,7 +711,7 @@ Public Class UserUIO
                 End If
                 ' Limits of 1,000,000 or more get no credit text. GroupDigits False drops
                 ' thousand separators, so 2500 prints as 2500.00 with two decimals.
-                If CreditLimit < 1000000 And Not ResultMyDebtAsync.boolOurFirm Then
+                If CreditLimit < 1000000 And Not boolOurFirm Then
                     row.Item("CreditText") = String.Format(My.Resources.con_DebtText5, FormatNumber(CreditLimit, 2, , , TriState.False), MaxTermCredit)
                 End If
                 Return d

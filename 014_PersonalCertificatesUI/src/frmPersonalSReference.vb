@@ -28,16 +28,8 @@ Public Class frmPersonalSReference
         If boolGroupsDisabled Then
             txtSParent.Visible = False
         Else
-            With Me.BCObjectUIO
-                ' A ParentID of 0 means the entry has no parent, so the selector is bound by the
-                ' bare OID rather than OID plus parent ID.
-                If .Fields("ParentID") = 0 Then
-                    txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID, False)
-                Else
-                    txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
-                End If
-                txtSParent.Fields = .Fields
-            End With
+            BindParentSelector()
+            txtSParent.Fields = Me.BCObjectUIO.Fields
         End If
         ' An entry whose ID is still null has never been saved and counts as new.
         Me.boolNew = Me.BCObjectUIO.Fields.IsNull("ID")
@@ -72,6 +64,20 @@ Public Class frmPersonalSReference
         MyBase.btnClose_Click(sender, e)
     End Sub
 
+    ''' <summary>
+    ''' Binds the parent selector. A ParentID of 0 means the entry has no parent, so the selector is bound
+    ''' by the bare OID rather than OID plus parent ID.
+    ''' </summary>
+    Private Sub BindParentSelector()
+        With Me.BCObjectUIO
+            If .Fields("ParentID") = 0 Then
+                txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID, False)
+            Else
+                txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
+            End If
+        End With
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Cancel reloads the record; if the read fails, the form is left as it was.
         Dim Result As BOResult = Me.BCObjectUIO.Read(False)
@@ -80,11 +86,7 @@ Public Class frmPersonalSReference
             Exit Sub
         End If
         BcGrid.Refresh()
-        If Me.BCObjectUIO.Fields("ParentID") = 0 Then
-            txtSParent.BCObjectUIO = Me.BCObjectUIO.BCMainUI.GetObjectUIOtemp(Me.BCObjectUIO.OID, False)
-        Else
-            txtSParent.BCObjectUIO = Me.BCObjectUIO.BCMainUI.GetObjectUIOtemp(Me.BCObjectUIO.OID & Me.BCObjectUIO.Fields("ParentID").ToString, False)
-        End If
+        BindParentSelector()
         MyBase.ShowButtons(False)
     End Sub
 
@@ -154,11 +156,7 @@ Public Class frmPersonalSReference
         BcGrid.Refresh()
         With Me.BCObjectUIO
             Me.boolNew = .Fields.IsNull("ID")
-            If .Fields("ParentID") = 0 Then
-                txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID, False)
-            Else
-                txtSParent.BCObjectUIO = .BCMainUI.GetObjectUIOtemp(.OID & .Fields("ParentID").ToString, False)
-            End If
+            BindParentSelector()
             txtSParent.Fields = .Fields
             txtSParent.Refresh()
             .Preview = My.Resources.Resources.con_ItemNew

@@ -18,6 +18,19 @@ Public Class CertificatesTests
         Return View
     End Function
 
+    ''' <summary>The form the program puts on the desktop when a menu item is clicked.</summary>
+    Private Shared Function PutOnDesktop(ByVal Item As ToolStripItem) As Object
+        Dim Shown As Object = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Try
+            Item.PerformClick()
+        Finally
+            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        End Try
+        Return Shown
+    End Function
+
     Private Shared Function Texts(ByVal List As ListView) As String()
         Return (From Item As ListViewItem In List.Items Select Item.Text).ToArray
     End Function
@@ -176,11 +189,7 @@ Public Class CertificatesTests
         Dim Menu As New ContextMenuStrip
         Qualifications.GetMenu(Node, Menu.Items)
         Assert.Equal(5, Menu.Items.Count)
-        Dim Shown As Object = Nothing
-        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
-        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
-        Menu.Items(2).PerformClick()
-        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Dim Shown As Object = PutOnDesktop(Menu.Items(2))
         Dim View As PersonalCertificatesUI.frmPersonalSReference = Open(CType(Shown, PersonalCertificatesUI.frmPersonalSReference))
         View.BCObjectUIO.Fields("Name") = "Montuotojas"
         View.BCObjectUIO.Fields("Code") = "M"
@@ -197,14 +206,7 @@ Public Class CertificatesTests
         Dim Node As New BCViews.BCTreeNode With {.Row = Qualifications.FindObject("Elektrikas").Table.Rows(0)}
         Dim Menu As New ContextMenuStrip
         Qualifications.GetMenu(Node, Menu.Items)
-        Dim Shown As Object = Nothing
-        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = e.Form
-        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
-        Try
-            Menu.Items(2).PerformClick()
-        Finally
-            RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
-        End Try
+        Dim Shown As Object = PutOnDesktop(Menu.Items(2))
         Assert.Equal(0, CInt(CType(Shown, PersonalCertificatesUI.frmPersonalSReference).BCObjectUIO.Fields("ParentID")))
     End Sub
 

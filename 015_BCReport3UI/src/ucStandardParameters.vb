@@ -142,9 +142,9 @@ Public Class ucStandardParameters
                 ValueV = Row("OIDR").ToString
             End If
 
-            ' A picked value is skipped when its caption already appears on any row of the list,
-            ' whatever parameter that row belongs to.
-            Dim flagExist As Boolean = (From li As ListViewItem In lvwFilters.Items Where CType(li.SubItems(2).Tag, structFilterValue).CaptionValue = ValueCaption Select li).Count > 0
+            ' A picked value is skipped when its caption already appears on a row of the list
+            ' that belongs to this parameter.
+            Dim flagExist As Boolean = (From li As ListViewItem In lvwFilters.Items Where li.Tag IsNot Nothing AndAlso CType(li.Tag, DataRow)("GUID").ToString = FilterRow("GUID").ToString AndAlso CType(li.SubItems(2).Tag, structFilterValue).CaptionValue = ValueCaption Select li).Count > 0
             If Not flagExist Then
                 ' The first picked value fills the parameter's own row while it is still empty.
                 ' Later values, including later ones in this same loop, each get a new row.
@@ -242,10 +242,14 @@ Public Class ucStandardParameters
 
         If frmSelect.ShowDialog = DialogResult.OK Then
             ' Pressing OK with nothing checked or selected leaves the value unchanged.
-            If frmSelect.CheckedItems.Count = 0 AndAlso frmSelect.SelectedItem Is Nothing Then Exit Sub
+            If frmSelect.CheckedItems.Count = 0 AndAlso frmSelect.SelectedItem Is Nothing Then
+                frmSelect.Dispose()
+                Exit Sub
+            End If
             coll = frmSelect.CheckedItems
             r = frmSelect.SelectedItem
             RemoveHandler frmSelect.BCTreeViewNodeAdd, AddressOf BCselect_NodeAdd
+            frmSelect.Dispose()
             frmSelect = Nothing
             ' Select and Edit replace the row's value from SelectedItem, using the ID column when
             ' present and otherwise OIDR. Add appends the checked items instead.
@@ -261,6 +265,8 @@ Public Class ucStandardParameters
                 Me.FilterAddAdditionalValues(SelectedFilter, coll)
             End If
             Me.AfterFilterChanged()
+        Else
+            frmSelect.Dispose()
         End If
     End Sub
     Private Sub BCselect_NodeAdd(ByVal sender As Object, ByVal e As BCViews.ViewEventNodeArgs)
@@ -368,12 +374,12 @@ Public Class ucStandardParameters
     End Sub
     Private Function GetFilterValue(ByVal SelectedFilter As ListViewItem) As structFilterValue
         ' CType of a missing Tag yields the default structure, so an untagged row gets its caption
-        ' from column 1 and Value 0, which is stored as the string "0".
+        ' from column 1 and an empty Value.
         Dim setValue As structFilterValue = CType(SelectedFilter.SubItems(2).Tag, structFilterValue)
         If setValue.CaptionValue Is Nothing Then
             setValue.CaptionValue = SelectedFilter.SubItems(1).Text
-            ' This "0" has length 1, so SetBackColorForLI does not mark an untagged row.
-            setValue.Value = 0
+            ' An empty Value lets SetBackColorForLI mark an untagged required row.
+            setValue.Value = String.Empty
         End If
         Return setValue
     End Function
@@ -412,7 +418,7 @@ Public Class ucStandardParameters
         mnuSelect.Visible = False
         mnuAddFilter.Visible = False
         mnuEditFilter.Visible = False
-        mnuEditFilter.Visible = False
+        mnuDeleteFilter.Visible = False
         If e.Button = Windows.Forms.MouseButtons.Right Then
             If Me.lvwFilters.Items.Count = 0 Then Exit Sub
             If Me.lvwFilters.SelectedItems.Count = 0 Then Exit Sub

@@ -302,7 +302,7 @@ Public Class PayerUIO
         ' that links master and detail rows in the list view.
         Dim lSelect = DS.Tables(1).Rows.Cast(Of Object).Select(Function(r) CType(r, DataRow)) _
                     .Where(Function(r) r("UserID") = RowPerson("UserID")) _
-                    .OrderBy(Function(r) r("GroupName")).ThenBy(Function(r) r("PersonName")).ThenBy(Function(r) r("UserID")).Select(Function(r) r).ToArray()
+                    .OrderBy(Function(r) r("GroupName")).ThenBy(Function(r) r("PersonName")).ThenBy(Function(r) r("Date")).Select(Function(r) r).ToArray()
         For Each dr As DataRow In lSelect
             SectionRow = Section.Rows.Add
             SectionRow.Cell(dr("PaymentCode").ToString, "PaymentCode", DataDynamics.ActiveReports.TextAlignment.Center, 0, False, False, False, False, False, 0)

@@ -22,11 +22,11 @@ Public Class BCCatalogueDescriptions
 #End Region
 
     ''' <summary>
-    ''' Returns the first entry with this GUID, or Nothing if none matches. It reads the field
-    ''' directly, so BCCatalogues must have been read at least once before this is called.
+    ''' Returns the first entry with this GUID, or Nothing if none matches. It reads through
+    ''' the BCCatalogues property, so it can be called at any time.
     ''' </summary>
     Public Function GetBCCatalogueDescriptionsByGUID(ByVal GUID As Guid) As BCCatalogueDescription
-        Return (From cat In _BCCatalogues _
+        Return (From cat In BCCatalogues _
                 Where cat.GUID = GUID _
                 Select cat).FirstOrDefault
     End Function

@@ -446,7 +446,9 @@ Public Class BCMainUI
 
         frmBCObjectModal.ShowDialog(ParentWindow)
 
-        Return frmBCObjectModal.BCObjectUIO
+        Dim modalResult As BCObjectUIO = frmBCObjectModal.BCObjectUIO
+        frmBCObjectModal.Dispose()
+        Return modalResult
 
 
     End Function
@@ -734,6 +736,8 @@ Public Class BCMainUI
                     Methods = ExecuteTSQL2(Params, boolSilent)
             End Select
         Catch ex As Exception
+            Methods.ErrCode = 16
+            Methods.ErrDescription = ex.Message
         End Try
     End Function
     Public Enum enumMethods
@@ -773,7 +777,7 @@ Public Class BCMainUI
 
         arr = Split(Params, String.Format("{0}GO{0}", vbNewLine), , CompareMethod.Text)
         Dim arrUB = arr.Length
-        If arrUB = 0 Then
+        If arrUB = 1 Then
             arr = Split(Params, String.Format("{0}GO{0}", vbLf), , CompareMethod.Text)
             arrUB = arr.Length
         End If
@@ -1202,7 +1206,7 @@ Public Class BCMainUI
         If KeyCode = Keys.Back Then CheckKeyPress = True : Exit Function
         boolNumeric = Not (KeyCode < Keys.D0 OrElse KeyCode > Keys.D9)
         If Not (WithDecimals Or WithNegative) Then CheckKeyPress = boolNumeric : Exit Function
-        If WithNegative Then boolNegative = Not (KeyCode <> 45 OrElse txtChecked.Text.IndexOf("-") <> 0)
+        If WithNegative Then boolNegative = Not (KeyCode <> 45 OrElse txtChecked.Text.IndexOf("-") >= 0)
         If WithDecimals Then
             boolDecimal = (KeyCode = 44 OrElse KeyCode = 46) AndAlso (InStr(1, txtChecked.Text, ",") = 0) AndAlso (InStr(1, txtChecked.Text, ".") = 0)
         End If
@@ -1696,6 +1700,9 @@ Public Class BCMainUI
             End If
 
         Catch ex As SqlClient.SqlException
+            GetMainConnection.ErrDescription = ex.Message
+            GetMainConnection.ErrCode = 16
+            GetMainConnection.SqlConnection = Nothing
         End Try
     End Function
 
@@ -1818,7 +1825,7 @@ Public Class BCMainUI
                 Exit Function
             End If
             BOResult = Nothing
-            BeginTransaction.sqlTransaction = GetConnection(connectionNumber <> 0, 0).BeginTransaction
+            BeginTransaction.sqlTransaction = GetConnection(connectionNumber <> 0, connectionNumber).BeginTransaction
             If connectionNumber = 0 Then
                 sqlTransaction = BeginTransaction.sqlTransaction
             Else

@@ -376,8 +376,13 @@ Public MustInherit Class BCObjectUIO
             state.cmd = cmd
             cmd.BeginExecuteReader(New AsyncCallback(AddressOf QueryCallback_WitEvent), state)
             result.BCProperty = cmd
-        Catch ex As SqlException
         Catch ex As Exception
+            result.ErrCode = 16
+            result.ErrDescription = ex.Message
+            If cmd.Connection IsNot Nothing Then
+                cmd.Connection.Close()
+                cmd.Connection = Nothing
+            End If
         End Try
         Return result
     End Function
@@ -481,6 +486,7 @@ Public MustInherit Class BCObjectUIO
                 mvarTableName = tbl.TableName
             End If
         Catch ex As Exception
+            result.ErrCode = 16
             result.ErrDescription = ex.Message
         End Try
 
@@ -881,6 +887,9 @@ Public MustInherit Class BCObjectUIO
             colSelectCommand = New Microsoft.VisualBasic.Collection
         End If
         If Not mvarDS.Tables.Contains(TableName) Then
+            If Not boolHasTransaction Then
+                BCSystem2007.BCMainUI.CommitTransaction(0)
+            End If
             Return result
         End If
         mvarDS.Tables(TableName).Rows.Clear()
@@ -1019,8 +1028,8 @@ Public MustInherit Class BCObjectUIO
             If result.ErrCode <> 0 Then
                 BCSystem2007.BCMainUI.RollbackTransaction(0)
             Else
-                RaiseEvent_AfterSaveObject(Nothing)
                 BCSystem2007.BCMainUI.CommitTransaction(0)
+                RaiseEvent_AfterSaveObject(Nothing)
             End If
         End If
         Return result

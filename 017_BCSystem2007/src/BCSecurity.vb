@@ -171,6 +171,7 @@ Public Class BCSecurity
         Get
             If ComponentID.Length = 0 Then Return True
             If UserName.Length = 0 Then UserName = BCSystem.BCSettings.UserSettings.Name
+            If UserName.ToUpper <> BCSystem.BCSettings.UserSettings.Name.ToUpper Then Return GetPermission(ComponentID, UserName).SelectPermission
             Return CheckPermission(ComponentID).SelectPermission
         End Get
     End Property
@@ -184,6 +185,7 @@ Public Class BCSecurity
         Get
             If ComponentID.Length = 0 Then Return True
             If UserName.Length = 0 Then UserName = BCSystem.BCSettings.UserSettings.Name
+            If UserName.ToUpper <> BCSystem.BCSettings.UserSettings.Name.ToUpper Then Return GetPermission(ComponentID, UserName).UpdatePermission
             Return CheckPermission(ComponentID).UpdatePermission
         End Get
     End Property
@@ -196,6 +198,7 @@ Public Class BCSecurity
         Get
             If ComponentID.Length = 0 Then Return True
             If UserName.Length = 0 Then UserName = BCSystem.BCSettings.UserSettings.Name
+            If UserName.ToUpper <> BCSystem.BCSettings.UserSettings.Name.ToUpper Then Return GetPermission(ComponentID, UserName).DeletePermission
             Return CheckPermission(ComponentID).DeletePermission
         End Get
     End Property
@@ -209,6 +212,7 @@ Public Class BCSecurity
         Get
             If ComponentID.Length = 0 Then Return True
             If UserName.Length = 0 Then UserName = BCSystem.BCSettings.UserSettings.Name
+            If UserName.ToUpper <> BCSystem.BCSettings.UserSettings.Name.ToUpper Then Return GetPermission(ComponentID, UserName).InsertPermission
             Return CheckPermission(ComponentID).InsertPermission
         End Get
     End Property
@@ -222,6 +226,7 @@ Public Class BCSecurity
         Get
             If ComponentID.Length = 0 Then Return True
             If UserName.Length = 0 Then UserName = BCSystem.BCSettings.UserSettings.Name
+            If UserName.ToUpper <> BCSystem.BCSettings.UserSettings.Name.ToUpper Then Return GetPermission(ComponentID, UserName).UpdatePermission
             Return CheckPermission(ComponentID).UpdatePermission
         End Get
     End Property
@@ -242,9 +247,9 @@ Public Class BCSecurity
         Dim bGPermission As Byte
         Dim bResult As BCPermission
         If ComponentID.Length = 0 Then Return bResult
-        If conModulesID.IndexOf(ComponentID) > 0 Then Return bResult
+        If conModulesID.IndexOf(ComponentID) >= 0 Then Return bResult
         If UserName.Length = 0 Then UserName = BCSystem.BCSettings.UserSettings.Name
-        If BCSystem.BCSettings.UserSettings.Name.ToUpper = "SA" Then
+        If UserName.ToUpper = "SA" Then
             bResult.DeletePermission = True
             bResult.InsertPermission = True
             bResult.SelectPermission = True
@@ -289,7 +294,7 @@ Public Class BCSecurity
         Dim bGPermission As Byte
         Dim bResult As BCOriginalPermission
         If ComponentID.Length = 0 Then Return bResult
-        If conModulesID.IndexOf(ComponentID) > 0 Then Return bResult
+        If conModulesID.IndexOf(ComponentID) >= 0 Then Return bResult
         If UserName.Length = 0 Then UserName = BCSystem.BCSettings.UserSettings.Name
         BCResult = GetDSE(String.Format("DO_Security_GetPermission '{0}','{1}'", _
                                         Replace(ComponentID, "'", "''"), _
@@ -357,7 +362,11 @@ Public Class BCSecurity
         If ComponentID.Length = 0 Then Return bResult
         If UserName.Length = 0 Then UserName = BCSystem.BCSettings.UserSettings.Name
         bResult = Nothing
-        bUserPermission = CheckPermission(ComponentID)
+        If UserName.ToUpper <> BCSystem.BCSettings.UserSettings.Name.ToUpper Then
+            bUserPermission = GetPermission(ComponentID, UserName)
+        Else
+            bUserPermission = CheckPermission(ComponentID)
+        End If
         bResult.IsSelect = bUserPermission.SelectPermission
         bResult.IsInsert = bUserPermission.InsertPermission
         bResult.IsUpdate = bUserPermission.UpdatePermission
@@ -380,7 +389,7 @@ Public Class BCSecurity
         Else
             'CHECK COMPONENT ID
             If ComponentID.Length = 0 Then Return bResult
-            If conModulesID.IndexOf(ComponentID) > 0 Then Return bResult
+            If conModulesID.IndexOf(ComponentID) >= 0 Then Return bResult
 
             If SecurityCache Is Nothing Then
                 BCResult = GetDSE(String.Format("exec dbo.DO_Security_GetAllPermissions '{0}'", Replace(BCSystem.BCSettings.UserSettings.Name, "'", "''")), False, Nothing, "", True, 0)
@@ -439,7 +448,7 @@ Public Class BCSecurity
             OldPsw = String.Format("'{0}'", OldPsw)
         End If
         If NewPsw.Length = 0 Then
-            NewPsw = "Null"
+            NewPsw = "''"
         Else
             NewPsw = String.Format("'{0}'", Replace(NewPsw, "'", "''"))
         End If

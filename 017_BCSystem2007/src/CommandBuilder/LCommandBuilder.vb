@@ -206,7 +206,7 @@ Namespace CommandBuilder
         Private ReadOnly Property SelectQuery() As String
             Get
                 Dim queryString As StringBuilder = New StringBuilder(128)
-                queryString.AppendFormat("SELECT {0} FROM {1}", ColumnsString, _dataTable.TableName)
+                queryString.AppendFormat("SELECT {0} FROM {1}", ColumnsString, SqlName(_dataTable.TableName))
                 Return queryString.ToString
             End Get
         End Property
@@ -265,7 +265,7 @@ Namespace CommandBuilder
                 _insertCommand = CreateCommand
                 For Each column In dataTable.Columns
                     If Not column.AutoIncrement OrElse _identityInsert Then
-                        If Not column.ReadOnly Then
+                        If Not column.ReadOnly OrElse (column.AutoIncrement AndAlso _identityInsert) Then
                             If (columnList.Length > 0) Then
                                 columnList.Append(",")
                                 valueList.Append(",")
@@ -314,14 +314,14 @@ Namespace CommandBuilder
             If whereClause.Length > 0 Then
                 whereClause.Append(" AND ")
             End If
-            whereClause.AppendFormat("{0}=@old{1}", SqlName(column.ColumnName), column.ColumnName.Replace("-", "_"))
+            whereClause.AppendFormat("({0}=@old{1} OR ({0} IS NULL AND @old{1} IS NULL))", SqlName(column.ColumnName), column.ColumnName.Replace("-", "_"))
             command.Parameters.Add(CreateParam(column.ColumnName))
             command.Parameters.Add(CreateOldParam(column.ColumnName))
         End Sub
 
         Private Function GetWhereClause(ByRef command As SqlCommand, ByVal dataTable As DataTable) As String
             Dim whereClause As StringBuilder = New StringBuilder()
-            ' Without a primary key, every column takes part in the match.
+            ' Without a primary key, every column except image, text and ntext takes part in the match.
             If (dataTable.PrimaryKey.Length > 0) Then
                 Dim col As DataColumn
                 For Each col In dataTable.PrimaryKey
@@ -330,10 +330,18 @@ Namespace CommandBuilder
             Else
                 Dim column As DataColumn
                 For Each column In dataTable.Columns
-                    AddColumn(command, whereClause, column)
+                    If Not IsLargeObject(column.ColumnName) Then
+                        AddColumn(command, whereClause, column)
+                    End If
                 Next
             End If
             Return whereClause.ToString
+        End Function
+
+        Private Function IsLargeObject(ByVal columnName As String) As Boolean
+            If Not _columnDetails.ContainsKey(columnName) Then Return False
+            Dim dataType As SqlDbType = CType(_columnDetails(columnName), ColumnDetail).DataType
+            Return dataType = SqlDbType.Image OrElse dataType = SqlDbType.Text OrElse dataType = SqlDbType.NText
         End Function
 
         Private Sub CreateUpdateCommand(ByVal dataTable As DataTable)

@@ -69,7 +69,7 @@ Partial Public Class ViewMode
         Return Show(GetViewMode)
     End Function
     Public Shared Function Show(ByVal ViewMode As typeViewMode) As Boolean
-        Dim frmVMDlg As New frmViewModeDlg
+        Using frmVMDlg As New frmViewModeDlg
         With frmVMDlg
             .ViewDays = ViewMode.ViewDays
             .DateFrom = ViewMode.DateFrom
@@ -86,6 +86,7 @@ Partial Public Class ViewMode
             End If
 
         End With
+        End Using
     End Function
 
   

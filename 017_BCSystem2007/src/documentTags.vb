@@ -348,9 +348,9 @@ Public Class documentTags
 
 
     Private Function getPlainTagsTableValues(ByVal dpt As documentPlainTags) As DataTable
-        ' An existing snapshot table is returned as the same instance, not a new one.
+        ' An existing snapshot table gives an empty table with the same columns.
         If (Not dpt.plainTagsRowTableValues Is Nothing) Then
-            Return dpt.plainTagsRowTableValues
+            Return dpt.plainTagsRowTableValues.Clone()
         End If
 
         ' One column per TAG, so TAGs within a group must be unique or Columns.Add throws.
@@ -403,7 +403,7 @@ Public Class documentTags
     'TableTags Methods
     Private Function getTableTagsTableValues(ByVal dtt As documentTableTags) As DataTable
         If (Not dtt.tableValues Is Nothing) Then
-            Return dtt.tableValues
+            Return dtt.tableValues.Clone()
         End If
 
         Dim tableValues As New DataTable
@@ -434,30 +434,31 @@ Public Class documentTags
         cloneDocTT.tableRowTags = New Collection(Of documentTag)()
         ' Assigned before rows are added so that Table and tableRows expose the snapshot.
         cloneDocTT.tableValues = getTableTagsTableValues(dtt)
+        Dim newTagValue As documentTag
+        For Each remTag In dtt.tableRowTags
+            newTagValue = New documentTag()
+            newTagValue.TAG = remTag.TAG
+            newTagValue.FieldName = remTag.FieldName
+            newTagValue.Format = remTag.Format
+            newTagValue.IsImage = remTag.IsImage
+            newTagValue.IsInternal = remTag.IsInternal
+            newTagValue.DefaultWith = remTag.DefaultWith
+            newTagValue.Alignment = remTag.Alignment
+            newTagValue.BackgroundColor = remTag.BackgroundColor
+            newTagValue.Color = remTag.Color
+            newTagValue.Value = remTag.Value
+            ' Each tag is added once, whatever the number of source rows.
+            cloneDocTT.tableRowTags.Add(newTagValue)
+        Next
         Dim lstOldTable As DataRow() = dtt.tableRows
-        ' Without source rows the copy has an empty value table and no tags.
+        ' Without source rows the copy has an empty value table.
         If (lstOldTable Is Nothing) Then
             Return cloneDocTT
         End If
         For Each tr In lstOldTable
-            Dim newTagValue As documentTag
             Dim row = cloneDocTT.tableValues.Rows.Add()
             For Each remTag In dtt.tableRowTags
-                newTagValue = New documentTag()
-                newTagValue.TAG = remTag.TAG
-                newTagValue.FieldName = remTag.FieldName
-                newTagValue.Format = remTag.Format
-                newTagValue.IsImage = remTag.IsImage
-                newTagValue.IsInternal = remTag.IsInternal
-                newTagValue.DefaultWith = remTag.DefaultWith
-                newTagValue.Alignment = remTag.Alignment
-                newTagValue.BackgroundColor = remTag.BackgroundColor
-                newTagValue.Color = remTag.Color
-                newTagValue.Value = remTag.Value
-                ' Each tag is added once per source row: 3 rows with 4 tags leave 12 entries.
-                cloneDocTT.tableRowTags.Add(newTagValue)
-
-                row.Item(newTagValue.TAG) = remTag.TagValue(tr, dtt.ds)
+                row.Item(remTag.TAG) = remTag.TagValue(tr, dtt.ds)
             Next
             ' All source rows come from the same cloned table, so checking the first row's columns
             ' covers every row.

@@ -37,7 +37,7 @@ Public Class frmBCObjectModal
 
     Private boolCloseOK As Boolean
     Public Sub CloseModalDialog(ByVal boolOK As Boolean)
-        boolCloseOK = True
+        boolCloseOK = boolOK
         Me.Close()
     End Sub
 

@@ -86,6 +86,10 @@ Public Class frmViewModeDlg
                     ViewDays = .Text
                 Else
                     ViewDays = 0
+                    If Not boolByPeriod Then
+                        txtDays.Text = 30
+                        Return False
+                    End If
                 End If
                 Return True
             Catch ex As Exception

@@ -292,6 +292,9 @@ Module mdlBCMainUI
             BCMainUI.MessageExclamation(Se.Message)
         Catch ex As Exception
 
+        Finally
+            Dim conCmd As SqlCommand = result.AsyncState.cmd
+            If conCmd.Connection IsNot Nothing Then conCmd.Connection.Close()
         End Try
 
 
@@ -380,6 +383,9 @@ Module mdlBCMainUI
             BCMainUI.MessageExclamation(Se.Message)
         Catch ex As Exception
 
+        Finally
+            Dim conCmd As SqlCommand = result.AsyncState.cmd
+            If conCmd.Connection IsNot Nothing Then conCmd.Connection.Close()
         End Try
 
 
@@ -529,7 +535,7 @@ Module mdlBCMainUI
             SQLDataAdapter.Update(DS, TableName)
         Catch Se As SqlException
             With SaveTable
-                .ErrCode = Se.ErrorCode
+                .ErrCode = Se.Number
                 .ErrDescription = Se.Message
             End With
         Catch Se As Exception

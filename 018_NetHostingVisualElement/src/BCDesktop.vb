@@ -169,7 +169,7 @@ Imports BCSystem2007
 
             If m.Msg = WM_PARENTNOTIFY Then
                 Const WM_LBUTTONDOWN As Int32 = 513
-                Const WM_MBUTTONDOWN As Int32 = 516
+                Const WM_MBUTTONDOWN As Int32 = 519
 
                 ' A click on a child window raises Enter only when focus is outside the control,
                 ' so Enter is not raised twice.

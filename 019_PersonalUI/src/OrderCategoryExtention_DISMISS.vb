@@ -34,6 +34,7 @@ Public Class OrderCategoryExtention_DISMISS
         ' An unchecked picker means no dismissal date is chosen and fails validation, like a date
         ' before the valid-from date.
         If Not _uc.dtpDateFrom.Checked OrElse _uc.dtpDateFrom.Value < OrderDateValidFrom Then Return False
+        If Not IsNumeric(_uc.txtDays.Text) Then Return False
         Return True
     End Function
 
@@ -98,8 +99,9 @@ Public Class OrderCategoryExtention_DISMISS
             ' cleared.
             .Item("DateTo") = DBNull.Value
             ' Days are stored as a positive decimal, not negated like the recall's
-            ' NotInvolveInHolidays. CDec raises an exception on non-numeric text.
-            .Item("Days") = CDec(_uc.txtDays.Text)
+            ' NotInvolveInHolidays. Non-numeric text (an emptied box) is not stored: ValidateInput
+            ' refuses it, so the member keeps his warning and the order is not saved.
+            If IsNumeric(_uc.txtDays.Text) Then .Item("Days") = CDec(_uc.txtDays.Text)
             .Item("NotInvolveInHolidays") = DBNull.Value
             .Item("SFDateFrom") = DBNull.Value
             .Item("SFDateTo") = DBNull.Value

@@ -56,6 +56,9 @@ Public Class OrderCategoryExtention_PeriodExtended
         ' Converting through the short date string drops the time of day, so later comparisons
         ' are made by whole days.
         OrderDateValidFrom = DateFrom.ToShortDateString
+        If _OrderMemberRow Is Nothing Then
+            Exit Sub
+        End If
         ' Suppresses the control's recalculation while fields are loaded, so the stored Days
         ' and DateTo are not overwritten.
         _uc.boolChanging = True

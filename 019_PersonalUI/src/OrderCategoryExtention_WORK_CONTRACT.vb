@@ -58,10 +58,10 @@ Public Class OrderCategoryExtention_WORK_CONTRACT
             If _uc.optMonthSalary.Checked Then
                 ' Empty text is rejected before CDec runs. Only month and hour pay need an amount
                 ' here.
-                If _uc.txtMonthSalary.Text.Length = 0 OrElse CDec(_uc.txtMonthSalary.Text) <= 0 Then Return False
+                If _uc.txtMonthSalary.Text.Length = 0 OrElse Not IsNumeric(_uc.txtMonthSalary.Text) OrElse CDec(_uc.txtMonthSalary.Text) <= 0 Then Return False
             End If
             If _uc.optHourSalary.Checked Then
-                If _uc.txtHourTariff.Text.Length = 0 OrElse CDec(_uc.txtHourTariff.Text) <= 0 Then Return False
+                If _uc.txtHourTariff.Text.Length = 0 OrElse Not IsNumeric(_uc.txtHourTariff.Text) OrElse CDec(_uc.txtHourTariff.Text) <= 0 Then Return False
             End If
 
             Return True

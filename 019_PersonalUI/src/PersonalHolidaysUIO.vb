@@ -178,6 +178,7 @@ Public Class PersonalHolidaysUIO
 
     Private Sub mnuToDeskTop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToDeskTop.Click
         Dim frmPersonalHolidaysinstance As frmPersonalHolidays = PrepareBCObjectForDesktop(mvarClickedDataRow("OIDR"))
+        If frmPersonalHolidaysinstance Is Nothing Then Exit Sub
 
         ' Preview carries the year. The OIDR is the OID followed by that year; for example, OID
         ' "ABC" and Preview "2024" give "ABC2024".

@@ -115,7 +115,7 @@ Public Class PersonalOrderTypeUIO
         If mvarClickedDataRow Is Nothing Then
             mnuMain.Insert(i, mnuNewGroup)
             i += 1
-            mnuNewGroup.Enabled = mvarSec.SelectPermission
+            mnuNewGroup.Enabled = mvarSec.InsertPermission
             mnuMain.Insert(i, mnuNewItem)
             i += 1
             mnuNewItem.Enabled = mvarSec.InsertPermission

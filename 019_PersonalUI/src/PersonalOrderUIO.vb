@@ -666,11 +666,11 @@ Public Class PersonalOrderUIO
                     End With
 
                 End If
-                ' For DISMISS the function returns inside the loop, after the first member row
-                ' it reads. The entry is that member's first work-data row, set back to
+                ' For DISMISS each member adds one entry and the loop moves to the next member.
+                ' The entry is that member's first work-data row, set back to
                 ' 2999.12.31 with user and contract cleared. With no work-data rows the table
                 ' comes back empty, which the caller treats as success.
-                Return dtSalaryPersonalNormToBeRestored
+                Continue For
             End If
 
             'Surandame esama ivyki, kuris nagrinejamas memberyje ir stulpelyje Id ieskome jo Id, 
@@ -735,8 +735,9 @@ Public Class PersonalOrderUIO
 
         Get
 
-            ' Base tags are fetched once and cached for the instance.
-            If _PrintableDocumentTags Is Nothing Then
+            ' Base tags are cached for description-only requests and fetched again for a
+            ' full request.
+            If _PrintableDocumentTags Is Nothing OrElse Not IsOnlyDescription Then
 
                 _PrintableDocumentTags = MyBase.PrintableDocumentTags(IsOnlyDescription)
 

@@ -66,8 +66,8 @@ Public Class PersonalStaffUIO
             Return Nothing
         End If
 
-        If Me.Fields IsNot Nothing Then
-            With Me.Fields
+        If rObjectUIO.Fields IsNot Nothing Then
+            With rObjectUIO.Fields
                 If .IsNull("ID") Then
                     .Item("GroupFlag") = 0
                     .Item("ParentID") = 0
@@ -365,7 +365,7 @@ Public Class PersonalStaffUIO
                     ' when it is made.
                     sender.Owner.Sourcecontrol.parent.RefreshNode(Nothing, BOResult.Ds.Tables(0), rFind.FindString)
                 Else 'Error
-
+                    BCMainUI.MessageError(.ErrDescription)
                 End If
             End With
         End With
@@ -493,6 +493,7 @@ Public Class PersonalStaffUIO
         Dim rStaffItem As New frmStaffItem
 
         rStaffItem = Me.PrepareBCObjectForDesktop(mvarClickedDataRow("OIDR"))
+        If rStaffItem Is Nothing Then Exit Sub
 
         With rStaffItem
             .ClickedBCNode = mvarClickedBCNodeParent

@@ -271,6 +271,7 @@ Public Class PersonalTimeCodeUIO
 
         Dim frmPersonalTimeCodeinstance As New frmPersonalTimeCode
         frmPersonalTimeCodeinstance = PrepareBCObjectForDesktop(mvarClickedDataRow("OIDR"))
+        If frmPersonalTimeCodeinstance Is Nothing Then Exit Sub
 
         frmPersonalTimeCodeinstance.BCObjectUIO.Preview = mvarClickedDataRow("Preview")
         With frmPersonalTimeCodeinstance

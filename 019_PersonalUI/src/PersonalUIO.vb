@@ -328,7 +328,7 @@ Public Class PersonalUIO
     End Sub
 
     Private Sub mnuFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim mvarFind As BCViews.BCFind = New BCViews.BCFind With {.BCObjectUIO = Me, .ShowCheckBoxes = False}
+        Using mvarFind As BCViews.BCFind = New BCViews.BCFind With {.BCObjectUIO = Me, .ShowCheckBoxes = False}
 
         mvarFind.ShowDialog()
 
@@ -343,6 +343,7 @@ Public Class PersonalUIO
             End With
             sender.Owner.Sourcecontrol.parent.RefreshNode(Nothing, rslt.Ds.Tables(0), mvarFind.FindString)
         End If
+        End Using
     End Sub
 
     Private Sub mnuPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPreview.Click

@@ -303,6 +303,9 @@ Public Class PersonalWorkTimeNormsUIO
     Private Sub mnuToDeskTop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToDeskTop.Click
         Dim PersonalWorkTimeNormsForm As New frmPersonalWorkTimeNorms
         PersonalWorkTimeNormsForm = PrepareBCObjectForDesktop(mvarClickedDataRow.Item("OIDR"))
+        If PersonalWorkTimeNormsForm Is Nothing Then
+            Exit Sub
+        End If
 
         PersonalWorkTimeNormsForm.BCObjectUIO.Preview = mvarClickedDataRow.Item("Preview")
         If Not mvarClickedDataRow Is Nothing Then

@@ -715,7 +715,7 @@ Public Class ScheduleUIO
 
         Do
             intMonth += intMonthCount
-            If intMonth >= Fields("DateD").Month Then Exit Do
+            If intMonth > Fields("DateD").Month Then Exit Do
         Loop
 
         Return intMonth - intMonthCount

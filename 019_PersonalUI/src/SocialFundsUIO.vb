@@ -93,7 +93,7 @@ Public Class SocialFundsUIO
         Else
             ' Recalculation runs only when a period is still active at DateEnd, meaning it ends
             ' then or later or is open. Otherwise nothing changes.
-            arr = bcO.Ds.Tables("SocialFundUserSums").Select("DateTo >='" & DateEnd.ToShortDateString & "' OR DateTo = NULL ")
+            arr = bcO.Ds.Tables("SocialFundUserSums").Select("DateTo >='" & DateEnd.ToShortDateString & "' OR DateTo IS NULL ")
             If arr.Length > 0 Then
                 ' Quotes in the name are doubled so the SQL string literal stays intact.
                 res = Me.Properties("GetMonthlySocialFundSum", UserID.ToString & ",'" & DateEnd.ToShortDateString & "','" & Replace(UsrFullName, "'", "''") & "'")

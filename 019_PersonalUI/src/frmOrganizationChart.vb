@@ -74,8 +74,9 @@ Public Class frmOrganizationChart
             If Not ClickedRow Is Nothing Then
                 LoadNodeStructure(ClickedRow("Preview"))
             Else
-                If BCObjectUIO.BCSettings.ApplicationSettings.MyCompanyInfo Is Nothing Then Exit Sub
-                LoadNodeStructure(BCObjectUIO.BCSettings.ApplicationSettings.MyCompanyInfo("Name").ToString)
+                If Not BCObjectUIO.BCSettings.ApplicationSettings.MyCompanyInfo Is Nothing Then
+                    LoadNodeStructure(BCObjectUIO.BCSettings.ApplicationSettings.MyCompanyInfo("Name").ToString)
+                End If
 
             End If
         End If
@@ -95,6 +96,10 @@ Public Class frmOrganizationChart
         Dim rootNode As Node
 
         rootNode = New Node(rootNodePreview, "", Nothing, Nothing)
+        If arrNodeData.Length = 0 Then
+            BcOrganizationChart.Items.Add(rootNode)
+            Return
+        End If
         ' The first row in code order sets the starting level. Only rows whose codes begin with
         ' its code are loaded under the root.
         Dim BeforePrefixLength As Integer = arrNodeData(0)("NormalizedOwnCode").ToString.Length

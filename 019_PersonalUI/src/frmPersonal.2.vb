@@ -353,11 +353,11 @@ Partial Public Class frmPersonal
 
         If cmbContracts.Items.Count > 0 Then
 
-            ' Prefers the latest contract whose MainContractIndication is exactly 13. LINQ
+            ' Prefers the latest contract whose MainContractIndication is non-zero. LINQ
             ' ordering is stable, so among equal dates the earliest row in the table wins.
             Dim tmp As DataRow = (From r As DataRow In tb.Rows _
                                   Where _
-                                  Not r.IsNull("MainContractIndication") AndAlso r.Item("MainContractIndication") = 13 _
+                                  Not r.IsNull("MainContractIndication") AndAlso r.Item("MainContractIndication") <> 0 _
                                   Order By r.Item("ContractDate") Descending Select r).FirstOrDefault
 
             ' This reset runs before boolChanging is raised, so the flag does not cover it.

@@ -81,6 +81,7 @@ Partial Class frmPersonal
             ' it was.
             If .boolOK Then FillIllness()
         End With
+        Dialog.Dispose()
     End Sub
 
     ''' <summary>
@@ -183,6 +184,7 @@ Partial Class frmPersonal
             ' it was.
             If .boolOK Then FillInsurance()
         End With
+        Dialog.Dispose()
     End Sub
 
     ''' <summary>

@@ -266,7 +266,7 @@ Partial Public Class frmPersonal
     ''' </summary>
     Private Sub mnuOtherHolidaysOrders_LeaveDays_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOtherHolidaysOrders_LeaveDays.Click
         'Užkraunama forma
-        Dim frmPersonalNotExperienceDays As New frmPersonalNotExperienceDays
+        Using frmPersonalNotExperienceDays As New frmPersonalNotExperienceDays
 
         With frmPersonalNotExperienceDays
             'Užpildomas formos objektas
@@ -282,6 +282,7 @@ Partial Public Class frmPersonal
             FillOtherHolidaysOrders()
 
         End With
+        End Using
     End Sub
 
     'Atverti įsakymą

@@ -103,9 +103,11 @@ Partial Public Class frmPersonal
         formUpdateSum.ClickedRow = Row
         formUpdateSum.SF_DateFrom = dtpSFDateFrom.Value
         formUpdateSum.ShowDialog()
+        Dim boolOK As Boolean = formUpdateSum.boolOK
+        formUpdateSum.Dispose()
         ' On cancel the list is left as it was. Only a confirmed dialog reloads the sums and
         ' re-evaluates Save.
-        If Not formUpdateSum.boolOK Then Exit Sub
+        If Not boolOK Then Exit Sub
         formUpdateSum = Nothing
         FillSFUserSums(SocialFundsUIO)
         ValidateWriteSF()
@@ -152,6 +154,10 @@ Partial Public Class frmPersonal
     End Sub
 
     Private Sub UpdateSF()
+        If Not IsNumeric(txtSFStartSum.Text) OrElse (txtSFMonths.Text <> "" AndAlso Not IsNumeric(txtSFMonths.Text)) Then
+            BCMainUI.MessageExclamation("Neteisingai įvesta suma arba mėnesių skaičius.")
+            Exit Sub
+        End If
         With SocialFundsUIO
             With .Fields
                 .Item("DateFrom") = dtpSFDateFrom.Value
@@ -249,10 +255,10 @@ Partial Public Class frmPersonal
             txtGimimoVieta.Text = .Item("GimimoVieta").ToString
             txtUsrPersCode.Text = .Item("UsrPersCode").ToString
             If .Item("UsrPersCode").ToString.Length > 0 Then
-                ' When a personal code exists, gender comes only from its first digit ("3" means
-                ' male, anything else female), and the options are locked so they cannot disagree
-                ' with the code.
-                optMen.Checked = (.Item("UsrPersCode").ToString.Substring(0, 1) = "3")
+                ' When a personal code exists, gender comes only from its first digit ("1", "3"
+                ' or "5" means male, anything else female), and the options are locked so they
+                ' cannot disagree with the code.
+                optMen.Checked = "135".Contains(.Item("UsrPersCode").ToString.Substring(0, 1))
                 optWomen.Checked = Not optMen.Checked
                 optMen.Enabled = False
                 optWomen.Enabled = False
@@ -376,8 +382,9 @@ Partial Public Class frmPersonal
         ValidateUserDataInput()
     End Sub
     Private Sub cmbFamilyStatus_Invalidated(ByVal sender As Object, ByVal e As System.Windows.Forms.InvalidateEventArgs) Handles cmbFamilyStatus.Invalidated
-        ' This runs on every repaint of the list, which is acceptable because it only sets button
-        ' state.
+        ' This runs on every repaint of the list. A repaint that shows the stored status does not
+        ' count as an edit.
+        If cmbFamilyStatus.SelectedIndex = If(BCObjectUIO.Fields.IsNull("FamilyStatus"), 0, CType(BCObjectUIO.Fields.Item("FamilyStatus"), Integer)) Then Exit Sub
         ValidateUserDataInput()
     End Sub
     Private Sub chkPersistentResidense_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkPersistentResidense.CheckedChanged, chkServeInTheArmy.CheckedChanged
@@ -549,7 +556,7 @@ Partial Public Class frmPersonal
         End Try
         oDL = Nothing
         Dim fs As New FileStream(fotoFile, FileMode.Open, FileAccess.Read)
-        Dim FotoByte As Byte() = New Byte(fs.Length) {}
+        Dim FotoByte As Byte() = New Byte(fs.Length - 1) {}
         fs.Read(FotoByte, 0, fs.Length)
         fs.Close()
 

@@ -263,6 +263,7 @@ Partial Public Class frmPersonal
         ' The account object is always built from this user's ID. Only the account key passed to
         ' PersonalAccount depends on the row.
         uioUserAccount = BCObjectUIO.BCMainUI.GetObjectUIO("O0001401" & BCObjectUIO.Fields("ID").ToString)
+        If uioUserAccount Is Nothing Then Exit Sub
 
         ' The account list is reloaded only when PersonalAccount returns True.
         If uioUserAccount.PersonalAccount(OIDRAccount) Then

@@ -22,12 +22,16 @@ Public Class frmPersonalBlockDates
             If Not ClickedRow.IsNull("DateMain") Then
                 dtpDate.DateTimePicker.Value = CType(ClickedRow("DateMain"), DateTime)
                 dtpDate.Checked = True
+            Else
+                dtpDate.Checked = False
             End If
         Else 
             Me.Text = "Tarpinis blokavimas"
             If Not ClickedRow.IsNull("DatePrimary") Then
                 dtpDate.DateTimePicker.Value = CType(ClickedRow("DatePrimary"), DateTime)
                 dtpDate.Checked = True
+            Else
+                dtpDate.Checked = False
             End If
         End If
     End Sub

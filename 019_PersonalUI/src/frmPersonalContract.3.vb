@@ -238,12 +238,18 @@ Partial Public Class frmPersonalContract
             ' year's end later by its day count; e.g. a 10-day period pushes the end 10 days out.
             ' The dates are read back from the list text, so lvwNotExperiencePeriods must already
             ' be filled.
-            For Each Lit As ListViewItem In lvwNotExperiencePeriods.Items
-                dtmpDateFrom = CType(Lit.Text, Date)
-                If dtmpDateFrom >= DF AndAlso dtmpDateFrom <= DT Then
-                    DT = DateAdd(DateInterval.Day, CInt(Lit.SubItems.Item("NotWorkDays").Text), DT)
-                End If
-            Next
+            Dim Counted As New System.Collections.Generic.List(Of ListViewItem), boolExtended As Boolean
+            Do
+                boolExtended = False
+                For Each Lit As ListViewItem In lvwNotExperiencePeriods.Items
+                    dtmpDateFrom = CType(Lit.Text, Date)
+                    If dtmpDateFrom >= DF AndAlso dtmpDateFrom <= DT AndAlso Not Counted.Contains(Lit) Then
+                        DT = DateAdd(DateInterval.Day, CInt(Lit.SubItems.Item("NotWorkDays").Text), DT)
+                        Counted.Add(Lit)
+                        boolExtended = True
+                    End If
+                Next
+            Loop While boolExtended
             intRN = intRN + 1
             LI = lvwWorkYears.AddNewLI
             LI.Tag = intRN
@@ -339,6 +345,10 @@ Partial Public Class frmPersonalContract
     Private Sub dtpWorkFromDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpWorkFromDate.ValueChanged
         ' Changes made while boolChanging is set do not mark the service years for recalculation.
         If boolChanging Then Exit Sub
+        If optSalaryByMMA.Checked Then
+            txtTariff.TextBox.Text = FormatNumber(Catalogue.GetMMA(dtpWorkFromDate.Value), 2, , , TriState.False)
+            txtMonthSalary.Text = GetMonthSalaryValue()
+        End If
         ShowButtonSave()
         ' The service years and extra holidays are rebuilt the next time tab 1 is opened.
         boolWorkFromDateChanged = True

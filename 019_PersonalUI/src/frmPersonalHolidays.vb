@@ -64,6 +64,7 @@ Public Class frmPersonalHolidays
         lvwExternalHolidays.Items.Clear()
         lvwShortDays.Items.Clear()
         lvwMovedDays.Items.Clear()
+        txtHolidaysYear.Enabled = True
         Dim dtData As DataTable
         Dim dsData As BOResult
         dsData = Me.BCObjectUIO.Properties("GetYearHolidays", Me.txtHolidaysYear.Text)
@@ -111,7 +112,7 @@ Public Class frmPersonalHolidays
     ''' </summary>
     Private Sub CreateHolidays()
         Dim LabourDayDate As Date = GetSundayDate(5, 1)
-        Dim EasterSundayDate As Date = GetSundayDate(4, 3)
+        Dim EasterSundayDate As Date = GetEasterSundayDate()
         Dim PentecosDate As Date = GetSundayDate(6, 1)
         Dim dsData As BOResult = Me.BCObjectUIO.Properties("IsHolidaysExists", String.Format("'{0}'", Me.txtHolidaysYear.Text))
         If dsData.ErrCode <> 0 Then
@@ -154,6 +155,28 @@ Public Class frmPersonalHolidays
     End Function
 
     ''' <summary>
+    ''' Returns Easter Sunday (Gregorian calendar) of the selected year.
+    ''' </summary>
+    Private Function GetEasterSundayDate() As Date
+        Dim y As Integer = CInt(Me.txtHolidaysYear.Text)
+        Dim a As Integer = y Mod 19
+        Dim b As Integer = y \ 100
+        Dim c As Integer = y Mod 100
+        Dim d As Integer = b \ 4
+        Dim e As Integer = b Mod 4
+        Dim f As Integer = (b + 8) \ 25
+        Dim g As Integer = (b - f + 1) \ 3
+        Dim h As Integer = (19 * a + b - d - g + 15) Mod 30
+        Dim i As Integer = c \ 4
+        Dim k As Integer = c Mod 4
+        Dim l As Integer = (32 + 2 * e + 2 * i - h - k) Mod 7
+        Dim m As Integer = (a + 11 * h + 22 * l) \ 451
+        Dim EasterMonth As Integer = (h + l - 7 * m + 114) \ 31
+        Dim EasterDay As Integer = ((h + l - 7 * m + 114) Mod 31) + 1
+        Return New Date(y, EasterMonth, EasterDay)
+    End Function
+
+    ''' <summary>
     ''' Each holiday makes the day before it a shortened day, unless the holiday falls on Sunday (1)
     ''' or Monday (2), where the day before is a weekend day. A Tuesday holiday shortens the Monday
     ''' before it.
@@ -164,7 +187,11 @@ Public Class frmPersonalHolidays
         For Each item In lvwHolidays.Items
             With item.Tag
                 If Weekday(.Item("DateD"), FirstDayOfWeek.Sunday) <> 1 AndAlso Weekday(.Item("DateD"), FirstDayOfWeek.Sunday) <> 2 Then
-                    Me.BCObjectUIO.Properties("CreateShortDays", String.Format("'{0}'", DateAdd(DateInterval.Day, -1, .Item("DateD"))))
+                    Dim dsData As BOResult = Me.BCObjectUIO.Properties("CreateShortDays", String.Format("'{0}'", DateAdd(DateInterval.Day, -1, .Item("DateD"))))
+                    If dsData.ErrCode <> 0 Then
+                        BCMainUI.MessageError(dsData.ErrDescription)
+                        Exit For
+                    End If
                 End If
             End With
         Next
@@ -189,6 +216,7 @@ Public Class frmPersonalHolidays
             .ShowDialog()
             If .boolOK Then FillData()
         End With
+        hData.Dispose()
     End Sub
 
     Private Sub mnuAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAdd.Click
@@ -201,7 +229,8 @@ Public Class frmPersonalHolidays
 
     Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
         If BCMainUI.MessageQuestionYesNo("Ar tikrai norite panaikinti?") = Windows.Forms.DialogResult.No Then Exit Sub
-        Me.BCObjectUIO.Properties("DeleteBCObject", String.Format("'{0}'", GetOIDR))
+        Dim dsData As BOResult = Me.BCObjectUIO.Properties("DeleteBCObject", String.Format("'{0}'", GetOIDR))
+        If dsData.ErrCode <> 0 Then BCMainUI.MessageError(dsData.ErrDescription)
         FillData()
     End Sub
 

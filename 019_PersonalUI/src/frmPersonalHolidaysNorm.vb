@@ -34,7 +34,8 @@ Public Class frmPersonalHolidaysNorm
             If txtHolidays.Text.Length = 0 Then Exit Sub
 
             ' An empty field leaves Save as it was, and zero days disables it.
-            btnSave.Enabled = CInt(txtHolidays.Text) > 0
+            Dim intDays As Integer
+            btnSave.Enabled = Integer.TryParse(txtHolidays.Text, intDays) AndAlso intDays > 0
         End If
     End Sub
 

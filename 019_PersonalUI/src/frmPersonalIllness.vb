@@ -178,15 +178,18 @@ Public Class frmPersonalIllness
 
     Private Sub ShowControls()
         Dim blEnable As Boolean
+        Dim intDays As Integer
 
         If boolChanging Then
             btnSave.Enabled = False
             Exit Sub
         End If
-        ' Save needs a selected type, a start date not after the end date, and a number.
+        ' Save needs a selected type, a start date not after the end date, a number, and a whole
+        ' day count on a first certificate.
         blEnable = txtIllnessTypes.SelectedOIDR.Length > 8 AndAlso _
            Me.dtpDateFrom.Value <= dtpDateTo.Value AndAlso _
-           txtNumber.Text.Length > 0
+           txtNumber.Text.Length > 0 AndAlso _
+           (cmbDocumentType.SelectedIndex > 0 OrElse Integer.TryParse(txtDaysForPayment.Text, intDays))
         btnSave.Enabled = blEnable
 
         dtpIllnessDateFrom.Enabled = cmbDocumentType.SelectedIndex > 0
@@ -211,8 +214,10 @@ Public Class frmPersonalIllness
             UpdateObject()
         End If
         args = Nothing
-        ' The dialog closes on every branch. Only a successful Save sets boolOK.
-        Me.Close()
+        ' The dialog closes only after a successful Save, which sets boolOK.
+        If boolOK Then
+            Me.Close()
+        End If
     End Sub
     Private Sub UpdateObject()
         Dim args As DalriVan.BOResult

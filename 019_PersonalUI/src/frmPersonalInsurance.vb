@@ -31,6 +31,7 @@ Public Class frmPersonalInsurance
     If BOResult.ErrCode <> 0 Then
       BCMainUI.MessageExclamation(BOResult.ErrDescription)
       Cursor.Current = Cursors.Default
+      arrDataRows = New DataRow() {}
       Exit Sub
     End If
     ' Combo items are added in the order of arrDataRows, so SelectedIndex maps straight back to a
@@ -93,8 +94,9 @@ Public Class frmPersonalInsurance
       End If
     End If
 
+    boolOK = False
     UpdateObject()
-    Me.Close()
+    If boolOK Then Me.Close()
   End Sub
 
   Private Sub UpdateObject()

@@ -42,7 +42,7 @@ Public Class frmPersonalInvalidity
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         UpdateObject()
-        Me.Close()
+        If boolOK Then Me.Close()
     End Sub
 
     Private Sub UpdateObject()

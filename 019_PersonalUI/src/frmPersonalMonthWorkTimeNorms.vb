@@ -19,9 +19,9 @@ Public Class frmPersonalMonthWorkTimeNorms
         If Not Row.IsNull("Days") Then txtDays.Text = Row("Days").ToString
         If Not Row.IsNull("Hours") Then txtHours.Text = Row("Hours").ToString
 
-        ValidateInput()
-
         boolChanging = False
+
+        ValidateInput()
     End Sub
 
 

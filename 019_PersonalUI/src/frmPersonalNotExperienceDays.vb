@@ -28,8 +28,6 @@ Public Class frmPersonalNotExperienceDays
     End Sub
 
     Private Sub UpdateObject()
-        If txtDays.Text.Length = 0 Then Return
-
         Dim oOrderOIDR As String = ClickedRow("OrderOIDR").ToString
         ' Order references shorter than nine characters are skipped without saving.
         If oOrderOIDR.Length < 9 Then Return

@@ -588,6 +588,7 @@ Public Class frmPersonalOrder
     End Sub
 
     Private Sub lvwMembers_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwMembers.DoubleClick
+        If Not btnAddMember.Enabled Then Exit Sub
         AddMember()
     End Sub
 

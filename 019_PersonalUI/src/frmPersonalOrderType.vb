@@ -259,7 +259,10 @@ Public Class frmPersonalOrderType
         SaveAutoNumber()
 
         With BCObjectUIO.Save(Nothing)
-            If (.ErrCode <> 0) Then BCMainUI.MessageExclamation(.ErrDescription)
+            If (.ErrCode <> 0) Then
+                BCMainUI.MessageExclamation(.ErrDescription)
+                Exit Sub
+            End If
         End With
 
         BCObjectUIO.Preview = txtName.Text

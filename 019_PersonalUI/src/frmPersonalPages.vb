@@ -69,6 +69,7 @@ Partial Public Class frmPersonal
             If .boolOK Then
                 FillNotMainWorkPlace()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -201,9 +202,13 @@ Partial Public Class frmPersonal
         If BCSystem2007.BCMainUI.MessageQuestionYesNo("Ar tikrai norite panaikinti?") = DialogResult.No Then Exit Sub
         Dim U As Object = BCObjectUIO.BCMainUI.GetObjectUIO("O0101700")
         ' The list is refreshed only when deletion returns ErrCode 0.
-        If U.DeleteBCObject(lvwNotMainWorkPlace.SelectedItems(0).Tag.Item("OIDR").ToString).ErrCode = 0 Then
+        Dim ret As Object = U.DeleteBCObject(lvwNotMainWorkPlace.SelectedItems(0).Tag.Item("OIDR").ToString)
+        If ret.ErrCode = 0 Then
             FillNotMainWorkPlace()
+        Else
+            BCSystem2007.BCMainUI.MessageError(ret.ErrDescription)
         End If
+        ret = Nothing
     End Sub
     Private Sub lvwNotMainWorkPlace_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwNotMainWorkPlace.DoubleClick
         If lvwNotMainWorkPlace.SelectedItems.Count = 0 Then Exit Sub
@@ -374,7 +379,10 @@ Partial Public Class frmPersonal
         Dim ContractUI As frmPersonalContract = New frmPersonalContract
         Dim ContractUIO As PersonalContractUIO = CType(BCObjectUIO.BCMainUI.GetObjectUIO(Me.ContractOIDR), PersonalContractUIO)
         ' If the contract object cannot be obtained, no dialog opens.
-        If ContractUIO Is Nothing Then Exit Sub
+        If ContractUIO Is Nothing Then
+            ContractUI.Dispose()
+            Exit Sub
+        End If
 
         With ContractUI
             .PersonalUIO = CType(BCObjectUIO, PersonalUIO)
@@ -388,6 +396,7 @@ Partial Public Class frmPersonal
                 FillContracts()
                 FillHolidays()
             End If
+            .Dispose()
         End With
     End Sub
 #End Region

@@ -187,6 +187,7 @@ Public Class frmPersonalSFSettings
             If .boolOK Then
                 FillTimeCodes(1)
             End If
+            .Dispose()
         End With
     End Sub
     Private Sub cmdAddTimeCodeWithInterval_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddTimeCodeWithInterval.Click
@@ -199,6 +200,7 @@ Public Class frmPersonalSFSettings
             If .boolOK Then
                 FillTimeCodes(2)
             End If
+            .Dispose()
         End With
     End Sub
 

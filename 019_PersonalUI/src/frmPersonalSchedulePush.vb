@@ -103,7 +103,7 @@ Public Class frmPersonalSchedulePush
             NumericUpDown.Enabled = False
         Else
             NumericUpDown.Enabled = True
-            Dim tbl = ScheduleUIO.GetScheduleTemplate(WorkRegimeID)
+            Dim tbl = ScheduleUIO.GetScheduleTemplate(CInt(txtSTemplate.SelectedOIDR.Substring(8)))
             If tbl Is Nothing Then
                 Exit Sub
             End If

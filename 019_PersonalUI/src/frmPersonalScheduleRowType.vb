@@ -122,6 +122,7 @@ Public Class frmPersonalScheduleRowType
             Minutes1 = BreakRow.Item("BreakBegin_Minutes")
             Hours2 = BreakRow.Item("BreakEnd_Hours")
             Minutes2 = BreakRow.Item("BreakEnd_Minutes")
+            If Hours2 = 0 AndAlso Minutes2 = 0 Then Hours2 = 24        'pabaigos laikas 0:00 laikomas 24 valandos
             ' A break counted as work time is only added to the rest total and is never subtracted
             ' from work time.
             If BreakRow.Item("WorkTimeIndication") <> 0 Then  'pertraukos laikas skaičiuojamas į darbo laiką

@@ -397,12 +397,13 @@ Public Class frmPersonalScheduleTemplate
     End Sub
 
     Private Function GetRowType() As DataRow
-        Dim Form As New frmPersonalScheduleRowTypes
-        With Form
-            .ScheduleTemplateUIO = BCObjectUIO
-            .ShowDialog()
-            Return .SelectedRow
-        End With
+        Using Form As New frmPersonalScheduleRowTypes
+            With Form
+                .ScheduleTemplateUIO = BCObjectUIO
+                .ShowDialog()
+                Return .SelectedRow
+            End With
+        End Using
     End Function
 
     Private Sub DeleteScheduleTemplateRow(ByVal SelectedRow As DataRow)
@@ -480,6 +481,10 @@ Public Class frmPersonalScheduleTemplate
             .Item("DMinutes") = SelectedRow("JobTime_DayMinutes")
             .Item("NHours") = SelectedRow("JobTime_NightHours")
             .Item("NMinutes") = SelectedRow("JobTime_NightMinutes")
+            .Item("JobTime_DayHours") = SelectedRow("JobTime_DayHours")
+            .Item("JobTime_DayMinutes") = SelectedRow("JobTime_DayMinutes")
+            .Item("JobTime_NightHours") = SelectedRow("JobTime_NightHours")
+            .Item("JobTime_NightMinutes") = SelectedRow("JobTime_NightMinutes")
             .Item("PersonalScheduleRowTypeID") = SelectedRow("ID")
         End With
     End Sub

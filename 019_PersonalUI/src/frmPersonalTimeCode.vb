@@ -99,8 +99,8 @@ Public Class frmPersonalTimeCode
 
         frm.ShowDialog()
         ' A cancelled dialog or an empty choice keeps the previous base code.
-        If Not frm.boolOK Then Exit Sub
-        If frm.SelectedItem Is Nothing Then Exit Sub
+        If Not frm.boolOK Then frm.Dispose() : Exit Sub
+        If frm.SelectedItem Is Nothing Then frm.Dispose() : Exit Sub
 
         txtCodeDefinition.TextBox.Text = frm.SelectedItem.Item("Preview")
         txtCodeDefinition.Tag = frm.SelectedItem
@@ -111,6 +111,7 @@ Public Class frmPersonalTimeCode
         txtName.TextBox.Text = frm.SelectedItem.Item("Name")
         txtCode.TextBox.Text = frm.SelectedItem.Item("Code")
         boolChanging = False
+        frm.Dispose()
         frm = Nothing
 
         ValidateInput()

@@ -1626,6 +1626,8 @@ Public Class frmPersonalTimeTable
         Dim dtDateMonthEnd As Date
         Dim objRow As DataRow
         Dim intWorkEndHours As Decimal
+        Dim intNightHours As Integer
+        Dim intNightMinutes As Integer
 
 
         'gaunam šabloną pagal kurį turi būti sukuriamos eilutės
@@ -1687,6 +1689,8 @@ Public Class frmPersonalTimeTable
 
                 With objRow
                     intHours = .Item("DHours")
+                    intNightHours = .Item("NHours")
+                    intNightMinutes = .Item("NMinutes")
 
                     'Sutrumpintą darbo laiką priskiriam naktį
                     If dtDayProperties.Rows(0).Item("IsTruncatedWorkTime") Then
@@ -1701,9 +1705,9 @@ Public Class frmPersonalTimeTable
                             intWorkEndHours = .Item("WorkEnd_Hours")
                             Select Case intWorkEndHours
                                 Case 0, 1, 2, 3, 4, 5, 6, 23
-                                    .Item("NHours") -= 1
+                                    intNightHours -= 1
                                 Case 22
-                                    .Item("NMinutes") = 0
+                                    intNightMinutes = 0
 
                             End Select
                         End If
@@ -1716,7 +1720,7 @@ Public Class frmPersonalTimeTable
                     ' Example: 22 working days of 8 h give 10560 min, stored as 176 h 0 min and 22
                     ' days.
                     If Not dtDayProperties.Rows(0).Item("IsHoliday") AndAlso Not dtDayProperties.Rows(0).Item("IsRestDay") Then
-                        intMonthHours += intHours * 60 + .Item("DMinutes") + .Item("NHours") * 60 + .Item("NMinutes")
+                        intMonthHours += intHours * 60 + .Item("DMinutes") + intNightHours * 60 + intNightMinutes
                         intMonthWorkDays += 1
                     End If
 
@@ -1973,6 +1977,7 @@ Public Class frmPersonalTimeTable
             ' turn pink over that.
             Dim dtDate As Date
             For intDayNumber = NumericUpDown_DayFrom.Value To NumericUpDown_DayTo.Value
+                If Not Me.lvwTimeTable.Columns.ContainsKey(String.Format("D{0}", intDayNumber)) Then Continue For
                 dtDate = New Date(Me.dtpDate.Value.Year, dtpDate.Value.Month, intDayNumber)
                 If Catalogue.GetWeekDayNumber(dtDate) > 5 Then
                     objItem.SubItems(String.Format("D{0}", intDayNumber)).BackColor = Color.Yellow
@@ -2439,6 +2444,8 @@ Public Class frmPersonalTimeTable
             arrNormRows = Me.BCObjectUIO.Ds.Tables("PersonalTimeTableMembers").Select(String.Format("UserID = {0}", objRow.Item("UserID").ToString))
 
             For Each objNormRow As DataRow In arrNormRows
+                dtDateFrom = CDate(objRow.Item("DateFrom"))
+                dtDateTo = CDate(objRow.Item("DateTo"))
                 objBOResult = Me.BCObjectUIO.BCMainUI.Properties("DO0400100_GetSalaryPersonalNorm", objNormRow.Item("SalaryPersonalNormID").ToString)
                 If objBOResult.ErrCode <> 0 Then
                     BCMainUI.MessageError(objBOResult.ErrDescription)

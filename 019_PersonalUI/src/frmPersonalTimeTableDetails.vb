@@ -340,7 +340,9 @@ Public Class frmPersonalTimeTableDetails
     End Sub
     Private Sub lvwUserRows_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwUserRows.DoubleClick
         If Me.lvwUserRows.Items.Count > 0 AndAlso Me.lvwUserRows.SelectedItems.Count > 0 Then
-            UpdateRow(False)
+            If Me.FixedBySalaryCard = 0 AndAlso Me.LockingDate < Me.lvwUserRows.SelectedItems(0).Tag.Item("MonthDate") AndAlso CStr(Me.lvwUserRows.SelectedItems(0).Tag.Item("TimeCode")).Length > 0 AndAlso (Me.lvwUserRows.SelectedItems(0).Tag.IsNull("FOIDR") OrElse Me.lvwUserRows.SelectedItems(0).Tag.Item("FOIDR").ToString.Length < 9) Then
+                UpdateRow(False)
+            End If
         End If
     End Sub
 

@@ -23,6 +23,11 @@ Public Class frmPersonalTimeTableEditPeriod
             Else
                 .Value = TableMonthDate.ToFirstDateOfMounth.ToShortDate
             End If
+            ' When the whole month is locked, the range is the last day only. From then never
+            ' precedes To, so Save stays disabled.
+            If .Value > TableMonthDate.ToLastDateOfMounth.ToShortDate Then
+                .Value = TableMonthDate.ToLastDateOfMounth.ToShortDate
+            End If
             ' Setting MinDate to the start value stops the user from picking an earlier date.
             .MinDate = .Value
             .MaxDate = TableMonthDate.ToLastDateOfMounth.ToShortDate

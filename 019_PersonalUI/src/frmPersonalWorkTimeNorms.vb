@@ -181,7 +181,7 @@ Public Class frmPersonalWorkTimeNorms
         EditNorms()
     End Sub
     Private Sub EditNorms()
-        Dim FE As New frmPersonalMonthWorkTimeNorms
+        Using FE As New frmPersonalMonthWorkTimeNorms
         With FE
             .Row = DirectCast(lvwNorms.SelectedItems(0).Tag, DataRow)
             .ShowDialog()
@@ -192,6 +192,7 @@ Public Class frmPersonalWorkTimeNorms
             lvwNorms.SelectedItems(0).SubItems("Days").Text = .Row.Item("Days").ToString
             lvwNorms.SelectedItems(0).SubItems("Hours").Text = .Row.Item("Hours").ToString
         End With
+        End Using
 
         ValidateInput()
 
@@ -275,6 +276,12 @@ Public Class frmPersonalWorkTimeNorms
     End Sub
 
     Private Function CheckNormYear()
+
+        Dim intYear As Integer
+        If BCObjectUIO.Fields.Item("GroupFlag") = 0 AndAlso Not Integer.TryParse(txtYear.TextBox.Text, intYear) Then
+            BCSystem2007.BCMainUI.MessageExclamation("Neteisingai nurodyti metai!")
+            Return False
+        End If
 
         If dtNormYears Is Nothing Then Return True
         ' Val turns text that is not a number into 0, so the filter is always a valid numeric

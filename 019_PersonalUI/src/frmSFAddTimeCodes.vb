@@ -89,7 +89,7 @@ Public Class frmSFAddTimeCodes
         End If
 
         ' The 30-day minimum applies only in interval mode.
-        btnSave.Enabled = (txtInterval.Text.Length > 0 AndAlso (Not boolWithIntervals OrElse Integer.Parse(txtInterval.Text) >= 30))
+        btnSave.Enabled = (txtInterval.Text.Length > 0 AndAlso (Not boolWithIntervals OrElse Decimal.Parse(txtInterval.Text) >= 30))
     End Sub
 
     Private Sub lvwSFTimeTableCodes_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lvwSFTimeTableCodes.ItemChecked
@@ -102,7 +102,6 @@ Public Class frmSFAddTimeCodes
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         UpdateObject()
-        Me.Close()
     End Sub
 
     Private Sub UpdateObject()
@@ -129,8 +128,9 @@ Public Class frmSFAddTimeCodes
             If .ErrCode <> 0 Then
                 BCMainUI.MessageError(.ErrDescription)
             Else
-                ' boolOK is set only on success, but the dialog closes either way.
+                ' boolOK is set and the dialog closes only on success.
                 boolOK = True
+                Me.Close()
             End If
         End With
     End Sub

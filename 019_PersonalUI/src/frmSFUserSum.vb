@@ -15,7 +15,7 @@ Public Class frmSFUserSum
 
     Private Sub frmSFUserSum_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' While boolChanging is set, the date handlers do not snap dates to month bounds and
-        ' WriteValidating only enables Save.
+        ' WriteValidating enables Save whenever a sum is present.
         boolChanging = True
         ' Newest DateFrom comes first, so arr(0) is the latest period. The date limits and the
         ' closing of an open period depend on this order.
@@ -94,7 +94,7 @@ Public Class frmSFUserSum
 
     Private Sub WriteValidating()
         If boolChanging Then
-            btnSave.Enabled = True
+            btnSave.Enabled = txtSum.Text.Length > 0
             Return
         End If
         If dtpDateTo.Checked Then
@@ -120,8 +120,7 @@ Public Class frmSFUserSum
 
     Private Sub dtpDateTo_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDateTo.ValueChanged
         ' An unchecked end date means the period is open-ended, so there is nothing to snap.
-        If Not dtpDateTo.Checked Then Return
-        If Not boolChanging Then
+        If dtpDateTo.Checked AndAlso Not boolChanging Then
             dtpDateTo.Value = dtpDateTo.Value.ToLastDateOfMounth()
         End If
         Me.WriteValidating()

@@ -116,6 +116,7 @@ Public Class frmStaffDepartment
             BCMainUI.MessageError(result.ErrDescription)
         Else
             Me.InitForm()
+            ShowButtons(False)
         End If
         result = Nothing
     End Sub

@@ -121,6 +121,7 @@ Public Class frmStaffGroup
         End If
 
         InitForm()
+        ShowButtons(False)
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click

@@ -222,6 +222,7 @@ Public Class frmStaffItem
             If .ErrCode <> ResultError.NoError Then BCMainUI.MessageError(.ErrDescription) : Exit Sub
             InitForm()
         End With
+        ShowButtons(False)
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
@@ -251,7 +252,11 @@ Public Class frmStaffItem
     Private Sub UpdateObjectData()
         With Me.BCObjectUIO.Fields
             .Item("Name") = txtName.Text
-            .Item("SalaryValue") = CDec(txtSalary.Text)
+            If txtSalary.Text.Trim.Length = 0 Then
+                .Item("SalaryValue") = DBNull.Value
+            Else
+                .Item("SalaryValue") = CDec(txtSalary.Text)
+            End If
             ' Always cleared on save. The department shown comes from GetStaffItemDepartment.
             .Item("DepartmentID") = DBNull.Value
             .Item("PersonalTitleID") = Me.txtTitle.SelectedRow("ID")

@@ -92,7 +92,7 @@ Partial Class frmStaffPretender
         Me.txtLastWorkPlace.RangeMin = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtLastWorkPlace.ReadOnlyTextBox = False
         Me.txtLastWorkPlace.Size = New System.Drawing.Size(658, 20)
-        Me.txtLastWorkPlace.TabIndex = 6
+        Me.txtLastWorkPlace.TabIndex = 7
         Me.txtLastWorkPlace.TextMaxLength = 255
         Me.txtLastWorkPlace.WithDecimals = True
         Me.txtLastWorkPlace.WithNegative = False
@@ -114,7 +114,7 @@ Partial Class frmStaffPretender
         Me.txtEducation.RangeMin = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtEducation.ReadOnlyTextBox = False
         Me.txtEducation.Size = New System.Drawing.Size(658, 20)
-        Me.txtEducation.TabIndex = 5
+        Me.txtEducation.TabIndex = 6
         Me.txtEducation.TextMaxLength = 500
         Me.txtEducation.WithDecimals = True
         Me.txtEducation.WithNegative = False
@@ -136,7 +136,7 @@ Partial Class frmStaffPretender
         Me.txtTelephone.RangeMin = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtTelephone.ReadOnlyTextBox = False
         Me.txtTelephone.Size = New System.Drawing.Size(658, 20)
-        Me.txtTelephone.TabIndex = 4
+        Me.txtTelephone.TabIndex = 5
         Me.txtTelephone.TextMaxLength = 50
         Me.txtTelephone.WithDecimals = True
         Me.txtTelephone.WithNegative = False
@@ -152,7 +152,7 @@ Partial Class frmStaffPretender
         Me.dtpBirthDate.Location = New System.Drawing.Point(8, 54)
         Me.dtpBirthDate.Name = "dtpBirthDate"
         Me.dtpBirthDate.Size = New System.Drawing.Size(216, 20)
-        Me.dtpBirthDate.TabIndex = 3
+        Me.dtpBirthDate.TabIndex = 2
         '
         'txtEmail
         '
@@ -171,7 +171,7 @@ Partial Class frmStaffPretender
         Me.txtEmail.RangeMin = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtEmail.ReadOnlyTextBox = False
         Me.txtEmail.Size = New System.Drawing.Size(658, 20)
-        Me.txtEmail.TabIndex = 2
+        Me.txtEmail.TabIndex = 4
         Me.txtEmail.TextMaxLength = 50
         Me.txtEmail.WithDecimals = True
         Me.txtEmail.WithNegative = False
@@ -193,7 +193,7 @@ Partial Class frmStaffPretender
         Me.txtAddress.RangeMin = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtAddress.ReadOnlyTextBox = False
         Me.txtAddress.Size = New System.Drawing.Size(658, 20)
-        Me.txtAddress.TabIndex = 1
+        Me.txtAddress.TabIndex = 3
         Me.txtAddress.TextMaxLength = 1000
         Me.txtAddress.WithDecimals = True
         Me.txtAddress.WithNegative = False
@@ -215,7 +215,7 @@ Partial Class frmStaffPretender
         Me.txtLastName.RangeMin = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtLastName.ReadOnlyTextBox = False
         Me.txtLastName.Size = New System.Drawing.Size(658, 20)
-        Me.txtLastName.TabIndex = 0
+        Me.txtLastName.TabIndex = 1
         Me.txtLastName.TextMaxLength = 255
         Me.txtLastName.WithDecimals = True
         Me.txtLastName.WithNegative = False

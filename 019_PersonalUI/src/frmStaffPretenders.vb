@@ -33,7 +33,7 @@ Public Class frmStaffPretenders
             InitForm()
 
         Catch ex As Exception
-
+            BCMainUI.MessageExclamation(ex.Message)
         End Try
     End Sub
 
@@ -126,6 +126,7 @@ Public Class frmStaffPretenders
                 FillPretenders()
             End If
         End With
+        frm.Dispose()
     End Sub
 
     Private Sub mnuPretenders_Add_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPretenders_Add.Click

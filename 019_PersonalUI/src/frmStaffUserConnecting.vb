@@ -23,8 +23,8 @@ Public Class frmStaffUserConnecting
         Else
             Me.txtDepartment.BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0001604", False)
         End If
-        ShowButtons()
         boolChanging = False
+        ShowButtons()
     End Sub
 
     Private Sub ShowButtons()

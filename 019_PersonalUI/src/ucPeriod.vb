@@ -39,6 +39,7 @@ Public Class ucPeriod
             End If
             boolChanging = False
         End If
+        RaiseEvent ValueChanged()
     End Sub
 
     Private Sub ValaidateInput()

@@ -59,6 +59,7 @@ Public Class ucPeriodExtended
             Exit Sub
         End If
         boolChanging = True
+        Try
         If Val(txtDays.Text) > 0 Then
             ' Inverse of the days formula, so 10 days from the 1st ends on the 10th.
             dtpDateTo.Value = DateAdd(DateInterval.Day, Val(txtDays.Text) - 1, dtpDateFrom.Value)
@@ -66,6 +67,8 @@ Public Class ucPeriodExtended
             ' Zero, negative or non-numeric days give a one-day period ending on DateFrom.
             dtpDateTo.Value = dtpDateFrom.Value
         End If
-        boolChanging = False
+        Finally
+            boolChanging = False
+        End Try
     End Sub
 End Class

@@ -34,6 +34,7 @@ Public Class RenterAddressStreetUIO
     Private Sub mnuToDeskTop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuToDeskTop.Click
         Dim frm As frmRenterAddressStreet
         frm = PrepareBCObjectForDesktop(mvarClickedDataRow("OIDR"))
+        If frm Is Nothing Then Exit Sub
         Me.BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = frm})
     End Sub
 
@@ -224,6 +225,7 @@ Public Class RenterAddressStreetUIO
     End Function
 
     Public Overrides Function GetIconKey() As DalriVan.BCIcons
+        If MyBase.Fields Is Nothing Then Return MyBase.GetIconKey("")
         Return GetIconKey(MyBase.Fields)
     End Function
 

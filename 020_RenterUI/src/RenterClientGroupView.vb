@@ -116,7 +116,7 @@ Public Class RenterClientGroupView
 
             ' A client already in this group is skipped, so it is neither saved again nor listed
             ' twice.
-            If BCObjectUIO.Fields("ID") <> oBCO.Fields("ParentID") Then
+            If IsDBNull(oBCO.Fields("ParentID")) OrElse BCObjectUIO.Fields("ID") <> oBCO.Fields("ParentID") Then
 
                 oBCO.Fields("ParentID") = BCObjectUIO.Fields("ID")
 

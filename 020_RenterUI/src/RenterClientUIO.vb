@@ -241,7 +241,7 @@ Public Class RenterClientUIO
     End Sub
 
     Private Sub mnuFind_Click(sender As System.Object, e As System.EventArgs) Handles mnuFind.Click
-        Dim FindForm As New BCFind
+        Using FindForm As New BCFind
 
         With FindForm
             .BCObjectUIO = Me
@@ -253,11 +253,12 @@ Public Class RenterClientUIO
 
             BCMainUI.BCInterface.Cursor = Cursors.WaitCursor
             Dim BOResult As BOResult = FindObject(.FindString)
-            ' The cursor is restored before the error check, so a failed search exits silently
-            ' with a normal cursor.
+            ' The cursor is restored before the error check, so a failed search exits with a
+            ' normal cursor.
             BCMainUI.BCInterface.Cursor = Cursors.Default
             With BOResult
                 If .ErrCode <> 0 Then
+                    BCMainUI.MessageError(.ErrDescription)
                     Exit Sub
                 End If
             End With
@@ -270,6 +271,7 @@ Public Class RenterClientUIO
             End If
             M.RefreshNode(Nothing, BOResult.Ds.Tables(0), .FindString)
         End With
+        End Using
     End Sub
 
 
@@ -383,6 +385,7 @@ Public Class RenterClientUIO
         ' fail.
         col.Add(oSource, oSource.Table)
 
+        oSource = New DalriVan.BCSource
         With oSource
             .Table = "RenterAreaClients"
             .StProcedure = "GetRenterClientAreas OIDR"
@@ -399,6 +402,7 @@ Public Class RenterClientUIO
 
     Public Overrides Function PrepareBCObjectForDesktop(BCObjectUIO As BCObjectUIO) As Object
         Dim frm As BCBaseUC
+        If BCObjectUIO Is Nothing Then Return Nothing
 
         If BCObjectUIO.Row.Item("GroupFlag") = 1 Then
             frm = New RenterClientGroupView

@@ -125,7 +125,7 @@ Public Class RenterDestinationUIO
     End Sub
     Public Overrides Function Read(Optional ByVal boolWithoutDependedSources As Boolean = False) As DalriVan.BOResult
 
-        Return MyBase.Read()
+        Return MyBase.Read(boolWithoutDependedSources)
     End Function
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
         Dim tmpForm As New frmDestination

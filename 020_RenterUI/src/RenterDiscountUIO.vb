@@ -99,7 +99,7 @@ Public Class RenterDiscountUIO
 
             ' The first argument is empty and the search text is the second, e.g. FindString abc
             ' gives '','abc'.
-            Dim strParam As String = String.Format("'','{0}'", .FindString)
+            Dim strParam As String = String.Format("'','{0}'", .FindString.Replace("'", "''"))
             Dim boRes As BOResult = MyBase.GetBCObjectList(strParam)
             With boRes
                 ' On a non-zero error code the tree is left as it was.
@@ -140,7 +140,7 @@ Public Class RenterDiscountUIO
     End Function
 
     Public Overrides Function GetBCObject(OIDR As String, OType As String, boolWithoutDependedSources As Boolean) As BCObjectUIO
-        Dim Obj As New RenterClientUIO
+        Dim Obj As New RenterDiscountUIO
         With Obj
             .OID = Me.OID
             ' With an empty OIDR the object's own OID becomes its OIDR.

@@ -192,7 +192,7 @@ Public Class RenterObjectAddressUIO : Inherits BCSystem2007.BCObjectUIO : Implem
     Public Overloads Overrides Function Read(Optional ByVal boolWithoutDependedSources As Boolean = False) As DalriVan.BOResult
 
         ' Skips the dependent tables and leaves the cached collection untouched.
-        If boolWithoutDependedSources Then Return MyBase.Read(False)
+        If boolWithoutDependedSources Then Return MyBase.Read(True)
 
         'Μόνο μία  φορά
         If colDependedSources Is Nothing Then colDependedSources = PrepareDependedSources()

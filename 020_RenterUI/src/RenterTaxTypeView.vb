@@ -69,6 +69,7 @@ Public Class RenterTaxTypeView
                     cmbInputType.Enabled = result.Row.Item("Calculated") = 0
                 End If
             End If
+            chkShowField12.Checked = False
             If Not .IsNull("ShowField12") Then
                 If .Item("ShowField12") = 1 Then
                     chkShowField12.Checked = True
@@ -80,6 +81,7 @@ Public Class RenterTaxTypeView
                 chkConteiner.Checked = True
                 txtContValue.Text = .Item("ContainerValue").ToString
             Else
+                chkConteiner.Checked = False
                 txtContValue.Visible = False
                 lblConValue.Visible = False
             End If
@@ -156,7 +158,8 @@ Public Class RenterTaxTypeView
         With lvwTariff
             ' Columns(3) is the full-period column, the fourth one added in prepareLvwTariffs.
             ' Keep that column order if columns change.
-            .Columns(3).Text = String.Format("Tarifas (x{0})", txtPeriodicity.Value)
+            .Columns(3).Text = String.Format("Tarifas (x{0}){1}", txtPeriodicity.Value, BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency)
+            If .Columns.Count > 5 Then .Columns(5).Text = String.Format("Tarifas (x{0})LTL", txtPeriodicity.Value)
         End With
         chkShowField12.Text = String.Format("{0} (x{1})", My.Resources.con_RenterTax_ShowField_Name, txtPeriodicity.Value)
         ' The row's periodicity follows the control on every change, not only on save.
@@ -205,6 +208,7 @@ Public Class RenterTaxTypeView
             ' The linked good's name always mirrors the tax type's name.
             GoodUIO.Row.Item("Name") = txtName.Text
             GoodUIO.Row.Item("AmountPrecision") = bctxtAmountPrecision.NumericValue
+            GoodUIO.Row.Item("MeasureId") = txtSMeasure.SelectedRow.Item("ID")
 
             .Item("PeriodicityByMonth") = txtPeriodicity.Value
             .Item("InputType") = cmbInputType.SelectedIndex

@@ -126,7 +126,7 @@ Handles mnuToDeskTop.Click
        Handles mnuNew.Click
         If mvarClickedDataRow Is Nothing Then
             AddNewItem(0, 0, My.Resources.con_mnu_TaxTypeNew)
-        ElseIf mvarClickedDataRow("GroupFlag") = 1 Then
+        ElseIf mvarClickedDataRow("GroupFlag") IsNot DBNull.Value AndAlso mvarClickedDataRow("GroupFlag") = 1 Then
             AddNewItem(mvarClickedDataRow("ID"), 0, My.Resources.con_mnu_TaxTypeNew)
         Else
             AddNewItem(mvarClickedDataRow("ParentID"), 0, My.Resources.con_mnu_TaxTypeNew)
@@ -247,7 +247,7 @@ Handles mnuToDeskTop.Click
     End Sub
     Public Overrides Function Read(Optional ByVal boolWithoutDependedSources As Boolean = False) As DalriVan.BOResult
         Dim Sources As New Collection
-        Dim S As DalriVan.BCSource = Nothing
+        Dim S As New DalriVan.BCSource
 
         ' Tariffs are loaded only when dependent sources are wanted.
         If boolWithoutDependedSources Then Return MyBase.Read()
@@ -279,7 +279,7 @@ Handles mnuToDeskTop.Click
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
         Dim BC As BCObjectUIO = GetBCObject(OIDR)
         If BC Is Nothing Then Return Nothing
-        Dim view As BCViews.BCBaseUC = getTaxView(BC.Row("GroupFlag"))
+        Dim view As BCViews.BCBaseUC = getTaxView(If(BC.Row("GroupFlag") Is DBNull.Value, 0, BC.Row("GroupFlag")))
 
         view.BCObjectUIO = BC
         Return view
@@ -320,7 +320,7 @@ Handles mnuToDeskTop.Click
 
         ' Groups keep the base icon. Types and the Settings form use the O1200200 key, and the
         ' Calculate form uses its own key.
-        If Not Row Is Nothing AndAlso Row("GroupFlag") = 1 Then
+        If Not Row Is Nothing AndAlso Row("GroupFlag") IsNot DBNull.Value AndAlso Row("GroupFlag") = 1 Then
             Return MyBase.GetIconKey()
         End If
         Dim k As New DalriVan.BCIcons

@@ -97,7 +97,7 @@ Public Class frmAddAsset
         End If
 
         Row.Item("Note") = txtNote.Text
-        Row.Item("RenterAddressAreaId") = txtSAsset.BCObjectUIO.Fields("ID")
+        Row.Item("RenterAddressAreaId") = txtSAsset.SelectedObject.Fields("ID")
         With txtSAsset.SelectedObject.Fields
             Row.Item("AreaAddress") = txtSAsset.SelectedObject.Fields("Preview")
             Row.Item("Number") = .Item("Number")
@@ -141,8 +141,8 @@ Public Class frmAddAsset
 
     Private Sub txtSClient_AfterSelect(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSAsset.AfterSelect
 
-        With txtSAsset.BCObjectUIO.Fields
-            txtClientArea.Text = .Item("ClientArea")
+        With txtSAsset.SelectedObject.Fields
+            txtClientArea.Text = .Item("ClientArea").ToString
         End With
         ValidateInput()
     End Sub
@@ -203,6 +203,7 @@ Public Class frmAddAsset
         End If
 
         boolChanging = False
+        ValidateInput()
     End Sub
 
     Private Sub chkInclusive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkInclusive.Click

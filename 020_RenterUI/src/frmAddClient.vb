@@ -226,7 +226,7 @@ Public Class frmAddClient
             End If
         Else
             Row("IncludeInCount") = 0
-            If (Not Row.IsNull("PersonCount")) AndAlso (Row("PersonCount") > 0) Then
+            If OldValue = 1 AndAlso (Not Row.IsNull("PersonCount")) AndAlso (Row("PersonCount") > 0) Then
                 Row("PersonCount") -= 1
             End If
         End If
@@ -346,15 +346,19 @@ Public Class frmAddClient
     End Sub
 
     Private Sub txtSArea_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSArea.AfterSelect
-        txtClientArea.Text = txtSArea.SelectedObject.Row("ClientArea").ToString
+        If rdbArea.Checked Then
+            txtClientArea.Text = txtSArea.SelectedObject.Row("ClientArea").ToString
+        End If
         ValidateInput()
     End Sub
 
     Private Sub txtSAsset_BCTreeViewNodeClick(ByVal sender As Object, ByVal e As BCViews.ViewEventNodeArgs) Handles txtSArea.BCTreeViewNodeClick
-        ' Rejects nodes whose OIDR lacks the O1200600 prefix, and areas already linked in this
+        ' Rejects nodes whose OIDR lacks the area object prefix, and areas already linked in this
         ' dataset.
+        Dim str As String = "O1200600"
+        If IsRuatis Then str = "O1205400"
         e.Cancel = (e.Row Is Nothing _
-                    OrElse Not e.Row("OIDR") Like "O1200600*" _
+                    OrElse Not e.Row("OIDR") Like str & "*" _
                     OrElse _
                     (BCObjectUIO.Ds.Tables("RenterAreaClients").Select( _
                       String.Format("AreaOIDR='{0}'", e.Row("OIDR"))).Length > 0))
@@ -463,6 +467,7 @@ Public Class frmAddClient
                 FillAddressFields(.ReturnObject)
             End If
         End With
+        frm.Dispose()
     End Sub
 
     Private Sub FillAddressFields(ByVal ObjectUIO As BCObjectUIO)

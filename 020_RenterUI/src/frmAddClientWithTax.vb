@@ -50,6 +50,7 @@ Public Class frmAddClientWithTax
         ' are copied only with rdbRegistered checked.
         If lvwTaxes.CheckedItems.Count > 0 Then
             Dim intRenterAreaClientId As Integer
+            Dim copiedRows As New System.Collections.Generic.List(Of DataRow)
             ' Select must find the row written above; indexing (0) throws if the saved row is
             ' absent from the table.
             intRenterAreaClientId = CInt(BCObjectUIO.Ds.Tables("RenterAreaClients").Select(String.Format("Guid='{0}'", g))(0)("ID"))
@@ -57,6 +58,7 @@ Public Class frmAddClientWithTax
                 Dim vr As DataRow
 
                 vr = CopyRenterAreaTax(li.Tag)
+                copiedRows.Add(vr)
                 vr.Item("ValidFrom") = dtpFrom.Value
                 vr.Item("RenterAreaClientId") = intRenterAreaClientId
                 vr.Item("RenterClientId") = txtSClient.SelectedRow.Item("ID")
@@ -72,6 +74,7 @@ Public Class frmAddClientWithTax
                     Dim vr As DataRow
 
                     vr = CopyRegPersons(l.Tag)
+                    copiedRows.Add(vr)
                     vr.Item("ValidFrom") = dtpFrom.Value
                     vr.Item("RenterAreaClientId") = intRenterAreaClientId
                     If dtpTo.Checked Then
@@ -84,7 +87,15 @@ Public Class frmAddClientWithTax
 
             objResult = BCObjectUIO.Save(Nothing)
             If objResult.ErrCode <> 0 Then
+                ' The client is already saved: drop the unsaved copies and close so that
+                ' Save cannot be pressed again for the same client.
+                For Each cr As DataRow In copiedRows
+                    cr.RejectChanges()
+                Next
                 BCSystem2007.BCMainUI.MessageError(objResult.ErrDescription)
+                BCObjectUIO.Read(False)
+                boolOK = True
+                Close()
                 Return
             Else
                 objResult = Nothing

@@ -60,6 +60,8 @@ Public Class frmAddressTaxSetForAreas
 
         Dim res As BOResult = BCObjectUIO.Properties("GetRenterAddressAreaTaxes", String.Format("'{0}',{1}", BCObjectUIO.OIDR, AddressTaxId.ToString))
         If res.ErrCode <> 0 Then
+            boolChange = False
+            Call BCMainUI.MessageError(res.ErrDescription)
             Return
         End If
 
@@ -159,6 +161,7 @@ Public Class frmAddressTaxSetForAreas
             Dim oAreaTax() As DataRow = oBuildingTaxUIO.Ds.Tables("RenterAreaTaxes").Select("RenterAddressTaxId=" & Me.AddressTaxId.ToString)
             ' The area has no tax row for this address tax, so there is nothing to edit.
             If oAreaTax.Length = 0 Then
+                dlTax.Dispose()
                 Return
             End If
             oTaxRow = oAreaTax(0)
@@ -179,6 +182,7 @@ Public Class frmAddressTaxSetForAreas
             Me.FillAreasByTaxes()
             Me.btnSave.Enabled = True
         End If
+        dlTax.Dispose()
     End Sub
 #End Region
 

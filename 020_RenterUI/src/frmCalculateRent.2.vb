@@ -382,7 +382,7 @@ Partial Public Class frmCalculateRent
         ShowCalculateDialog(Me.lvwTaxValues.SelectedItems)
     End Sub
     Private Sub ShowCalculateDialog(ByVal SelectedItems As Object)
-        Dim frmO As New frmCalculate
+        Using frmO As New frmCalculate
         With frmO
             .BCObjectUIO = BCObjectUIO
             .SelectedItems = SelectedItems
@@ -392,6 +392,7 @@ Partial Public Class frmCalculateRent
             .RenterTaxOIDR = Me.txtSTax.SelectedOIDR
             .ShowDialog()
         End With
+        End Using
     End Sub
 
     Private Sub mnuEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.Click
@@ -399,7 +400,7 @@ Partial Public Class frmCalculateRent
     End Sub
 
     Private Sub EditValue()
-        Dim frmO As New frmTaxValue
+        Using frmO As New frmTaxValue
         With frmO
             Dim drRow As DataRow = CType(Me.lvwTaxValues.SelectedItems.Item(0).Tag, DataRow)
             .row = drRow
@@ -416,10 +417,11 @@ Partial Public Class frmCalculateRent
                 End With
             End If
         End With
+        End Using
     End Sub
 
     Private Sub EditCounter(ByVal LI As ListViewItem)
-        Dim frmO As New frmCounterInput
+        Using frmO As New frmCounterInput
         Dim drRow As DataRow = CType(LI.Tag, DataRow)
 
         With frmO
@@ -457,6 +459,7 @@ Partial Public Class frmCalculateRent
                 End If
             Loop
         End With
+        End Using
     End Sub
 
 End Class

@@ -204,6 +204,7 @@ FINALLY_END:
 
         lvwInvoices.BeginUpdate()
         lvwInvoices.Items.Clear()
+        Me.DocumentRowIndex = -1
         ' Without a sorter, rows stay in table order and the totals row added last stays at the
         ' bottom.
         lvwInvoices.ListViewItemSorter = Nothing

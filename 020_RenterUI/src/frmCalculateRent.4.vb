@@ -226,6 +226,7 @@ Partial Public Class frmCalculateRent
         If System.Windows.Forms.MessageBox.Show("Ar tikrai norite spausdinti visus aktus?", "SyroLix", Windows.Forms.MessageBoxButtons.OKCancel, Windows.Forms.MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Cancel Then Exit Sub
         Dim strClientOIDR As String
         Dim strParam As String
+        Dim lstPrintedClients As New System.Collections.Generic.List(Of String)
 
         Dim strTo As String
         If dtpCountersTo.Checked = True Then
@@ -242,10 +243,10 @@ Partial Public Class frmCalculateRent
         progressDialog.ProgressBar.Maximum = lvwCounters.Items.Count * 10
         progressDialog.btnCancel.Visible = True
         For intI As Integer = 0 To lvwCounters.Items.Count - 1
-            ' Only the first row of each address has text, so at most one report is printed per
-            ' address row.
-            If lvwCounters.Items(intI).Text.Length > 0 Then
-                strClientOIDR = CType(lvwCounters.Items(intI).Tag, DataRow)("ClientOIDR").ToString
+            ' Every row is checked, and each client is printed only once.
+            strClientOIDR = CType(lvwCounters.Items(intI).Tag, DataRow)("ClientOIDR").ToString
+            If Not lstPrintedClients.Contains(strClientOIDR) Then
+                lstPrintedClients.Add(strClientOIDR)
                 ' Rows whose ClientOIDR is 8 characters or fewer are skipped, and they do not
                 ' advance the progress bar.
                 If strClientOIDR.Length > 8 Then
@@ -295,7 +296,7 @@ Partial Public Class frmCalculateRent
     End Sub
 
     Private Sub PrepareForFines_CommonControls()
-        ' The empty Catch stops at the first failing step with no message. Controls after that
+        ' The Catch stops at the first failing step and shows the error. Controls after that
         ' step keep their previous values.
         Try
             boolChanging = True
@@ -326,7 +327,7 @@ Partial Public Class frmCalculateRent
 
             chkWithFines.CheckState = CType(CInt(BCSystem.BCSettings.GetBCSettings("RenterTaxCalculation", "FineDocumentsWithFines", "1", IBCSettings.conSaveSettings.Local)), CheckState)
         Catch ex As Exception
-
+            BCMainUI.MessageError(ex.Message)
         End Try
         ' Runs after the Try block, so boolChanging is cleared even when a setting fails to load.
         boolChanging = False

@@ -19,12 +19,12 @@ Partial Public Class frmCalculateRent
         'Atskiriam delspinigiu eilutes pagal soskaita
         Dim gr = From dr As DataRow In dtFineRows.Rows
                 Group By key = dr("InvoiceOIDR") Into Group
-                Select invOIDR = key, Count = Group.Count
+                Select InvoiceOIDR = key.ToString(), TotalFineDays = Group.Sum(Function(r As DataRow) CDec(r("FineDays")))
 
 
-        ' Invoices are picked by how many fine rows they have, compared with the day cap.
+        ' Invoices are picked by their summed fine days, compared with the day cap.
         Dim Invs = (From gr1 In gr
-                    Where gr1.Count > iMaxFineDays
+                    Where gr1.TotalFineDays > iMaxFineDays
                     Select gr1).ToArray
 
 
@@ -114,7 +114,7 @@ Partial Public Class frmCalculateRent
         ' the arguments of DO1200200_GetDocumentsAndFines. An unchecked To date is sent as
         ' 2999-12-31, so the range has no practical upper end.
         strPF = String.Format("'{0}','{1}','{2}',{3},'{4}',{5},{6},{7}", _
-            New Object() {dtpFineDocumentsFrom.Value.ToShortDateString, dtpFineDocumentsTo.Checked.iifBC(dtpFineDocumentsTo.Value.ToUniversalSQLDateString,
+            New Object() {dtpFineDocumentsFrom.Value.ToUniversalSQLDateString, dtpFineDocumentsTo.Checked.iifBC(dtpFineDocumentsTo.Value.ToUniversalSQLDateString,
                            New Date(2999, 12, 31).ToUniversalSQLDateString),
             (txtSTax.SelectedOIDR.Length > 8).iifBC(txtSTax.SelectedOIDR, String.Empty), _
                           strClientOIDR, strMunicipality, chkWithDebt.Checked.ToInt.ToString, _

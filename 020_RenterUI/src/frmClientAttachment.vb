@@ -80,8 +80,10 @@ Public Class frmClientAttachment
             Row("FileName") = Me.txtFileName.TextBox.Text
         End If
 
+        Dim MergedRow As DataRow = Nothing
         If TableClone IsNot Nothing Then
             TableSource.Merge(TableClone)
+            MergedRow = TableSource.Rows(TableSource.Rows.Count - 1)
         End If
 
         SetCursorWait()
@@ -92,6 +94,7 @@ Public Class frmClientAttachment
         BOResult = BCSystem.MainUI.SaveProperties(TableSource, "")
         If BOResult.ErrCode <> 0 Then
             BCMainUI.RollbackTransaction(0)
+            If MergedRow IsNot Nothing Then TableSource.Rows.Remove(MergedRow)
             BCMainUI.MessageError(BOResult.ErrDescription)
             SetCursorDefault()
             Exit Sub
@@ -110,6 +113,7 @@ Public Class frmClientAttachment
         BOResult = BCObjectUIO.Properties("GetRenterClientAttachment", "0")
         If BOResult.ErrCode <> 0 Then
             BCMainUI.RollbackTransaction(0)
+            If MergedRow IsNot Nothing Then TableSource.Rows.Remove(MergedRow)
             BCMainUI.MessageError(BOResult.ErrDescription)
             SetCursorDefault()
             Exit Sub
@@ -121,6 +125,9 @@ Public Class frmClientAttachment
         ' If no file content was read, the client record saved above is rolled back too.
         If RowImage.IsNull("DocumentImage") Then
             BCMainUI.RollbackTransaction(0)
+            If MergedRow IsNot Nothing Then TableSource.Rows.Remove(MergedRow)
+            BCMainUI.MessageError("Nepavyko nuskaityti pasirinkto failo.")
+            SetCursorDefault()
             Exit Sub
         End If
         ' AcceptChanges followed by SetAdded makes the fetched row save as an insert.
@@ -129,6 +136,7 @@ Public Class frmClientAttachment
         BOResult = BCSystem.MainUI.SaveProperties(RowImage.Table, "")
         If BOResult.ErrCode <> 0 Then
             BCMainUI.RollbackTransaction(0)
+            If MergedRow IsNot Nothing Then TableSource.Rows.Remove(MergedRow)
             BCMainUI.MessageError(BOResult.ErrDescription)
             SetCursorDefault()
             Exit Sub

@@ -148,6 +148,7 @@ Public Class frmCounterInput
     Private Sub dtpFrom_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpFrom.ValueChanged
         If boolChange Then Return
         boolChange = True
+        dtpTo.DateTimePicker.Value = BCSystem2007.BCFunctions.DateLastDay(dtpFrom.DateTimePicker.Value)
         txtValueFrom.Text = GetCounterValue(dtpTo.DateTimePicker.Value)
         ValidateInput()
         boolChange = False

@@ -295,9 +295,6 @@ Public Class frmGenerateFineDocuments
                         .Item("Comment") = String.Format("(Dok. {0}, Terminas {1}, Apmokėjimo data:{2}, Skola {3:#0.00}Lt)", ItemRow("DocumentNumber"), CDate(ItemRow.Field(Of DateTime)("PaymentTermin")).ToShortDateString, ItemRow.Field(Of Date?)("DatePayment").Value.ToShortDateString, ItemRow("DebtToDate"))
                     End If
                 End With
-                ' Writes the new document's series, number and date back into the list row's
-                ' DataRow.
-                ItemRow("FineDocument") = SeriaNumber
             Next
 
         Next
@@ -316,6 +313,9 @@ Public Class frmGenerateFineDocuments
         ' rows out of any later run on the same list.
         For Each Item As DataRow In InvoiceItemList
             Item("FineDocumentOIDR") = mvarDocumentsUIO.OIDR
+            ' Writes the new document's series, number and date back into the list row's
+            ' DataRow.
+            Item("FineDocument") = SeriaNumber
         Next
 
         Return True

@@ -124,7 +124,10 @@ Public Class frmGenerateInvoices
         boolCancel = False
 
         DocumentGroupUIO = GetDocumentGroupUIO()
-        If DocumentGroupUIO Is Nothing Then Exit Sub
+        If DocumentGroupUIO Is Nothing Then
+            btnSave.Enabled = True
+            Exit Sub
+        End If
         DocumentGroupId = DocumentGroupUIO.Fields("ID")
 
         FirmUIO = Nothing
@@ -185,6 +188,7 @@ Public Class frmGenerateInvoices
             .Fields("DocumentGroupID") = DocumentGroupId
             bRes = DocumentsUIO.TradeDocumentInicialization(dtpIvoiceDate.Value.ToShortDateString)
             If bRes.ErrCode <> 0 Then
+                BCSystem2007.BCMainUI.RollbackTransaction(0)
                 BCSystem2007.BCMainUI.MessageError(bRes.ErrDescription)
                 Exit Function
             End If

@@ -46,7 +46,11 @@ Public Class frmInputAddresTaxValue
         End If
 
         With BCObjectUIO.Properties("GetRenterAddressCommonValues", String.Format("'{0}',{1},'{2}'", BCObjectUIO.OIDR, Row.Item("TaxId"), dtpFrom.Value.ToShortDateString))
-            If (.ErrCode) <> 0 Then Exit Sub
+            If (.ErrCode) <> 0 Then
+                dtpTo.Value = DateLastDay(dtpFrom.Value)
+                boolChange = False
+                Exit Sub
+            End If
             ds = .Ds
         End With
         RowAddress = ds.Tables(0).Rows(0)
@@ -76,7 +80,7 @@ Public Class frmInputAddresTaxValue
                 End If
                 ' Enables Save when the stored per-unit value differs from the recalculated one,
                 ' e.g. stored 2.4 against 120/48 = 2.5.
-                If .Item("Value") <> Round(CDec(txtValue.Text) / AmountForDevide, 7) Then
+                If AmountForDevide > 0 AndAlso .Item("Value") <> Round(CDec(txtValue.Text) / AmountForDevide, 7) Then
                     btnSave.Enabled = True
                 End If
             End With
@@ -161,7 +165,7 @@ Public Class frmInputAddresTaxValue
             txtValue.Text = "1"
         End If
         If txtValueTo.Visible Then
-            txtValueTo.Text = CStr(Val(Val(CDbl(txtValueFrom.Text.Replace(",", ".")) + Val(txtValue.Text.Replace(",", ".")))))
+            txtValueTo.Text = CStr(Val(txtValueFrom.Text.Replace(",", ".")) + Val(txtValue.Text.Replace(",", ".")))
         End If
         If AmountForDevide = 0 Then
             txtPieceValue.Text = "0"
@@ -199,7 +203,7 @@ Public Class frmInputAddresTaxValue
             If Not Row.IsNull("ValidFrom") Then  'jei dar nera reiksmiu - tai tuscia eilute
                 ' Blocks a second value for the same tax and month among rows already loaded.
                 If Row.Table.Select(String.Format("TaxId={0} and ValidFrom ='{1}'", Row.Item("TaxId").ToString, dtpFrom.Value.ToShortDateString)).Length > 0 Then
-                    BCSystem2007.BCMainUI.MessageExclamation(String.Format("Reikšme už {0} jau yra!", Row.Item("ValidFrom").ToShortDateString))
+                    BCSystem2007.BCMainUI.MessageExclamation(String.Format("Reikšme už {0} jau yra!", dtpFrom.Value.ToShortDateString))
                     Exit Sub
                 End If
             End If

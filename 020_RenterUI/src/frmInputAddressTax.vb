@@ -232,10 +232,10 @@ Public Class frmInputAddressTax
                 .Item("ValidTo") = DBNull.Value
             End If
 
-            ' A positive individual tariff overwrites Tariff as well.
+            ' A positive individual tariff is stored separately; Tariff keeps the general tariff.
             If Me.txtIndividualTariff.TextLength > 0 AndAlso CDbl(Me.txtIndividualTariff.Text) > 0 Then
                 Me.Row.Item("IndividualTariff") = Me.txtIndividualTariff.Text
-                Me.Row.Item("Tariff") = Me.txtIndividualTariff.Text
+                If Me.txtValidTariff.TextLength > 0 Then Me.Row.Item("Tariff") = Me.txtValidTariff.Text
             Else
                 Me.Row.Item("IndividualTariff") = DBNull.Value
                 If Me.txtResultTariff.TextLength > 0 Then .Item("Tariff") = Me.txtResultTariff.Text

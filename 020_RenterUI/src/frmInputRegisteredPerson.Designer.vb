@@ -76,7 +76,7 @@ Partial Class frmInputRegisteredPerson
         'dtpTo
         '
         Me.dtpTo.ConnectedBCDateType = BCViews.enumConnectedBCDateType.Biger
-        Me.dtpTo.ConnectedDTP = Me.dtpTo
+        Me.dtpTo.ConnectedDTP = Me.dtpFrom
         Me.dtpTo.DateDayType = BCViews.enumDateDayType.None
         resources.ApplyResources(Me.dtpTo, "dtpTo")
         Me.dtpTo.LabelTextType = BCViews.enumLabelTextType.ReplaceText

@@ -27,7 +27,7 @@ Public Class frmInputRegisteredPerson
                 .BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0001402" & Row("PersonID").ToString, True)
                 .ShowButtonAdd = BCObjectUIO.BCSecurity.IsInsert("O0001402")
             End With
-            dtpFrom.DateTimePicker.Value = Row("ValidFrom").ToString
+            If Not Row.IsNull("ValidFrom") Then dtpFrom.DateTimePicker.Value = Row("ValidFrom").ToString
             ' The To picker's checkbox means "has an end date"; unchecked saves ValidTo as DBNull.
             dtpTo.DateTimePicker.ShowCheckBox = True
             If Not Row.IsNull("ValidTo") Then
@@ -161,9 +161,9 @@ Public Class frmInputRegisteredPerson
                         Return False
                     End If
                 End If
-                ' The other registration is open-ended and began before the new From, so the new
-                ' one is allowed.
-                If registredPersonsResult.Row("ValidFrom") < dtpFrom.DateTimePicker.Value AndAlso registredPersonsResult.Row.IsNull("ValidTo") Then
+                ' The other registration has no ValidFrom, or is open-ended and began before the new
+                ' From, so the new one is allowed.
+                If registredPersonsResult.Row.IsNull("ValidFrom") OrElse (registredPersonsResult.Row("ValidFrom") < dtpFrom.DateTimePicker.Value AndAlso registredPersonsResult.Row.IsNull("ValidTo")) Then
                     Return True
                 ElseIf registredPersonsResult.Row.IsNull("ValidTo") OrElse ((dtpFrom.DateTimePicker.Value > registredPersonsResult.Row("ValidFrom")) AndAlso (dtpFrom.DateTimePicker.Value < registredPersonsResult.Row("ValidTo"))) Then
                     BCMainUI.MessageError(String.Format("Įrašymas negalimas! Neteisinga data ""Galioja nuo""!{0}{0}" & "Ankstesnėje registracijos vietoje: {1}{0}Klientas: {2} {3}{0}Galioja nuo: {4} Galioja iki: {5}", vbNewLine, registredPersonsResult.Row("AddressName"), registredPersonsResult.Row("RenterClientId"), registredPersonsResult.Row("Name"), CDate(registredPersonsResult.Row("ValidFrom")).ToShortDateString, BCFunctions.DateToShortDateString(registredPersonsResult.Row("ValidTo"))))

@@ -571,7 +571,7 @@ Public Class frmInputTaxes
         End If
     End Sub
     Private Function IsWithRegisteredPersons() As Boolean
-        If Row.IsNull("RenterClientID") Then Return False
+        If Row.IsNull("RenterClientID") OrElse Row.IsNull("RenterAreaClientID") Then Return False
         Dim rows As DataRow() = BCObjectUIO.Ds.Tables("RenterAreaClients").Select(String.Format("ID = {0} AND ClientArea IS NULL ", Row("RenterAreaClientID")))
         Return rows.Length > 0
     End Function

@@ -16,8 +16,8 @@ Public Class frmInputTaxes_OtherTaxBase
             Exit Sub
         End If
         Dim r As DataRow() = trRes.Table.Select(String.Format("ID={0}", OldTaxRow("RenterAreaClientId")), "", DataViewRowState.CurrentRows)
-        ' Throws if no returned client has the old charge's RenterAreaClientId.
-        txtSClient.SelectedRow = r(0)
+        ' Left unset if no returned client has the old charge's RenterAreaClientId.
+        If r.Length > 0 Then txtSClient.SelectedRow = r(0)
         trRes = Nothing
 
         txtIndividualValue.Text = CStr(Val(OldTaxRow("ResultValue")))
@@ -32,7 +32,8 @@ Public Class frmInputTaxes_OtherTaxBase
             Dim trCalcTaxDateToResult As DalriVan.BOResult = BCObjectUIO.Properties("GetCalculatedTaxDate", OldTaxRow("ID").ToString)
             If trCalcTaxDateToResult.ErrCode <> 0 Then
                 BCSystem2007.BCMainUI.MessageError(trCalcTaxDateToResult.ErrDescription)
-                ' Unlike the failure above, this leaves the form open.
+                ' Like the failure above, this closes the form.
+                Me.Close()
                 Exit Sub
             End If
 

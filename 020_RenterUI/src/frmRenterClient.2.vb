@@ -39,9 +39,10 @@ Partial Public Class frmRenterClient
             Else
                 With item
                     ' A row with text is the first row of its group and carries the tax type, so
-                    ' it is kept and only its calculation columns 4 to 7 are cleared. Follow-on
-                    ' rows are removed.
+                    ' it is kept, its calculation columns 4 to 7 are cleared and SumA in its
+                    ' DataRow is reset. Follow-on rows are removed.
                     If item.Text.Length > 0 Then
+                        CType(.Tag, DataRow).Item("SumA") = DBNull.Value
                         .SubItems.Item(4).Text = String.Empty
                         .SubItems.Item(5).Text = String.Empty
                         .SubItems.Item(6).Text = String.Empty
@@ -95,6 +96,7 @@ Partial Public Class frmRenterClient
                 FillValues()
             End If
         End With
+        frm.Dispose()
     End Sub
 
     Private Sub ShowCreateInvoceDialog()
@@ -124,6 +126,7 @@ Partial Public Class frmRenterClient
             .MunicipalityID = 0
             .ShowDialog()
         End With
+        frm.Dispose()
     End Sub
 
     Private Sub EditValue()
@@ -146,6 +149,7 @@ Partial Public Class frmRenterClient
                 End With
             End If
         End With
+        frm.Dispose()
     End Sub
 
     Private Sub FillTaxes(Optional ByVal boolRefreshFromTable As Boolean = True)

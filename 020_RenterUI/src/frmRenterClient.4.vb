@@ -1,6 +1,8 @@
 Partial Public Class frmRenterClient
     Inherits BCViews.BCBaseUC
 
+    Private DeletedRowFont As Font
+
     Private Sub lvwGroupHistory_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwGroupHistory.Click
         'Jei buvo paspaustas "Klientai" arba "Klientų plotas" group antraste, užkraunama istorija.
         If boolFirstTimeHistory Then
@@ -317,6 +319,7 @@ Partial Public Class frmRenterClient
 
 
     Private Function FillDeletedClients(ByVal Row As DataRow, Optional ByVal ID As Integer = 0) As ListViewItem
+        If DeletedRowFont Is Nothing Then DeletedRowFont = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
         Dim li As ListViewItem = lvwHistory.Items.Add(Row("UserName").ToString())
         li.UseItemStyleForSubItems = False
         With li.SubItems
@@ -328,77 +331,77 @@ Partial Public Class frmRenterClient
             sub1.Tag = Row("RenterAddressAreaID")
             ' Every cell of a deleted row gets bold strikeout and gray text, except the region and
             ' the cancel reason.
-            sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+            sub1.Font = DeletedRowFont
             sub1.ForeColor = Drawing.Color.DarkGray
 
             If Not Row.IsNull("ValidFrom") Then
                 sub1 = .Add(CDate(Row("ValidFrom")).ToShortDateString())
-                sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+                sub1.Font = DeletedRowFont
                 sub1.ForeColor = Drawing.Color.DarkGray
             Else
                 ' An empty cell is still added, so the later columns keep their positions.
-                .Add(String.Empty)
+                .Add(" ")
             End If
 
             If Not Row.IsNull("ValidTo") Then
                 sub1 = .Add(CDate(Row("ValidTo")).ToShortDateString())
-                sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+                sub1.Font = DeletedRowFont
                 sub1.ForeColor = Drawing.Color.DarkGray
             Else
-                .Add(String.Empty)
+                .Add(" ")
             End If
 
             sub1 = .Add(Row("ClientArea").ToString())
-            sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+            sub1.Font = DeletedRowFont
             sub1.ForeColor = Drawing.Color.DarkGray
 
             If Row.IsNull("IncludeInCount") Then
                 .Add(String.Empty)
             ElseIf Row("IncludeInCount") = 1 Then
                 sub1 = .Add("Taip")
-                sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+                sub1.Font = DeletedRowFont
                 sub1.ForeColor = Drawing.Color.DarkGray
             Else
                 sub1 = .Add("Ne")
-                sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+                sub1.Font = DeletedRowFont
                 sub1.ForeColor = Drawing.Color.DarkGray
             End If
 
             sub1 = .Add(Row("Note").ToString())
-            sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+            sub1.Font = DeletedRowFont
             sub1.ForeColor = Drawing.Color.DarkGray
 
             sub1 = .Add(BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0001619" & Row("RegionID").ToString, False).Preview)
             sub1.Tag = Row("RegionID").ToString
 
             sub1 = .Add(Row("PostCode").ToString())
-            sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+            sub1.Font = DeletedRowFont
             sub1.ForeColor = Drawing.Color.DarkGray
 
             sub1 = .Add(Row("Street").ToString())
-            sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+            sub1.Font = DeletedRowFont
             sub1.ForeColor = Drawing.Color.DarkGray
 
             sub1 = .Add(Row("Building").ToString())
-            sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+            sub1.Font = DeletedRowFont
             sub1.ForeColor = Drawing.Color.DarkGray
 
             sub1 = .Add(Row("Room").ToString())
-            sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+            sub1.Font = DeletedRowFont
             sub1.ForeColor = Drawing.Color.DarkGray
 
             sub1 = .Add(Row("Email").ToString())
-            sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+            sub1.Font = DeletedRowFont
             sub1.ForeColor = Drawing.Color.DarkGray
 
             .Add(Row("CanceledReason").ToString())
 
             If Not Row.IsNull("CanceledDate") Then
                 sub1 = .Add(CDate(Row("CanceledDate")).ToShortDateString())
-                sub1.Font = New Font(lvwHistory.Font, FontStyle.Bold Or FontStyle.Strikeout)
+                sub1.Font = DeletedRowFont
                 sub1.ForeColor = Drawing.Color.DarkGray
             Else
-                .Add(String.Empty)
+                .Add(" ")
             End If
 
             li.Selected = (Row("ID") = ID)
@@ -567,7 +570,7 @@ Partial Public Class frmRenterClient
                 If Not .First.IsNull("ValidTo") Then
                     li.SubItems.Add(CDate(.First()("ValidTo")).ToShortDateString())
                 Else
-                    li.SubItems.Add(String.Empty)
+                    li.SubItems.Add(" ")
                 End If
 
                 li.SubItems.Add(.First()("ClientArea").ToString())
@@ -600,7 +603,7 @@ Partial Public Class frmRenterClient
                 If Not .First.IsNull("CanceledDate") Then
                     li.SubItems.Add(CDate(.First()("CanceledDate")).ToShortDateString())
                 Else
-                    li.SubItems.Add(String.Empty)
+                    li.SubItems.Add(" ")
                 End If
 
                 lvwHistory.Items.Add(li)

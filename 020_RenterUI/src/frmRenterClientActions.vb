@@ -116,7 +116,7 @@ Public Class frmRenterClientActions
     End Sub
 
     Private Function IsTaxByRegistredPersons(ByVal row As DataRow) As Boolean
-        If row.IsNull("RenterClientID") Then Return False
+        If row.IsNull("RenterAreaClientID") Then Return False
         ' A tax is marked when its linked client-area row has no ClientArea, the same rows marked
         ' on the first tab.
         Dim ContrClieArr() As DataRow = BCObjectUIO.Ds.Tables("RenterAreaClients").Select(String.Format("ID = {0} AND ClientArea IS NULL ", row("RenterAreaClientID")))

@@ -346,7 +346,10 @@ Partial Public Class frmRenterObjectAddressArea
         ' table.
         Dim TaxRow() As DataRow = BCObjectUIO.Ds.Tables("RenterAreaTaxes").Select("ID=" & TaxID.ToString)
         ' When the tax is no longer in the current data, no current row is added to the list.
-        If TaxRow.Length = 0 Then Exit Sub
+        If TaxRow.Length = 0 Then
+            li = Nothing
+            Exit Sub
+        End If
 
         li.SubItems(0).Text = String.Empty
         li.SubItems.Add(String.Empty)

@@ -47,7 +47,7 @@ Partial Public Class frmRenterObjectAddressArea
                 SetFontToSubitem(DeletedFont, Color.DarkGray, .Add(Row("ClientArea").ToString))
 
                 If Row.IsNull("IncludeInCount") Then
-                    sub1 = .Add(" ")
+                    sub1 = .Add("")
                 ElseIf Row.Item("IncludeInCount") = 1 Then
                     sub1 = .Add("Taip")
                 Else
@@ -107,23 +107,25 @@ Partial Public Class frmRenterObjectAddressArea
                 If Not Row.IsNull("ValidFrom") Then
                     sub1 = .Add(CDate(Row("ValidFrom")).ToShortDateString)
                 Else
-                    sub1 = .Add(" ")
+                    sub1 = .Add(String.Empty)
                 End If
                 If LatestListViewItem IsNot Nothing Then SetCurrentFontSettings(LatestListViewItem.SubItems(4).Text, sub1.Text, sub1)
 
                 If Not Row.IsNull("ValidTo") Then
                     sub1 = .Add(CDate(Row("ValidTo")).ToShortDateString)
                 Else
-                    sub1 = .Add(" ")
+                    sub1 = .Add(String.Empty)
                 End If
                 If LatestListViewItem IsNot Nothing Then SetCurrentFontSettings(LatestListViewItem.SubItems(5).Text, sub1.Text, sub1)
 
                 sub1 = .Add(Row("ClientArea").ToString)
                 If LatestListViewItem IsNot Nothing Then SetCurrentFontSettings(LatestListViewItem.SubItems(6).Text, sub1.Text, sub1)
 
-                ' A null IncludeInCount shows "Ne" here, while the current and deleted rows show a
-                ' blank for null. The highlight compares these texts.
-                If Not Row.IsNull("IncludeInCount") AndAlso Row.Item("IncludeInCount") = 1 Then
+                ' A null IncludeInCount shows a blank here, as the current row does for null. The
+                ' highlight compares these texts.
+                If Row.IsNull("IncludeInCount") Then
+                    sub1 = .Add("")
+                ElseIf Row.Item("IncludeInCount") = 1 Then
                     sub1 = .Add("Taip")
                 Else
                     sub1 = .Add("Ne")

@@ -26,7 +26,7 @@ Partial Public Class frmRenterObjectAddressArea
         mnuEditTax.Enabled = lvwTaxByClient.SelectedItems.Count > 0
         ' A new group needs a saved record with no pending changes, at least one tax row and a
         ' loaded groups table.
-        mnuNewGroup.Enabled = (lvwTaxByClient.Items.Count > 0 AndAlso boolNew = False AndAlso Me.btnSave.Enabled = False AndAlso Me.BCObjectUIO.Ds.Tables.Contains("RenterAreaTaxesGroups"))
+        mnuNewGroup.Enabled = (mSec.IsUpdate AndAlso lvwTaxByClient.Items.Count > 0 AndAlso boolNew = False AndAlso Me.btnSave.Enabled = False AndAlso Me.BCObjectUIO.Ds.Tables.Contains("RenterAreaTaxesGroups"))
 
         mnuDeleteTax.Enabled = mnuEditTax.Enabled AndAlso boolIsGroup = False
         mnuToDesktopTax.Enabled = mnuEditTax.Enabled AndAlso boolIsGroup = False
@@ -163,7 +163,7 @@ Partial Public Class frmRenterObjectAddressArea
         Dim dra() As DataRow
         ' The tenant's own data is shown only if it had started by the selected date. Otherwise
         ' four blank columns keep the header aligned with person rows.
-        dra = BCObjectUIO.Ds.Tables("RenterAreaClients").Select(String.Format("ID = {0} AND ValidFrom <= '{1}'", CType(LI.Tag, DataRow)("ID"), selectdate), "", DataViewRowState.CurrentRows)
+        dra = BCObjectUIO.Ds.Tables("RenterAreaClients").Select(String.Format("ID = {0} AND ValidFrom <= '{1}'", If(CType(LI.Tag, DataRow).IsNull("ID"), 0, CType(LI.Tag, DataRow)("ID")), selectdate), "", DataViewRowState.CurrentRows)
 
         LI.UseItemStyleForSubItems = True
 
@@ -254,6 +254,7 @@ Partial Public Class frmRenterObjectAddressArea
                     boolIsReadyForClients = False
                 End If
             End If
+            .Dispose()
         End With
     End Sub
 

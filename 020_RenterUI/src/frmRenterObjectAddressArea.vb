@@ -572,7 +572,7 @@ Partial Public Class frmRenterObjectAddressArea
         If IsNotNeedChecking Then Exit Sub
 
         If IsNotInicialized Then
-            IsNotInicialized = True
+            IsNotInicialized = False
             ' AND jeigu laukas Value tuscias ir kodas grazina tarpa, tuomet sis palyginimas yra teigiamas :)
             IsNotNeedChecking = (BCSystem.BCSettings.GetBCSettings("RenterTaxCalculation", "AutoChangingTaxesAndClients", "0", IBCSettings.conSaveSettings.Save) = 0)
         End If
@@ -619,6 +619,8 @@ Partial Public Class frmRenterObjectAddressArea
         SetCursorWait()
 
         ' New fonts are created on every call.
+        Dim OldBoldFont As Font = BoldFont
+        Dim OldRegularFont As Font = RegularFont
         BoldFont = New Font(lvwHistory.Font, FontStyle.Bold)
         RegularFont = New Font(lvwHistory.Font, FontStyle.Regular)
 
@@ -632,6 +634,8 @@ Partial Public Class frmRenterObjectAddressArea
             lvwHistory.Items.Clear()
             GetHistoryDataTables()
             FillGroupHistory()
+            If OldBoldFont IsNot Nothing Then OldBoldFont.Dispose()
+            If OldRegularFont IsNot Nothing Then OldRegularFont.Dispose()
             cmbTab.Enabled = True
         End If
 
@@ -649,13 +653,13 @@ Partial Public Class frmRenterObjectAddressArea
         Dim br As BOResult
 
         br = BCObjectUIO.Properties("GetRenterAreaHistory", BCObjectUIO.OIDR)
-        If br.ErrCode = 0 Then dtHistoryArea = br.Table
+        If br.ErrCode = 0 Then dtHistoryArea = br.Table Else dtHistoryArea = Nothing
 
         br = BCObjectUIO.Properties("GetRenterTaxHistory", BCObjectUIO.OIDR)
-        If br.ErrCode = 0 Then dtHistoryTax = br.Table
+        If br.ErrCode = 0 Then dtHistoryTax = br.Table Else dtHistoryTax = Nothing
 
         br = BCObjectUIO.Properties("GetRenterClientHistory", BCObjectUIO.OIDR)
-        If br.ErrCode = 0 Then dtHistoryClient = br.Table
+        If br.ErrCode = 0 Then dtHistoryClient = br.Table Else dtHistoryClient = Nothing
 
     End Sub
 
@@ -690,7 +694,7 @@ Partial Public Class frmRenterObjectAddressArea
     Private Sub FillGroupsArea()
         Try
             With lvwGroupHistory
-                ' A failed history query leaves the earlier table, or Nothing on first load. The
+                ' A failed history query leaves the table as Nothing. The
                 ' resulting exception is swallowed and the group stays empty.
                 For Each dr As DataRow In dtHistoryArea.Rows
                     Dim boolBreak As Boolean = False

@@ -82,12 +82,15 @@ Public Class frmRenterTaxTypes
 
             If Not .IsNull("ShowField12") AndAlso .Item("ShowField12") = 1 Then
                 Me.chkShowField12.Checked = True
+            Else
+                Me.chkShowField12.Checked = False
             End If
 
             If Not .IsNull("IndicatorContainer") AndAlso .Item("IndicatorContainer") = 1 Then
                 Me.chkConteiner.Checked = True
                 Me.txtContValue.Text = .Item("ContainerValue").ToString
             Else
+                Me.chkConteiner.Checked = False
                 Me.txtContValue.Visible = False
                 Me.lblConValue.Visible = False
             End If
@@ -200,6 +203,7 @@ Public Class frmRenterTaxTypes
                 ' Quantity precision is stored on the linked good, not on the tax type. The box
                 ' allows 0 to 6.
                 GoodUIO.Fields("AmountPrecision") = Me.bctxtAmountPrecizion.NumericValue
+                If Not Me.boolNew Then GoodUIO.Fields("MeasureId") = .Item(conField_MeasureID)
             End If
 
             .Item("PeriodicityByMonth") = txtPeriodicity.Value

@@ -75,7 +75,8 @@ Public Class frmSettings
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Call RefreshControls()
+        DS.RejectChanges()
+        Call frmSettings_Load(Nothing, Nothing)
         ShowButtons(False)
     End Sub
 

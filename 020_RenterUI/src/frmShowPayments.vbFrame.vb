@@ -89,7 +89,7 @@ Public Class frmShowPayments
                 vClientCode = .Item("ClientInternalCode") & ""
                 vPayerName = .Item("PayerName") & ""
                 vDatePayment = .Item("DatePayment")
-                vNumberDoc = .Item("Number")
+                vNumberDoc = .Item("Number") & ""
                 vSumCover = .Item("SumCover")
                 vCommentDoc = .Item("Comment") & ""
             End With

@@ -204,9 +204,9 @@ Public Class DocumentOrderView
         Dim aryRows As DataRow()
         ' Name ordering applies only when the group's GoodsSortOrder is non-null and True.
         If Not _DocumentUIO.DocumentGroup.Row.IsNull("GoodsSortOrder") AndAlso _DocumentUIO.DocumentGroup.Row("GoodsSortOrder") = True Then
-            aryRows = (From r In _DocumentUIO.GetDocumentMainTable.Rows _
-                       Order By CType(r, DataRow)("GoodName,Comment").ToString _
-                       Select CType(r, DataRow)).ToArray
+            aryRows = (From r As DataRow In _DocumentUIO.GetDocumentMainTable.Select() _
+                       Order By r("GoodName").ToString, r("Comment").ToString _
+                       Select r).ToArray
         Else
             ' Select() without arguments returns only current rows, so a row removed with Delete
             ' drops out of the list. The rows keep their order in the document table.
@@ -237,8 +237,8 @@ Public Class DocumentOrderView
 
     Protected Sub RefreshFooter()
         Dim intSumWithoutDiscount As Decimal
-        ' This local hides the protected SumTotal field, so assigning it here leaves the field
-        ' unchanged. The same holds for the VATTotal local below.
+        ' This local hides the protected SumTotal field; the field is set from it at the end.
+        ' The same holds for the VATTotal local below.
         Dim SumTotal As Decimal
         Dim decDiscountPercent As Decimal
 
@@ -278,6 +278,8 @@ Public Class DocumentOrderView
         ' The total includes VAT, so 100.00 plus 21.00 VAT shows 121.00.
         lblTotal.Text = String.Format("{0:#0.00}", SumTotal + VATTotal)
         txtVAT.Text = String.Format("{0:#0.00##}", VATTotal)
+        Me.SumTotal = SumTotal
+        Me.VATTotal = VATTotal
     End Sub
 
     Private Function GetListItemColor(ByVal Row As DataRow) As Color
@@ -295,7 +297,9 @@ Public Class DocumentOrderView
         frmGood.tblCurrency = tblCurrency
         frmGood.ShowDialog()
         ' If the dialog is cancelled, nothing is recalculated or redrawn.
-        If Not frmGood.boolOK Then Exit Sub
+        Dim boolGoodOK As Boolean = frmGood.boolOK
+        frmGood.Dispose()
+        If Not boolGoodOK Then Exit Sub
 
         ' Recalculation must come before the refresh so the list and footer show the new values.
         _DocumentUIO.ReCalculateAdditionalValues()
@@ -321,6 +325,7 @@ Public Class DocumentOrderView
     End Sub
 
     Private Sub txtVAT_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVAT.Validated
+        If txtVAT.ReadOnly Then Exit Sub
         txtVAT.ReadOnly = True
         RecalculateVAT(txtVAT.Text, txtVAT.Tag)
     End Sub
@@ -371,6 +376,7 @@ Public Class DocumentOrderView
     End Sub
 
     Private Sub txtDiscountPercent_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDiscountPercent.LostFocus
+        If txtDiscountPercent.ReadOnly Then Exit Sub
         txtDiscountPercent.ReadOnly = True
         ' The discount is recomputed on leaving the field only if the text differs from the value
         ' saved when editing started.
@@ -603,7 +609,7 @@ Public Class DocumentOrderView
             If Not objDocumentUIO.boolWithBROper Then Exit Sub
             Dim objBROperUIO As BookkeepUI.BROperUIO = objDocumentUIO.BROper
 
-            ' The plan dialog gets the protected SumTotal and VATTotal fields, not the values
+            ' The plan dialog gets the protected SumTotal and VATTotal fields, which hold the values
             ' shown in the footer. These assignments are not wrapped in boolChanging, so
             ' dtpPayDate_ValueChanged runs and writes PayDate.
             If objBROperUIO.BROperPaymentPlan.Show(SumTotal + VATTotal) Then
@@ -719,7 +725,7 @@ Public Class DocumentOrderView
         ' like any context menu.
         If btnPrint.ContextMenuStrip Is Nothing Then
             PrepareContextMenu()
-            btnPrint.ContextMenuStrip.Show(btnPrint, 0, 0)
+            If btnPrint.ContextMenuStrip IsNot Nothing Then btnPrint.ContextMenuStrip.Show(btnPrint, 0, 0)
         End If
     End Sub
 

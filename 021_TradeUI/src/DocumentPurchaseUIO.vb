@@ -79,7 +79,10 @@ Public Class DocumentPurchaseUIO
         sqlTrans = resultTrans.sqlTransaction
 
         result = CheckDocumentDate() '-- 20100201
-        If result.ErrCode <> BCErrorCodes.NoError Then Return result '---
+        If result.ErrCode <> BCErrorCodes.NoError Then
+            If boolTrans Then BCMainUI.RollbackTransaction(0)
+            Return result '---
+        End If
 
         ' Each preparation step runs only if every earlier step succeeded.
         If (result.ErrCode = BCErrorCodes.NoError) Then result = PrepareDocumentHeaderForSave()

@@ -12,6 +12,9 @@ Friend Class DocumentPurchaseView
 
     Private strLocationOIDR As String
 
+    Private blnDebtPending As Boolean
+    Private pendingDebtParams As debtParameters
+
     ''' <summary>
     ''' The warehouse OIDR is resolved before base initialisation, and the debt query starts last,
     ''' once the form has its data.
@@ -293,7 +296,13 @@ Friend Class DocumentPurchaseView
     End Sub
 
     Private Sub bwAsync_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwAsync.RunWorkerCompleted
-        If e.Result Is Nothing Then
+        If Me.blnDebtPending Then
+            Me.blnDebtPending = False
+            Me.bwAsync.RunWorkerAsync(Me.pendingDebtParams)
+            Exit Sub
+        End If
+
+        If e.Error IsNot Nothing OrElse e.Result Is Nothing Then
             Me.lblDebt.Text = String.Empty
         Else
             Me.lblDebt.Text = e.Result.strDescription
@@ -311,7 +320,12 @@ Friend Class DocumentPurchaseView
         lblDebt.Text = String.Empty
         parameters.mOIDR = Me.txtAddressee.SelectedOIDR
         parameters.dTotal = CDec(Me.lblTotal.Text)
-        bwAsync.RunWorkerAsync(parameters)
+        If bwAsync.IsBusy Then
+            Me.pendingDebtParams = parameters
+            Me.blnDebtPending = True
+        Else
+            bwAsync.RunWorkerAsync(parameters)
+        End If
     End Sub
 
 End Class

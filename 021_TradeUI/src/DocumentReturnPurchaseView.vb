@@ -100,7 +100,7 @@ Public Class DocumentReturnPurchaseView
 	''' </summary>
 	Protected Overrides Sub EditGood(Optional ByVal Row As DataRow = Nothing, Optional ByVal GoodUIO As BCSystem2007.BCObjectUIO = Nothing)
 		''' ***************************************************************
-		Dim EditGoodView As New GoodSaleView
+		Using EditGoodView As New GoodSaleView
 		''' ***************************************************************
 		With EditGoodView
 			.Row = Row
@@ -114,6 +114,7 @@ Public Class DocumentReturnPurchaseView
 			RefreshFooter()
 			ValidateInput()
 		End With
+		End Using
 		''' ***************************************************************
 	End Sub
 
@@ -124,12 +125,13 @@ Public Class DocumentReturnPurchaseView
     End Sub
 
     Protected Friend Overrides Sub mnuShowPayments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim PaymentsView As New PaymentsSaleView
+        Using PaymentsView As New PaymentsSaleView
         Me.SetCursorWait()
         With PaymentsView
             .BCObjectUIO = Me.BCObjectUIO
             .ShowDialog()
         End With
+        End Using
         Me.SetCursorDefault()
     End Sub
 

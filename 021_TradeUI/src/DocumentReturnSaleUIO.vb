@@ -196,10 +196,13 @@ Public Class DocumentReturnSaleUIO
 	Public Overrides Function getTotalVATInBaseCurrency() As Decimal
 		Dim res As Decimal = getTotalVAT(False)
 		If IsDocumentWithCurrency Then
-			' A missing rate is written into the header row as 0 before use, which leaves only
-			' VATDifference in the result.
-			If Row.IsNull("CurrencyRate") Then Row("CurrencyRate") = 0
-			res = BCSystem2007.BCFunctions.Round(res * Row("CurrencyRate") + Row("VATDifference"), 2)
+			' A missing rate is taken as 1, as in the row calculation, and the header row is
+			' left as it is.
+			Dim CurrencyRate As Decimal = 1
+			If Not Row.IsNull("CurrencyRate") Then CurrencyRate = CType(Row("CurrencyRate"), Decimal)
+			Dim VATDifference As Decimal = 0
+			If Not Row.IsNull("VATDifference") Then VATDifference = CType(Row("VATDifference"), Decimal)
+			res = BCSystem2007.BCFunctions.Round(res * CurrencyRate + VATDifference, 2)
 		End If
 		Return res
 	End Function

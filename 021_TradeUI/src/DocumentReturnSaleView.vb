@@ -27,6 +27,10 @@ Friend Class DocumentReturnSaleView
 
     Private strLocationOIDR As String
 
+    Private boolDebtPending As Boolean
+
+    Private paramDebtPending As debtParameters
+
     Public Sub New()
 
         ' This call is required by the Windows Form Designer.
@@ -173,8 +177,10 @@ Friend Class DocumentReturnSaleView
         frmGood.BCObjectUIO = Me.BCObjectUIO
         frmGood.strLocationOIDR = strLocationOIDR
         frmGood.ShowDialog()
+        Dim boolOK As Boolean = frmGood.boolOK
+        frmGood.Dispose()
         ' A cancelled dialog leaves the list, footer and validation untouched.
-        If Not frmGood.boolOK Then Exit Sub
+        If Not boolOK Then Exit Sub
         RefreshGoods()
         RefreshFooter()
         ValidateInput()
@@ -308,6 +314,11 @@ Friend Class DocumentReturnSaleView
     End Sub
 
     Private Sub bwAsync_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwAsync.RunWorkerCompleted
+        If boolDebtPending Then
+            boolDebtPending = False
+            bwAsync.RunWorkerAsync(paramDebtPending)
+            Exit Sub
+        End If
         If e.Result Is Nothing Then
             lblDebt.Text = String.Empty
         Else
@@ -323,7 +334,12 @@ Friend Class DocumentReturnSaleView
         lblDebt.Text = String.Empty
         paramDebt.mOIDR = Me.txtAddressee.SelectedOIDR
         paramDebt.dTotal = CDec(Me.lblTotal.Text)
-        bwAsync.RunWorkerAsync(paramDebt)
+        If bwAsync.IsBusy Then
+            paramDebtPending = paramDebt
+            boolDebtPending = True
+        Else
+            bwAsync.RunWorkerAsync(paramDebt)
+        End If
     End Sub
 
 End Class

@@ -102,13 +102,16 @@ Public Class DocumentSaleView
         End Using
     End Function
     Protected Overrides Sub EditGood(Optional ByVal Row As System.Data.DataRow = Nothing, Optional ByVal GoodUIO As BCSystem2007.BCObjectUIO = Nothing)
-        Dim frm As New goodSaleView2
+        Using frm As New goodSaleView2
         frm.Row = Row
         frm.GoodUIO = GoodUIO
         frm.BCObjectUIO = BCObjectUIO
         frm.tblCurrency = tblCurrency
         frm.TableSource = _DocumentUIO.GetDocumentMainTable
-        frm.DefaulLocationID = CInt(DocumentSale.DocumentGroup.Row.Item("LocationID"))
+        Dim DocumentGroupUIO As BCSystem2007.BCObjectUIO = DocumentSale.DocumentGroup()
+        If DocumentGroupUIO IsNot Nothing AndAlso Not DocumentGroupUIO.Row.IsNull("LocationID") Then
+            frm.DefaulLocationID = CInt(DocumentGroupUIO.Row.Item("LocationID"))
+        End If
 
         If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
 
@@ -118,7 +121,7 @@ Public Class DocumentSaleView
         refreshGoods()
         RefreshFooter()
         ValidateInput()
-        frm = Nothing
+        End Using
     End Sub
     Public Overrides Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim RS As DalriVan.BOResultCommon = BCObjectUIO.Validate
@@ -139,13 +142,14 @@ Public Class DocumentSaleView
         End If
     End Sub
     Protected Friend Overrides Sub mnuShowPayments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim v As New PaymentsSaleView
+        Using v As New PaymentsSaleView
 
         SetCursorWait()
         With v
             .BCObjectUIO = BCObjectUIO
             .ShowDialog()
         End With
+        End Using
         ' The modal dialog blocks here, so the default cursor comes back only after payments
         ' close.
         SetCursorDefault()

@@ -166,7 +166,7 @@ Partial Public Class DocumentsUIO
 
     Private Function GetTradeFormByOType(ByVal BCObjectUIO As BCObjectUIO, ByVal OType As String)
         ' The legacy interface gets the OIDR string instead of a view.
-        If BCSystem2007.BCMainUI.IsLegacyBCInterface Then Return BCObjectUIO.OIDR
+        If BCSystem2007.BCMainUI.IsLegacyBCInterface Then Return If(BCObjectUIO IsNot Nothing, BCObjectUIO.OIDR, Nothing)
         Dim res
         If BCObjectUIO IsNot Nothing Then
             Dim RestoringSign As Integer = 1
@@ -295,10 +295,12 @@ Partial Public Class DocumentsUIO
         End If
         Return mDocumentGroupUIO
     End Function
+    Private mGroupPropertiesOIDR As String
     Friend ReadOnly Property DocumentGroupProperty(ByVal PropertyName As String) As DataRow
         Get
-            ' The group property table is loaded once and is not reloaded when DocumentGroup
-            ' switches to another group.
+            ' The group property table is reloaded when DocumentGroup switches to another group.
+            Dim grp As BCObjectUIO = DocumentGroup()
+            If grp IsNot Nothing AndAlso grp.OIDR <> mGroupPropertiesOIDR Then tblDocumentGroupProperties = Nothing
             If tblDocumentGroupProperties Is Nothing Then
                 If DocumentGroup() Is Nothing Then Exit Property
                 With DocumentGroup()
@@ -306,6 +308,7 @@ Partial Public Class DocumentsUIO
                     If rdr.ErrCode = 0 Then
                         tblDocumentGroupProperties = rdr.Table
                         colAccessedProperyCash = New Hashtable
+                        mGroupPropertiesOIDR = .OIDR
                     End If
                 End With
             End If

@@ -193,7 +193,7 @@ Partial Public Class DocumentsUIO : Inherits BCSystem2007.BCObjectUIO
 
             ' IAt3
 
-            goodsRows = (From row As DataRow In GetDocumentMainTable.Rows Order By row.Item("KanceliarinesPrekesKodas") Ascending, row.Item("Kodas") Ascending Select row).ToArray ' IAt3
+            goodsRows = (From row As DataRow In GetDocumentMainTable.Select Order By row.Item("KanceliarinesPrekesKodas") Ascending, row.Item("Kodas") Ascending Select row).ToArray ' IAt3
 
             ' IAt3
         End If

@@ -135,10 +135,8 @@ Partial Public Class DocumentsUIO
         Dim drsGoodsDub As DataRow()
 
         For Each itemDistinctGood In distinctGoods
-            ' Only groups whose summed quantity is not exactly 1 are merged and get their
-            ' serial columns filled. A group that sums to 1 is left as it is, and its serial
-            ' columns stay empty.
-            If itemDistinctGood.AmountMeasure = 1 Then Continue For
+            ' Every group is merged and gets its serial columns filled, whatever its summed
+            ' quantity.
 
             ' These are the other rows of the same group, without the kept row. They are
             ' merged into it and then removed.
@@ -238,7 +236,7 @@ Partial Public Class DocumentsUIO
         If tblGoodSerials Is Nothing Then Return
         ' Takes serial rows whose SaleGUID matches the source row's GUID and groups them by
         ' GoodGUID. Only the first group is used.
-        Dim result = (From DataRowGoodSerial In tblGoodSerials.Select(String.Format("SaleGUID='{0}'", rowSource("GUID"), "ID")) _
+        Dim result = (From DataRowGoodSerial In tblGoodSerials.Select(String.Format("SaleGUID='{0}'", rowSource("GUID")), "ID") _
                       Group By goodGuid = CStr(DataRowGoodSerial("GoodGUID")) Into rowsSerial = Group _
                       Select goodGuid, _
                              SerNumbersL = rowsSerial.Aggregate(New StringBuilder, Function(sb, rowSerial) sb.Append(", ").Append(rowSerial("SerialNumber").ToString.Trim)), _

@@ -147,9 +147,10 @@ Partial Public Class DocumentsUIO
     End Function
     Public Function TagConverter_DocumentSumsInText(ByVal FieldName As System.String, ByVal Params As System.Object, ByVal Row As System.Data.DataRow, ByVal ds As System.Data.DataSet) As System.String Implements DalriVan.ITradeDocument.TagConverter_DocumentSumsInText
         If _totalSum = 0 Then _totalSum = getTotalSum(False) + getTotalVAT(False)
+        prepareDocumentInfo()
         Select Case FieldName
-            ' _rowDocumentInfo is not loaded here, so an earlier CurrencyAndRate, DocumentInfo or
-            ' DocumentSums call must have filled it.
+            ' _rowDocumentInfo is loaded by prepareDocumentInfo above, so no earlier tag has to
+            ' fill it.
             Case "SumaT" : Return BCMainUI.Properties("SumByWords", getTotalSum(False), _rowDocumentInfo.Item("CurrencyCode").ToString).BCProperty
             Case "SumaTWithVAT" : Return BCMainUI.Properties("SumByWords", _totalSum, _rowDocumentInfo.Item("CurrencyCode").ToString).BCProperty
             Case "SumaTInBaseCurrency"

@@ -183,7 +183,7 @@ Partial Public Class DocumentsUIO
     End Sub
 
     Private Sub mnuFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim f As New BCFind
+        Using f As New BCFind
         With f
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
@@ -209,6 +209,7 @@ Partial Public Class DocumentsUIO
                 BCSideView_Find.RefreshNode(Nothing, res.Ds.Tables(0), .FindString)
             End If
         End With
+        End Using
     End Sub
 
     ''' <summary>
@@ -311,7 +312,12 @@ Partial Public Class DocumentsUIO
             ' group.
             If s(1).Length > 0 Then
                 'Equal to GUI
-                BCObjectUIO = CreateNewDocument(s(3), "O1000200" & s(1)).BCProperty
+                Dim iNew As DalriVan.BOResultCommon = CreateNewDocument(s(3), "O1000200" & s(1))
+                If iNew.ErrCode Then
+                    BCMainUI.MessageInformation(iNew.ErrDescription)
+                    Return Nothing
+                End If
+                BCObjectUIO = iNew.BCProperty
             Else
                 ExistingDocument = BCSystem.MainUI.GetObjectUIOtemp(s(3), False)
                 BCObjectUIO = GetBCObject(String.Empty, ExistingDocument.OType)
@@ -505,7 +511,14 @@ Partial Public Class DocumentsUIO
         BCProperty.Row("CurrencyRateEUR") = ExistingDocumentUIO.Row("CurrencyRateEUR")
         ' This runs after all the copies, so initialization starts from the copied group,
         ' addressee and currency values.
-        BCProperty.TradeDocumentInicialization()
+        Dim iRes As DalriVan.BOResult = BCProperty.TradeDocumentInicialization()
+        If iRes.ErrCode Then
+            With iResult
+                .ErrCode = iRes.ErrCode
+                .ErrDescription = iRes.ErrDescription
+            End With
+            Return iResult
+        End If
 
         iResult.BCProperty = BCProperty
         Return iResult

@@ -103,6 +103,7 @@ Public Class GoodBuyerContactPersonsView
         If result.ErrCode <> 0 Then
             BCSystem2007.BCMainUI.MessageError(result.ErrDescription)
             SetCursorDefault()
+            DialogResult = System.Windows.Forms.DialogResult.None
             Exit Sub
         End If
         SetCursorDefault()

@@ -188,6 +188,7 @@ Public Class GoodOfferView2
         Row("GoodCode") = GoodUIO.Row("Code").ToString
 
         Row("MeasureID") = GoodUIO.Row("MeasureId")
+        MeasureScale = 1
         Row("MeasureCode") = GoodUIO.Row("MeasureCode").ToString
         Row("AmountFlag") = 0
 
@@ -257,6 +258,8 @@ Public Class GoodOfferView2
         If txtPrice.NumericValue.RoundDecimal(7) > 0 _
             AndAlso txtAmount.NumericValue.RoundDecimal(7) > 0 Then
             btnSave.Enabled = True
+        Else
+            btnSave.Enabled = False
         End If
     End Sub
 
@@ -419,15 +422,18 @@ Public Class GoodOfferView2
             With txtSGood.BCObjectUIO.Fields
                 txtMeasure.Text() = .Item("MeasureName")
                 Row("MeasureID") = .Item("MeasureID")
+                MeasureScale = 1
             End With
         Else
             For Each measureRow In tblMeasures.Rows
                 If measureRow("FOIDR") = CType(Sender, ToolStripMenuItem).Tag.ToString Then
                     txtMeasure.Text() = measureRow("MeasureName").ToString
                     Row("MeasureID") = measureRow("MeasureID")
+                    MeasureScale = GetScale(measureRow)
                 End If
             Next
         End If
+        Row("Amount") = Row("AmountMeasure") * MeasureScale
     End Sub
 
     Private Sub fillDiscounts()
@@ -512,7 +518,10 @@ Public Class GoodOfferView2
                         item.Enabled = True
                     End If
                 Case Else
-                    If maxDiscount < discountRow("Percent") Then mnuFound = item
+                    If maxDiscount < discountRow("Percent") Then
+                        maxDiscount = discountRow("Percent")
+                        mnuFound = item
+                    End If
                     item.Enabled = True
             End Select
         Next
@@ -568,7 +577,7 @@ Public Class GoodOfferView2
         mnuPrice.Items.Clear()
         Dim strMeasureCode As String
         If txtSGood.BCObjectUIO.OIDR.Length < 9 Then Exit Sub
-        Dim rows As DataRow() = tblMeasures.Select(" MeasureID = " + Row("MeasureID").ToString)
+        Dim rows As DataRow() = If(tblMeasures Is Nothing, New DataRow() {}, tblMeasures.Select(" MeasureID = " + Row("MeasureID").ToString))
         Dim priceTable As DataTable
         Dim scale As Decimal
         ' If the row's unit is not among the good's extra units, scale 1 and the good's base unit
@@ -594,7 +603,10 @@ Public Class GoodOfferView2
         mnuPrice.Items.Add(mnu)
         With txtSGood.BCObjectUIO
             With .Properties("GetPrices", String.Format("'{0}','{1}'", .OIDR, BCObjectUIO.Fields("AddresseeOIDR")))
-                If .ErrCode <> 0 Then Exit Sub
+                If .ErrCode <> 0 Then
+                    mnuPrice.Show(CType(sender, Button), e.X, e.Y)
+                    Exit Sub
+                End If
                 priceTable = .Table
             End With
 

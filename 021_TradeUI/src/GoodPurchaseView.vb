@@ -132,7 +132,7 @@ Public Class GoodPurchaseView
             If .IsNull("ValidTo") Then
                 bcDateTO.DateTimePicker.Checked = False
             Else
-                bcDateTO.DateTimePicker.Checked = False
+                bcDateTO.DateTimePicker.Checked = True
                 bcDateTO.DateTimePicker.Value = .Item("ValidTo")
             End If
             txtSertificate.TextBox.Text = .Item("Certificate").ToString

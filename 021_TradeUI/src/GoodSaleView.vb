@@ -51,7 +51,7 @@ Public Class GoodSaleView
             txtRest.Visible = txtSLocation.Visible
             If txtSGood.BCObjectUIO.Fields("WithRest") Then
                 _Row("LocationID") = txtSLocation.BCObjectUIO.Fields("ID")
-                If strLocationOIDR.Length > 8 Then txtRest.NumericValue = CDec(GetGoodRest(txtSGood.BCObjectUIO.OIDR, strLocationOIDR, BCObjectUIO.Fields("Date").ToString.Substring(0, 10)))
+                If strLocationOIDR.Length > 8 Then txtRest.NumericValue = RestToDecimal(GetGoodRest(txtSGood.BCObjectUIO.OIDR, strLocationOIDR, BCObjectUIO.Fields("Date").ToString.Substring(0, 10)))
             End If
         ElseIf boolNew Then
             _Row("LocationID") = txtSLocation.BCObjectUIO.Fields("ID")
@@ -78,8 +78,13 @@ Public Class GoodSaleView
         Return sRest
     End Function
 
+    Private Function RestToDecimal(ByVal sRest As String) As Decimal
+        If sRest.Length = 0 Then Return 0D
+        Return CDec(sRest)
+    End Function
+
     Private Sub txtSLocation_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSLocation.AfterSelect
-        txtRest.NumericValue = CDec(GetGoodRest(txtSGood.BCObjectUIO.OIDR, _
+        txtRest.NumericValue = RestToDecimal(GetGoodRest(txtSGood.BCObjectUIO.OIDR, _
                                                txtSLocation.SelectedOIDR, _
                                                BCObjectUIO.Fields("Date").ToString.Substring(0, 10)))
         _Row("LocationID") = txtSLocation.BCObjectUIO.Fields("ID")
@@ -98,8 +103,8 @@ Public Class GoodSaleView
         txtRest.Visible = boolIsWithRest
         lblRest.Visible = boolIsWithRest
         If boolIsWithRest Then
-            txtRest.NumericValue = CDec(GetGoodRest(txtSGood.BCObjectUIO.OIDR, _
-                                               strLocationOIDR, _
+            txtRest.NumericValue = RestToDecimal(GetGoodRest(txtSGood.BCObjectUIO.OIDR, _
+                                               txtSLocation.SelectedOIDR, _
                                                BCObjectUIO.Fields("Date").ToString.Substring(0, 10)))
             _Row("LocationID") = txtSLocation.BCObjectUIO.Fields("ID")
         Else

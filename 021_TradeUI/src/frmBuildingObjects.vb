@@ -121,6 +121,7 @@ Partial Public Class frmBuildingObjects
                 ' and the totals row are not added.
                 Cursor.Current = Cursors.Default
                 MsgBox(ex.Message)
+                lvwMovement.EndUpdate()
                 Exit Sub
             End Try
         Next row
@@ -255,6 +256,7 @@ Partial Public Class frmBuildingObjects
         If lvwMovement.SelectedItems.Count = 0 Then Exit Sub
 
         ' CInt fails if GoodID is DBNull. A zero id opens nothing.
+        If lvwMovement.SelectedItems(0).Tag Is Nothing Then Exit Sub
         GoodID = CInt(CType(lvwMovement.SelectedItems(0).Tag, DataRow)("GoodID"))
         If GoodID = 0 Then Exit Sub
         ' The 8-character prefix plus the id builds the object reference. This matches the
@@ -269,7 +271,8 @@ Partial Public Class frmBuildingObjects
         Dim DocumentOIDR As String = ""
         If lvwMovement.SelectedItems.Count = 0 Then Exit Sub
 
-        DocumentOIDR = CStr(CType(lvwMovement.SelectedItems(0).Tag, DataRow)("DocumentOIDR"))
+        If lvwMovement.SelectedItems(0).Tag Is Nothing Then Exit Sub
+        DocumentOIDR = CType(lvwMovement.SelectedItems(0).Tag, DataRow)("DocumentOIDR").ToString
         ' Rows without a document reference open nothing.
         If DocumentOIDR.Length = 0 Then Exit Sub
         BCObjectUIO.BCMainUI.PutBCObjectToDesktop(DocumentOIDR, False)
@@ -383,6 +386,7 @@ Partial Public Class frmBuildingObjects
                 Cursor.Current = Cursors.Default
                 MsgBox(ex.Message)
                 Cursor.Current = Cursors.Default
+                lvwRest.EndUpdate()
                 Exit Sub
             End Try
         Next row

@@ -177,7 +177,7 @@ Friend Class frmDocumentOffer
                 mDocumentSecurity.IsInsert = mDocumentSecurity.IsInsert AndAlso mDocumentSecurity.IsUpdate
             End With
         Else
-            mDocumentSecurity.IsInsert = _DocumentUIO.CheckDatePermission(#1/1/1900#)
+            mDocumentSecurity.IsInsert = mDocumentSecurity.IsInsert AndAlso _DocumentUIO.CheckDatePermission(#1/1/1900#)
         End If
     End Sub
 
@@ -349,9 +349,10 @@ Friend Class frmDocumentOffer
     End Sub
     Private Sub txtDiscountPercent_LostFocus(ByVal sender As Object, _
         ByVal e As System.EventArgs) Handles txtDiscountPercent.LostFocus
+        ' Only an edit started by a click is applied; a box left read-only (after Enter or Escape,
+        ' or never clicked) changes nothing.
+        If txtDiscountPercent.ReadOnly Then Exit Sub
         txtDiscountPercent.ReadOnly = True
-        ' After Enter the text still differs from Tag, so losing focus applies the same percent a
-        ' second time.
         If txtDiscountPercent.Text <> txtDiscountPercent.Tag Then RecalculateDiscount()
     End Sub
     Protected Sub RecalculateDiscount()
@@ -571,7 +572,7 @@ Friend Class frmDocumentOffer
         ' assigned ContextMenuStrip opens by itself.
         If btnPrint.ContextMenuStrip Is Nothing Then
             PrepareContextMenu()
-            btnPrint.ContextMenuStrip.Show(btnPrint, 0, 0)
+            If btnPrint.ContextMenuStrip IsNot Nothing Then btnPrint.ContextMenuStrip.Show(btnPrint, 0, 0)
         End If
 
     End Sub
@@ -627,6 +628,7 @@ Friend Class frmDocumentOffer
                 Try
                     BCMainUI.GetObjectUI(.OID).TradeDocumentPrint(_DocumentUIO.OIDR, .Type, .Params)    ' Concrete document
                 Catch ex As Exception
+                    BCSystem2007.BCMainUI.MessageError(ex.Message)
                 End Try
             End If
         End With

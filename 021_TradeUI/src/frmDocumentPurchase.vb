@@ -34,6 +34,8 @@ Friend Class frmDocumentPurchase
         Public mOIDR As String
         Public dTotal As Decimal
     End Structure
+    Private boolDebtPending As Boolean
+    Private ofPendingDebt As debtParameters
 
     Private Sub RefreshDebtAsinch()
         Dim ofParams As New debtParameters
@@ -94,8 +96,9 @@ Friend Class frmDocumentPurchase
             RefreshGoods()
             RefreshFooter()
             ValidateInput()
-            frmEditGood = Nothing
         End If
+        frmEditGood.Dispose()
+        frmEditGood = Nothing
     End Sub
 
     Private Sub txtSLocation_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSLocation.AfterSelect
@@ -217,7 +220,12 @@ Friend Class frmDocumentPurchase
     End Sub
 
     Private Sub bwAsync_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwAsync.RunWorkerCompleted
-        If e.Result Is Nothing Then
+        If boolDebtPending Then
+            boolDebtPending = False
+            bwAsync.RunWorkerAsync(ofPendingDebt)
+            Exit Sub
+        End If
+        If e.Error IsNot Nothing OrElse e.Result Is Nothing Then
             lblDebt.Text = String.Empty
         Else
             lblDebt.Text = e.Result.strDescription
@@ -231,7 +239,12 @@ Friend Class frmDocumentPurchase
         lblDebt.Text = String.Empty
         ofParams.mOIDR = txtAddressee.SelectedOIDR
         ofParams.dTotal = CDec(lblTotal.Text)
-        bwAsync.RunWorkerAsync(ofParams)
+        If bwAsync.IsBusy Then
+            ofPendingDebt = ofParams
+            boolDebtPending = True
+        Else
+            bwAsync.RunWorkerAsync(ofParams)
+        End If
     End Sub
 
     Private Sub mnuBROperation_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBROperation.Click

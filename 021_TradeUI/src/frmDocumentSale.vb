@@ -30,8 +30,8 @@ Friend Class frmDocumentSale
         Params.mOIDR = String.Empty
         ' CDec parses the label with the current culture and throws if the text is not a number.
         Params.dTotal = CDec(lblTotal.Text)
-        ' RunWorkerAsync throws if the worker is still busy, and the same holds when an addressee
-        ' is picked.
+        ' RunWorkerAsync throws if the worker is still busy; an addressee picked meanwhile waits
+        ' for it to complete.
         bwAsync.RunWorkerAsync(Params)
     End Sub
 
@@ -44,7 +44,9 @@ Friend Class frmDocumentSale
         f.strLocationOIDR = strLocationOIDR
         f.tblCurrency = tblCurrency
         f.ShowDialog()
-        If Not f.boolOK Then Exit Sub
+        Dim bOK As Boolean = f.boolOK
+        f.Dispose()
+        If Not bOK Then Exit Sub
         RefreshGoods()
         RefreshFooter()
         ValidateInput()
@@ -63,6 +65,7 @@ Friend Class frmDocumentSale
             .BCObjectUIO = Me.BCObjectUIO
             .ShowDialog()
         End With
+        fFormsPayments.Dispose()
         Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
@@ -70,6 +73,9 @@ Friend Class frmDocumentSale
         Dim mOIDR As String
         Dim dTotal As Decimal
     End Structure
+
+    Private pendingDebtParams As debtParameters
+    Private boolDebtPending As Boolean
 
     Private Function GetFirmDebt(ByVal params As debtParameters) As DocumentDebtProperty
         Dim strFirmMessage As String = String.Empty
@@ -224,7 +230,12 @@ Friend Class frmDocumentSale
     ''' DoWork.
     ''' </summary>
     Private Sub bwAsync_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwAsync.RunWorkerCompleted
-        If e.Result Is Nothing Then
+        If boolDebtPending Then
+            boolDebtPending = False
+            bwAsync.RunWorkerAsync(pendingDebtParams)
+            Exit Sub
+        End If
+        If e.Error IsNot Nothing OrElse e.Result Is Nothing Then
             lblDebt.Text = String.Empty
         Else
             lblDebt.Text = e.Result.strDescription
@@ -237,7 +248,12 @@ Friend Class frmDocumentSale
         lblDebt.Text = String.Empty
         params.mOIDR = txtAddressee.SelectedOIDR
         params.dTotal = CDec(lblTotal.Text)
-        bwAsync.RunWorkerAsync(params)
+        If bwAsync.IsBusy Then
+            pendingDebtParams = params
+            boolDebtPending = True
+        Else
+            bwAsync.RunWorkerAsync(params)
+        End If
     End Sub
 
     Private Sub mnuBROperation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBROperation.Click

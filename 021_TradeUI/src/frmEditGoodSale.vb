@@ -113,7 +113,7 @@ Public Class frmEditGoodSale
         Me.txtRest.Visible = boolWithRest
         Me.lblRest.Visible = boolWithRest
         If boolWithRest Then
-            Me.txtRest.NumericValue = Me.GetGoodRest(Me.txtSGood.BCObjectUIO.OIDR, Me.strLocationOIDR, Me.BCObjectUIO.Fields("Date").ToString.Substring(0, 10))
+            Me.txtRest.NumericValue = Me.GetGoodRest(Me.txtSGood.BCObjectUIO.OIDR, Me.txtSLocation.SelectedOIDR, Me.BCObjectUIO.Fields("Date").ToString.Substring(0, 10))
             Me.mvarRow("LocationID") = Me.txtSLocation.BCObjectUIO.Fields("ID")
         Else
             Me.mvarRow("LocationID") = DBNull.Value
@@ -228,6 +228,7 @@ Public Class frmEditGoodSale
 #Region " Extendent information part "
 
     Private Sub PrepareExtendentInformation()
+        RemoveHandler WpfExpander.ExpandingChanged, AddressOf Expander_Expanded
         AddHandler WpfExpander.ExpandingChanged, AddressOf Expander_Expanded
         If Row("AmountFlag") = 1 Then
             tbcExtendentData.Visible = True
@@ -301,9 +302,9 @@ Public Class frmEditGoodSale
 
         Me.lvwPurchases.Items.Remove(SItem)
         Me.lvwPurchases.Items.Insert(newIndex, SItem)
-        ' Only the base validation runs here, so the stock check in ValidateInput is not repeated
+        ' The full validation runs here, so the stock check in ValidateInput is repeated
         ' on reordering.
-        MyBase.ValidateInput()
+        Me.ValidateInput()
 
     End Sub
 

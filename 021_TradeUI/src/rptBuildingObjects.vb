@@ -139,7 +139,7 @@ Public Class rptBuildingObjects
 
     Public lvw As ListView
     Public boolWithGroups As Boolean
-    Private xWidth As Short
+    Private xWidth As Single
     Private y As Short
     ''' <summary>
     ''' i numbers the created boxes from 1 in column order, and the footer lookups match that
@@ -211,8 +211,8 @@ Public Class rptBuildingObjects
 
                 On Error Resume Next
                 For Each t In Detail1.Controls
-                    If t.Name = 1 Then t.Text = lvw.Items.Item(RowCount - 1).Text
-                    If x > 1 And t.Name = x Then
+                    If t.Name = Me.Name & "1" Then t.Text = lvw.Items.Item(RowCount - 1).Text
+                    If x > 1 And t.Name = Me.Name & x.ToString Then
                         t.Text = CType(itm.text, String)
 
                         Fields(t.Tag.ToString).Value = t.Text

@@ -10,7 +10,6 @@ Public Class ucDocumentProperties
     Private Const conControlGap As Integer = 3
     Private Const conScrollBarWith As Integer = 10
     Private Const conButtonSize As Integer = 21
-    Private intContlolLeft As Integer = intCaptionWith + conScrollBarWith
 
 
     Public Event Inicialized As InicializedEventHandler
@@ -43,6 +42,7 @@ Public Class ucDocumentProperties
         End Set
     End Property
     Private mvarLeftMargin As Integer = 3
+    Private intContlolLeft As Integer = mvarLeftMargin + intCaptionWith + conScrollBarWith
 
     <System.ComponentModel.Category("BC Properties")> _
     <System.ComponentModel.Description("отступ слева")> _
@@ -58,6 +58,9 @@ Public Class ucDocumentProperties
 #End Region
 #Region "Property"
     Private Sub setupProperies()
+        For i As Integer = Controls.Count - 1 To 0 Step -1
+            Controls(i).Dispose()
+        Next
         Controls.Clear()
         If _DocumentUIO Is Nothing Then
             ' With no document the panel collapses and no rows are built.
@@ -92,7 +95,7 @@ Public Class ucDocumentProperties
             ' again neither duplicates them nor adds the column a second time.
             If .Rows.Count > 0 Then Exit Sub
 
-            .Columns.Add("SortOrder", GetType(Integer))
+            If Not .Columns.Contains("SortOrder") Then .Columns.Add("SortOrder", GetType(Integer))
 
             Dim dt As DataTable = _DocumentUIO.DocumentGroup.Properties("GetGroupProperties", _DocumentUIO.DocumentGroup.OIDR).Table
 

@@ -110,9 +110,9 @@ Partial Public Class ContractView
 
         ' The OIDR prefix decides which security table the group right is checked against.
         If Row.Item("OIDR").ToString().StartsWith("O1000100") Then
-            Return BCObjectUIO.BCSecurity.IsSelect("CDocumentGroupLock", Row.Item("GroupID").ToString())
+            Return BCObjectUIO.BCSecurity.IsSelect("CDocumentGroupLock" & Row.Item("GroupID").ToString())
         Else
-            Return BCObjectUIO.BCSecurity.IsSelect("CBROperRights", Row.Item("GroupID").ToString())
+            Return BCObjectUIO.BCSecurity.IsSelect("CBROperRights" & Row.Item("GroupID").ToString())
         End If
     End Function
 #End Region

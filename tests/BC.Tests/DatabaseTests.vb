@@ -45,4 +45,12 @@ Public Class DatabaseTests
         Assert.Equal({"Šiukšlių išvežimas"}, From Row As DataRow In Taxes.FindObject("šiukš").Table.Rows Select CStr(Row("Preview")))
     End Sub
 
+    ''' <summary>J5: an upgrade script whose lines end in LF alone runs batch by batch between its GO lines.</summary>
+    <Fact>
+    Public Sub J5_UpgradeScriptWithLfLineEndsRunsBatchByBatch()
+        Dim Script As String = String.Join(vbLf, {"CREATE TABLE [J5Upgrade] ([ID] int)", "GO", "INSERT INTO [J5Upgrade] ([ID]) VALUES (5)", "GO", ""})
+        Assert.Equal(0, LoggedIn.Methods(BCSystem2007.BCMainUI.enumMethods.Method_TSQL2, Script, True).ErrCode)
+        Assert.Equal(5, CInt(MainUI.Properties("SELECT [ID] FROM [J5Upgrade]", "NATIVE").Row("ID")))
+    End Sub
+
 End Class

@@ -783,7 +783,7 @@ Public Class PersonalTimeTableUIO : Inherits BCSystem2007.BCObjectUIO
         TableRow("Difference") = ConvertMinutesToTimePreview(CInt(TableRow("DifferenceInMinutes")), True)
     End Sub
     ''' <summary>
-    ''' Month-count steps are taken from January until reaching DateD's month, and the step
+    ''' Month-count steps are taken from January until passing DateD's month, and the step
     ''' before that is returned. For example, count 3 and month 5 give 1, then 4, then 7, which
     ''' returns 4.
     ''' </summary>
@@ -791,7 +791,7 @@ Public Class PersonalTimeTableUIO : Inherits BCSystem2007.BCObjectUIO
         Dim intFrom As Integer = 1
         Do
             intFrom += intMonthCount
-            If intFrom >= Fields("DateD").Month Then Exit Do
+            If intFrom > Fields("DateD").Month Then Exit Do
         Loop
         Return intFrom - intMonthCount
     End Function

@@ -19,7 +19,7 @@ Public Class ucDISMISS
         _BCObjectUIO = BCObjectUIO
     End Sub
 
-    Private Sub dtpDateFrom_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDateFrom.ValueChanged
+    Private Sub dtpDateFrom_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDateFrom.ValueChanged, txtDays.TextChanged
         If boolChanging Then Exit Sub
 
         btnRefreshDays.Enabled = dtpDateFrom.Checked

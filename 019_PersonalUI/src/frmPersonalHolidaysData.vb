@@ -131,8 +131,9 @@ Public Class frmPersonalHolidaysData
 
         End With
 
-        ' Closes whether or not the save succeeded; boolOK is set only on success.
-        Me.Close()
+        ' Closes only after a successful save (boolOK); after a failed one the entered data stays
+        ' for another try.
+        If boolOK Then Me.Close()
 
     End Sub
 

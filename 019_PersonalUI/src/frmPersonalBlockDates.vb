@@ -64,9 +64,9 @@ Public Class frmPersonalBlockDates
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         UpdateObject()
-        ' The dialog closes even if the user declined or the update failed; boolOK then stays
-        ' unset, so the list is not reloaded.
-        Me.Close()
+        ' The dialog closes only after a successful update (boolOK). If the user declined or the
+        ' update failed, it stays open with the entered data.
+        If boolOK Then Me.Close()
     End Sub
 
     Private Sub UpdateObject()

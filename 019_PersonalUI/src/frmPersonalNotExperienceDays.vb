@@ -24,7 +24,7 @@ Public Class frmPersonalNotExperienceDays
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         UpdateObject()
-        Me.Close()
+        If BoolOK Then Me.Close()
     End Sub
 
     Private Sub UpdateObject()

@@ -210,7 +210,7 @@ Public Class PersonalOrderUIO
 
 
     Private Sub mnuFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim mform As New BCViews.BCFind
+        Using mform As New BCViews.BCFind
         With mform
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
@@ -233,6 +233,7 @@ Public Class PersonalOrderUIO
                                                           mResult.Ds.Tables(0), _
                                                           .FindString)
         End With
+        End Using
     End Sub
 
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object

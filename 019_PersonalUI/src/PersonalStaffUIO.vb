@@ -346,7 +346,7 @@ Public Class PersonalStaffUIO
         Return rBCTreeNode
     End Function
     Private Sub mnuFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim rFind As New BCFind
+        Using rFind As New BCFind
         With rFind
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
@@ -369,6 +369,7 @@ Public Class PersonalStaffUIO
                 End If
             End With
         End With
+        End Using
     End Sub
     Private Sub mnuPreviewSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPreviewSettings.Click
         Dim rfrmStaffPreviewSettings As New frmStaffPreviewSettings

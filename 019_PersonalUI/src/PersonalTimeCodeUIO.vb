@@ -291,7 +291,7 @@ Public Class PersonalTimeCodeUIO
     End Sub
 
     Private Sub mnuFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim objFind As New BCFind
+        Using objFind As New BCFind
         With objFind
             ' The search dialog works against this object.
             .BCObjectUIO = Me
@@ -320,6 +320,7 @@ Public Class PersonalTimeCodeUIO
             sender.Owner.Sourcecontrol.parent.RefreshNode((Nothing), objBOResult.Ds.Tables(0), objFind.FindString)
 
         End With
+        End Using
     End Sub
     ''' <summary>
     ''' Returns Nothing when GetBCObject finds no record.

@@ -129,6 +129,7 @@ Partial Public Class frmPersonal
                 ' Reloaded only when the dialog was confirmed.
                 Call Fill_UserData_FamilyMembers()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -213,6 +214,7 @@ Partial Public Class frmPersonal
             If .boolOK Then
                 Call Fill_UserData_Education()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -371,6 +373,7 @@ Partial Public Class frmPersonal
             If .boolOK Then
                 Call Fill_UserData_Invalidity()
             End If
+            .Dispose()
         End With
     End Sub
 

@@ -707,4 +707,60 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
+    ''' <summary>J74: on a dismissal, the first member's compensated days emptied turn Save off and refuse the order with no
+    ''' exception, also when a second member is added (which keeps the first one's data): the first gets the warning; his days
+    ''' typed again turn Save back on, and the order is saved with them.</summary>
+    <Fact>
+    Public Sub J74_DismissalWithAMembersDaysEmptiedIsRefusedUntilTheyAreTypedAgain()
+        Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Jurgis", "Jurgaitis", "DS-61", #4/1/2025#, 1500),
+                                                        EmployeeWithContract("Gintarė", "Gintaraitė", "DS-62", #4/1/2025#, 1500)}
+        Dim Dismissal As PersonalUI.frmPersonalOrder = NewOrder("Atleidimas iš darbo")
+        Dismissal.mUserID = CInt(Employees(0).Fields("ID"))
+        Open(Dismissal)
+        Find(Of DateTimePicker)(Dismissal, "dtpDateFrom").Value = Today.AddDays(1)
+        Dim Save As Button = Find(Of Button)(Dismissal, "btnSave")
+        Dim Members As ListView = Find(Of ListView)(Dismissal, "lvwMembers")
+        Find(Of Control)(Dismissal, "txtDays").Text = ""
+        Assert.False(Save.Enabled)
+        AddMember(Dismissal, "Gintaraitė Gintarė")
+        Assert.Equal({"WarningItem", "BlankDocument"}, From Item As ListViewItem In Members.Items Select Item.ImageKey)
+        Members.Items(0).Selected = True
+        Find(Of Control)(Dismissal, "txtDays").Text = FormatNumber(2.5, 1, , , TriState.False)
+        Assert.True(Save.Enabled)
+        Save.PerformClick()
+        Dim Saved As DataTable = LoggedIn.GetObjectUI("O0100700").GetBCObject(Dismissal.BCObjectUIO.OIDR).Ds.Tables("PersonalOrderMembers")
+        Assert.Equal(2.5D, CDec(Saved.Select("UserID = " & Employees(0).Fields("ID").ToString)(0)("Days")))
+        DeleteOrderAndEmployees(Dismissal.BCObjectUIO.OIDR, Employees)
+    End Sub
+
+    ''' <summary>J71: the card of an employee born in this century, whose personal code begins with 5, shows him as a man.</summary>
+    <Fact>
+    Public Sub J71_CardOfAManWhosePersonalCodeBeginsWith5ShowsHimAsAMan()
+        Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")
+        With Employee.Fields
+            .Item("OType") = "User" : .Item("DepartmentID") = 1 : .Item("Name") = "Matas" : .Item("LastName") = "Matulis" : .Item("UsrPersCode") = "50501010007"
+        End With
+        Assert.Equal(0, Employee.Save().ErrCode)
+        Dim Card As Control = Open(CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100" & Employee.Fields("ID").ToString), Control))
+        Assert.True(Find(Of RadioButton)(Card, "optMen").Checked)
+        Assert.False(Find(Of RadioButton)(Card, "optWomen").Checked)
+        Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+    End Sub
+
+    ''' <summary>J72: the holidays' contract list of the card of an employee whose main contract is older than his other one
+    ''' picks the main contract, not the latest.</summary>
+    <Fact>
+    Public Sub J72_CardPicksTheMainContractBeforeALaterOne()
+        Dim Employee As BCSystem2007.BCObjectUIO = EmployeeWithContract("Lukas", "Lukauskas", "DS-71", #1/2/2024#, 1500)
+        Dim Other As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O0101200")
+        With Other.Fields
+            .Item("UserID") = Employee.Fields("ID") : .Item("Number") = "DS-72" : .Item("MainContractIndication") = 0 : .Item("ContractDate") = #3/3/2025#
+            .Item("ValidFromDate") = #3/3/2025# : .Item("WorkFromDate") = #3/3/2025# : .Item("DepartmentID") = 1 : .Item("MonthTariff") = 500
+        End With
+        Assert.Equal(0, Other.Save().ErrCode)
+        Dim Card As Control = Open(CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100" & Employee.Fields("ID").ToString), Control))
+        Assert.EndsWith("Nr. DS-71", Find(Of ComboBox)(Card, "cmbContracts").Text)
+        Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
+    End Sub
+
 End Class

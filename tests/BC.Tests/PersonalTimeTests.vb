@@ -520,4 +520,15 @@ Public Class PersonalTimeTests
         Assert.Equal({"A", "L", "NS"}, From Row As DataRow In LoggedIn.Properties("DO0101800_GetTimeTableCodes", "None").Table.Rows Select Code = CStr(Row("Code")))
     End Sub
 
+    ''' <summary>J81, J76: of a quarterly work-time accounting (three months), an April schedule and an April sheet, April starting
+    ''' the second quarter, count their period from April, not from January.</summary>
+    <Fact>
+    Public Sub J81_J76_AccountingPeriodOfTheMonthThatStartsAQuarterBeginsWithThatMonth()
+        Dim Schedule As PersonalUI.ScheduleUIO = CType(LoggedIn.GetObjectUI("O0110100").GetBCObject("O0110100"), PersonalUI.ScheduleUIO)
+        Schedule.Fields("DateD") = #4/30/2024#
+        Dim Sheet As PersonalUI.PersonalTimeTableUIO = CType(LoggedIn.GetObjectUI("O0100200").GetBCObject("O0100200"), PersonalUI.PersonalTimeTableUIO)
+        Sheet.Fields("DateD") = #4/30/2024#
+        Assert.Equal({4, 4}, {Schedule.GetTotalAccountingBeginningMonth(3), Sheet.GetTotalAccountingBeginningMonth(3)})
+    End Sub
+
 End Class

@@ -233,33 +233,39 @@ Partial Public Class frmPersonal
         ' Answering No leaves every list untouched.
         If BCSystem2007.BCMainUI.MessageQuestionYesNo("Ar tikrai norite panaikinti?") = Windows.Forms.DialogResult.No Then Exit Sub
 
+        Dim ret As Object = Nothing
         Select Case True
             Case tcUserData.SelectedTab Is tpUserData_FamilyMembers
                 ' Tag holds the row's DataRow and Item is resolved late bound. The list is
-                ' refilled only when the delete reports ErrCode 0.
-                If BCObjectUIO.BCMainUI.GetObjectUIO("O0101000").DeleteBCObject( _
-                   lvwFamilyMembers.SelectedItems(0).Tag.Item("OIDR").ToString).ErrCode = 0 Then
+                ' refilled only when the delete reports ErrCode 0; otherwise its error is shown.
+                ret = BCObjectUIO.BCMainUI.GetObjectUIO("O0101000").DeleteBCObject( _
+                   lvwFamilyMembers.SelectedItems(0).Tag.Item("OIDR").ToString)
+                If ret.ErrCode = 0 Then
                     Fill_UserData_FamilyMembers()
                 End If
 
             Case tcUserData.SelectedTab Is tpUserData_Education
-                If BCObjectUIO.BCMainUI.GetObjectUIO("O0101100").DeleteBCObject( _
-                   lvwEducation.SelectedItems(0).Tag.Item("OIDR").ToString).ErrCode = 0 Then
+                ret = BCObjectUIO.BCMainUI.GetObjectUIO("O0101100").DeleteBCObject( _
+                   lvwEducation.SelectedItems(0).Tag.Item("OIDR").ToString)
+                If ret.ErrCode = 0 Then
                     Fill_UserData_Education()
                 End If
 
             Case tcUserData.SelectedTab Is tpUserData_Accounts
-                If BCObjectUIO.BCMainUI.GetObjectUIO("O0000500").DeleteBCObject( _
-                   lvwUserAccounts.SelectedItems(0).Tag.Item("OIDR").ToString).ErrCode = 0 Then
+                ret = BCObjectUIO.BCMainUI.GetObjectUIO("O0000500").DeleteBCObject( _
+                   lvwUserAccounts.SelectedItems(0).Tag.Item("OIDR").ToString)
+                If ret.ErrCode = 0 Then
                     Fill_UserData_Accounts()
                 End If
 
             Case tcUserData.SelectedTab Is tpUserData_Invalidity
-                If BCObjectUIO.BCMainUI.GetObjectUIO("O0101400").DeleteBCObject( _
-                   lvwInvalidity.SelectedItems(0).Tag.Item("OIDR").ToString).ErrCode = 0 Then
+                ret = BCObjectUIO.BCMainUI.GetObjectUIO("O0101400").DeleteBCObject( _
+                   lvwInvalidity.SelectedItems(0).Tag.Item("OIDR").ToString)
+                If ret.ErrCode = 0 Then
                     Fill_UserData_Invalidity()
                 End If
         End Select
+        If ret IsNot Nothing AndAlso ret.ErrCode <> 0 Then BCSystem2007.BCMainUI.MessageError(ret.ErrDescription)
     End Sub
 
 #End Region

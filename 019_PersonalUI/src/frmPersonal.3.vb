@@ -108,9 +108,10 @@ Partial Class frmPersonal
         If BCMainUI.MessageQuestionYesNo("Ar tikrai norite panaikinti?") = Windows.Forms.DialogResult.No Then Return
 
         ' Deletion goes through the object for the illness record. The list is refreshed only on
-        ' ErrCode 0, and a failed delete shows no message here.
+        ' ErrCode 0, and a failed delete shows its error.
         Dim ObjUIO As Object = BCObjectUIO.BCMainUI.GetObjectUIO("O0101500")
-        If ObjUIO.DeleteBCObject(lvwIllness.SelectedItems(0).Tag.item("OIDR").ToString).ErrCode = 0 Then FillIllness()
+        Dim ret As Object = ObjUIO.DeleteBCObject(lvwIllness.SelectedItems(0).Tag.item("OIDR").ToString)
+        If ret.ErrCode = 0 Then FillIllness() Else BCMainUI.MessageError(ret.ErrDescription)
     End Sub
 
     Private Sub lvwIllness_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwIllness.DoubleClick
@@ -211,9 +212,10 @@ Partial Class frmPersonal
         If BCMainUI.MessageQuestionYesNo("Ar tikrai norite panaikinti?") = Windows.Forms.DialogResult.No Then Return
 
         ' Deletion goes through the object for the insurance record. The list is refreshed only on
-        ' ErrCode 0, and a failed delete shows no message here.
+        ' ErrCode 0, and a failed delete shows its error.
         Dim ObjUIO As Object = BCObjectUIO.BCMainUI.GetObjectUIO("O0101600")
-        If ObjUIO.DeleteBCObject(lvwInsurance.SelectedItems(0).Tag.item("OIDR").ToString).ErrCode = 0 Then FillInsurance()
+        Dim ret As Object = ObjUIO.DeleteBCObject(lvwInsurance.SelectedItems(0).Tag.item("OIDR").ToString)
+        If ret.ErrCode = 0 Then FillInsurance() Else BCMainUI.MessageError(ret.ErrDescription)
     End Sub
 
     Private Sub lvwInsurance_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwInsurance.DoubleClick

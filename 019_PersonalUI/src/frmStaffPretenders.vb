@@ -149,9 +149,12 @@ Public Class frmStaffPretenders
         End If
 
         Dim UIO As Object = BCObjectUIO.BCMainUI.GetObjectUIO("O0102100")
-        ' The list is reloaded only when the delete reports ErrCode 0.
-        If UIO.DeleteBCObject(lvwPretenders.SelectedItems(0).Tag.item("OIDR").ToString).ErrCode = 0 Then
+        ' The list is reloaded only when the delete reports ErrCode 0; otherwise its error is shown.
+        Dim ret As Object = UIO.DeleteBCObject(lvwPretenders.SelectedItems(0).Tag.item("OIDR").ToString)
+        If ret.ErrCode = 0 Then
             FillPretenders()
+        Else
+            BCMainUI.MessageError(ret.ErrDescription)
         End If
     End Sub
 

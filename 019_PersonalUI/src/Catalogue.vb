@@ -302,10 +302,12 @@ Module Catalogue
 
     ''' <summary>
     ''' Returns the period length as h:mm: 8:30 to 17:15 is 525 minutes, shown as "8:45". It does
-    ''' not wrap past midnight, so an end before the begin gives a negative hour count.
+    ''' not wrap past midnight, so an end before the begin gives a negative hour count. An end of
+    ''' 0:00 is read as 24:00, so 23:00 to 0:00 shows "1:00".
     ''' </summary>
     Public Function GetPeriodTime(ByVal PeriodBeginHour As Integer, ByVal PeriodBeginMinutes As Integer, ByVal PeriodEndHour As Integer, ByVal PeriodEndMinutes As Integer) As String
         Dim Hours, Minutes As Integer
+        If PeriodEndHour = 0 AndAlso PeriodEndMinutes = 0 Then PeriodEndHour = 24        'pabaigos laikas 0:00 laikomas 24 valandos
         Minutes = PeriodEndHour * 60 + PeriodEndMinutes - (PeriodBeginHour * 60 + PeriodBeginMinutes)
         Hours = Int(Minutes \ 60)
         Minutes = Minutes - Hours * 60

@@ -763,4 +763,23 @@ Public Class PersonalTests
         Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
     End Sub
 
+    ''' <summary>J70: a department without an intermediate locking date (Administracija) opens in the intermediate locking dialog
+    ''' with its date unchecked; the department picked and Įrašyti pressed keep it without a date instead of today's.</summary>
+    <Fact>
+    Public Sub J70_DepartmentWithoutAnIntermediateLockingDateKeepsNoneWhenSaved()
+        Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
+        Dim View As PersonalUI.frmPersonalBlockUpdating = Open(New PersonalUI.frmPersonalBlockUpdating With {.BCObjectUIO = Staff.GetBCObject("O0100100")})
+        Dim Rows As ListView = Find(Of ListView)(View, "lvwRows")
+        Assert.Equal("Administracija", Rows.Items(0).Text)
+        Using Dlg As PersonalUI.frmPersonalBlockDates = Open(New PersonalUI.frmPersonalBlockDates With {
+                .PersonalUIO = CType(Staff.GetBCObject("O0100100"), PersonalUI.PersonalUIO), .ClickedRow = CType(Rows.Items(0).Tag, DataRow), .mPermissionPrimary = True})
+            Assert.False(Find(Of BCViews.BCDate)(Dlg, "dtpDate").Checked)
+            Dim Department As BCViews.txtSelect = Find(Of BCViews.txtSelect)(Dlg, "txtDepartment")
+            CType(GetType(BCViews.txtSelect).GetField("AfterSelectEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Department), [Delegate]).DynamicInvoke(Department, EventArgs.Empty)
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        Assert.True(LoggedIn.Properties("DO0100100_GetFixDates", "1").Row.IsNull("DatePrimary"))
+    End Sub
+
 End Class

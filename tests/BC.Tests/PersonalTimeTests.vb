@@ -531,4 +531,40 @@ Public Class PersonalTimeTests
         Assert.Equal({4, 4}, {Schedule.GetTotalAccountingBeginningMonth(3), Sheet.GetTotalAccountingBeginningMonth(3)})
     End Sub
 
+    ''' <summary>J79: the holidays created for a year whose Easter is not April's third Sunday (2023: 9 April, not 16 April) have
+    ''' Velykos and its second day on Easter Sunday and Monday.</summary>
+    <Fact>
+    Public Sub J79_HolidaysOfAYearAreCreatedOnItsEaster()
+        Dim Calendar As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100300")
+        Dim View As PersonalUI.frmPersonalHolidays = Open(CType(Calendar.PrepareBCObjectForDesktop("O0100300"), PersonalUI.frmPersonalHolidays))
+        Find(Of Control)(View, "txtHolidaysYear").Text = "2023"
+        Click(View, "mnuCreate")
+        Try
+            Dim Year As DataTable = LoggedIn.Properties("DO0100300_GetYearHolidays", "2023").Table
+            Assert.Equal(#4/9/2023#, CDate(Year.Select("Name = 'Velykos'")(0)("DateD")))
+            Assert.Equal(#4/10/2023#, CDate(Year.Select("Name = 'Antroji Velykų diena'")(0)("DateD")))
+        Finally
+            LoggedIn.Properties("DO0100300_DeleteYearData", "2023")
+        End Try
+    End Sub
+
+    ''' <summary>J80: a break of an evening day regime (16:00 - 0:00) that runs to midnight (23:00 - 0:00) is listed and counted as
+    ''' one hour.</summary>
+    <Fact>
+    Public Sub J80_BreakUntilMidnightIsListedAndCountedAsItsHour()
+        Dim Regimes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110200")
+        Dim Regime As PersonalUI.frmPersonalScheduleRowType = Open(CType(Regimes.PrepareBCObjectForDesktop("O0110200"), PersonalUI.frmPersonalScheduleRowType))
+        Find(Of DateTimePicker)(Regime, "dtpWorkFrom").Value = Today.AddHours(16)
+        Find(Of DateTimePicker)(Regime, "dtpWorkTo").Value = Today
+        Answer(Of PersonalUI.frmPersonalScheduleRowTypeBreak)(Sub(Dlg)
+                                                                   Find(Of DateTimePicker)(Dlg, "dtpBreakFrom").Value = Today.AddHours(23)
+                                                                   Find(Of DateTimePicker)(Dlg, "dtpBreakTo").Value = Today
+                                                                   Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                               End Sub)
+        Click(Regime, "mnuAddRow")
+        Assert.Equal({"1:00"}, Column(Find(Of ListView)(Regime, "lvwBreaks"), "BreakTime"))
+        Assert.Equal("1:00", Find(Of TextBox)(Regime, "txtBreakTime").Text)
+        Assert.Equal("7:00", Find(Of TextBox)(Regime, "txtJobTime").Text)
+    End Sub
+
 End Class

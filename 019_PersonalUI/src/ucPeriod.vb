@@ -46,6 +46,7 @@ Public Class ucPeriod
         If boolChanging = True Then Exit Sub
         If Not chkCalculateDateTo.Checked Then Exit Sub
         boolChanging = True
+        Try
         ' The end date includes the start day: 1 Mar with 5 days gives 1 Mar + 4 = 5 Mar. Zero,
         ' empty or non-numeric days put the end date on the start date.
         If Val(txtDays.Text) > 0 Then
@@ -55,7 +56,9 @@ Public Class ucPeriod
             boolChanging = False
             Exit Sub
         End If
-        boolChanging = False
+        Finally
+            boolChanging = False
+        End Try
     End Sub
 
 End Class

@@ -782,4 +782,17 @@ Public Class PersonalTests
         Assert.True(LoggedIn.Properties("DO0100100_GetFixDates", "1").Row.IsNull("DatePrimary"))
     End Sub
 
+    ''' <summary>J74: on an order's period panel (the day count reckoned from the dates), an end date picked five days after the
+    ''' start gives 6 days and tells the order that the period changed.</summary>
+    <Fact>
+    Public Sub J74_PeriodsEndDatePickedGivesItsDaysAndTellsTheOrder()
+        Dim Period As PersonalUI.ucPeriod = Open(New PersonalUI.ucPeriod)
+        Dim Told As Integer = 0
+        AddHandler Period.ValueChanged, Sub() Told += 1
+        Dim DateFrom As Date = Find(Of DateTimePicker)(Period, "dtpDateFrom").Value
+        Find(Of DateTimePicker)(Period, "dtpDateTo").Value = DateFrom.AddDays(5)
+        Assert.Equal("6", Find(Of Control)(Period, "txtDays").Text)
+        Assert.Equal(1, Told)
+    End Sub
+
 End Class

@@ -567,4 +567,56 @@ Public Class PersonalTimeTests
         Assert.Equal("7:00", Find(Of TextBox)(Regime, "txtJobTime").Text)
     End Sub
 
+    ''' <summary>J80: a day of the stored week template given another day regime (a new one of 6 hours) takes that regime's hours
+    ''' and is not marked as changed since it was read.</summary>
+    <Fact>
+    Public Sub J80_DayOfAStoredTemplateGivenAnotherRegimeTakesItsHours()
+        Dim Regimes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110200")
+        Dim Regime As PersonalUI.frmPersonalScheduleRowType = Open(CType(Regimes.PrepareBCObjectForDesktop("O0110200"), PersonalUI.frmPersonalScheduleRowType))
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(Regime, "txtName").TextBox.Text = "Trumpa diena"
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(Regime, "txtCode").TextBox.Text = "T"
+        Find(Of DateTimePicker)(Regime, "dtpWorkFrom").Value = Today.AddHours(8)
+        Find(Of DateTimePicker)(Regime, "dtpWorkTo").Value = Today.AddHours(14)
+        Find(Of Button)(Regime, "btnSave").PerformClick()
+        Dim Templates As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100400")
+        Dim Week As DataRow = Templates.GetBCObjectList("").Table.Select("Preview = '5 d. darbo savaitė'")(0)
+        Dim View As PersonalUI.frmPersonalScheduleTemplate = Open(CType(Templates.PrepareBCObjectForDesktop(CStr(Week("OIDR"))), PersonalUI.frmPersonalScheduleTemplate))
+        Dim Rows As ListView = Find(Of ListView)(View, "lvwRows")
+        Rows.Items(0).Selected = True
+        Answer(Of PersonalUI.frmPersonalScheduleRowTypes)(Sub(Dlg)
+                                                              Dim List As ListView = Find(Of ListView)(Dlg, "lvwRows")
+                                                              List.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Trumpa diena").Selected = True
+                                                              Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                          End Sub)
+        Click(View, "mnuEditRow")
+        Dim Day1 As DataRow = CType(Rows.Items(0).Tag, DataRow)
+        Assert.Equal({"6", "0"}, {Day1("DHours").ToString, Day1("DMinutes").ToString})
+        Assert.Equal("", Column(Rows, "Comment")(0))
+    End Sub
+
+    ''' <summary>J82: a position saved with its salary box left empty is stored without a salary; renamed and then cancelled, it
+    ''' shows its stored name again with Įrašyti off.</summary>
+    <Fact>
+    Public Sub J82_PositionWithoutASalaryIsSavedAndCancelLeavesNothingToSave()
+        Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0101900")
+        Dim Item As PersonalUI.frmStaffItem = CType(Staff.PrepareBCObjectForDesktop("O0101900"), PersonalUI.frmStaffItem)
+        Item.BCObjectUIO.Fields("OType") = "Title"
+        Item.BCObjectUIO.Fields("GroupFlag") = 0
+        Item.ClickedRow = Staff.GetBCObjectList("").Table.Select("Preview = 'Ūkio dalis'")(0)
+        Open(Item)
+        Pick(Find(Of BCViews.txtSelect)(Item, "txtTitle"), "O00016231")
+        Find(Of Control)(Item, "txtName").Text = "Sargas"
+        Find(Of Control)(Item, "txtSalary").Text = ""
+        Try
+            Find(Of Button)(Item, "btnSave").PerformClick()
+            Assert.True(Staff.GetBCObject(Item.BCObjectUIO.OIDR).Fields.IsNull("SalaryValue"))
+            Find(Of Control)(Item, "txtName").Text = "Budėtojas"
+            Find(Of Button)(Item, "btnCancel").PerformClick()
+            Assert.Equal("Sargas", Find(Of Control)(Item, "txtName").Text)
+            Assert.False(Find(Of Button)(Item, "btnSave").Enabled)
+        Finally
+            If Item.BCObjectUIO.OIDR.Length > 8 Then Staff.DeleteBCObject(Item.BCObjectUIO.OIDR, True)
+        End Try
+    End Sub
+
 End Class

@@ -80,7 +80,7 @@ FINALLY_END:
             BCMainUI.MessageExclamation("Nenustatyta dokumentų grupė")
             Exit Sub
         End If
-        Dim frm As New frmGenerateInvoices
+        Using frm As New frmGenerateInvoices
         With frm
             .BCObjectUIO = BCObjectUIO
             ' Only a multi-row selection limits generation to those rows. With one row or none
@@ -97,6 +97,7 @@ FINALLY_END:
             .RenterTaxOIDR = txtSTax.SelectedOIDR
             .ShowDialog()
         End With
+        End Using
     End Sub
 
 #End Region

@@ -311,7 +311,7 @@ Partial Public Class frmCalculateRent
             BCMainUI.MessageExclamation("Nenustatyta dokumentų grupė")
             Exit Sub
         End If
-        Dim frmGenDoc As New frmGenerateFineDocuments
+        Using frmGenDoc As New frmGenerateFineDocuments
         With frmGenDoc
             .FineDateTo = dtpFineDateTo.Value
             .FinesPercentage = decFinesPercentage
@@ -321,6 +321,7 @@ Partial Public Class frmCalculateRent
             ' The fines list is refilled from dtFineRows only after the dialog reports success.
             If .boolOK Then lvwFines.FillRows(dtFineRows)
         End With
+        End Using
     End Sub
 
     Private Sub dtpFineDocumentsFrom_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpFineDocumentsFrom.ValueChanged
@@ -458,13 +459,14 @@ Partial Public Class frmCalculateRent
     End Sub
     Private Sub ShowDocumentPayments(ByVal DocumentPreview As String, ByVal InvoiceID As Long)
 
-        Dim frmPayments As New frmShowPayments
+        Using frmPayments As New frmShowPayments
         With frmPayments
             .BCObjectUIO = BCObjectUIO
             .mDocumentPreview = DocumentPreview
             .mInvoiceID = InvoiceID
             .ShowDialog()
         End With
+        End Using
 
     End Sub
 

@@ -355,7 +355,7 @@ Public Class RenterTaxTypeView
     End Sub
 
     Private Sub EditTariff(Optional ByVal Row As DataRow = Nothing)
-        Dim frm As New frmInputTAXTariff
+        Using frm As New frmInputTAXTariff
         With frm
             ' A Nothing row opens the dialog for a new tariff.
             .Row = Row
@@ -369,6 +369,7 @@ Public Class RenterTaxTypeView
                 ShowButtons(True)
             End If
         End With
+        End Using
     End Sub
 
     Private Sub FillTariff()

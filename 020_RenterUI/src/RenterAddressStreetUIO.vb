@@ -131,15 +131,15 @@ Public Class RenterAddressStreetUIO
 
     Private Sub mnuFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFind.Click
         Dim Res As DalriVan.BOResult
-        Dim f As BCViews.BCFind
-        f = New BCViews.BCFind With {.BCObjectUIO = Me, .ShowCheckBoxes = False}
+        Using f As New BCViews.BCFind With {.BCObjectUIO = Me, .ShowCheckBoxes = False}
         f.ShowDialog()
         If Not f.PressOk Then
             Exit Sub
         End If
         Res = FindObject(f.FindString)
-        ' A nonzero ErrCode ends the search without refreshing the view or giving any message.
+        ' A nonzero ErrCode ends the search without refreshing the view and shows the error.
         If Res.ErrCode <> 0 Then
+            BCMainUI.MessageError(Res.ErrDescription)
             Exit Sub
         End If
         Dim SourceControl As Object
@@ -150,6 +150,7 @@ Public Class RenterAddressStreetUIO
             SourceControl = sender.Owner.Sourcecontrol.parent
         End If
         SourceControl.RefreshNode(Nothing, Res.Ds.Tables(0), f.FindString)
+        End Using
     End Sub
 
 

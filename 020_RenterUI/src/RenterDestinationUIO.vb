@@ -88,7 +88,7 @@ Public Class RenterDestinationUIO
         End If
     End Sub
     Private Sub mnuFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim frmFind As New BCViews.BCFind
+        Using frmFind As New BCViews.BCFind
         With frmFind
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
@@ -101,8 +101,8 @@ Public Class RenterDestinationUIO
             Dim rez As DalriVan.BOResult
             rez = MyBase.GetBCObjectList(sqlstr)
             With rez
-                ' A failed search ends silently and leaves the tree as it was.
-                If .ErrCode <> 0 Then Exit Sub
+                ' A failed search shows its error and leaves the tree as it was.
+                If .ErrCode <> 0 Then BCMainUI.MessageError(.ErrDescription) : Exit Sub
             End With
             Dim tmp As Object = sender
             ' From the menu the sender is a menu item, so the tree view is reached through its
@@ -112,6 +112,7 @@ Public Class RenterDestinationUIO
             End If
             tmp.RefreshNode(Nothing, rez.Ds.Tables(0), .FindString)
         End With
+        End Using
     End Sub
 #End Region
 

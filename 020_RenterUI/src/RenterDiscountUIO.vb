@@ -87,7 +87,8 @@ Public Class RenterDiscountUIO
     End Sub
 
     Private Sub mnuFind_Click(sender As Object, e As EventArgs) Handles mnuFind.Click
-        With New BCFind
+        Using f As New BCFind
+        With f
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
 
@@ -102,14 +103,16 @@ Public Class RenterDiscountUIO
             Dim strParam As String = String.Format("'','{0}'", .FindString.Replace("'", "''"))
             Dim boRes As BOResult = MyBase.GetBCObjectList(strParam)
             With boRes
-                ' On a non-zero error code the tree is left as it was.
+                ' On a non-zero error code the tree is left as it was and the error is shown.
                 If (.ErrCode) Then
+                    BCMainUI.MessageError(.ErrDescription)
                     Exit Sub
                 End If
             End With
 
             BCMainUI.RaiseEventRefreshNode(Nothing, boRes.Ds.Tables(0), .FindString)
         End With
+        End Using
 
     End Sub
 

@@ -117,7 +117,7 @@ Public Class RenterObjectAddressUIO : Inherits BCSystem2007.BCObjectUIO : Implem
         frmMain.ShowFormCalculateOnDesktop()
     End Sub
     Private Sub mnuFind_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFind.Click
-        Dim frmMain As New BCViews.BCFind()
+        Using frmMain As New BCViews.BCFind()
         Dim objSender As Object
         Dim objResult As DalriVan.BOResult
 
@@ -130,7 +130,7 @@ Public Class RenterObjectAddressUIO : Inherits BCSystem2007.BCObjectUIO : Implem
             If Not .PressOk Then Exit Sub
             objResult = FindClient(.FindString)
             With objResult
-                If .ErrCode <> 0 Then Exit Sub
+                If .ErrCode <> 0 Then BCMainUI.MessageError(.ErrDescription) : Exit Sub
             End With
             objSender = sender
             ' When the click comes from a menu item, the tree is reached late-bound through the
@@ -140,6 +140,7 @@ Public Class RenterObjectAddressUIO : Inherits BCSystem2007.BCObjectUIO : Implem
             End If
             objSender.RefreshNode(Nothing, objResult.Ds.Tables(0), .FindString)
         End With
+        End Using
     End Sub
     Private Function FindClient(ByVal strFind As String) As DalriVan.BOResult
         Dim strParams As String

@@ -140,7 +140,7 @@ Handles mnuToDeskTop.Click
     Private Sub mnuFind_Click _
        (ByVal sender As System.Object, ByVal e As System.EventArgs) _
        Handles mnuFind.Click
-        Dim myForm As New BCFind()
+        Using myForm As New BCFind()
         Dim myFrmContainer As Object
 
         With myForm
@@ -158,8 +158,9 @@ Handles mnuToDeskTop.Click
             Dim fd As BOResult = _
               MyBase.GetBCObjectList(params)
             With fd
-                ' On a failed search the tree is left unchanged and no message is shown.
+                ' On a failed search the tree is left unchanged and the error is shown.
                 If (.ErrCode <> 0) Then
+                    BCMainUI.MessageError(.ErrDescription)
                     Exit Sub
                 End If
             End With
@@ -173,6 +174,7 @@ Handles mnuToDeskTop.Click
 
             myFrmContainer.RefreshNode(Nothing, fd.Ds.Tables(0), .FindString)
         End With
+        End Using
     End Sub
     Private Sub mnuSettings_Click _
        (ByVal sender As System.Object, ByVal e As System.EventArgs) _

@@ -868,4 +868,46 @@ Public Class RenterTests
         Assert.Equal({"7", BCSystem2007.BCFunctions.DateLastDay(Start).ToString}, {CDec(Stored("IndividualTariff")).ToString("0"), Stored("ValidTo").ToString})
     End Sub
 
+    <Fact>
+    Public Sub J94_ANewDiscountIsMadeFromTheDiscountsMenu()
+        Dim Discounts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200300")
+        Dim View As Control = Open(ClickMenu(Discounts, Nothing, "Naujas klientas"))
+        Assert.IsType(Of RenterUI.frmRenterDiscount)(View)
+        Assert.IsType(Of RenterUI.RenterDiscountUIO)(CType(View, BCViews.BCBaseUC).BCObjectUIO)
+    End Sub
+
+    <Fact>
+    Public Sub J89_FinesOfAnInvoiceAreCutToTheMaximumDays()
+        Dim View As Control = OpenCalculation(#8/1/2024#)
+        Dim Page As TabPage = Find(Of TabPage)(View, "tbpFines")
+        CType(Page.Parent, TabControl).SelectedTab = Page
+        Find(Of DateTimePicker)(View, "dtpDateTaxes").Value = #8/1/2024#
+        Find(Of DateTimePicker)(View, "dtpFineDateFrom").Value = #9/1/2024#
+        Find(Of DateTimePicker)(View, "dtpFineDateTo").Value = #10/31/2024#
+        Find(Of TextBox)(View, "txtFinesPercentage").Text = "0,02"
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtFineMaxDays").TextBox.Text = "40"
+        Try
+            Find(Of Button)(View, "btnFillFines").PerformClick()
+            Dim Fines() As DataRow = (From Item As ListViewItem In Find(Of ListView)(View, "lvwFines").Items Where TypeOf Item.Tag Is DataRow
+                                      Select CType(Item.Tag, DataRow)).ToArray
+            Assert.Equal({"30 250 1,5", "10 150 0,3"}, From Row In Fines Select String.Format("{0} {1:0.##} {2:0.##}", Row("FineDays"), Row("DebtToDate"), Row("SumFine")))
+        Finally
+            ' The maximum is kept in the database's settings: back to its default for the other tests.
+            BCSystem2007.BCSystem.BCSettings.DeleteBCSettings("RenterTaxCalculation", "FineMaxDays", DalriVan.IBCSettings.conSaveSettings.Database)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J91_ATaxTypesMeasureChangedOnItsCardIsSavedWithItsGood()
+        Dim View As Control = OpenCard("O12002004")
+        Dim Measure As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSMeasure")
+        Pick(Measure, "O00016062")
+        PressSave(View)
+        Dim Saved As DataRow = LoggedIn.GetObjectUI("O1200200").GetBCObject("O12002004").Row
+        Dim Good As DataRow = LoggedIn.GetObjectUI("O0000200").GetBCObject("O0000200" & Saved("GoodId").ToString).Row
+        Assert.Equal({2, 2}, {CInt(Saved("MeasureId")), CInt(Good("MeasureID"))})
+        Pick(Measure, "O00016061")
+        PressSave(View)
+    End Sub
+
 End Class

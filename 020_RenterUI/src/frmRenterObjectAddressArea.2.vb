@@ -310,7 +310,7 @@ Partial Public Class frmRenterObjectAddressArea
             If Not Row.IsNull("ValidTo") Then
                 SetFontToSubitem(NewFont, Drawing.Color.DarkGray, .Add(CDate(Row("ValidTo")).ToShortDateString))
             Else
-                SetFontToSubitem(NewFont, Drawing.Color.DarkGray, .Add(" "))
+                SetFontToSubitem(NewFont, Drawing.Color.DarkGray, .Add(String.Empty))
             End If
 
             SetFontToSubitem(NewFont, Drawing.Color.DarkGray, .Add(Row("IndividualTariff").ToString))

@@ -40,9 +40,11 @@ Partial Public Class frmCalculateRent
                 GoTo FINALLY_END
             End If
             With item
-                ' A row with text in its second column is kept and only its calculated columns 7
-                ' to 10 are cleared. A row without that text is removed from the list.
+                ' A row with text in its second column is kept, its calculated columns 7 to 10 are
+                ' cleared and the sum in its DataRow is reset. A row without that text is removed
+                ' from the list.
                 If .SubItems(1).Text.Length > 0 Then
+                    CType(.Tag, DataRow).Item(My.Resources.con_lvwCalculateRent_Value_Sum) = DBNull.Value
                     Try
                         .SubItems(7).Text = ""
                         .SubItems(8).Text = ""

@@ -174,8 +174,9 @@ Public Class frmRenterObjectAddressAreaActions
 
     Private Function IsTaxByRegistredPersons(ByVal row As DataRow) As Boolean
         ' A tax counts as tied to registered persons only when it has a RenterClientID and its
-        ' client assignment has no ClientArea. RenterClientID is checked before the lookup runs.
-        Return Not row.IsNull("RenterClientID") _
+        ' client assignment has no ClientArea. RenterClientID and RenterAreaClientID are checked
+        ' before the lookup runs.
+        Return Not row.IsNull("RenterClientID") AndAlso Not row.IsNull("RenterAreaClientID") _
             AndAlso BCObjectUIO.Ds.Tables("RenterAreaClients").Select(String.Format("ID = {0} AND ClientArea IS NULL ", row("RenterAreaClientID"))).Length > 0
     End Function
 

@@ -303,7 +303,7 @@ Public Class frmAddClient
             End If
             ' No overlap when the existing period ends on or before the new start, or starts on or
             ' after the new end. Example: existing 1 Jan–31 Mar and new from 31 Mar is accepted.
-            If OldAreaDateTo <= dtpFrom.Value OrElse objResult.Row("ValidFrom") >= NewDateTo Then Return True
+            If OldAreaDateTo <= dtpFrom.Value OrElse (Not objResult.Row.IsNull("ValidFrom") AndAlso objResult.Row("ValidFrom") >= NewDateTo) Then Return True
 
 
             Dim PreviewDateTo As String = String.Empty
@@ -311,7 +311,7 @@ Public Class frmAddClient
                 PreviewDateTo = objResult.Row("ValidTo")
             End If
 
-            BCMainUI.MessageError(String.Format("Asmuo jau deklaravęs gyvenamą vietą adresu:{0}{0}{1}{0}nuo:{2} iki:{3} {0}{0}Klientas: {4} {5}{0}{0}", vbCrLf, objResult.Row("AddressName"), objResult.Row("ValidFrom").ToShortDateString, PreviewDateTo, objResult.Row("RenterClientId"), objResult.Row("Name")))
+            BCMainUI.MessageError(String.Format("Asmuo jau deklaravęs gyvenamą vietą adresu:{0}{0}{1}{0}nuo:{2} iki:{3} {0}{0}Klientas: {4} {5}{0}{0}", vbCrLf, objResult.Row("AddressName"), BCFunctions.DateToShortDateString(objResult.Row("ValidFrom")), PreviewDateTo, objResult.Row("RenterClientId"), objResult.Row("Name")))
 
             Return False
 

@@ -910,4 +910,84 @@ Public Class RenterTests
         PressSave(View)
     End Sub
 
+    <Fact>
+    Public Sub J85_ACalculationDeletedOnAClientCardCanBeCalculatedAgain()
+        Dim Taxes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200200")
+        Assert.Equal(0, Taxes.Methods("InsertRenterTaxes", "'2024-06-01','2024-06-30','O12001003','','',0,'sa','O00014011'", True).ErrCode)
+        Dim Values As ListView = Find(Of ListView)(OpenCard("O12001003"), "lvwTaxValues")
+        Dim MouseUp As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Values.Items(Array.IndexOf(Texts(Values), "Nuoma")).Selected = True
+        MouseUp.Invoke(Values, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        Assert.True(Values.ContextMenuStrip.Items("mnuDeleteTaxCalculation").Enabled)
+        Values.ContextMenuStrip.Items("mnuDeleteTaxCalculation").PerformClick()
+        MouseUp.Invoke(Values, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        Assert.Equal({True, False, False}, From Name In {"mnuCalculateTax", "mnuEdit", "mnuDeleteTaxCalculation"} Select Values.ContextMenuStrip.Items(Name).Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub J85_AClientsPremiseHistoryMarksOnlyTheChangedValue()
+        Dim Card As Control = OpenCard("O12001003")
+        CType(Card, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("RenterAreaClients").Select("ID = 1")(0)("Note") = "Antras aukštas"
+        PressSave(Card)
+        Dim Groups As ListView = Find(Of ListView)(Card, "lvwGroupHistory")
+        ClickList(Groups, 0)
+        ClickList(Groups, Array.IndexOf(Texts(Groups), "Gedimino pr. 5-1") + 1)
+        Dim Previous As ListViewItem = Find(Of ListView)(Card, "lvwHistory").SelectedItems(0)
+        Assert.Equal({"Antras aukštas", ""}, {Find(Of ListView)(Card, "lvwHistory").Items(Previous.Index - 1).SubItems(8).Text, Previous.SubItems(8).Text})
+        Assert.Equal({8}, From i In Enumerable.Range(0, Previous.SubItems.Count) Where Previous.SubItems(i).BackColor = Drawing.Color.DarkGray)
+    End Sub
+
+    <Fact>
+    Public Sub J92_AnAddressTaxsIndividualTariffLeavesItsGeneralTariffToFallBackOn()
+        Dim Taxes As ListView = Find(Of ListView)(OpenCard("O12004001"), "lvwTaxes")
+        Dim Index As Integer = Array.IndexOf(Texts(Taxes), "Šiukšlių išvežimas")
+        Dim General As String = Taxes.Items(Index).SubItems(3).Text
+        Dim Shown As New List(Of String)
+        For Each Individual As String In {"7", ""}
+            Taxes.Items(Index).Selected = True
+            GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Taxes, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+            OnDialog = Function(Dlg)
+                           If Not TypeOf Dlg Is RenterUI.frmInputAddressTax Then Return False
+                           Find(Of TextBox)(Dlg, "txtIndividualTariff").Text = Individual
+                           Return Saved(Dlg)
+                       End Function
+            Taxes.ContextMenuStrip.Items("mnuEditTax").PerformClick()
+            Shown.Add(Taxes.Items(Index).SubItems(3).Text & " " & Taxes.Items(Index).SubItems(4).Text)
+        Next
+        Assert.Equal({General & " 7", General & " "}, Shown)
+    End Sub
+
+    <Fact>
+    Public Sub J92_ABuildingMetersReadingsWithDecimalsAreEnteredMonthByMonth()
+        Dim Start As Date = BCSystem2007.BCFunctions.DateFirstDay(Date.Today)
+        Dim View As Control = OpenCard("O12004002")
+        Dim Address As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Using Dlg As New RenterUI.frmInputAddressTax With {.DS = Address.Ds, .BCObjectUIO = Address}
+            Open(Dlg)
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSTax"), "O12002003")
+            Find(Of DateTimePicker)(Dlg, "dtpTo").Value = Start.AddMonths(1)
+            Find(Of DateTimePicker)(Dlg, "dtpTo").Checked = True
+            PressSave(Dlg)
+        End Using
+        PressSave(View)
+        For Each Entry As String() In {New String() {"txtValueTo", "12,5"}, New String() {"txtValue", "10"}}
+            Using Dlg As New RenterUI.frmInputAddresTaxValue With {.BCObjectUIO = Address, .boolNew = True,
+                    .Row = Address.Properties("GetRenterAddressTaxesValues", Address.OIDR).Table.Select("TaxId = 3", "ValidFrom DESC")(0)}
+                Open(Dlg)
+                Find(Of TextBox)(Dlg, Entry(0)).Text = Entry(1)
+                PressSave(Dlg)
+            End Using
+        Next
+        Dim Values As DataRow() = Address.Properties("GetRenterAddressTaxesValues", Address.OIDR).Table.Select("TaxId = 3", "ValidFrom")
+        Dim Reading As Object = Address.Properties("GetAddressCounterValue", String.Format("'{0}',{1}", Start.AddMonths(2).ToShortDateString, Values(0)("RenterAddressTaxID"))).Table.Rows(0)(0)
+        ' The building's meter goes again, so the building keeps the taxes the other cases expect.
+        For Each Row As DataRow In Values
+            Assert.Equal(0, Address.Properties("DeleteAddressTaxValue", Row("ID").ToString).ErrCode)
+        Next
+        Address.Ds.Tables("RenterAddressTaxes").Select("RenterTaxTypeID = 3")(0).Delete()
+        PressSave(View)
+        Assert.Equal({Start, Start.AddMonths(1)}, From Row In Values Select CDate(Row("ValidFrom")))
+        Assert.Equal({12.5D, 10D, 22.5D}, (From Row In Values Select CDec(Row("CommonValue"))).Concat({CDec(Reading)}))
+    End Sub
+
 End Class

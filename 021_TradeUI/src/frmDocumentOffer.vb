@@ -241,9 +241,11 @@ Friend Class frmDocumentOffer
         frm.BCObjectUIO = BCObjectUIO
         frm.tblCurrency = tblCurrency
         frm.ShowDialog()
+        Dim boolOK As Boolean = frm.boolOK
+        frm.Dispose()
 
         ' A cancelled dialog leaves the list and totals as they were.
-        If Not frm.boolOK Then Exit Sub
+        If Not boolOK Then Exit Sub
 
         RefreshGoods()
         RefreshFooter()
@@ -296,9 +298,6 @@ Friend Class frmDocumentOffer
         Select Case e.KeyCode
             Case Keys.Enter
                 txtVAT.ReadOnly = True
-                ' If focus is lost after Enter, RecalculateVAT runs again with the same text and
-                ' Tag. It writes the same VATDifference, because RefreshFooter does not change
-                ' VATTotal.
                 RecalculateVAT(txtVAT.Text, CType(txtVAT.Tag, String))
             Case Keys.Escape
                 txtVAT.ReadOnly = True
@@ -306,6 +305,7 @@ Friend Class frmDocumentOffer
         End Select
     End Sub
     Private Sub txtVAT_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVAT.LostFocus
+        If txtVAT.ReadOnly Then Exit Sub
         txtVAT.ReadOnly = True
         RecalculateVAT(txtVAT.Text, CType(txtVAT.Tag, String))
     End Sub

@@ -86,7 +86,7 @@ Public Class DocumentReturnPurchaseView
 			Rows = _DocumentUIO.GetDocumentMainTable.Select(String.Empty, "GoodName,Comment")
 		Else
 			Dim tblRows As DataRowCollection = _DocumentUIO.GetDocumentMainTable.Rows
-			Rows = (From r As DataRow In tblRows Order By tblRows.IndexOf(r) Select r).ToArray
+			Rows = (From r As DataRow In _DocumentUIO.GetDocumentMainTable.Select() Order By tblRows.IndexOf(r) Select r).ToArray
 		End If
 		lvwGoods.FillRows(Rows)
 		lvwGoods.ForceColumnResize()

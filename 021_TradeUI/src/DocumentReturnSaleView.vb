@@ -319,7 +319,7 @@ Friend Class DocumentReturnSaleView
             bwAsync.RunWorkerAsync(paramDebtPending)
             Exit Sub
         End If
-        If e.Result Is Nothing Then
+        If e.Error IsNot Nothing OrElse e.Result Is Nothing Then
             lblDebt.Text = String.Empty
         Else
             lblDebt.Text = e.Result.strDescription

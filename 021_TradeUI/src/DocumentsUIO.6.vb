@@ -111,6 +111,8 @@ Partial Public Class DocumentsUIO
         ' Works on a copy, so adding columns and removing merged rows leaves the document's
         ' main table untouched.
         Dim tblGoods As DataTable = GetDocumentMainTable.Copy
+        ' The copy's deleted lines are dropped, as Select() drops them for the other goods tables.
+        tblGoods.AcceptChanges()
         tblGoods.Columns.Add("SerialNumbersL", GetType(String)) '"L" = list only SNs
         tblGoods.Columns.Add("SerialNumbersWithSN", GetType(String)) 'with sn
         tblGoods.Columns.Add("SerialNumbers", GetType(String)) 'INV and SN

@@ -161,6 +161,7 @@ Public Class frmEditGood
             .Item("GoodName") = objBCObjectUIO.Preview
             .Item("GoodCode") = objBCObjectUIO.Fields("Code").ToString
             .Item("MeasureID") = objBCObjectUIO.Fields("MeasureId").ToString
+            MeasureScale = 1
             .Item("MeasureCode") = objBCObjectUIO.Fields("MeasureCode").ToString
             .Item("Price") = objBCObjectUIO.Fields("Price")
             .Item("AmountFlag") = objBCObjectUIO.Fields("WithRest")
@@ -202,8 +203,8 @@ Public Class frmEditGood
         boolChanging = False
     End Sub
     ''' <summary>
-    ''' This only ever enables Save and never disables it. It needs a good, plus a price and
-    ''' quantity that stay above zero after rounding to 7 decimals.
+    ''' Save is enabled only for a good, plus a price and quantity that stay above zero after
+    ''' rounding to 7 decimals, and disabled otherwise.
     ''' </summary>
     Protected Friend Overridable Sub ValidateInput()
         If boolChanging Then Exit Sub
@@ -212,6 +213,8 @@ Public Class frmEditGood
         If BCFunctions.Round(CDec(txtPrice.Text), 7) > 0 AndAlso _
           BCFunctions.Round(CDec(txtAmount.Text), 7) > 0 Then
             btnSave.Enabled = True
+        Else
+            btnSave.Enabled = False
         End If
     End Sub
     Private Sub CreateAmountTemplate()
@@ -243,8 +246,7 @@ Public Class frmEditGood
         If txtAmount.Text.Length = 0 Then txtAmount.Text = 0
         With mvarRow
             .Item("AmountMeasure") = txtAmount.Text
-            ' Amount is the quantity in base units. MeasureScale is never changed from 1 in this
-            ' class, so Amount equals AmountMeasure.
+            ' Amount is the quantity in base units: the chosen unit's scale times AmountMeasure.
             .Item("Amount") = .Item("AmountMeasure") * MeasureScale
         End With
         mvarBCObjectUIO.CalculateAdditionalValueForRow(mvarRow)
@@ -435,6 +437,7 @@ Public Class frmEditGood
                 txtMeasure.Text = .Item("MeasureName")
                 mvarRow.Item("MeasureID") = .Item("MeasureID")
                 mvarRow.Item("MeasureCode") = .Item("MeasureCode")
+                MeasureScale = 1
             End With
         Else
             For Each MeasureRow In tblMeasures.Rows
@@ -442,9 +445,11 @@ Public Class frmEditGood
                     txtMeasure.Text = MeasureRow.Item("MeasureName").ToString
                     mvarRow.Item("MeasureID") = MeasureRow.Item("MeasureID")
                     mvarRow.Item("MeasureCode") = MeasureRow.Item("MeasureCode")
+                    MeasureScale = Catalogue.GetScale(MeasureRow)
                 End If
             Next
         End If
+        mvarRow.Item("Amount") = mvarRow.Item("AmountMeasure") * MeasureScale
     End Sub
 
     Private Sub FillDiscounts()
@@ -629,7 +634,7 @@ Public Class frmEditGood
         With tblMeasures
             ' The line's unit is looked up to find its scale. An unknown unit falls back to scale
             ' 1 and the card's measure code.
-            Dim rowsMeasure() As DataRow = .Select(" MeasureID = " & mvarRow.Item("MeasureID").ToString)
+            Dim rowsMeasure() As DataRow = If(tblMeasures Is Nothing, New DataRow() {}, .Select(" MeasureID = " & mvarRow.Item("MeasureID").ToString))
             If rowsMeasure.Length = 0 Then
                 MeasureScale = 1
                 MeasureName = txtSGood.BCObjectUIO.Fields("MeasureCode")
@@ -654,7 +659,10 @@ Public Class frmEditGood
             mnuPrice.Items.Add(mnuPriceItem)
         End With
         sqlR = txtSGood.BCObjectUIO.Properties("GetPrices", String.Format("'{0}','{1}'", txtSGood.BCObjectUIO.OIDR, BCObjectUIO.Fields("AddresseeOIDR")))
-        If sqlR.ErrCode <> 0 Then Exit Sub
+        If sqlR.ErrCode <> 0 Then
+            mnuPrice.Show(CType(sender, Button), e.X, e.Y)
+            Exit Sub
+        End If
         tblPrices = sqlR.Ds.Tables(0)
 
         Dim rowsFiltered() As DataRow

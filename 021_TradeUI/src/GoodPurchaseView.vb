@@ -215,6 +215,7 @@ Public Class GoodPurchaseView
             mvarRow.Item("GoodName") = .Preview
             mvarRow.Item("GoodCode") = .Fields.Item("Code").ToString
             mvarRow.Item("MeasureID") = .Fields.Item("MeasureId").ToString
+            MeasureScale = 1
             mvarRow.Item("MeasureCode") = .Fields.Item("MeasureCode").ToString
             mvarRow.Item("AmountFlag") = .Fields.Item("WithRest")
             mvarRow.Item("GoodWithItems") = .Fields.Item("WithItems")
@@ -281,13 +282,13 @@ Public Class GoodPurchaseView
 
 
     ''' <summary>
-    ''' Enables Save once goods are chosen and price and amount, rounded to 7 places, are positive.
-    ''' Nothing here disables it.
+    ''' Enables Save once goods are chosen and price and amount, rounded to 7 places, are positive,
+    ''' and disables it otherwise.
     ''' </summary>
     Private Sub ValidateInput()
         If Me.boolChanging Then Exit Sub
         If mvarRow.IsNull("GoodID") Then Exit Sub
-        If (BCFunctions.Round(CDec(txtPrice.Text), 7) > 0 AndAlso BCFunctions.Round(CDec(txtAmount.Text), 7) > 0) Then btnSave.Enabled = True
+        If (BCFunctions.Round(CDec(txtPrice.Text), 7) > 0 AndAlso BCFunctions.Round(CDec(txtAmount.Text), 7) > 0) Then btnSave.Enabled = True Else btnSave.Enabled = False
     End Sub
 
     Private Sub txtAmount_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmount.TextChanged
@@ -475,15 +476,18 @@ Public Class GoodPurchaseView
             With txtSGood.BCObjectUIO.Fields
                 txtMeasure.Text = .Item("MeasureName")
                 mvarRow("MeasureID") = .Item("MeasureID")
+                MeasureScale = 1
             End With
         Else
             For Each measureRow In rowMeasures
                 If measureRow("OIDR") = CType(Sender, ToolStripMenuItem).Tag.ToString Then
                     txtMeasure.Text = measureRow.Item("MeasureName").ToString
                     Me.mvarRow.Item("MeasureID") = measureRow("MeasureID")
+                    MeasureScale = Catalogue.GetScale(measureRow)
                 End If
             Next
         End If
+        mvarRow("Amount") = mvarRow("AmountMeasure") * MeasureScale
     End Sub
 
     Private Sub txtSLocation_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSLocation.AfterSelect

@@ -197,6 +197,7 @@ Public Class GoodReturnSaleView
             mvarRow("GoodName") = .Preview
             mvarRow("GoodCode") = .Fields("Code").ToString
             mvarRow("MeasureID") = .Fields("MeasureId").ToString
+            MeasureScale = 1
             mvarRow("MeasureCode") = .Fields("MeasureCode").ToString
             mvarRow("AmountFlag") = .Fields("WithRest")
             mvarRow.Item("GoodWithItems") = .Fields.Item("WithItems")
@@ -259,13 +260,13 @@ Public Class GoodReturnSaleView
         objReturn = Nothing
     End Sub
     ''' <summary>
-    ''' Only ever enables Save, and only once a good is chosen and both price and amount round above
-    ''' zero at 7 places. It never disables Save again.
+    ''' Enables Save once a good is chosen and both price and amount round above zero at 7 places,
+    ''' and disables it otherwise.
     ''' </summary>
     Private Sub ValidateInput()
         If boolChanging Then Exit Sub
         If mvarRow.IsNull("GoodID") Then Exit Sub
-        If Round(CDec(txtPrice.Text), 7) > 0 AndAlso Round(CDec(txtAmount.Text), 7) > 0 Then btnSave.Enabled = True
+        If Round(CDec(txtPrice.Text), 7) > 0 AndAlso Round(CDec(txtAmount.Text), 7) > 0 Then btnSave.Enabled = True Else btnSave.Enabled = False
     End Sub
 
     Private Sub txtAmount_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAmount.TextChanged
@@ -274,8 +275,7 @@ Public Class GoodReturnSaleView
         boolChanging = True
         With mvarRow
             .Item("AmountMeasure") = txtAmount.Text
-            ' MeasureScale stays 1 in this class, so Amount equals AmountMeasure. For example, 2.5
-            ' gives 2.5.
+            ' Amount is the quantity in base units: the chosen unit's scale times AmountMeasure.
             .Item("Amount") = .Item("AmountMeasure") * Me.MeasureScale
         End With
         mvarBCObjectUIO.CalculateAdditionalValueForRow(mvarRow)
@@ -456,6 +456,7 @@ Public Class GoodReturnSaleView
             With txtSGood.BCObjectUIO.Fields
                 Me.txtMeasure.Text = .Item("MeasureName")
                 Me.mvarRow.Item("MeasureID") = .Item("MeasureID")
+                Me.MeasureScale = 1
             End With
         Else
             Dim rowMeasure As DataRow
@@ -463,9 +464,11 @@ Public Class GoodReturnSaleView
                 If rowMeasure.Item("OIDR") = CType(Sender, ToolStripMenuItem).Tag.ToString Then
                     Me.txtMeasure.Text = rowMeasure.Item("MeasureName").ToString
                     Me.mvarRow.Item("MeasureID") = rowMeasure.Item("MeasureID")
+                    Me.MeasureScale = Catalogue.GetScale(rowMeasure)
                 End If
             Next
         End If
+        Me.mvarRow.Item("Amount") = Me.mvarRow.Item("AmountMeasure") * Me.MeasureScale
     End Sub
 
     Private Sub txtSLocation_AfterSelect(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSLocation.AfterSelect

@@ -224,6 +224,7 @@ Public Class GoodSaleView
 #Region "Extendent Information Handlers"
 
     Private Sub PrepareExtendentInformation()
+        RemoveHandler WpfExpander.ExpandingChanged, AddressOf Expander_Expanded
         AddHandler WpfExpander.ExpandingChanged, AddressOf Expander_Expanded
         If Row.Item("AmountFlag") = 1 Then
             tbcExtendentData.Visible = True
@@ -303,9 +304,8 @@ Public Class GoodSaleView
         End If
         lvwPurchases.Items.Remove(SItem)
         lvwPurchases.Items.Insert(newIndex, SItem)
-        ' This calls the base validation directly, so the stock check in this class's override is
-        ' not reapplied here.
-        MyBase.ValidateInput()
+        ' The full validation runs here, so the stock check in this class's override is reapplied.
+        ValidateInput()
     End Sub
 
     Private Sub lvwPurchases_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwPurchases.DoubleClick

@@ -76,10 +76,11 @@ Public Class frmEditGoodSale
 
 
     Private Function GetGoodRest(ByVal sGoodOIDR As String, ByVal sLocationOIDR As String, ByVal sDate As String) As String
-        Dim strRest As String = String.Empty
-        ' An OIDR of 8 characters or fewer gives no query and an empty stock value.
+        ' The stock shows 0 when it can't be read: the callers put it into a numeric box.
+        Dim strRest As String = "0"
+        ' An OIDR of 8 characters or fewer gives no query.
         If sGoodOIDR.Length <= 8 Then
-            Return String.Empty
+            Return strRest
         End If
         ' Quotes are doubled because the arguments are built into a quoted, comma-separated list.
         Dim boRest As BOResult = BCObjectUIO.Properties("GetGoodRest", String.Format("'{0}','{1}','{2}'", sGoodOIDR.Replace("'", "''"), If(sLocationOIDR, String.Empty).Replace("'", "''"), If(sDate, String.Empty).Replace("'", "''")))

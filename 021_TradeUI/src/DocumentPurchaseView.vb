@@ -104,7 +104,9 @@ Friend Class DocumentPurchaseView
         fGood.BCObjectUIO = Me.BCObjectUIO
         fGood.strLocationOIDR = Me.strLocationOIDR
 
-        If fGood.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Result As Windows.Forms.DialogResult = fGood.ShowDialog
+        fGood.Dispose()
+        If Result <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' Values are recalculated before the list, footer and validation are refreshed, so each of
         ' them sees the new totals.

@@ -433,7 +433,7 @@ Public Class DocumentGroupsUIO
     End Sub
 
     Private Sub mnuFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim bcFind As New BCViews.BCFind
+        Using bcFind As New BCViews.BCFind
         With bcFind
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
@@ -456,6 +456,7 @@ Public Class DocumentGroupsUIO
             BCMainUI.RaiseEventRefreshNode(Nothing, boResult.Ds.Tables(0), .FindString)
 
         End With
+        End Using
     End Sub
 #Region "Naujo elemento irasymas i saraša"
     Private Sub mnuNewGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewGroup.Click

@@ -956,4 +956,82 @@ Public Class TradeTests
         Assert.Contains(Items, Function(Text) Text.StartsWith(String.Format("{0:#0.00##} EUR/kg (Sutartinė kaina)", 9.5D)) AndAlso Text.Contains("Klientas"))
     End Sub
 
+    ''' <summary>J98: a sale of a group that sorts its goods by name lists its lines by name, then comment.</summary>
+    <Fact>
+    Public Sub J98_SaleOfAGroupSortingItsGoodsByNameListsTheLinesByName()
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+        Dim Document As TradeUI.DocumentsUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO)
+        Dim Group As DataRow = CType(GetType(TradeUI.DocumentsUIO).GetMethod("DocumentGroup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Document, Nothing), BCSystem2007.BCObjectUIO).Row
+        Dim Sorted As Object = Group("GoodsSortOrder")
+        Group("GoodsSortOrder") = True
+        Try
+            AddLine(View, 3, 1, 50)
+            AddLine(View, 2, 2, 10)("Comment") = "pupelės"
+            AddLine(View, 2, 1, 10)("Comment") = "malta"
+            LinesEdited(View)
+            Assert.Equal({"Kava malta", "Kava pupelės", "Konsultacija"}, From Item As ListViewItem In Find(Of ListView)(View, "lvwGoods").Items Select Item.SubItems(1).Text)
+        Finally
+            Group("GoodsSortOrder") = Sorted
+        End Try
+    End Sub
+
+    ''' <summary>J98: the discount and VAT boxes of a sale's footer, left without a click into them, change neither the lines' own discounts nor the VAT.</summary>
+    <Fact>
+    Public Sub J98_FooterBoxesLeftWithoutAnEditKeepTheLinesDiscountsAndTheVAT()
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        AddLine(View, 2, 3, 10)("DiscountFactor") = 10
+        AddLine(View, 3, 1, 50)
+        LinesEdited(View)
+        Dim Total As String = Find(Of Label)(View, "lblTotal").Text
+        For Each Name As String In {"txtDiscountPercent_LostFocus", "txtVAT_LostFocus"}
+            GetType(TradeUI.DocumentOrderView).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(View, {View, EventArgs.Empty})
+        Next
+        Dim Document As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Assert.Equal({10D, 0D}, From Line As DataRow In Document.Ds.Tables("Sales").Rows Select CDec(Line("DiscountFactor")))
+        Assert.Equal(0D, CDec(Document.Fields("VATDifference")))
+        Assert.Equal(Total, Find(Of Label)(View, "lblTotal").Text)
+    End Sub
+
+    ''' <summary>J100: a saved sale whose line is deleted on its card gives its print tags, with goods tables that leave the line out.</summary>
+    <Fact>
+    Public Sub J100_SaleWithALineDeletedOnItsCardGivesItsGoodsTablesWithoutIt()
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O1000100").PrepareBCObjectForDesktop("O10001002"), Control))
+        Dim Document As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
+        Document.Ds.Tables("Sales").Rows(0).Delete()
+        LinesEdited(View)
+        Dim Tags As BCSystem2007.documentTags = Document.PrintableDocumentTags(False)
+        For Each Table As String In {"Prekių lentelė", "Prekių lentelė (surikiuota)", "Prekių lentelė be pasikartojimų", "Prekių lentelė be pasikartojimų (pagal eilę)"}
+            Assert.Null(Tags.TableTagsItem("{" & Table & "}").tableRows)
+        Next
+    End Sub
+
+    ''' <summary>J98: in an order's goods dialog a line's quantity in another unit is kept in the good's base unit too.</summary>
+    <Fact>
+    Public Sub J98_OrderLineInAnotherUnitKeepsItsQuantityInTheBaseUnit()
+        Dim View As Control = WithGoodsDialog("Užsakymai", Sub(Dlg)
+                                                               Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))
+                                                               Choose(Dlg, "btnMeasure", "mnuMeasure", 1)
+                                                               Find(Of BCBaseViews.BCTextBox)(Dlg, "txtAmount").Text = "4"
+                                                               Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                           End Sub)
+        PressSave(View)
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100").GetBCObject(CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR, "")
+        Assert.Equal({"vnt 4 2"}, From Line As DataRow In Saved.Ds.Tables("Purchases").Rows Select String.Format("{0} {1:0.##} {2:0.##}", Line("MeasureCode"), Line("AmountMeasure"), Line("Amount")))
+    End Sub
+
+    ''' <summary>J98: an order's goods dialog can't save a line whose quantity is changed to zero.</summary>
+    <Fact>
+    Public Sub J98_OrderGoodsDialogCantSaveALineOfZeroQuantity()
+        Dim Enabled As String = Nothing
+        WithGoodsDialog("Užsakymai", Sub(Dlg)
+                                        Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))
+                                        Enabled = CStr(Find(Of Button)(Dlg, "btnSave").Enabled)
+                                        Find(Of BCBaseViews.BCTextBox)(Dlg, "txtAmount").Text = "0"
+                                        Enabled &= " " & CStr(Find(Of Button)(Dlg, "btnSave").Enabled)
+                                        Dlg.Close()
+                                    End Sub)
+        Assert.Equal("True False", Enabled)
+    End Sub
+
 End Class

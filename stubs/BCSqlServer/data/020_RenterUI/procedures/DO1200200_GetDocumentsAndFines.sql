@@ -1,9 +1,9 @@
 -- Stand-in procedure (BCSqlServer): the fine documents list (frmCalculateRent): invoices made from taxes dated in the
--- period (From in the short format, To yyyyMMdd; @ByFineDocDates 1: those with a fine document dated in it), with their
+-- period (From and To yyyyMMdd; @ByFineDocDates 1: those with a fine document dated in it), with their
 -- payments and debt (@WithDebt 1: only those in debt), and after each invoice its fine documents (@WithFines 1).
 -- A client numbered automatically (no ClientInternalCode) gets its ID as its number, as its card shows it.
 -- params: @DateFrom, @DateTo, @TaxOIDR, @ClientID, @Municipality, @WithDebt, @WithFines, @ByFineDocDates
-WITH [t] AS (SELECT date(@DateFrom) AS [DFrom], date(substr(@DateTo, 1, 4) || '-' || substr(@DateTo, 5, 2) || '-' || substr(@DateTo, 7, 2)) AS [DTo]),
+WITH [t] AS (SELECT date(substr(@DateFrom, 1, 4) || '-' || substr(@DateFrom, 5, 2) || '-' || substr(@DateFrom, 7, 2)) AS [DFrom], date(substr(@DateTo, 1, 4) || '-' || substr(@DateTo, 5, 2) || '-' || substr(@DateTo, 7, 2)) AS [DTo]),
   [i] AS (SELECT e.[ID] AS [RenterExportedInvoiceID], d.[ID] AS [DocID], d.[GUID] AS [DocGUID], c.[ID] AS [ClientID],
     (SELECT sum(sl.[Amount] * sl.[Price]) FROM [Sales] sl WHERE sl.[DocumentGUID] = d.[GUID]) AS [DocSum],
     (SELECT ifnull(sum(p.[SumCover]), 0) FROM [RenterInvoicePayments] p WHERE p.[RenterExportedInvoiceID] = e.[ID]) AS [Paid]

@@ -66,8 +66,8 @@ Public Class PersonalStaffUIO
             Return Nothing
         End If
 
-        If Me.Fields IsNot Nothing Then
-            With Me.Fields
+        If rObjectUIO.Fields IsNot Nothing Then
+            With rObjectUIO.Fields
                 If .IsNull("ID") Then
                     .Item("GroupFlag") = 0
                     .Item("ParentID") = 0
@@ -346,7 +346,7 @@ Public Class PersonalStaffUIO
         Return rBCTreeNode
     End Function
     Private Sub mnuFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFind.Click
-        Dim rFind As New BCFind
+        Using rFind As New BCFind
         With rFind
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
@@ -365,10 +365,11 @@ Public Class PersonalStaffUIO
                     ' when it is made.
                     sender.Owner.Sourcecontrol.parent.RefreshNode(Nothing, BOResult.Ds.Tables(0), rFind.FindString)
                 Else 'Error
-
+                    BCMainUI.MessageError(.ErrDescription)
                 End If
             End With
         End With
+        End Using
     End Sub
     Private Sub mnuPreviewSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPreviewSettings.Click
         Dim rfrmStaffPreviewSettings As New frmStaffPreviewSettings
@@ -493,6 +494,7 @@ Public Class PersonalStaffUIO
         Dim rStaffItem As New frmStaffItem
 
         rStaffItem = Me.PrepareBCObjectForDesktop(mvarClickedDataRow("OIDR"))
+        If rStaffItem Is Nothing Then Exit Sub
 
         With rStaffItem
             .ClickedBCNode = mvarClickedBCNodeParent

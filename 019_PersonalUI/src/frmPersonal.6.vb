@@ -129,6 +129,7 @@ Partial Public Class frmPersonal
                 ' Reloaded only when the dialog was confirmed.
                 Call Fill_UserData_FamilyMembers()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -213,6 +214,7 @@ Partial Public Class frmPersonal
             If .boolOK Then
                 Call Fill_UserData_Education()
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -263,6 +265,7 @@ Partial Public Class frmPersonal
         ' The account object is always built from this user's ID. Only the account key passed to
         ' PersonalAccount depends on the row.
         uioUserAccount = BCObjectUIO.BCMainUI.GetObjectUIO("O0001401" & BCObjectUIO.Fields("ID").ToString)
+        If uioUserAccount Is Nothing Then Exit Sub
 
         ' The account list is reloaded only when PersonalAccount returns True.
         If uioUserAccount.PersonalAccount(OIDRAccount) Then
@@ -370,6 +373,7 @@ Partial Public Class frmPersonal
             If .boolOK Then
                 Call Fill_UserData_Invalidity()
             End If
+            .Dispose()
         End With
     End Sub
 

@@ -22,12 +22,16 @@ Public Class frmPersonalBlockDates
             If Not ClickedRow.IsNull("DateMain") Then
                 dtpDate.DateTimePicker.Value = CType(ClickedRow("DateMain"), DateTime)
                 dtpDate.Checked = True
+            Else
+                dtpDate.Checked = False
             End If
         Else 
             Me.Text = "Tarpinis blokavimas"
             If Not ClickedRow.IsNull("DatePrimary") Then
                 dtpDate.DateTimePicker.Value = CType(ClickedRow("DatePrimary"), DateTime)
                 dtpDate.Checked = True
+            Else
+                dtpDate.Checked = False
             End If
         End If
     End Sub
@@ -60,9 +64,9 @@ Public Class frmPersonalBlockDates
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         UpdateObject()
-        ' The dialog closes even if the user declined or the update failed; boolOK then stays
-        ' unset, so the list is not reloaded.
-        Me.Close()
+        ' The dialog closes only after a successful update (boolOK). If the user declined or the
+        ' update failed, it stays open with the entered data.
+        If boolOK Then Me.Close()
     End Sub
 
     Private Sub UpdateObject()

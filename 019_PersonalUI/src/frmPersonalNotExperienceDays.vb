@@ -24,12 +24,10 @@ Public Class frmPersonalNotExperienceDays
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         UpdateObject()
-        Me.Close()
+        If BoolOK Then Me.Close()
     End Sub
 
     Private Sub UpdateObject()
-        If txtDays.Text.Length = 0 Then Return
-
         Dim oOrderOIDR As String = ClickedRow("OrderOIDR").ToString
         ' Order references shorter than nine characters are skipped without saving.
         If oOrderOIDR.Length < 9 Then Return

@@ -33,7 +33,7 @@ Public Class frmStaffPretenders
             InitForm()
 
         Catch ex As Exception
-
+            BCMainUI.MessageExclamation(ex.Message)
         End Try
     End Sub
 
@@ -126,6 +126,7 @@ Public Class frmStaffPretenders
                 FillPretenders()
             End If
         End With
+        frm.Dispose()
     End Sub
 
     Private Sub mnuPretenders_Add_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPretenders_Add.Click
@@ -148,9 +149,12 @@ Public Class frmStaffPretenders
         End If
 
         Dim UIO As Object = BCObjectUIO.BCMainUI.GetObjectUIO("O0102100")
-        ' The list is reloaded only when the delete reports ErrCode 0.
-        If UIO.DeleteBCObject(lvwPretenders.SelectedItems(0).Tag.item("OIDR").ToString).ErrCode = 0 Then
+        ' The list is reloaded only when the delete reports ErrCode 0; otherwise its error is shown.
+        Dim ret As Object = UIO.DeleteBCObject(lvwPretenders.SelectedItems(0).Tag.item("OIDR").ToString)
+        If ret.ErrCode = 0 Then
             FillPretenders()
+        Else
+            BCMainUI.MessageError(ret.ErrDescription)
         End If
     End Sub
 

@@ -34,6 +34,7 @@ Public Class RenterAddressStreetUIO
     Private Sub mnuToDeskTop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuToDeskTop.Click
         Dim frm As frmRenterAddressStreet
         frm = PrepareBCObjectForDesktop(mvarClickedDataRow("OIDR"))
+        If frm Is Nothing Then Exit Sub
         Me.BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = frm})
     End Sub
 
@@ -130,15 +131,15 @@ Public Class RenterAddressStreetUIO
 
     Private Sub mnuFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFind.Click
         Dim Res As DalriVan.BOResult
-        Dim f As BCViews.BCFind
-        f = New BCViews.BCFind With {.BCObjectUIO = Me, .ShowCheckBoxes = False}
+        Using f As New BCViews.BCFind With {.BCObjectUIO = Me, .ShowCheckBoxes = False}
         f.ShowDialog()
         If Not f.PressOk Then
             Exit Sub
         End If
         Res = FindObject(f.FindString)
-        ' A nonzero ErrCode ends the search without refreshing the view or giving any message.
+        ' A nonzero ErrCode ends the search without refreshing the view and shows the error.
         If Res.ErrCode <> 0 Then
+            BCMainUI.MessageError(Res.ErrDescription)
             Exit Sub
         End If
         Dim SourceControl As Object
@@ -149,6 +150,7 @@ Public Class RenterAddressStreetUIO
             SourceControl = sender.Owner.Sourcecontrol.parent
         End If
         SourceControl.RefreshNode(Nothing, Res.Ds.Tables(0), f.FindString)
+        End Using
     End Sub
 
 
@@ -224,6 +226,7 @@ Public Class RenterAddressStreetUIO
     End Function
 
     Public Overrides Function GetIconKey() As DalriVan.BCIcons
+        If MyBase.Fields Is Nothing Then Return MyBase.GetIconKey("")
         Return GetIconKey(MyBase.Fields)
     End Function
 

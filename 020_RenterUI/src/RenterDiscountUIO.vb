@@ -87,7 +87,8 @@ Public Class RenterDiscountUIO
     End Sub
 
     Private Sub mnuFind_Click(sender As Object, e As EventArgs) Handles mnuFind.Click
-        With New BCFind
+        Using f As New BCFind
+        With f
             .BCObjectUIO = Me
             .ShowCheckBoxes = False
 
@@ -99,17 +100,19 @@ Public Class RenterDiscountUIO
 
             ' The first argument is empty and the search text is the second, e.g. FindString abc
             ' gives '','abc'.
-            Dim strParam As String = String.Format("'','{0}'", .FindString)
+            Dim strParam As String = String.Format("'','{0}'", .FindString.Replace("'", "''"))
             Dim boRes As BOResult = MyBase.GetBCObjectList(strParam)
             With boRes
-                ' On a non-zero error code the tree is left as it was.
+                ' On a non-zero error code the tree is left as it was and the error is shown.
                 If (.ErrCode) Then
+                    BCMainUI.MessageError(.ErrDescription)
                     Exit Sub
                 End If
             End With
 
             BCMainUI.RaiseEventRefreshNode(Nothing, boRes.Ds.Tables(0), .FindString)
         End With
+        End Using
 
     End Sub
 
@@ -140,7 +143,7 @@ Public Class RenterDiscountUIO
     End Function
 
     Public Overrides Function GetBCObject(OIDR As String, OType As String, boolWithoutDependedSources As Boolean) As BCObjectUIO
-        Dim Obj As New RenterClientUIO
+        Dim Obj As New RenterDiscountUIO
         With Obj
             .OID = Me.OID
             ' With an empty OIDR the object's own OID becomes its OIDR.

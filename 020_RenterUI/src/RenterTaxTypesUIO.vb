@@ -126,7 +126,7 @@ Handles mnuToDeskTop.Click
        Handles mnuNew.Click
         If mvarClickedDataRow Is Nothing Then
             AddNewItem(0, 0, My.Resources.con_mnu_TaxTypeNew)
-        ElseIf mvarClickedDataRow("GroupFlag") = 1 Then
+        ElseIf mvarClickedDataRow("GroupFlag") IsNot DBNull.Value AndAlso mvarClickedDataRow("GroupFlag") = 1 Then
             AddNewItem(mvarClickedDataRow("ID"), 0, My.Resources.con_mnu_TaxTypeNew)
         Else
             AddNewItem(mvarClickedDataRow("ParentID"), 0, My.Resources.con_mnu_TaxTypeNew)
@@ -140,7 +140,7 @@ Handles mnuToDeskTop.Click
     Private Sub mnuFind_Click _
        (ByVal sender As System.Object, ByVal e As System.EventArgs) _
        Handles mnuFind.Click
-        Dim myForm As New BCFind()
+        Using myForm As New BCFind()
         Dim myFrmContainer As Object
 
         With myForm
@@ -158,8 +158,9 @@ Handles mnuToDeskTop.Click
             Dim fd As BOResult = _
               MyBase.GetBCObjectList(params)
             With fd
-                ' On a failed search the tree is left unchanged and no message is shown.
+                ' On a failed search the tree is left unchanged and the error is shown.
                 If (.ErrCode <> 0) Then
+                    BCMainUI.MessageError(.ErrDescription)
                     Exit Sub
                 End If
             End With
@@ -173,6 +174,7 @@ Handles mnuToDeskTop.Click
 
             myFrmContainer.RefreshNode(Nothing, fd.Ds.Tables(0), .FindString)
         End With
+        End Using
     End Sub
     Private Sub mnuSettings_Click _
        (ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -247,7 +249,7 @@ Handles mnuToDeskTop.Click
     End Sub
     Public Overrides Function Read(Optional ByVal boolWithoutDependedSources As Boolean = False) As DalriVan.BOResult
         Dim Sources As New Collection
-        Dim S As DalriVan.BCSource = Nothing
+        Dim S As New DalriVan.BCSource
 
         ' Tariffs are loaded only when dependent sources are wanted.
         If boolWithoutDependedSources Then Return MyBase.Read()
@@ -279,7 +281,7 @@ Handles mnuToDeskTop.Click
     Public Overrides Function PrepareBCObjectForDesktop(ByVal OIDR As String) As Object
         Dim BC As BCObjectUIO = GetBCObject(OIDR)
         If BC Is Nothing Then Return Nothing
-        Dim view As BCViews.BCBaseUC = getTaxView(BC.Row("GroupFlag"))
+        Dim view As BCViews.BCBaseUC = getTaxView(If(BC.Row("GroupFlag") Is DBNull.Value, 0, BC.Row("GroupFlag")))
 
         view.BCObjectUIO = BC
         Return view
@@ -320,7 +322,7 @@ Handles mnuToDeskTop.Click
 
         ' Groups keep the base icon. Types and the Settings form use the O1200200 key, and the
         ' Calculate form uses its own key.
-        If Not Row Is Nothing AndAlso Row("GroupFlag") = 1 Then
+        If Not Row Is Nothing AndAlso Row("GroupFlag") IsNot DBNull.Value AndAlso Row("GroupFlag") = 1 Then
             Return MyBase.GetIconKey()
         End If
         Dim k As New DalriVan.BCIcons

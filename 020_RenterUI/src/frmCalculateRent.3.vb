@@ -40,9 +40,11 @@ Partial Public Class frmCalculateRent
                 GoTo FINALLY_END
             End If
             With item
-                ' A row with text in its second column is kept and only its calculated columns 7
-                ' to 10 are cleared. A row without that text is removed from the list.
+                ' A row with text in its second column is kept, its calculated columns 7 to 10 are
+                ' cleared and the sum in its DataRow is reset. A row without that text is removed
+                ' from the list.
                 If .SubItems(1).Text.Length > 0 Then
+                    CType(.Tag, DataRow).Item(My.Resources.con_lvwCalculateRent_Value_Sum) = DBNull.Value
                     Try
                         .SubItems(7).Text = ""
                         .SubItems(8).Text = ""
@@ -80,7 +82,7 @@ FINALLY_END:
             BCMainUI.MessageExclamation("Nenustatyta dokumentų grupė")
             Exit Sub
         End If
-        Dim frm As New frmGenerateInvoices
+        Using frm As New frmGenerateInvoices
         With frm
             .BCObjectUIO = BCObjectUIO
             ' Only a multi-row selection limits generation to those rows. With one row or none
@@ -97,6 +99,7 @@ FINALLY_END:
             .RenterTaxOIDR = txtSTax.SelectedOIDR
             .ShowDialog()
         End With
+        End Using
     End Sub
 
 #End Region
@@ -204,6 +207,7 @@ FINALLY_END:
 
         lvwInvoices.BeginUpdate()
         lvwInvoices.Items.Clear()
+        Me.DocumentRowIndex = -1
         ' Without a sorter, rows stay in table order and the totals row added last stays at the
         ' bottom.
         lvwInvoices.ListViewItemSorter = Nothing

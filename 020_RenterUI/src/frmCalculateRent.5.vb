@@ -19,12 +19,12 @@ Partial Public Class frmCalculateRent
         'Atskiriam delspinigiu eilutes pagal soskaita
         Dim gr = From dr As DataRow In dtFineRows.Rows
                 Group By key = dr("InvoiceOIDR") Into Group
-                Select invOIDR = key, Count = Group.Count
+                Select InvoiceOIDR = key.ToString(), TotalFineDays = Group.Sum(Function(r As DataRow) CDec(r("FineDays")))
 
 
-        ' Invoices are picked by how many fine rows they have, compared with the day cap.
+        ' Invoices are picked by their summed fine days, compared with the day cap.
         Dim Invs = (From gr1 In gr
-                    Where gr1.Count > iMaxFineDays
+                    Where gr1.TotalFineDays > iMaxFineDays
                     Select gr1).ToArray
 
 
@@ -114,7 +114,7 @@ Partial Public Class frmCalculateRent
         ' the arguments of DO1200200_GetDocumentsAndFines. An unchecked To date is sent as
         ' 2999-12-31, so the range has no practical upper end.
         strPF = String.Format("'{0}','{1}','{2}',{3},'{4}',{5},{6},{7}", _
-            New Object() {dtpFineDocumentsFrom.Value.ToShortDateString, dtpFineDocumentsTo.Checked.iifBC(dtpFineDocumentsTo.Value.ToUniversalSQLDateString,
+            New Object() {dtpFineDocumentsFrom.Value.ToUniversalSQLDateString, dtpFineDocumentsTo.Checked.iifBC(dtpFineDocumentsTo.Value.ToUniversalSQLDateString,
                            New Date(2999, 12, 31).ToUniversalSQLDateString),
             (txtSTax.SelectedOIDR.Length > 8).iifBC(txtSTax.SelectedOIDR, String.Empty), _
                           strClientOIDR, strMunicipality, chkWithDebt.Checked.ToInt.ToString, _
@@ -311,7 +311,7 @@ Partial Public Class frmCalculateRent
             BCMainUI.MessageExclamation("Nenustatyta dokumentų grupė")
             Exit Sub
         End If
-        Dim frmGenDoc As New frmGenerateFineDocuments
+        Using frmGenDoc As New frmGenerateFineDocuments
         With frmGenDoc
             .FineDateTo = dtpFineDateTo.Value
             .FinesPercentage = decFinesPercentage
@@ -321,6 +321,7 @@ Partial Public Class frmCalculateRent
             ' The fines list is refilled from dtFineRows only after the dialog reports success.
             If .boolOK Then lvwFines.FillRows(dtFineRows)
         End With
+        End Using
     End Sub
 
     Private Sub dtpFineDocumentsFrom_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpFineDocumentsFrom.ValueChanged
@@ -458,13 +459,14 @@ Partial Public Class frmCalculateRent
     End Sub
     Private Sub ShowDocumentPayments(ByVal DocumentPreview As String, ByVal InvoiceID As Long)
 
-        Dim frmPayments As New frmShowPayments
+        Using frmPayments As New frmShowPayments
         With frmPayments
             .BCObjectUIO = BCObjectUIO
             .mDocumentPreview = DocumentPreview
             .mInvoiceID = InvoiceID
             .ShowDialog()
         End With
+        End Using
 
     End Sub
 

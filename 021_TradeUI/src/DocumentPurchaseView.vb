@@ -12,6 +12,9 @@ Friend Class DocumentPurchaseView
 
     Private strLocationOIDR As String
 
+    Private blnDebtPending As Boolean
+    Private pendingDebtParams As debtParameters
+
     ''' <summary>
     ''' The warehouse OIDR is resolved before base initialisation, and the debt query starts last,
     ''' once the form has its data.
@@ -101,7 +104,9 @@ Friend Class DocumentPurchaseView
         fGood.BCObjectUIO = Me.BCObjectUIO
         fGood.strLocationOIDR = Me.strLocationOIDR
 
-        If fGood.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Result As Windows.Forms.DialogResult = fGood.ShowDialog
+        fGood.Dispose()
+        If Result <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' Values are recalculated before the list, footer and validation are refreshed, so each of
         ' them sees the new totals.
@@ -293,7 +298,13 @@ Friend Class DocumentPurchaseView
     End Sub
 
     Private Sub bwAsync_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwAsync.RunWorkerCompleted
-        If e.Result Is Nothing Then
+        If Me.blnDebtPending Then
+            Me.blnDebtPending = False
+            Me.bwAsync.RunWorkerAsync(Me.pendingDebtParams)
+            Exit Sub
+        End If
+
+        If e.Error IsNot Nothing OrElse e.Result Is Nothing Then
             Me.lblDebt.Text = String.Empty
         Else
             Me.lblDebt.Text = e.Result.strDescription
@@ -311,7 +322,12 @@ Friend Class DocumentPurchaseView
         lblDebt.Text = String.Empty
         parameters.mOIDR = Me.txtAddressee.SelectedOIDR
         parameters.dTotal = CDec(Me.lblTotal.Text)
-        bwAsync.RunWorkerAsync(parameters)
+        If bwAsync.IsBusy Then
+            Me.pendingDebtParams = parameters
+            Me.blnDebtPending = True
+        Else
+            bwAsync.RunWorkerAsync(parameters)
+        End If
     End Sub
 
 End Class

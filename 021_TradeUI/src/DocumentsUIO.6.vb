@@ -111,6 +111,8 @@ Partial Public Class DocumentsUIO
         ' Works on a copy, so adding columns and removing merged rows leaves the document's
         ' main table untouched.
         Dim tblGoods As DataTable = GetDocumentMainTable.Copy
+        ' The copy's deleted lines are dropped, as Select() drops them for the other goods tables.
+        tblGoods.AcceptChanges()
         tblGoods.Columns.Add("SerialNumbersL", GetType(String)) '"L" = list only SNs
         tblGoods.Columns.Add("SerialNumbersWithSN", GetType(String)) 'with sn
         tblGoods.Columns.Add("SerialNumbers", GetType(String)) 'INV and SN
@@ -135,10 +137,8 @@ Partial Public Class DocumentsUIO
         Dim drsGoodsDub As DataRow()
 
         For Each itemDistinctGood In distinctGoods
-            ' Only groups whose summed quantity is not exactly 1 are merged and get their
-            ' serial columns filled. A group that sums to 1 is left as it is, and its serial
-            ' columns stay empty.
-            If itemDistinctGood.AmountMeasure = 1 Then Continue For
+            ' Every group is merged and gets its serial columns filled, whatever its summed
+            ' quantity.
 
             ' These are the other rows of the same group, without the kept row. They are
             ' merged into it and then removed.
@@ -238,7 +238,7 @@ Partial Public Class DocumentsUIO
         If tblGoodSerials Is Nothing Then Return
         ' Takes serial rows whose SaleGUID matches the source row's GUID and groups them by
         ' GoodGUID. Only the first group is used.
-        Dim result = (From DataRowGoodSerial In tblGoodSerials.Select(String.Format("SaleGUID='{0}'", rowSource("GUID"), "ID")) _
+        Dim result = (From DataRowGoodSerial In tblGoodSerials.Select(String.Format("SaleGUID='{0}'", rowSource("GUID")), "ID") _
                       Group By goodGuid = CStr(DataRowGoodSerial("GoodGUID")) Into rowsSerial = Group _
                       Select goodGuid, _
                              SerNumbersL = rowsSerial.Aggregate(New StringBuilder, Function(sb, rowSerial) sb.Append(", ").Append(rowSerial("SerialNumber").ToString.Trim)), _

@@ -76,10 +76,11 @@ Public Class frmEditGoodSale
 
 
     Private Function GetGoodRest(ByVal sGoodOIDR As String, ByVal sLocationOIDR As String, ByVal sDate As String) As String
-        Dim strRest As String = String.Empty
-        ' An OIDR of 8 characters or fewer gives no query and an empty stock value.
+        ' The stock shows 0 when it can't be read: the callers put it into a numeric box.
+        Dim strRest As String = "0"
+        ' An OIDR of 8 characters or fewer gives no query.
         If sGoodOIDR.Length <= 8 Then
-            Return String.Empty
+            Return strRest
         End If
         ' Quotes are doubled because the arguments are built into a quoted, comma-separated list.
         Dim boRest As BOResult = BCObjectUIO.Properties("GetGoodRest", String.Format("'{0}','{1}','{2}'", sGoodOIDR.Replace("'", "''"), If(sLocationOIDR, String.Empty).Replace("'", "''"), If(sDate, String.Empty).Replace("'", "''")))
@@ -113,7 +114,7 @@ Public Class frmEditGoodSale
         Me.txtRest.Visible = boolWithRest
         Me.lblRest.Visible = boolWithRest
         If boolWithRest Then
-            Me.txtRest.NumericValue = Me.GetGoodRest(Me.txtSGood.BCObjectUIO.OIDR, Me.strLocationOIDR, Me.BCObjectUIO.Fields("Date").ToString.Substring(0, 10))
+            Me.txtRest.NumericValue = Me.GetGoodRest(Me.txtSGood.BCObjectUIO.OIDR, Me.txtSLocation.SelectedOIDR, Me.BCObjectUIO.Fields("Date").ToString.Substring(0, 10))
             Me.mvarRow("LocationID") = Me.txtSLocation.BCObjectUIO.Fields("ID")
         Else
             Me.mvarRow("LocationID") = DBNull.Value
@@ -228,6 +229,7 @@ Public Class frmEditGoodSale
 #Region " Extendent information part "
 
     Private Sub PrepareExtendentInformation()
+        RemoveHandler WpfExpander.ExpandingChanged, AddressOf Expander_Expanded
         AddHandler WpfExpander.ExpandingChanged, AddressOf Expander_Expanded
         If Row("AmountFlag") = 1 Then
             tbcExtendentData.Visible = True
@@ -301,9 +303,9 @@ Public Class frmEditGoodSale
 
         Me.lvwPurchases.Items.Remove(SItem)
         Me.lvwPurchases.Items.Insert(newIndex, SItem)
-        ' Only the base validation runs here, so the stock check in ValidateInput is not repeated
+        ' The full validation runs here, so the stock check in ValidateInput is repeated
         ' on reordering.
-        MyBase.ValidateInput()
+        Me.ValidateInput()
 
     End Sub
 

@@ -520,4 +520,103 @@ Public Class PersonalTimeTests
         Assert.Equal({"A", "L", "NS"}, From Row As DataRow In LoggedIn.Properties("DO0101800_GetTimeTableCodes", "None").Table.Rows Select Code = CStr(Row("Code")))
     End Sub
 
+    ''' <summary>J81, J76: of a quarterly work-time accounting (three months), an April schedule and an April sheet, April starting
+    ''' the second quarter, count their period from April, not from January.</summary>
+    <Fact>
+    Public Sub J81_J76_AccountingPeriodOfTheMonthThatStartsAQuarterBeginsWithThatMonth()
+        Dim Schedule As PersonalUI.ScheduleUIO = CType(LoggedIn.GetObjectUI("O0110100").GetBCObject("O0110100"), PersonalUI.ScheduleUIO)
+        Schedule.Fields("DateD") = #4/30/2024#
+        Dim Sheet As PersonalUI.PersonalTimeTableUIO = CType(LoggedIn.GetObjectUI("O0100200").GetBCObject("O0100200"), PersonalUI.PersonalTimeTableUIO)
+        Sheet.Fields("DateD") = #4/30/2024#
+        Assert.Equal({4, 4}, {Schedule.GetTotalAccountingBeginningMonth(3), Sheet.GetTotalAccountingBeginningMonth(3)})
+    End Sub
+
+    ''' <summary>J79: the holidays created for a year whose Easter is not April's third Sunday (2023: 9 April, not 16 April) have
+    ''' Velykos and its second day on Easter Sunday and Monday.</summary>
+    <Fact>
+    Public Sub J79_HolidaysOfAYearAreCreatedOnItsEaster()
+        Dim Calendar As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100300")
+        Dim View As PersonalUI.frmPersonalHolidays = Open(CType(Calendar.PrepareBCObjectForDesktop("O0100300"), PersonalUI.frmPersonalHolidays))
+        Find(Of Control)(View, "txtHolidaysYear").Text = "2023"
+        Click(View, "mnuCreate")
+        Try
+            Dim Year As DataTable = LoggedIn.Properties("DO0100300_GetYearHolidays", "2023").Table
+            Assert.Equal(#4/9/2023#, CDate(Year.Select("Name = 'Velykos'")(0)("DateD")))
+            Assert.Equal(#4/10/2023#, CDate(Year.Select("Name = 'Antroji Velykų diena'")(0)("DateD")))
+        Finally
+            LoggedIn.Properties("DO0100300_DeleteYearData", "2023")
+        End Try
+    End Sub
+
+    ''' <summary>J80: a break of an evening day regime (16:00 - 0:00) that runs to midnight (23:00 - 0:00) is listed and counted as
+    ''' one hour.</summary>
+    <Fact>
+    Public Sub J80_BreakUntilMidnightIsListedAndCountedAsItsHour()
+        Dim Regimes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110200")
+        Dim Regime As PersonalUI.frmPersonalScheduleRowType = Open(CType(Regimes.PrepareBCObjectForDesktop("O0110200"), PersonalUI.frmPersonalScheduleRowType))
+        Find(Of DateTimePicker)(Regime, "dtpWorkFrom").Value = Today.AddHours(16)
+        Find(Of DateTimePicker)(Regime, "dtpWorkTo").Value = Today
+        Answer(Of PersonalUI.frmPersonalScheduleRowTypeBreak)(Sub(Dlg)
+                                                                   Find(Of DateTimePicker)(Dlg, "dtpBreakFrom").Value = Today.AddHours(23)
+                                                                   Find(Of DateTimePicker)(Dlg, "dtpBreakTo").Value = Today
+                                                                   Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                               End Sub)
+        Click(Regime, "mnuAddRow")
+        Assert.Equal({"1:00"}, Column(Find(Of ListView)(Regime, "lvwBreaks"), "BreakTime"))
+        Assert.Equal("1:00", Find(Of TextBox)(Regime, "txtBreakTime").Text)
+        Assert.Equal("7:00", Find(Of TextBox)(Regime, "txtJobTime").Text)
+    End Sub
+
+    ''' <summary>J80: a day of the stored week template given another day regime (a new one of 6 hours) takes that regime's hours
+    ''' and is not marked as changed since it was read.</summary>
+    <Fact>
+    Public Sub J80_DayOfAStoredTemplateGivenAnotherRegimeTakesItsHours()
+        Dim Regimes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110200")
+        Dim Regime As PersonalUI.frmPersonalScheduleRowType = Open(CType(Regimes.PrepareBCObjectForDesktop("O0110200"), PersonalUI.frmPersonalScheduleRowType))
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(Regime, "txtName").TextBox.Text = "Trumpa diena"
+        Find(Of BCBaseViews.BCTextBoxWithLabel)(Regime, "txtCode").TextBox.Text = "T"
+        Find(Of DateTimePicker)(Regime, "dtpWorkFrom").Value = Today.AddHours(8)
+        Find(Of DateTimePicker)(Regime, "dtpWorkTo").Value = Today.AddHours(14)
+        Find(Of Button)(Regime, "btnSave").PerformClick()
+        Dim Templates As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100400")
+        Dim Week As DataRow = Templates.GetBCObjectList("").Table.Select("Preview = '5 d. darbo savaitė'")(0)
+        Dim View As PersonalUI.frmPersonalScheduleTemplate = Open(CType(Templates.PrepareBCObjectForDesktop(CStr(Week("OIDR"))), PersonalUI.frmPersonalScheduleTemplate))
+        Dim Rows As ListView = Find(Of ListView)(View, "lvwRows")
+        Rows.Items(0).Selected = True
+        Answer(Of PersonalUI.frmPersonalScheduleRowTypes)(Sub(Dlg)
+                                                              Dim List As ListView = Find(Of ListView)(Dlg, "lvwRows")
+                                                              List.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Trumpa diena").Selected = True
+                                                              Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                                          End Sub)
+        Click(View, "mnuEditRow")
+        Dim Day1 As DataRow = CType(Rows.Items(0).Tag, DataRow)
+        Assert.Equal({"6", "0"}, {Day1("DHours").ToString, Day1("DMinutes").ToString})
+        Assert.Equal("", Column(Rows, "Comment")(0))
+    End Sub
+
+    ''' <summary>J82: a position saved with its salary box left empty is stored without a salary; renamed and then cancelled, it
+    ''' shows its stored name again with Įrašyti off.</summary>
+    <Fact>
+    Public Sub J82_PositionWithoutASalaryIsSavedAndCancelLeavesNothingToSave()
+        Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0101900")
+        Dim Item As PersonalUI.frmStaffItem = CType(Staff.PrepareBCObjectForDesktop("O0101900"), PersonalUI.frmStaffItem)
+        Item.BCObjectUIO.Fields("OType") = "Title"
+        Item.BCObjectUIO.Fields("GroupFlag") = 0
+        Item.ClickedRow = Staff.GetBCObjectList("").Table.Select("Preview = 'Ūkio dalis'")(0)
+        Open(Item)
+        Pick(Find(Of BCViews.txtSelect)(Item, "txtTitle"), "O00016231")
+        Find(Of Control)(Item, "txtName").Text = "Sargas"
+        Find(Of Control)(Item, "txtSalary").Text = ""
+        Try
+            Find(Of Button)(Item, "btnSave").PerformClick()
+            Assert.True(Staff.GetBCObject(Item.BCObjectUIO.OIDR).Fields.IsNull("SalaryValue"))
+            Find(Of Control)(Item, "txtName").Text = "Budėtojas"
+            Find(Of Button)(Item, "btnCancel").PerformClick()
+            Assert.Equal("Sargas", Find(Of Control)(Item, "txtName").Text)
+            Assert.False(Find(Of Button)(Item, "btnSave").Enabled)
+        Finally
+            If Item.BCObjectUIO.OIDR.Length > 8 Then Staff.DeleteBCObject(Item.BCObjectUIO.OIDR, True)
+        End Try
+    End Sub
+
 End Class

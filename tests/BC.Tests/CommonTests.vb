@@ -975,9 +975,10 @@ Public Class CommonTests
         Assert.Empty(Messages)
     End Sub
 
-    ''' <summary>J18: a price typed on a good's card and cancelled gives way to the stored price again.</summary>
+    ''' <summary>J18: a price typed on a good's card on a Lithuanian desktop and cancelled gives way to the stored price again.</summary>
     <Fact>
     Public Sub J18_CancelOnTheGoodCardShowsTheStoredPriceAgain()
+        LithuanianDesktop()
         Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002003"))
         Dim Price As Control = Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("Price")
         Dim Stored As String = Price.Text

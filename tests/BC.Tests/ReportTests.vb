@@ -5,7 +5,7 @@ Imports W = DocumentFormat.OpenXml.Wordprocessing
 
 ''' <summary>
 ''' J54-J57 (ReportUI: BCReport O0001900) and J63-J65 (BCReport3UI: BCReport3 O0003000), through the report UIOs, their
-''' catalogue menus and their forms. Seed (stubs/BCSqlServer/data/010_ReportUI and 015_BCReport3UI): in each catalogue a
+''' catalogue menus and their forms. Seed (stubs/BCSqlServer/data/ReportUI and BCReport3UI): in each catalogue a
 ''' group with two reports of a firms report type, the first one filtered to firm 1.
 ''' </summary>
 Public Class ReportTests

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J31-J41: BookkeepUI's operations, groups, chart of accounts, templates, debt adjustment acts and journals.</summary>
+''' <summary>BookkeepUI's operations, groups, chart of accounts, templates, debt adjustment acts and journals.</summary>
 Public Class BookkeepTests
 
     ''' <summary>Texts of message boxes that came up (and were closed at once) during the tests.</summary>
@@ -103,7 +103,7 @@ Public Class BookkeepTests
     End Function
 
     <Fact>
-    Public Sub J31_OperationIsAddedToItsGroupFoundAndDeleted()
+    Public Sub OperationIsAddedToItsGroupFoundAndDeleted()
         Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
         Assert.Equal({"Įmonės operacijos"}, Previews(Groups.GetBCObjectList("").Table))
         Dim Bank As DataRow = Groups.GetBCObjectList("O02014001").Table.Select("Preview = 'Banko operacijos'")(0)
@@ -131,7 +131,7 @@ Public Class BookkeepTests
     End Sub
 
     <Fact>
-    Public Sub J32_OperationCardTakesLinesByTemplateAndWithoutAndDropsOne()
+    Public Sub OperationCardTakesLinesByTemplateAndWithoutAndDropsOne()
         Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
         Dim View As Control = Open(ClickMenu(Opers, Opers.FindObject("B-0001").Table.Rows(0), "Į darbalaukį"))
         Dim Lines As ListView = Find(Of ListView)(View, "lvwBRRecord")
@@ -173,7 +173,7 @@ Public Class BookkeepTests
     ''' lines ("Pakeisti šabloną": a line that requires no addressee) and is saved.
     ''' </summary>
     <Fact>
-    Public Sub J32_OperationOpenedByDoubleClickChangesItsTemplateAndIsSaved()
+    Public Sub OperationOpenedByDoubleClickChangesItsTemplateAndIsSaved()
         Dim View As Control = Open(CType(LoggedIn.PutBCObjectToDesktop("O02015002", True), Control))
         Dim Lines As ListView = Find(Of ListView)(View, "lvwBRRecord")
         Lines.Items(0).Selected = True
@@ -194,7 +194,7 @@ Public Class BookkeepTests
     ''' (from the label) takes an instalment before it through the item dialog; both are saved with the operation.
     ''' </summary>
     <Fact>
-    Public Sub J33_PayToDateAndAnInstalmentAreSavedAsTheOperationsPaymentPlan()
+    Public Sub PayToDateAndAnInstalmentAreSavedAsTheOperationsPaymentPlan()
         Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
         Dim View As Control = Open(CType(Opers.PrepareBCObjectForDesktop("O02015002", "O0201500"), Control))
         Dim PayDate As DateTimePicker = Find(Of DateTimePicker)(View, "dtpPayDate")
@@ -226,7 +226,7 @@ Public Class BookkeepTests
     ''' O0002700): the group and period chosen give the centre's query, and its rows fill the centre's list.
     ''' </summary>
     <Fact>
-    Public Sub J40_EMailFilterGivesTheActsOfTheChosenGroupAndPeriod()
+    Public Sub EMailFilterGivesTheActsOfTheChosenGroupAndPeriod()
         Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202500")
         Dim Extender As DalriVan.IBCCommonExtenderView = CType(Groups, DalriVan.IBCCommonExtenderView)
         Dim Filter As UserControl = Open(Extender.GetFilterControl("O0002700"))
@@ -244,7 +244,7 @@ Public Class BookkeepTests
     End Sub
 
     <Fact>
-    Public Sub J34_DebtIsCoveredAgainstTheCorrespondentAccount()
+    Public Sub DebtIsCoveredAgainstTheCorrespondentAccount()
         Dim Oper As BookkeepUI.BROperUIO = CType(LoggedIn.GetObjectUI("O0201500").GetBCObject(""), BookkeepUI.BROperUIO)
         Oper.Fields("BROperGroupID") = 3
         Oper.BROperInicialization(False)
@@ -275,7 +275,7 @@ Public Class BookkeepTests
     End Sub
 
     <Fact>
-    Public Sub J35_GroupCardKeepsItsSeriesAndMainTemplate()
+    Public Sub GroupCardKeepsItsSeriesAndMainTemplate()
         Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
         Dim View As Control = Open(CType(Groups.PrepareBCObjectForDesktop("O02014003"), Control))
         Assert.IsType(Of BookkeepUI.frmBRGroup)(View)
@@ -292,16 +292,16 @@ Public Class BookkeepTests
                      Saved.Fields("Serija"), Saved.Fields("DefaultTemplateID").ToString, Saved.Fields("FormOID")})
     End Sub
 
-    ''' <summary>J35: the sales' finance group, opened by a double-click, shows each of its three template kinds with its template.</summary>
+    ''' <summary>The sales' finance group, opened by a double-click, shows each of its three template kinds with its template.</summary>
     <Fact>
-    Public Sub J35_GroupWithThreeTemplateKindsOpensWithTheirSections()
+    Public Sub GroupWithThreeTemplateKindsOpensWithTheirSections()
         Dim Sales As DataRow = LoggedIn.GetObjectUI("O0201400").GetBCObjectList("O02014001").Table.Select("Preview = 'Pardavimų operacijos'")(0)
         Dim View As Control = Open(CType(LoggedIn.PutBCObjectToDesktop(CStr(Sales("OIDR")), True), Control))
         Assert.Equal({"Prekė", "Prekių pardavimas", "Paslauga", "Prekių pardavimas", "PVM", "Pardavimo PVM"}, From Node As TreeNode In Find(Of TreeView)(View, "trwTemplates").Nodes Select Node.Text)
     End Sub
 
     <Fact>
-    Public Sub J36_SubAccountIsAddedUnderItsAccountAndListed()
+    Public Sub SubAccountIsAddedUnderItsAccountAndListed()
         Dim Plan As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0200400")
         Assert.Equal({"2 Trumpalaikis turtas", "4 Mokėtinos sumos ir įsipareigojimai", "5 Pajamos"}, Previews(Plan.GetBCObjectList("").Table))
         Dim Money As DataRow = Plan.GetBCObjectList("O02004001").Table.Select("Account = '27'")(0)
@@ -323,7 +323,7 @@ Public Class BookkeepTests
     End Sub
 
     <Fact>
-    Public Sub J38_TemplateTakesASecondLineWithItsFactorAndAddressee()
+    Public Sub TemplateTakesASecondLineWithItsFactorAndAddressee()
         Dim Templates As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201600")
         Assert.Equal({"Banko šablonai", "Kasos šablonai"}, Previews(Templates.GetBCObjectList("").Table))
         Dim Template As DataRow = Templates.GetBCObjectList("O02016002").Table.Rows(0)
@@ -345,17 +345,17 @@ Public Class BookkeepTests
         Assert.Equal({"O0000100", "1", Lines.Rows(1)("GUID").ToString}, {Addressee("FOID"), Addressee("Sign").ToString, Addressee("BRTemplateAccGUID").ToString})
     End Sub
 
-    ''' <summary>J38: the catalogue's "Šablonų sąrašas" lists each group with its templates (indented) and their lines.</summary>
+    ''' <summary>The catalogue's "Šablonų sąrašas" lists each group with its templates (indented) and their lines.</summary>
     <Fact>
-    Public Sub J38_TemplateListShowsTheGroupsTemplatesAndTheirLines()
+    Public Sub TemplateListShowsTheGroupsTemplatesAndTheirLines()
         Dim View As Control = Open(ClickMenu(LoggedIn.GetObjectUI("O0201600"), CType(Nothing, DataRow), "Šablonų sąrašas"))
         Dim Rows As String() = (From Item As ListViewItem In Find(Of ListView)(View, "lvwList").Items Select String.Join("|", Item.Text, Item.SubItems(1).Text, Item.SubItems(2).Text)).ToArray
         Assert.Equal({"Banko šablonai||", "     Pirkėjo apmokėjimas|2710|2410", "Kasos šablonai||", "     Kasos pajamos|2720|5000"}, Rows.Take(4))
     End Sub
 
-    ''' <summary>J69: the social-fund settings' account selector (the chart of accounts) takes a sub-account, not a class.</summary>
+    ''' <summary>The social-fund settings' account selector (the chart of accounts) takes a sub-account, not a class.</summary>
     <Fact>
-    Public Sub J69_SocialFundAccountIsASubAccountOfTheChart()
+    Public Sub SocialFundAccountIsASubAccountOfTheChart()
         Dim SF As Control = Open(New PersonalUI.frmPersonalSFSettings With {.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")})
         Dim Account As BCViews.txtSelect = Find(Of BCViews.txtSelect)(SF, "txtAccount")
         Dim ClassTaken As Boolean = True, Found As Boolean
@@ -381,7 +381,7 @@ Public Class BookkeepTests
     End Sub
 
     <Fact>
-    Public Sub J39_NewActTakesTheClientsDocumentsAndIsSaved()
+    Public Sub NewActTakesTheClientsDocumentsAndIsSaved()
         Dim Adjustments As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202500")
         Dim Group As DataRow = Adjustments.GetBCObjectList("").Table.Rows(0)
         Assert.Equal({"SA-001 UAB ""Klientas"""}, Previews(Adjustments.GetBCObjectList(CStr(Group("OIDR"))).Table))
@@ -399,9 +399,9 @@ Public Class BookkeepTests
         Assert.Equal({"O02015003", "300"}, {Sale("DocumentOIDR"), CDec(Sale("DebtBaseCurrency")).ToString("0.##")})
     End Sub
 
-    ''' <summary>J108: a debt adjustment act's printed number (its series and number, as the act's card shows them).</summary>
+    ''' <summary>A debt adjustment act's printed number (its series and number, as the act's card shows them).</summary>
     <Fact>
-    Public Sub J108_ActsPrintedNumberIsItsSeriesAndNumber()
+    Public Sub ActsPrintedNumberIsItsSeriesAndNumber()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0202600").PrepareBCObjectForDesktop("O02026001"), Control))
         Dim Tags As BCSystem2007.documentTags = CType(View, BCViews.BCBaseUC).BCObjectUIO.PrintableDocumentTags(False)
@@ -430,9 +430,9 @@ Public Class BookkeepTests
         Return Open(ClickMenu(Journals, Node, "Į darbalaukį"))
     End Function
 
-    ''' <summary>J41: each journal opened from its catalogue, its period (and account) set as its filter sets them, and filled.</summary>
+    ''' <summary>Each journal opened from its catalogue, its period (and account) set as its filter sets them, and filled.</summary>
     <Fact>
-    Public Sub J41_JournalsOpenFromTheirCatalogueAndFill()
+    Public Sub JournalsOpenFromTheirCatalogueAndFill()
         Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
         Try
@@ -540,9 +540,9 @@ Public Class BookkeepTests
         PressSave(View)
     End Sub
 
-    ''' <summary>J41: the account turnover ledger of the bank account, from BCHost's window, shows the account's operations.</summary>
+    ''' <summary>The account turnover ledger of the bank account, from BCHost's window, shows the account's operations.</summary>
     <Fact>
-    Public Sub J41_AccountTurnoverLedgerFromTheWindowShowsTheAccountsOperations()
+    Public Sub AccountTurnoverLedgerFromTheWindowShowsTheAccountsOperations()
         Dim Count As Integer = Messages.Count
         AddOperation("Banko operacijos", "2710", "2410", "Avansas į banką")
         Dim Opers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500")
@@ -556,11 +556,11 @@ Public Class BookkeepTests
     End Sub
 
     ''' <summary>
-    ''' J41: the cash journal of the cash account in euros, from BCHost's window, shows the cash operations, also one saved
+    ''' The cash journal of the cash account in euros, from BCHost's window, shows the cash operations, also one saved
     ''' from its card without a number (the cash operations are not numbered).
     ''' </summary>
     <Fact>
-    Public Sub J41_CashJournalFromTheWindowShowsTheCashOperations()
+    Public Sub CashJournalFromTheWindowShowsTheCashOperations()
         Dim Count As Integer = Messages.Count
         AddOperation("Kasos operacijos", "2720", "5000", "Grąža į kasą")
         ' The firm's base currency, as Authorize reads it: lines in no other currency are in it.
@@ -577,9 +577,9 @@ Public Class BookkeepTests
         Assert.Empty(Messages.Skip(Count))
     End Sub
 
-    ''' <summary>J64: a journal's settings button opens its settings with the kinds of addressee to filter by.</summary>
+    ''' <summary>A journal's settings button opens its settings with the kinds of addressee to filter by.</summary>
     <Fact>
-    Public Sub J64_JournalSettingsOfferTheKindsOfAddressee()
+    Public Sub JournalSettingsOfferTheKindsOfAddressee()
         Dim View As Control = OpenJournal("Didžioji knyga")
         Dim Count As Integer = Messages.Count
         Dim Kinds As String() = Nothing
@@ -642,10 +642,10 @@ Public Class BookkeepTests
         Next
     End Sub
 
-    ''' <summary>J21 (J40): the e-mail centre's "Užblokuoti siuntimą" blocks an act's client: the list filled again shows the block's
+    ''' <summary>The e-mail centre's "Užblokuoti siuntimą" blocks an act's client: the list filled again shows the block's
     ''' date and user; "Atstatyti siuntimą" clears them.</summary>
     <Fact>
-    Public Sub J21_BlockedClientShowsBlockedInTheListFilledAgainUntilUnblocked()
+    Public Sub BlockedClientShowsBlockedInTheListFilledAgainUntilUnblocked()
         Dim Opened As Control = Nothing
         Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
         AddHandler LoggedIn.AddBCObjectToDesktop, Handler
@@ -673,10 +673,10 @@ Public Class BookkeepTests
         Assert.True(Act().IsNull("BlockDate"))
     End Sub
 
-    ''' <summary>J63/J41: Buhalterija › Papildomos ataskaitos in BCHost's window lists its own reports, not the journals; its report
+    ''' <summary>Buhalterija › Papildomos ataskaitos in BCHost's window lists its own reports, not the journals; its report
     ''' of account turnovers, put on the desktop from its tree menu, fills.</summary>
     <Fact>
-    Public Sub J63_AdditionalReportsListTheirOwnReportsNotTheJournals()
+    Public Sub AdditionalReportsListTheirOwnReportsNotTheJournals()
         Dim NonPublic As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim Count As Integer = Messages.Count
         Using Window As New BCHost.MainWindow(LoggedIn)
@@ -694,11 +694,11 @@ Public Class BookkeepTests
     End Sub
 
     ''' <summary>
-    ''' J39: a double-click on "Pirkėjų skolų suderinimas" (Buhalterija › Skolų suderinimo aktai) in BCHost's window opens
+    ''' A double-click on "Pirkėjų skolų suderinimas" (Buhalterija › Skolų suderinimo aktai) in BCHost's window opens
     ''' the group's card, and its acts, loading meanwhile, are listed under it (the card's Load pumps the messages that fill them).
     ''' </summary>
     <Fact>
-    Public Sub J39_DoubleClickOnTheActsGroupOpensItsCard()
+    Public Sub DoubleClickOnTheActsGroupOpensItsCard()
         Dim NonPublic As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Using Window As New BCHost.MainWindow(LoggedIn)
             Window.Show()
@@ -707,7 +707,7 @@ Public Class BookkeepTests
             Tree.SelectedNode = Group
             ' A double-click that never returns (the UI thread kept pumping) fails no assertion: the run is ended.
             Using Watch As New Threading.Timer(Sub(s)
-                                                   Console.WriteLine("J39: the group's card did not open in 10 s")
+                                                   Console.WriteLine("The group's card did not open in 10 s")
                                                    Environment.Exit(1)
                                                End Sub, Nothing, 10000, Threading.Timeout.Infinite)
                 GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", NonPublic).Invoke(Tree, {New TreeNodeMouseClickEventArgs(Group, MouseButtons.Left, 2, 0, 0)})
@@ -719,9 +719,9 @@ Public Class BookkeepTests
         End Using
     End Sub
 
-    ''' <summary>J39: a new acts group keeps the accounts ticked on its card (its settings rows point at the new group) once saved and reopened.</summary>
+    ''' <summary>A new acts group keeps the accounts ticked on its card (its settings rows point at the new group) once saved and reopened.</summary>
     <Fact>
-    Public Sub J39_NewActsGroupKeepsItsAccountsWhenReopened()
+    Public Sub NewActsGroupKeepsItsAccountsWhenReopened()
         Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0202500")
         Dim View As Control = Open(ClickMenu(Groups, CType(Nothing, DataRow), "Nauja grupė"))
         Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtName").TextBox.Text = "Tiekėjų ir pirkėjų aktai"
@@ -733,9 +733,9 @@ Public Class BookkeepTests
         Assert.Empty(Ticked("lvwOwnDebtAccounts"))
     End Sub
 
-    ''' <summary>J38: an addressee kind ticked on a template's new line is that line's own; the first line keeps its row of the kind.</summary>
+    ''' <summary>An addressee kind ticked on a template's new line is that line's own; the first line keeps its row of the kind.</summary>
     <Fact>
-    Public Sub J38_AddresseeKindTickedOnANewLineIsThatLines()
+    Public Sub AddresseeKindTickedOnANewLineIsThatLines()
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0201600").PrepareBCObjectForDesktop("O02016003"), Control))
         Find(Of ListView)(View, "lvwRows").ContextMenuStrip.Items("mnuAdd").PerformClick()
         Find(Of ListView)(View, "lvwAddrC").Items("O0000100").Checked = True
@@ -743,16 +743,16 @@ Public Class BookkeepTests
         Assert.Equal(2, Addr.Select("FOID = 'O0000100' AND Sign = -1").Length)
     End Sub
 
-    ''' <summary>J39: the acts' tree menu where no row is clicked offers "Naujas skolų suderinimo aktas", which opens a new act.</summary>
+    ''' <summary>The acts' tree menu where no row is clicked offers "Naujas skolų suderinimo aktas", which opens a new act.</summary>
     <Fact>
-    Public Sub J39_NewActFromTheMenuWithoutARowOpens()
+    Public Sub NewActFromTheMenuWithoutARowOpens()
         Dim View As Control = Open(ClickMenu(LoggedIn.GetObjectUI("O0202600"), CType(Nothing, DataRow), "Naujas skolų suderinimo aktas"))
         Assert.IsType(Of BookkeepUI.BROperDebtAdjustmentView)(View)
     End Sub
 
-    ''' <summary>J32: a line copied over three months ("Įrašo kopijavimas", on the month's last day) gets a line on the last day of each next month.</summary>
+    ''' <summary>A line copied over three months ("Įrašo kopijavimas", on the month's last day) gets a line on the last day of each next month.</summary>
     <Fact>
-    Public Sub J32_LineCopiedOverMonthsFallsOnEachMonthsLastDay()
+    Public Sub LineCopiedOverMonthsFallsOnEachMonthsLastDay()
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0201500").PrepareBCObjectForDesktop("O02015001", "O0201500"), Control))
         Dim Lines As ListView = Find(Of ListView)(View, "lvwBRRecord")
         Lines.Items(0).Selected = True
@@ -768,9 +768,9 @@ Public Class BookkeepTests
                      From Row As DataRow In BR.Rows.Cast(Of DataRow).Skip(BR.Rows.Count - 2) Select CDate(Row("DateD")))
     End Sub
 
-    ''' <summary>J35: once the card is reread (the numbering parts refilled, none selected), the parts' up arrow moves nothing.</summary>
+    ''' <summary>Once the card is reread (the numbering parts refilled, none selected), the parts' up arrow moves nothing.</summary>
     <Fact>
-    Public Sub J35_NumberingPartsUpArrowAfterCancelMovesNothing()
+    Public Sub NumberingPartsUpArrowAfterCancelMovesNothing()
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0201400").PrepareBCObjectForDesktop("O02014003"), Control))
         Dim Page As TabPage = Find(Of TabPage)(View, "AutoNumber")
         CType(Page.Parent, TabControl).SelectedTab = Page

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J47-J51: CRMUI's contacts catalogue with its preview filters, the contact card with its print and Word export, the client centre, and the task types with their states.</summary>
+''' <summary>CRMUI's contacts catalogue with its preview filters, the contact card with its print and Word export, the client centre, and the task types with their states.</summary>
 Public Class CRMTests
 
     ''' <summary>A message box the program shows meanwhile is printed and closed (a test must not wait on one).</summary>
@@ -84,7 +84,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J47_ContactsAreListedInTheirProjectAndFilteredByThePreview()
+    Public Sub ContactsAreListedInTheirProjectAndFilteredByThePreview()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         Dim Project As DataRow = Contacts.GetBCObjectList("").Table.Select("Preview = 'Pardavimai'")(0)
         Dim Contact As DataRow = Contacts.GetBCObjectList("", Project).Table.Select("Preview LIKE '00000001%'")(0)
@@ -101,7 +101,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J47_ANewContactIsMadeUnderAProjectNode()
+    Public Sub ANewContactIsMadeUnderAProjectNode()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         Dim Project As DataRow = Contacts.GetBCObjectList("").Table.Select("Preview = 'Pardavimai'")(0)
         ' The side view hands a node's menu to the object that the node's OIDR begins with.
@@ -120,7 +120,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J48_ContactCardSavesADroppedFileAsAnAttachment()
+    Public Sub ContactCardSavesADroppedFileAsAnAttachment()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(Contacts.PrepareBCObjectForDesktop("O30001001"), Control))
@@ -128,20 +128,20 @@ Public Class CRMTests
         Assert.Equal("00000001-P", Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text)
         Assert.Equal("Pardavimai", Find(Of Control)(View, "lblProjectName").Text)
         ' A file dropped on the documents list goes through the attachment dialog (Guard saves it) into the list and the database.
-        Dim File As String = IO.Path.Combine(IO.Path.GetTempPath, "J48 pasiulymas.txt")
+        Dim File As String = IO.Path.Combine(IO.Path.GetTempPath, "Pasiulymas.txt")
         IO.File.WriteAllText(File, "Pasiūlymas")
         Dim Documents As ListView = Find(Of ListView)(View, "lvwDocuments")
         ' The sale linked to the contact is listed with its sum and debt.
         Assert.Contains("Pardavimas, suma: 121, skola: 121", Documents.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "BND PR-0002").SubItems(1).Text)
         GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Documents,
             {New DragEventArgs(New DataObject(File), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
-        Assert.Equal("Kliento pasiūlymas", Documents.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "J48 pasiulymas.txt").SubItems(1).Text)
-        Dim Saved As DataRow = Contacts.Properties("GetCRMImages", "1").Table.Select("Name = 'J48 pasiulymas.txt'")(0)
+        Assert.Equal("Kliento pasiūlymas", Documents.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Pasiulymas.txt").SubItems(1).Text)
+        Dim Saved As DataRow = Contacts.Properties("GetCRMImages", "1").Table.Select("Name = 'Pasiulymas.txt'")(0)
         Assert.Equal(IO.File.ReadAllBytes(File), Contacts.Properties("GetCRMImage", CStr(Saved("ID"))).Row("Content"))
     End Sub
 
     <Fact>
-    Public Sub J48_TaskIsAddedToTheContactFromTheCardsTaskMenu()
+    Public Sub TaskIsAddedToTheContactFromTheCardsTaskMenu()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(Contacts.PrepareBCObjectForDesktop("O30001001"), Control))
@@ -178,7 +178,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J48_J50_TaskWithItsFinalStateDatedIsNoLongerOpen()
+    Public Sub TaskWithItsFinalStateDatedIsNoLongerOpen()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3000100").PrepareBCObjectForDesktop("O30001001"), Control))
         Find(Of TabControl)(View, "tcContact").SelectedTab = Find(Of TabPage)(View, "tbpContactTasks")
@@ -221,7 +221,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J49_ContactIsPrintedAndExportedToItsProjectsWordTemplate()
+    Public Sub ContactIsPrintedAndExportedToItsProjectsWordTemplate()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Export As BCCommonUI.ExportUIO = LoggedIn.GetObjectUI("O0005000")
@@ -270,7 +270,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J50_ClientCentreFindsTheClientWithItsTasksAndContracts()
+    Public Sub ClientCentreFindsTheClientWithItsTasksAndContracts()
         Dim Centre As Control = ClientCentre()
         Assert.IsType(Of CRMUI.ContactCenterView)(Centre)
         Dim Actuals As ListView = Find(Of ListView)(Centre, "lvwActuals")
@@ -299,7 +299,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J50_ClientCentreStartsAContactForTheClientUnderAPickedProject()
+    Public Sub ClientCentreStartsAContactForTheClientUnderAPickedProject()
         Dim Centre As Control = ClientCentre()
         Dim Actuals As ListView = Find(Of ListView)(Centre, "lvwActuals")
         FindInCentre(Centre, "UAB ""Klientas""")
@@ -339,7 +339,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J51_TaskTypeIsRenamedWithItsStates()
+    Public Sub TaskTypeIsRenamedWithItsStates()
         Dim Types As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000300")
         Dim Project As DataRow = Types.GetBCObjectList("").Table.Select("Preview = 'Pardavimai'")(0)
         Dim Item As DataRow = Types.GetBCObjectList("", Project).Table.Select("Preview = 'Skambutis'")(0)
@@ -355,7 +355,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J51_CRMReferencesListTheProjectsAndASavedProjectIsAPermissionComponent()
+    Public Sub CRMReferencesListTheProjectsAndASavedProjectIsAPermissionComponent()
         ' The CRM side view's "Žinynai" lists the kinds of references, a kind its items.
         Dim Kind As DataRow = LoggedIn.GetObjectUI("O3000200").GetBCObjectList("O3000200").Table.Select("Preview = 'Projektai'")(0)
         Dim Item As DataRow = LoggedIn.GetObjectUI(CStr(Kind("OIDR"))).GetBCObjectList(CStr(Kind("OIDR"))).Table.Select("Preview = 'Pardavimai'")(0)
@@ -386,7 +386,7 @@ Public Class CRMTests
     End Function
 
     <Fact>
-    Public Sub J51_ASourceAndAProjectAreEnteredInTheReferenceForm()
+    Public Sub ASourceAndAProjectAreEnteredInTheReferenceForm()
         Dim Source As Control = NewReference("Kontaktų šaltiniai")
         Assert.IsType(Of BCCommonUI.frmReference)(Source)
         Field(Of TextBox)(Source, "Kodas").Text = "PAR"
@@ -409,7 +409,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J51_NewTaskTypeIsShownInTheTree()
+    Public Sub NewTaskTypeIsShownInTheTree()
         Dim NewProject As Control = NewReference("Projektai")
         Field(Of TextBox)(NewProject, "Kodas").Text = "-S"
         Field(Of TextBox)(NewProject, "Pavadinimas").Text = "Servisas"
@@ -469,7 +469,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J50_NewContactIsInTheClientCentresDefaultTaskListAndCount()
+    Public Sub NewContactIsInTheClientCentresDefaultTaskListAndCount()
         Dim Contacts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3000100")
         Dim Project As DataRow = Contacts.GetBCObjectList("").Table.Select("Preview = 'Pardavimai'")(0)
         Dim Menu As New ContextMenuStrip
@@ -515,7 +515,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J48_ContactCardsTaskListShowsItsDates()
+    Public Sub ContactCardsTaskListShowsItsDates()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3000100").PrepareBCObjectForDesktop("O30001001"), Control))
         Find(Of TabControl)(View, "tcContact").SelectedTab = Find(Of TabPage)(View, "tbpContactTasks")
@@ -531,9 +531,9 @@ Public Class CRMTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>J50: the client centre, the only tab on the program's desktop, closed from the tab menu: the desktop is empty, the program stays open.</summary>
+    ''' <summary>The client centre, the only tab on the program's desktop, closed from the tab menu: the desktop is empty, the program stays open.</summary>
     <Fact>
-    Public Sub J50_ClientCentreAsTheOnlyTabIsClosedFromTheTabMenu()
+    Public Sub ClientCentreAsTheOnlyTabIsClosedFromTheTabMenu()
         Dim Window As New BCHost.MainWindow(LoggedIn)
         Try
             Window.Show()
@@ -555,7 +555,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J48_RejectedContactWithoutAReasonCannotBeSaved()
+    Public Sub RejectedContactWithoutAReasonCannotBeSaved()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3000100").PrepareBCObjectForDesktop("O30001001"), Control))
         Pick(Find(Of BCViews.txtSelect)(View, "txtSSource"), "Internetas")
@@ -567,7 +567,7 @@ Public Class CRMTests
     End Sub
 
     <Fact>
-    Public Sub J50_ClientCentresNewRepairIsOpenedOnce()
+    Public Sub ClientCentresNewRepairIsOpenedOnce()
         Dim Centre As Control = ClientCentre()
         FindInCentre(Centre, "UAB ""Klientas""")
         WaitUntil(Function() Find(Of ListView)(Centre, "lvwActuals").Items.Count > 3)

@@ -1,11 +1,11 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J66, J67: CTaxesUI's payers catalogue and its payment notices for the e-mail centre (the part 016 owns).</summary>
+''' <summary>CTaxesUI's payers catalogue and its payment notices for the e-mail centre (the part 016 owns).</summary>
 Public Class CTaxesTests
 
     <Fact>
-    Public Sub J66_PayersAreListedWithoutCardAndDeleted()
+    Public Sub PayersAreListedWithoutCardAndDeleted()
         Dim Payers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0500100")
         Dim Group As DataRow = Payers.GetBCObjectList("").Table.Select("OwnCode = 'RT'")(0)
         Assert.Equal("stdClose", Payers.GetIconKey(Group).Icon)
@@ -17,7 +17,7 @@ Public Class CTaxesTests
     End Sub
 
     <Fact>
-    Public Sub J67_FilterViewGivesTheNoticesOfTheChosenGroupAndMonth()
+    Public Sub FilterViewGivesTheNoticesOfTheChosenGroupAndMonth()
         Dim Payers As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0500100")
         Dim Extender As DalriVan.IBCCommonExtenderView = CType(Payers, DalriVan.IBCCommonExtenderView)
         Dim Filter As UserControl = Extender.GetFilterControl("O0002700")

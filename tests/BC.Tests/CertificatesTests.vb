@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J61, J62: PersonalCertificatesUI's employees' certificates and its references, through its UIOs and forms.</summary>
+''' <summary>PersonalCertificatesUI's employees' certificates and its references, through its UIOs and forms.</summary>
 Public Class CertificatesTests
 
     ''' <summary>Shows a view or dialog as the desktop or its caller does (dialogs not modal here).</summary>
@@ -42,7 +42,7 @@ Public Class CertificatesTests
     End Function
 
     <Fact>
-    Public Sub J61_MedicalCertificateIsAddedToTheEmployeesCertificates()
+    Public Sub MedicalCertificateIsAddedToTheEmployeesCertificates()
         Dim Employees As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000")
         Dim View As Control = Open(CType(Employees.PrepareBCObjectForDesktop("O0601000701"), Control))
         Assert.Equal("Gamyba", Find(Of TextBox)(View, "txtDepartment").Text)
@@ -63,7 +63,7 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
-    Public Sub J61_TrainingDocumentIsSavedWithTheFirmPickedAsItsIssuer()
+    Public Sub TrainingDocumentIsSavedWithTheFirmPickedAsItsIssuer()
         Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000").GetBCObject("O0601000701")
         Using Dlg As New PersonalCertificatesUI.frmTrainingDocument With {.BCObjectUIO = Employee}
             Open(Dlg)
@@ -87,7 +87,7 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
-    Public Sub J61_PreviewSettingsStartDatePushesTheEndForwardNeverBack()
+    Public Sub PreviewSettingsStartDatePushesTheEndForwardNeverBack()
         Using Dlg As New PersonalCertificatesUI.frmPreviewSettings With {.ViewMode = "0", .DateFrom = #1/1/2022#, .DateTo = #12/31/2026#}
             Open(Dlg)
             Dim DateFrom As BCViews.BCDate = Find(Of BCViews.BCDate)(Dlg, "dtpFrom")
@@ -125,7 +125,7 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
-    Public Sub J61_NewWorkSafetyBookStartsFromTheLastTakesAPickedCertificateAndOnlyTheLastActualIsShown()
+    Public Sub NewWorkSafetyBookStartsFromTheLastTakesAPickedCertificateAndOnlyTheLastActualIsShown()
         Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601000").GetBCObject("O0601000701")
         Using Dlg As New PersonalCertificatesUI.frmWorkSafetyBook With {.BCObjectUIO = Employee, .LastCertificateNumber = "DSK-2"}
             Open(Dlg)
@@ -159,7 +159,7 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
-    Public Sub J62_ReferenceItemIsAddedToAGroupAndDeleted()
+    Public Sub ReferenceItemIsAddedToAGroupAndDeleted()
         Dim References As DataTable = List(LoggedIn.GetObjectUI("O0601600"), "")
         Assert.Equal("Kvalifikacijos", References.Select("OIDR = 'O0601603'")(0)("Preview"))
         Dim Qualifications As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601603")
@@ -200,7 +200,7 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
-    Public Sub J62_NewItemFromAFoundItemIsMadeAtTheReferencesTop()
+    Public Sub NewItemFromAFoundItemIsMadeAtTheReferencesTop()
         ' A found item is listed at the side view's top, as a node without a parent.
         Dim Qualifications As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0601603")
         Dim Node As New BCViews.BCTreeNode With {.Row = Qualifications.FindObject("Elektrikas").Table.Rows(0)}
@@ -211,7 +211,7 @@ Public Class CertificatesTests
     End Sub
 
     <Fact>
-    Public Sub J62_CancelOnATopLevelItemKeepsItsGroupSelectorOnTheReference()
+    Public Sub CancelOnATopLevelItemKeepsItsGroupSelectorOnTheReference()
         Dim View As New PersonalCertificatesUI.frmPersonalSReference With {.BCObjectUIO = LoggedIn.GetObjectUI("O0601603").GetBCObject("O06016033")}
         Open(View)
         Dim Cancel As Button = Find(Of Button)(View, "btnCancel")

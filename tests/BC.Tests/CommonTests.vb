@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J16-J30, J108: BCCommonUI's catalogues and cards through their UIOs and views.</summary>
+''' <summary>BCCommonUI's catalogues and cards through their UIOs and views.</summary>
 Public Class CommonTests
     Implements IDisposable
 
@@ -115,7 +115,7 @@ Public Class CommonTests
     End Function
 
     <Fact>
-    Public Sub J16_FirmCardShowsItsListsAndSavesEdits()
+    Public Sub FirmCardShowsItsListsAndSavesEdits()
         Dim Firms As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000100")
         Dim Group As DataRow = Firms.GetBCObjectList("").Table.Select("Preview = 'Klientai'")(0)
         Dim Client As DataRow = Firms.GetBCObjectList(Group("OIDR").ToString).Table.Rows(0)
@@ -130,7 +130,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J17_CurrencyCardListsRatesAndTheRateDialogAddsOne()
+    Public Sub CurrencyCardListsRatesAndTheRateDialogAddsOne()
         Dim Currencies As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0002200")
         Dim Usd As DataRow = Currencies.GetBCObjectList("").Table.Select("Code = 'USD'")(0)
         Dim View As Control = Open(Currencies.PrepareBCObjectForDesktop(Usd("OIDR").ToString))
@@ -148,7 +148,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_GoodCardShowsItsUnitsAndSavesThePrice()
+    Public Sub GoodCardShowsItsUnitsAndSavesThePrice()
         Dim Goods As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000200")
         Dim Group As DataRow = Goods.GetBCObjectList("").Table.Select("Preview = 'Prekės'")(0)
         Dim Good As DataRow = Goods.GetBCObjectList(Group("OIDR").ToString).Table.Select("Preview LIKE '%Kava'")(0)
@@ -162,7 +162,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J19_PriceChangeLowersTheGroupsPricesByPercent()
+    Public Sub PriceChangeLowersTheGroupsPricesByPercent()
         Dim Goods As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000200")
         Dim Group As DataRow = Goods.GetBCObjectList("").Table.Select("Preview = 'Prekės'")(0)
         Dim Before As Decimal = CDec(Goods.GetBCObject("O00002003").Fields("Price"))
@@ -175,7 +175,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J20_BankCardListsItsClientsAndSavesEdits()
+    Public Sub BankCardListsItsClientsAndSavesEdits()
         Dim Banks As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000300")
         Dim Active As DataTable = Banks.GetBCObjectList("").Table
         Assert.Empty(Active.Select("Preview = 'Senasis bankas'"))
@@ -189,7 +189,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J25_ReferenceItemIsAddedUnderItsKind()
+    Public Sub ReferenceItemIsAddedUnderItsKind()
         Dim References As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001600")
         Dim Kind As DataRow = References.GetBCObjectList("").Table.Select("Preview = 'Matavimo vienetai'")(0)
         Dim Measures As BCSystem2007.BCObjectUIO = MainUI.GetObjectUI(Kind("OIDR").ToString)
@@ -204,7 +204,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J26_GoodsSettingIsSavedAndReadByTheApplication()
+    Public Sub GoodsSettingIsSavedAndReadByTheApplication()
         Dim Administration As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001800")
         Dim Node As DataRow = Administration.GetBCObjectList("O00018000").Table.Select("OIDR = 'O0001802'")(0)
         Dim View As Control = Open(Administration.PrepareBCObjectForDesktop(Node("OIDR").ToString))
@@ -222,7 +222,7 @@ Public Class CommonTests
     End Function
 
     <Fact>
-    Public Sub J23_PersonCardShowsAccountsAndANewPersonIsSavedInTheGroup()
+    Public Sub PersonCardShowsAccountsAndANewPersonIsSavedInTheGroup()
         Dim Persons As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001402")
         Dim Group As DataRow = Nothing
         Dim View As Control = Open(FirstClientsCard(Persons, Group))
@@ -240,7 +240,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J24_NewRoleIsSavedAndGetsAComponentPermission()
+    Public Sub NewRoleIsSavedAndGetsAComponentPermission()
         Dim Security As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001500")
         Dim View As Control = Open(Security.PrepareBCObjectForDesktop(String.Empty))
         View.Controls.Find("txtUser", True)(0).Text = "Vadybininkai"
@@ -258,7 +258,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J108_PrintableTagsCarryOurFirmItsBankAndSumsInWords()
+    Public Sub PrintableTagsCarryOurFirmItsBankAndSumsInWords()
         Dim Firms As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000100")
         ' Authorize keeps the registered firm's row for the tags; the licence check stops it before that here.
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = MainUI.Properties("BC_A_GetAuthorizedFirm").Row
@@ -270,7 +270,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J27_PeriodicProcedureIsSwitchedOnAndScheduled()
+    Public Sub PeriodicProcedureIsSwitchedOnAndScheduled()
         ' The tree hands the menu of the system settings node to the object of its OIDR (O0001801).
         Dim Administration As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001801")
         Dim View As New BCCommonUI.PeriodicalActionsView With {.BCObjectUIO = Administration.GetBCObject("O0001801")}
@@ -291,7 +291,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J28_ConsistencyCheckRunsEachCheck()
+    Public Sub ConsistencyCheckRunsEachCheck()
         Dim View As New BCCommonUI.CheckConsistencyView With {.BCObjectUIO = Ready.GetObjectUI("O0001800").GetBCObject("O0001801")}
         Open(View)
         CType(View.Controls.Find("btnCheck", True)(0), Button).PerformClick()
@@ -301,7 +301,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J29_DatabaseIsRestoredFromABackupItMade()
+    Public Sub DatabaseIsRestoredFromABackupItMade()
         Dim Runner As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001300")
         Dim Backup As DalriVan.BOResult = MainUI.Properties("BackUpDB", "NONE", String.Empty, False)
         Assert.Equal(0, Backup.ErrCode)
@@ -321,7 +321,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J30_UserActionCentreOpensWithTheRegisteredHistoryKinds()
+    Public Sub UserActionCentreOpensWithTheRegisteredHistoryKinds()
         Dim Opened As Control = Nothing
         Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
         AddHandler Ready.AddBCObjectToDesktop, Handler
@@ -334,7 +334,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J17_BankRatesOfADayAreListedAndWrittenAsDayRates()
+    Public Sub BankRatesOfADayAreListedAndWrittenAsDayRates()
         Dim Currencies As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0002200")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.BaseCurrency = "EUR"
         ' As the catalogue's "rates from the bank" item opens it; the rates come from the bank's service (its stand-in).
@@ -352,7 +352,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_GoodCardBuildsItsEditorsAndSavesWhatIsTyped()
+    Public Sub GoodCardBuildsItsEditorsAndSavesWhatIsTyped()
         Dim Goods As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000200")
         Dim View As Control = Open(Goods.PrepareBCObjectForDesktop("O00002003"))
         Dim Grid As BCViews.BCGrid = Find(Of BCViews.BCGrid)(View, "BcGrid")
@@ -364,7 +364,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_GoodCardListsItsRestAndMovement()
+    Public Sub GoodCardListsItsRestAndMovement()
         LithuanianDesktop()
         Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
         ' Kava: 10 kg bought, 2 kg of them sold.
@@ -378,7 +378,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_PackAddedOnTheGoodCardIsListedWithItsCategoryAndType()
+    Public Sub PackAddedOnTheGoodCardIsListedWithItsCategoryAndType()
         Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
         Dim Packs As ListView = List(View, "GoodPacks")
         Answers(GetType(BCCommonUI.frmGoodPack)) = Sub(Dlg)
@@ -393,7 +393,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_GoodCardTakesABRTemplateForAKind()
+    Public Sub GoodCardTakesABRTemplateForAKind()
         Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
         Dim Templates As ListView = List(View, "BRTemplates")
         Assert.Equal({"Pardavimas", "Savikaina", "Pirkimas"}, From i As ListViewItem In Templates.Items Select i.Text)
@@ -424,7 +424,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_GoodCardShowsItsGroupsTemplateAsInherited()
+    Public Sub GoodCardShowsItsGroupsTemplateAsInherited()
         ' The group "Prekės" takes "Kasos pajamos" for purchases, as its card's template dialog saves it (O0000800).
         Dim Template As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000800").GetBCObject("")
         Template.Fields("GoodID") = 1 : Template.Fields("GoodBRTemplateTypeID") = 3 : Template.Fields("BRTemplateID") = 4
@@ -438,7 +438,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_NewGoodInACodedGroupGetsTheNextStructuredCode()
+    Public Sub NewGoodInACodedGroupGetsTheNextStructuredCode()
         ' The goods setting "StructuredCode" on, and a group coded 7 (a new good takes the log-in firm's currency).
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Settings As BCSystem2007.BCObjectUIO = CType(Ready.GetObjectUIO("O00018021"), BCSystem2007.BCObjectUIO)
@@ -471,7 +471,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_GoodCardOnTheDesktopShowsTheStructuredCodeOfANewAndACopiedGood()
+    Public Sub GoodCardOnTheDesktopShowsTheStructuredCodeOfANewAndACopiedGood()
         ' The goods setting "StructuredCode" on, a group coded 64 and its good 64005.
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Settings As BCSystem2007.BCObjectUIO = CType(MainUI.GetObjectUIO("O00018021"), BCSystem2007.BCObjectUIO)
@@ -512,7 +512,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J16_FirmCardListsItsDocumentsContractsAndDiscounts()
+    Public Sub FirmCardListsItsDocumentsContractsAndDiscounts()
         LithuanianDesktop()
         Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
         Dim Documents As ListView = List(View, "Traffic")
@@ -528,7 +528,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J45_ContractSidesPrintTheFirmsDataAndBanks()
+    Public Sub ContractSidesPrintTheFirmsDataAndBanks()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Tags As BCSystem2007.documentTags = MainUI.GetObjectUI("O3010100").GetBCObject("O30101001").PrintableDocumentTags(False)
         Dim Tag = Function(Field As String) Tags.plainTags.First(Function(t) t.Key = "Contract").plainTags.First(Function(t) t.FieldName = Field).TagValue()
@@ -538,7 +538,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J12_RegistrationListsTheModulesAndTheServiceHasNoCodeForThem()
+    Public Sub RegistrationListsTheModulesAndTheServiceHasNoCodeForThem()
         Dim Administration As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001800")
         Dim None As Object() = Nothing
         Dim View As Control = Open(CType(Administration.Properties("GetFirmAithorizationView", None).BCProperty, Control))
@@ -552,7 +552,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J24_NewUsersPermissionsAndPasswordAreItsOwn()
+    Public Sub NewUsersPermissionsAndPasswordAreItsOwn()
         Dim Security As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0001500")
         Dim Role As DataRow = Security.GetBCObjectList("").Table.Select("Preview = 'Buhalteriai'")(0)
         ' As the role's "new user" item opens the card.
@@ -584,7 +584,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J22_DocumentIsMadeFromAWordTemplateAndSaved()
+    Public Sub DocumentIsMadeFromAWordTemplateAndSaved()
         Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = MainUI.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Client As BCSystem2007.BCObjectUIO = MainUI.GetObjectUI("O0000100").GetBCObject("O00001003")
@@ -615,7 +615,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J22_ExcelTemplateTypedInItsEditorIsSavedToTheCatalogue()
+    Public Sub ExcelTemplateTypedInItsEditorIsSavedToTheCatalogue()
         Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")
         Dim Folder As DataRow = Export.GetBCObjectList("O3010100Templ").Table.Select("OIDR = 'O0005000T'")(0)
         ' "New Excel template" on the contracts' templates folder opens the Excel editor; a cell is typed and saved.
@@ -649,7 +649,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J21_EMailCentreSendsAnActToTheSmtpServerAndRegistersItAsSent()
+    Public Sub EMailCentreSendsAnActToTheSmtpServerAndRegistersItAsSent()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Opened As Control = Nothing
         Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
@@ -724,7 +724,7 @@ Public Class CommonTests
     End Function
 
     <Fact>
-    Public Sub J23_PersonCardListsItsAddressesAndAddsOneThroughPrideti()
+    Public Sub PersonCardListsItsAddressesAndAddsOneThroughPrideti()
         Dim View As Control = Open(Ready.GetObjectUI("O0001402").PrepareBCObjectForDesktop("O00014022"))
         Dim Addresses As ListView = List(View, "UserAddresses")
         Assert.Equal({"Gyvenamoji", "Pilies g."}, {Addresses.Items(0).Text, Addresses.Items(0).SubItems(3).Text})
@@ -749,7 +749,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J18_HistoryOfASaleRowListsItsPurchaseAndTheSale()
+    Public Sub HistoryOfASaleRowListsItsPurchaseAndTheSale()
         LithuanianDesktop()
         Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
         Dim Traffic As ListView = List(View, "Traffic")
@@ -786,7 +786,7 @@ Public Class CommonTests
     End Function
 
     <Fact>
-    Public Sub J16_FirmNoteFromALaterDayWithNoEndReopensOpenAndIsReadBack()
+    Public Sub FirmNoteFromALaterDayWithNoEndReopensOpenAndIsReadBack()
         Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
         Dim From As New Date(Today.Year + 1, 2, 1)
         Dim Notes As ListView = AddFirmNote(View, "Sandėlis uždarytas", From, Nothing)
@@ -805,7 +805,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J16_FirmNoteWithAnEndDateIsReadBackWithBothDates()
+    Public Sub FirmNoteWithAnEndDateIsReadBackWithBothDates()
         Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
         Dim From As New Date(Today.Year + 1, 3, 1)
         AddFirmNote(View, "Inventorizacija", From, From.AddDays(6))
@@ -815,7 +815,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J25_SecondDocumentOfATitleIsEditedAndGetsItsEndDate()
+    Public Sub SecondDocumentOfATitleIsEditedAndGetsItsEndDate()
         Dim View As Control = Open(Ready.GetObjectUI("O0001600").PrepareBCObjectForDesktop("O00016231"))
         Dim Documents As ListView = List(View, "lvwDocuments")
         ' "Redaguoti" on the second document: the note it shows is read, an end date set, saved.
@@ -841,7 +841,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub J16_NewFirmGroupFromTheTreeRootIsNamedAndSaved()
+    Public Sub NewFirmGroupFromTheTreeRootIsNamedAndSaved()
         Dim Firms As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000100")
         ' "Nauja grupė" on the firms' tree root opens the group card; its name is typed in the card's box and saved.
         Dim View As Control = Nothing
@@ -884,10 +884,10 @@ Public Class CommonTests
                                          End Sub)
     End Function
 
-    ''' <summary>J16: a new contact keeps the phones and the e-mail typed in its dialogs; "Redaguoti" on it, a saved phone deleted
+    ''' <summary>A new contact keeps the phones and the e-mail typed in its dialogs; "Redaguoti" on it, a saved phone deleted
     ''' and another typed in one edit of its phones, saved: reopened, it lists the phone kept and the one typed.</summary>
     <Fact>
-    Public Sub J16_NewContactKeepsThePhonesAndTheEMailTypedInItsDialogsAndAnEditsDeletedAndAddedPhone()
+    Public Sub NewContactKeepsThePhonesAndTheEMailTypedInItsDialogsAndAnEditsDeletedAndAddedPhone()
         Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
         ' "Naujas kontaktas": two phones and an e-mail typed in their dialogs, the name typed, saved.
         Answers(GetType(BCCommonUI.FirmContactView)) =
@@ -934,9 +934,9 @@ Public Class CommonTests
         Assert.Equal({"+370 600 22222", "+370 600 33333", "<naujas įrašas>"}, Phones)
     End Sub
 
-    ''' <summary>J17: "Naujas" on the base currency's card: the new currency's code can be typed and its active box ticked.</summary>
+    ''' <summary>"Naujas" on the base currency's card: the new currency's code can be typed and its active box ticked.</summary>
     <Fact>
-    Public Sub J17_NewCurrencyFromTheBaseCurrencysCardTakesACode()
+    Public Sub NewCurrencyFromTheBaseCurrencysCardTakesACode()
         Dim Currencies As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0002200")
         Dim Base As DataRow = Currencies.GetBCObjectList("").Table.Select("BaseCurrency = 1")(0)
         Dim View As Control = Open(Currencies.PrepareBCObjectForDesktop(Base("OIDR").ToString))
@@ -947,9 +947,9 @@ Public Class CommonTests
         Assert.Empty(Messages)
     End Sub
 
-    ''' <summary>J16: a firm's contact opened with "Redaguoti" whose note alone is changed can be saved.</summary>
+    ''' <summary>A firm's contact opened with "Redaguoti" whose note alone is changed can be saved.</summary>
     <Fact>
-    Public Sub J16_ContactWithOnlyItsNoteChangedCanBeSaved()
+    Public Sub ContactWithOnlyItsNoteChangedCanBeSaved()
         Dim View As Control = Open(Ready.GetObjectUI("O0000100").PrepareBCObjectForDesktop("O00001003"))
         Dim SaveOn As Boolean
         Answers(GetType(BCCommonUI.FirmContactView)) =
@@ -965,9 +965,9 @@ Public Class CommonTests
         Assert.True(SaveOn)
     End Sub
 
-    ''' <summary>J23: "Naujas" on a person's card: Save stays off while only the new person's last name is typed.</summary>
+    ''' <summary>"Naujas" on a person's card: Save stays off while only the new person's last name is typed.</summary>
     <Fact>
-    Public Sub J23_NewPersonFromACardIsNotSavedWithoutAName()
+    Public Sub NewPersonFromACardIsNotSavedWithoutAName()
         Dim View As Control = Open(FirstClientsCard(Ready.GetObjectUI("O0001402"), Nothing))
         Find(Of Button)(View, "btnNew").PerformClick()
         Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("LastName").Text = "Rimkutė"
@@ -975,9 +975,9 @@ Public Class CommonTests
         Assert.Empty(Messages)
     End Sub
 
-    ''' <summary>J18: a price typed on a good's card on a Lithuanian desktop and cancelled gives way to the stored price again.</summary>
+    ''' <summary>A price typed on a good's card on a Lithuanian desktop and cancelled gives way to the stored price again.</summary>
     <Fact>
-    Public Sub J18_CancelOnTheGoodCardShowsTheStoredPriceAgain()
+    Public Sub CancelOnTheGoodCardShowsTheStoredPriceAgain()
         LithuanianDesktop()
         Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002003"))
         Dim Price As Control = Find(Of BCViews.BCGrid)(View, "BcGrid").GetControl("Price")
@@ -988,9 +988,9 @@ Public Class CommonTests
         Assert.Equal(Stored, Price.Text)
     End Sub
 
-    ''' <summary>J22: while a template opens in the Excel editor and after it, the desktop keeps its own culture.</summary>
+    ''' <summary>While a template opens in the Excel editor and after it, the desktop keeps its own culture.</summary>
     <Fact>
-    Public Sub J22_ExcelEditorKeepsTheDesktopsCultureWhileItIsOpen()
+    Public Sub ExcelEditorKeepsTheDesktopsCultureWhileItIsOpen()
         LithuanianDesktop()
         Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")
         Dim Folder As DataRow = Export.GetBCObjectList("O3010100Templ").Table.Select("OIDR = 'O0005000T'")(0)
@@ -1011,9 +1011,9 @@ Public Class CommonTests
         Assert.Equal("lt-LT", Culture)
     End Sub
 
-    ''' <summary>J18: a pack weight typed with a dot on a Lithuanian desktop is saved as typed.</summary>
+    ''' <summary>A pack weight typed with a dot on a Lithuanian desktop is saved as typed.</summary>
     <Fact>
-    Public Sub J18_PackWeightTypedWithADotOnALithuanianDesktopIsSavedAsTyped()
+    Public Sub PackWeightTypedWithADotOnALithuanianDesktopIsSavedAsTyped()
         LithuanianDesktop()
         Dim View As Control = Open(Ready.GetObjectUI("O0000200").PrepareBCObjectForDesktop("O00002002"))
         Dim Packs As ListView = List(View, "GoodPacks")

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J42-J46: ContractUI's contracts catalogue, its settings and the contract types.</summary>
+''' <summary>ContractUI's contracts catalogue, its settings and the contract types.</summary>
 Public Class ContractTests
 
     ''' <summary>A message box the program shows meanwhile is printed and closed (a test must not wait on one).</summary>
@@ -97,7 +97,7 @@ Public Class ContractTests
     End Function
 
     <Fact>
-    Public Sub J42_ContractsAreListedByTypeFoundAndDeleted()
+    Public Sub ContractsAreListedByTypeFoundAndDeleted()
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         Dim TypeGroup As DataRow = Contracts.GetBCObjectList("").Table.Select("Preview = 'Paslaugų sutartis'")(0)
         Assert.Equal("O3010100", Contracts.GetIconKey(Contracts.GetBCObjectList(CStr(TypeGroup("ID")), TypeGroup).Table.Rows(0)).Icon)
@@ -108,7 +108,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J42_ContractSettingIsSavedForTheUser()
+    Public Sub ContractSettingIsSavedForTheUser()
         Dim View As ContractUI.ContractSettingsView = Open(New ContractUI.ContractSettingsView With {.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")})
         Find(Of CheckBox)(View, "chkShowMessageForContractSumOver").CheckState = CheckState.Checked
         Find(Of Button)(View, "btnSave").PerformClick()
@@ -116,7 +116,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J43_ContractCardSavesItsSubjectPlansStatusDiscountGoodAndFile()
+    Public Sub ContractCardSavesItsSubjectPlansStatusDiscountGoodAndFile()
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101001"), Control))
@@ -163,7 +163,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J43_PlanPaymentOfANewContractIsSavedWithIt()
+    Public Sub PlanPaymentOfANewContractIsSavedWithIt()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         Dim TypeGroup As DataRow = Contracts.GetBCObjectList("").Table.Select("Preview = 'Paslaugų sutartis'")(0)
@@ -179,7 +179,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J44_TradeDocumentIsConnectedAndDisconnected()
+    Public Sub TradeDocumentIsConnectedAndDisconnected()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101003"), Control))
         Dim Docs As ListView = Find(Of ListView)(View, "lvwDocuments")
@@ -193,7 +193,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J44_NewSaleOfTheContractIsLinkedToItWhenSaved()
+    Public Sub NewSaleOfTheContractIsLinkedToItWhenSaved()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101004"), Control))
         PickRow = LoggedIn.GetObjectUIOtemp("O10002003", False).Row
@@ -205,7 +205,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J44_SalesOfTheContractAreSummedInItsActualInfo()
+    Public Sub SalesOfTheContractAreSummedInItsActualInfo()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101001"), Control))
         For Each Number As String In {"PR-0001", "PR-0002"}
@@ -219,7 +219,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J45_ContractIsPrintedFromAWordTemplateAndListedInItsTexts()
+    Public Sub ContractIsPrintedFromAWordTemplateAndListedInItsTexts()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         Dim NumberTag As String = Contracts.GetBCObject("O30101004").PrintableDocumentTags(True).plainTags.First(Function(t) t.Key = "Contract").plainTags.First(Function(t) t.FieldName = "ContractNumber").TAG
@@ -251,7 +251,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J46_ContractTypeIsRenamedInItsGroup()
+    Public Sub ContractTypeIsRenamedInItsGroup()
         Dim Types As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010201")
         Dim Group As DataRow = Types.GetBCObjectList("").Table.Select("Preview = 'Pardavimo sutartys'")(0)
         Dim Item As DataRow = Types.GetBCObjectList(CStr(Group("OIDR")), Group).Table.Rows(0)
@@ -264,7 +264,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J45_ContractContentListsItsTextsDates()
+    Public Sub ContractContentListsItsTextsDates()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         ' A text of the contract (a document made for it), saved with its creation and update dates.
         Dim Text As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0005000").GetBCObject(String.Empty)
@@ -279,7 +279,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J46_J43_NewContractOfANumberedTypeGetsTheTypesNextNumber()
+    Public Sub NewContractOfANumberedTypeGetsTheTypesNextNumber()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         ' Sutarčių tipai: a new type beside 'Paslaugų sutartis', numbered by its prefix and then its number from 12.
         Dim Types As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010201")
@@ -311,7 +311,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J43_ContractStatusKeepsItsOwnEndDate()
+    Public Sub ContractStatusKeepsItsOwnEndDate()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101003"), Control))
@@ -328,7 +328,7 @@ Public Class ContractTests
     End Sub
 
     <Fact>
-    Public Sub J44_NewDocumentBasedOnTheSelectedSaleTakesItsLinesAndClient()
+    Public Sub NewDocumentBasedOnTheSelectedSaleTakesItsLinesAndClient()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101003"), Control))
         Dim Docs As ListView = Find(Of ListView)(View, "lvwDocuments")
@@ -344,9 +344,9 @@ Public Class ContractTests
         Next
     End Sub
 
-    ''' <summary>J43: a good's price deleted from a saved contract leaves the card to be saved, and Save drops it.</summary>
+    ''' <summary>A good's price deleted from a saved contract leaves the card to be saved, and Save drops it.</summary>
     <Fact>
-    Public Sub J43_GoodDeletedFromASavedContractIsSaved()
+    Public Sub GoodDeletedFromASavedContractIsSaved()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         Dim View As Control = Open(CType(Contracts.PrepareBCObjectForDesktop("O30101004"), Control))
@@ -363,9 +363,9 @@ Public Class ContractTests
         Assert.Empty(Contracts.GetBCObject("O30101004").Ds.Tables("GoodPrices").Rows)
     End Sub
 
-    ''' <summary>J43: a new contract's side can be deleted, and an empty party's line offers no Delete.</summary>
+    ''' <summary>A new contract's side can be deleted, and an empty party's line offers no Delete.</summary>
     <Fact>
-    Public Sub J43_SideOfANewContractIsDeletedButNotAnEmptyParty()
+    Public Sub SideOfANewContractIsDeletedButNotAnEmptyParty()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
         Dim View As Control = Open(Desktop(Sub() Contracts.GetMenu(New BCViews.BCTreeNode, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Nauja sutartis").PerformClick()))

@@ -23,9 +23,9 @@ Public Class CoreTests
         End With
     End Sub
 
-    ''' <summary>J13: the administrator asks for another user's rights on a component: he gets that user's, not his own.</summary>
+    ''' <summary>The administrator asks for another user's rights on a component: he gets that user's, not his own.</summary>
     <Fact>
-    Public Sub J13_RightsOfAnotherUserAreThatUsersOwn()
+    Public Sub RightsOfAnotherUserAreThatUsersOwn()
         Dim Security As BCSystem2007.BCSecurity = LoggedIn.BCSecurity
         Assert.Equal(0, Security.SetPermission("CContracts", New BCSystem2007.BCSecurity.BCPermission With {.SelectPermission = True}, "birute").ErrCode)
         Assert.Equal({True, False, False, False}, {Security.IsSelect("CContracts", "birute"), Security.IsInsert("CContracts", "birute"),
@@ -33,10 +33,10 @@ Public Class CoreTests
         Assert.True(Security.IsUpdate("CContracts"))
     End Sub
 
-    ''' <summary>J22: a document's tags copied for a template's filling (PreparingForSerialization), and that copy copied
+    ''' <summary>A document's tags copied for a template's filling (PreparingForSerialization), and that copy copied
     ''' again: each table tag is there once, each row once, and the first copy keeps its rows.</summary>
     <Fact>
-    Public Sub J22_TagsCopiedForFillingKeepEachTableTagAndRowOnce()
+    Public Sub TagsCopiedForFillingKeepEachTableTagAndRowOnce()
         Dim Goods As New DataTable("Goods")
         Goods.Columns.Add("Name") : Goods.Columns.Add("Quantity")
         Goods.Rows.Add("Obuoliai", "3") : Goods.Rows.Add("Kriaušės", "5") : Goods.Rows.Add("Slyvos", "7")

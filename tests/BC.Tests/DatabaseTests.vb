@@ -37,17 +37,17 @@ Public Class DatabaseTests
         Assert.Equal(1, MainUI.Properties("DO4000400_GetBCObject", "'O40004001'").Rows.Count)
     End Sub
 
-    ''' <summary>J91, J10: the find compares as the server's case-insensitive collation does, for Lithuanian letters too
+    ''' <summary>The find compares as the server's case-insensitive collation does, for Lithuanian letters too
     ''' ("Nuomos mokesčiai" › "Rasti" "šiukš" finds "Šiukšlių išvežimas").</summary>
     <Fact>
-    Public Sub J91_J10_FindIgnoresTheCaseOfLithuanianLetters()
+    Public Sub FindIgnoresTheCaseOfLithuanianLetters()
         Dim Taxes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200200")
         Assert.Equal({"Šiukšlių išvežimas"}, From Row As DataRow In Taxes.FindObject("šiukš").Table.Rows Select CStr(Row("Preview")))
     End Sub
 
-    ''' <summary>J5: an upgrade script whose lines end in LF alone runs batch by batch between its GO lines.</summary>
+    ''' <summary>An upgrade script whose lines end in LF alone runs batch by batch between its GO lines.</summary>
     <Fact>
-    Public Sub J5_UpgradeScriptWithLfLineEndsRunsBatchByBatch()
+    Public Sub UpgradeScriptWithLfLineEndsRunsBatchByBatch()
         Dim Script As String = String.Join(vbLf, {"CREATE TABLE [J5Upgrade] ([ID] int)", "GO", "INSERT INTO [J5Upgrade] ([ID]) VALUES (5)", "GO", ""})
         Assert.Equal(0, LoggedIn.Methods(BCSystem2007.BCMainUI.enumMethods.Method_TSQL2, Script, True).ErrCode)
         Assert.Equal(5, CInt(MainUI.Properties("SELECT [ID] FROM [J5Upgrade]", "NATIVE").Row("ID")))

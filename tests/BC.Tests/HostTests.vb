@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' BCHost's main window behind the log-in: the side view's layouts, catalogues and tree menus and the desktop's tabs
-''' and menu as the user clicks them (J7, J10, J15, J20, J22, J40, J46, J63, J68, J84, J97), and the log-in's licence refusal.
+''' and menu as the user clicks them, and the log-in's licence refusal.
 ''' </summary>
 Public Class HostTests
     Implements IDisposable
@@ -91,9 +91,9 @@ Public Class HostTests
         Assert.False(Started)
     End Sub
 
-    ''' <summary>J84: Renter › Klientai › "Rasti": the find runs under the program window's wait cursor and shows its clients.</summary>
+    ''' <summary>Renter › Klientai › "Rasti": the find runs under the program window's wait cursor and shows its clients.</summary>
     <Fact>
-    Public Sub J84_ClientsFindShowsTheClientsFound()
+    Public Sub ClientsFindShowsTheClientsFound()
         Using Window As BCHost.MainWindow = Desktop()
             Dim Clients As TreeView = FindInTree(Window, "L12100001", "Klientai", "Rasti", "sandėl")
             Assert.Same(Window, BCSystem2007.BCMainUI.BCInterface)
@@ -101,17 +101,17 @@ Public Class HostTests
         End Using
     End Sub
 
-    ''' <summary>J97, J10: Prekyba › Dokumentai › "Ieškoti": the documents found replace the tree.</summary>
+    ''' <summary>Prekyba › Dokumentai › "Ieškoti": the documents found replace the tree.</summary>
     <Fact>
-    Public Sub J97_DocumentsFindShowsTheDocumentsFound()
+    Public Sub DocumentsFindShowsTheDocumentsFound()
         Using Window As BCHost.MainWindow = Desktop()
             Assert.Equal({"PIR-0001"}, Texts(FindInTree(Window, "L10100011", "Dokumentai", "Ieškoti", "PIR-0001").Nodes(1).Nodes))
         End Using
     End Sub
 
-    ''' <summary>J15: the desktop's "layout order" dialog moves the first layout to the end; the next start shows it last.</summary>
+    ''' <summary>The desktop's "layout order" dialog moves the first layout to the end; the next start shows it last.</summary>
     <Fact>
-    Public Sub J15_LayoutOrderSavedOnTheDesktopShowsFromTheNextStart()
+    Public Sub LayoutOrderSavedOnTheDesktopShowsFromTheNextStart()
         Dim Moved As String
         Using Window As BCHost.MainWindow = Desktop()
             Moved = Layouts(Window).First
@@ -129,9 +129,9 @@ Public Class HostTests
         LoggedIn.Methods("BC_DeleteLayoutOrderedListByUserID", CStr(BCSystem2007.BCSystem.BCSettings.UserSettings.Row("ID")))
     End Sub
 
-    ''' <summary>J15: the desktop's English item, with a card on the desktop: the setting changes, the resources are re-applied.</summary>
+    ''' <summary>The desktop's English item, with a card on the desktop: the setting changes, the resources are re-applied.</summary>
     <Fact>
-    Public Sub J15_LanguageItemChangesTheSettingAndReappliesTheResources()
+    Public Sub LanguageItemChangesTheSettingAndReappliesTheResources()
         Dim Culture As String = BCSystem2007.BCSystem.BCSettings.ApplicationSettings.CultureName
         Using Window As BCHost.MainWindow = Desktop()
             LoggedIn.PutBCObjectToDesktop("O00001003")
@@ -146,9 +146,9 @@ Public Class HostTests
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.CultureName = Culture
     End Sub
 
-    ''' <summary>J15: "close all but this" on the second of four tabs, then "close all".</summary>
+    ''' <summary>"close all but this" on the second of four tabs, then "close all".</summary>
     <Fact>
-    Public Sub J15_CloseAllButThisAndCloseAllCloseTheOtherTabs()
+    Public Sub CloseAllButThisAndCloseAllCloseTheOtherTabs()
         Using Window As BCHost.MainWindow = Desktop()
             For Each OIDR As String In {"O00001001", "O00001003", "O00001002001", "O00001002002"}
                 LoggedIn.PutBCObjectToDesktop(OIDR)
@@ -169,11 +169,11 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' J40: Buhalterija › Skolų suderinimo aktai: a new act, then "…siuntimas el. paštu": the e-mail centre offers the acts'
+    ''' Buhalterija › Skolų suderinimo aktai: a new act, then "…siuntimas el. paštu": the e-mail centre offers the acts'
     ''' kind (registered for the logged-in user; the licence-gated kinds stay out) and sends the act to the SMTP receiver.
     ''' </summary>
     <Fact>
-    Public Sub J40_DebtActIsSentFromTheEMailCentreOfTheActsTree()
+    Public Sub DebtActIsSentFromTheEMailCentreOfTheActsTree()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Using Window As BCHost.MainWindow = Desktop()
             Dim Acts As TreeView = Catalogue(Window, "L02020011", "Skolų suderinimo aktai")
@@ -208,10 +208,10 @@ Public Class HostTests
         End Using
     End Sub
 
-    ''' <summary>J20: a double-click on a bank (Bendri duomenys › Bankai) loads the bank's own children, none: the list of
+    ''' <summary>A double-click on a bank (Bendri duomenys › Bankai) loads the bank's own children, none: the list of
     ''' banks is not nested under it.</summary>
     <Fact>
-    Public Sub J20_DoubleClickOnABankNestsNoListUnderIt()
+    Public Sub DoubleClickOnABankNestsNoListUnderIt()
         Using Window As BCHost.MainWindow = Desktop()
             Dim Bank As TreeNode = Node(Catalogue(Window, "L00001011", "Bankai"), "Swedbank, AB")
             DoubleClick(Window, Bank)
@@ -220,9 +220,9 @@ Public Class HostTests
         End Using
     End Sub
 
-    ''' <summary>J22: a double-click on a template folder (Spausdinami dokumentai ir šablonai › Sutarčių šablonai) opens its list, no card.</summary>
+    ''' <summary>A double-click on a template folder (Spausdinami dokumentai ir šablonai › Sutarčių šablonai) opens its list, no card.</summary>
     <Fact>
-    Public Sub J22_DoubleClickOnATemplateFolderPutsNoCardOnTheDesktop()
+    Public Sub DoubleClickOnATemplateFolderPutsNoCardOnTheDesktop()
         Using Window As BCHost.MainWindow = Desktop()
             DoubleClick(Window, Node(Catalogue(Window, "L30101000", "Spausdinami dokumentai ir šablonai"), "Sutarčių šablonai"))
             Assert.Equal(0, Tabs(Window).TabCount)
@@ -230,9 +230,9 @@ Public Class HostTests
         End Using
     End Sub
 
-    ''' <summary>J26: a double-click on an administration settings node (Administravimas › Programos nustatymai › Prekių nustatymai) puts its settings on the desktop.</summary>
+    ''' <summary>A double-click on an administration settings node (Administravimas › Programos nustatymai › Prekių nustatymai) puts its settings on the desktop.</summary>
     <Fact>
-    Public Sub J26_DoubleClickOnASettingsNodePutsItsSettingsOnTheDesktop()
+    Public Sub DoubleClickOnASettingsNodePutsItsSettingsOnTheDesktop()
         Using Window As BCHost.MainWindow = Desktop()
             Dim Tree As TreeView = Catalogue(Window, "L00010011", "Administravimas")
             DoubleClick(Window, Node(Tree, "Programos nustatymai"))
@@ -243,9 +243,9 @@ Public Class HostTests
         End Using
     End Sub
 
-    ''' <summary>J46: a new contract type, once saved, moves to its own tab key: the next "Naujas sutarties tipas" is a new card.</summary>
+    ''' <summary>A new contract type, once saved, moves to its own tab key: the next "Naujas sutarties tipas" is a new card.</summary>
     <Fact>
-    Public Sub J46_SavedNewContractTypeLeavesTheNewTypesTab()
+    Public Sub SavedNewContractTypeLeavesTheNewTypesTab()
         Using Window As BCHost.MainWindow = Desktop()
             Dim Types As TreeView = Catalogue(Window, "L30101000", "Sutarčių tipai")
             ClickMenu(Window, Types.Nodes(0), "Naujas sutarties tipas")
@@ -263,11 +263,11 @@ Public Class HostTests
     End Sub
 
     ''' <summary>
-    ''' J68: a new employee, once saved, moves to its own tab key: the next "Naujas darbuotojas" is a new card; the
+    ''' A new employee, once saved, moves to its own tab key: the next "Naujas darbuotojas" is a new card; the
     ''' period blocking and the social funds settings each open a tab of their own.
     ''' </summary>
     <Fact>
-    Public Sub J68_SavedNewEmployeeLeavesTheNewEmployeesTab()
+    Public Sub SavedNewEmployeeLeavesTheNewEmployeesTab()
         Using Window As BCHost.MainWindow = Desktop()
             Dim Staff As TreeView = Catalogue(Window, "L01010011", "Personalo sąrašas")
             ClickMenu(Window, Staff.Nodes(0), "Naujas darbuotojas")
@@ -292,7 +292,7 @@ Public Class HostTests
 
     ''' <summary>Buhalterija › Papildomos ataskaitos › "Nauja ataskaita", the only tab: once saved, the card stays on the desktop under its new key.</summary>
     <Fact>
-    Public Sub J63_SavedNewReportAsTheOnlyTabStaysOnTheDesktop()
+    Public Sub SavedNewReportAsTheOnlyTabStaysOnTheDesktop()
         Using Window As BCHost.MainWindow = Desktop()
             OnDialog = Function(Dlg)
                            If TypeOf Dlg IsNot BCViews.BCGroupSelect OrElse Find(Of ListView)(Dlg, "BCListView").Items.Count = 0 Then Return False
@@ -316,9 +316,9 @@ Public Class HostTests
         End Using
     End Sub
 
-    ''' <summary>J7/J15: Bendri duomenys › Bankai, a bank card the only tab with the focus in "Gatvė", closed from the tab menu: the desktop is empty, the program stays open.</summary>
+    ''' <summary>Bendri duomenys › Bankai, a bank card the only tab with the focus in "Gatvė", closed from the tab menu: the desktop is empty, the program stays open.</summary>
     <Fact>
-    Public Sub J7_J15_ClosingTheOnlyTabWithTheFocusInItsCardLeavesAnEmptyDesktop()
+    Public Sub ClosingTheOnlyTabWithTheFocusInItsCardLeavesAnEmptyDesktop()
         Using Window As BCHost.MainWindow = Desktop()
             DoubleClick(Window, Node(Catalogue(Window, "L00001011", "Bankai"), "AB SEB bankas"))
             Find(Of BCBaseViews.BCTextBoxWithLabel)(DesktopView(Window), "txtStreet").TextBox.Focus()
@@ -430,10 +430,10 @@ Public Class HostTests
         Return View(Tabs(Window).SelectedTab)
     End Function
 
-    ''' <summary>J7: a bank card opened on the desktop loads under the busy indicator, a window of the program's own UI thread
+    ''' <summary>A bank card opened on the desktop loads under the busy indicator, a window of the program's own UI thread
     ''' (under Mono a second UI thread's paints race with it and end the program), closed once the card is loaded.</summary>
     <Fact>
-    Public Sub J7_CardLoadsUnderABusyIndicatorOfTheProgramsOwnThread()
+    Public Sub CardLoadsUnderABusyIndicatorOfTheProgramsOwnThread()
         Using Window As BCHost.MainWindow = Desktop()
             Dim Shown As New List(Of Form)
             ' The desktop is enabled again just before the indicator is closed.

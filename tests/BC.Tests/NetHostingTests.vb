@@ -2,7 +2,7 @@ Imports Xunit
 Imports BCSystem2007
 
 ''' <summary>
-''' J1-J9, J11 and the host's commands of the modules (J17, J22, J34, J72, J99, J100) through the COM face as the
+''' The wrapper's start, settings, log-in, objects and the host's commands of the modules through the COM face as the
 ''' legacy host calls it: WrapperSyroLix2008 and the BCDesktop that docks the wrapper's FormToDesktop.
 ''' </summary>
 Public Class NetHostingTests
@@ -69,7 +69,7 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J1_InicializeBeginMakesTheCoreReportEngineAndImageLists()
+    Public Sub InicializeBeginMakesTheCoreReportEngineAndImageLists()
         Assert.Equal("", Began)
         Assert.True(LegacyAfterBegin)
         Assert.Same(MainUIAfterBegin, Wrapper.BCMainUI)
@@ -78,21 +78,21 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J2_InicializeEndLoadsTheModules()
+    Public Sub InicializeEndLoadsTheModules()
         Assert.Equal("", Ended)
         Assert.Equal("TransportUI", CType(Objects("O4000400"), BCObjectDescription).DLL)
         Assert.Equal("Transportas", CType(Layouts("L40010011"), BCLayoutDescription).Name)
     End Sub
 
     <Fact>
-    Public Sub J6_IconsGoToTheHost()
+    Public Sub IconsGoToTheHost()
         Assert.Contains("O4000400", PictureKeys)
         Assert.Equal(CStr(7 + PictureKeys.Count), Wrapper.GetBCSetting("ImageCount"))
         Assert.Equal("O4000400", Wrapper.GetIconKeyForObject("O40004001", ""))
     End Sub
 
     <Fact>
-    Public Sub J7_OpenedObjectIsDockedInTheBCDesktop()
+    Public Sub OpenedObjectIsDockedInTheBCDesktop()
         Assert.NotEqual("", Refused)
         Dim Opened As String = Nothing
         Dim Desktop As New NetHostingVisualElement.BCDesktop With {.Dock = DockStyle.Fill}
@@ -195,7 +195,7 @@ Public Class NetHostingTests
     End Function
 
     <Fact>
-    Public Sub J3_SettingsGoToTheCoreByName()
+    Public Sub SettingsGoToTheCoreByName()
         With BCSystem.BCSettings.ApplicationSettings
             Dim Kept() As String = {.ServerName, .Database, .ModulesRootPath}
             Try
@@ -214,7 +214,7 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J4_TheLicenceCheckRefusesTheLogIn()
+    Public Sub TheLicenceCheckRefusesTheLogIn()
         Assert.Equal("Programa šiai duomenų bazei neužregistruota.", Refused)
         ' The refusal closed the connection: a second call is refused the same way, not taken as logged in.
         Assert.Equal(Refused, RefusedAgain)
@@ -223,7 +223,7 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J4_AfterTheRefusalNoDataCallReachesTheDatabase()
+    Public Sub AfterTheRefusalNoDataCallReachesTheDatabase()
         ' As before any log-in: the bank's card is not read.
         Assert.Equal("", PreviewAfterRefusal)
     End Sub
@@ -246,10 +246,10 @@ Public Class NetHostingTests
     End Function
 
     <Fact>
-    Public Sub J5_DBVersionIsReadAndTheNextServicePackApplied()
+    Public Sub DBVersionIsReadAndTheNextServicePackApplied()
         Assert.Equal("", Wrapper.CheckBCVersionAndDBVersionForCompatibility())
         Assert.Equal({1, 0}, {Wrapper.DBCurrentInfo.Version, Wrapper.DBCurrentInfo.SPNumber})
-        Dim File As String = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "J5")).FullName, "SP1.bcu")
+        Dim File As String = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "BCUpgrade")).FullName, "SP1.bcu")
         IO.File.WriteAllBytes(File, ServicePack("UPDATE [BC_DBVersion] SET [SP] = 1", 1, 1))
         ' The user names the file in the open dialog, which opens in the folder of the last upgrade.
         BCSystem.BCSettings.SaveBCSettings("Upgrade", "Path", IO.Path.GetDirectoryName(File))
@@ -264,7 +264,7 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J8_ObjectOpensModallyAndItsSaveClosesIt()
+    Public Sub ObjectOpensModallyAndItsSaveClosesIt()
         Answer(Of BCSystem2007.frmBCObjectModal)(Sub(Dlg) PressSave(Dlg))
         Assert.Equal("O00001003", Host(Function() Wrapper.ShowBCObjectModal("O00001003")))
         Answer(Of BCSystem2007.frmBCObjectModal)(Sub(Dlg) Dlg.Close())
@@ -272,7 +272,7 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J9_ObjectIsPickedFromTheCatalogueTreeAndItsPreviewRead()
+    Public Sub ObjectIsPickedFromTheCatalogueTreeAndItsPreviewRead()
         Answer(Of BCViews.BCSelect)(Sub(Dlg) Pick(Dlg, LoggedIn.GetObjectUI("O0000300").GetBCObjectList("").Table.Select("Preview = 'Swedbank, AB'")(0)))
         Assert.Equal("O00003002|Swedbank, AB", Host(Function() Wrapper.ShowBCSelect("O0000300", "Bankai", "", "", "")))
         Assert.Equal("AB SEB bankas", Wrapper.GetObjectPreview("O00003001"))
@@ -280,7 +280,7 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J11_HostRaisesTheEventANetCallerWaitsFor()
+    Public Sub HostRaisesTheEventANetCallerWaitsFor()
         Dim Announced As String = Nothing, Raised As String = Nothing
         Dim Opening As NetHosting.WrapperSyroLix2008.AddBCObjectToDesktopEventHandler = Sub(OIDR, OType, Preview) Announced = OIDR
         AddHandler Wrapper.AddBCObjectToDesktop, Opening
@@ -299,7 +299,7 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J17_HostsCurrencyRateDialogSavesTheDaysRate()
+    Public Sub HostsCurrencyRateDialogSavesTheDaysRate()
         Dim Day As Date = #3/2/2020#
         Answer(Of BCCommonUI.CurrencyRateView)(Sub(Dlg)
                                                    Dlg.Controls.OfType(Of DateTimePicker).First.Value = Day
@@ -315,7 +315,7 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J99_SaleGoodsResponsiblePersonIsChosenInTheHostsDialog()
+    Public Sub SaleGoodsResponsiblePersonIsChosenInTheHostsDialog()
         Answer(Of TradeUI.GoodPersonalView)(Sub(Dlg) PressSave(Dlg))
         Assert.Equal("1", Host(Function() Wrapper.DocumentUIO_Methods("ShowGoodPersonalView", "1")))
         Answer(Of TradeUI.GoodPersonalView)(Sub(Dlg) Dlg.Close())
@@ -324,14 +324,14 @@ Public Class NetHostingTests
     End Sub
 
     <Fact>
-    Public Sub J72_EmploymentContractOpensFromTheHost()
+    Public Sub EmploymentContractOpensFromTheHost()
         Answer(Of PersonalUI.frmPersonalContract)(Sub(Dlg) PressSave(Dlg))
         Assert.Equal("", Host(Function() Wrapper.PersonalUIO_ShowContract("O0100100701", "O01012001", False)))
     End Sub
 
     <Fact>
-    Public Sub J22_J34_J100_HostPrintsByTheTemplateThePickerOffers()
-        Dim Sale As DataRow = WordTemplate("O1000100", "J100 sąskaita", WordFile("J100 sąskaita")), Oper As DataRow = WordTemplate("O0201500", "J34 orderis", WordFile("J34 orderis"))
+    Public Sub HostPrintsByTheTemplateThePickerOffers()
+        Dim Sale As DataRow = WordTemplate("O1000100", "Sąskaitos šablonas", WordFile("Sąskaita")), Oper As DataRow = WordTemplate("O0201500", "Orderio šablonas", WordFile("Orderis"))
         Answer(Of BCViews.BCSelect)(Sub(Dlg) Pick(Dlg, Sale))
         Assert.Equal(Sale("OIDR"), Host(Function() Wrapper.ExportUIO_SelectTemplate("O1000100")))
         Dim Announced As String = Nothing

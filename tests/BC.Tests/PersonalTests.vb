@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J68-J75: PersonalUI's staff list, settings, block updating, employee card (with J53's extra charges), contracts,
+''' <summary>PersonalUI's staff list, settings, block updating, employee card (with its extra charges), contracts,
 ''' card printing, orders and order types, through its UIOs and forms.</summary>
 Public Class PersonalTests
     Implements IDisposable
@@ -190,7 +190,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J68_StaffListShowsDepartmentsAndANewEmployeeIsAddedAndDeleted()
+    Public Sub StaffListShowsDepartmentsAndANewEmployeeIsAddedAndDeleted()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
         Dim Departments As DataTable = Staff.GetBCObjectList("").Table
         Assert.Equal({"Administracija", "Gamyba"}, Previews(Departments))
@@ -212,7 +212,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J69_ModuleSettingsAreSavedAndSocialFundTimeCodesChosen()
+    Public Sub ModuleSettingsAreSavedAndSocialFundTimeCodesChosen()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
         Try
             Dim Settings As PersonalUI.frmPersonalSettings = Open(New PersonalUI.frmPersonalSettings With {.BCObjectUIO = Staff.GetBCObject("")})
@@ -236,7 +236,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J70_DepartmentsLockingDateIsSetFromBlockUpdating()
+    Public Sub DepartmentsLockingDateIsSetFromBlockUpdating()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
         Dim View As PersonalUI.frmPersonalBlockUpdating = Open(New PersonalUI.frmPersonalBlockUpdating With {.BCObjectUIO = Staff.GetBCObject("O0100100")})
         Dim Rows As ListView = Find(Of ListView)(View, "lvwRows")
@@ -254,7 +254,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J71_EmployeeCardShowsItsDataAndSavesChangesAndAFamilyMember()
+    Public Sub EmployeeCardShowsItsDataAndSavesChangesAndAFamilyMember()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
         Dim Card As Control = Open(CType(Staff.PrepareBCObjectForDesktop("O0100100701"), Control))
         Assert.Equal("Gamyba", Find(Of Control)(Card, "txtDepartment").Text)
@@ -282,7 +282,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J53_ExtraChargeAddedOnTheCardIsSavedAndListedAgain()
+    Public Sub ExtraChargeAddedOnTheCardIsSavedAndListedAgain()
         Dim Card As Control = Open(CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100701"), Control))
         AnswerNext(Of SalaryUI.SalaryPersonalExtraChargeRowView)(Sub(Dlg)
                                                                      Find(Of BCBaseViews.BCTextBoxWithLabel)(Dlg, "txtValue").TextBox.Text = "1.25"
@@ -301,9 +301,9 @@ Public Class PersonalTests
         Assert.Equal(0, LoggedIn.GetObjectUIOtemp("O0400100701", False).Methods("DeletePersonalExtraCharge", Added("GUID").ToString).ErrCode)
     End Sub
 
-    ''' <summary>J72: the contracts list's "Naujas dokumentas(Word)" fills the picked template with the contract's and its employee's tags.</summary>
+    ''' <summary>The contracts list's "Naujas dokumentas(Word)" fills the picked template with the contract's and its employee's tags.</summary>
     <Fact>
-    Public Sub J72_ContractDocumentHoldsTheContractAndItsEmployee()
+    Public Sub ContractDocumentHoldsTheContractAndItsEmployee()
         Dim Card As Control = Open(CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100701"), Control))
         Dim Contracts As ListView = Find(Of ListView)(Card, "lvwContracts")
         Dim Tags As BCSystem2007.documentTags = LoggedIn.GetObjectUIOtemp(CStr(Contracts.Items(0).Tag("OIDR"))).PrintableDocumentTags(True)
@@ -319,7 +319,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J73_DocumentPrintedFromTheCardIsListedOnIt()
+    Public Sub DocumentPrintedFromTheCardIsListedOnIt()
         ' The document as the Word editor saves one made from the card: FOID the card's kind, FOIDR the card's object.
         Dim Document As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0005000").GetBCObject("O0005000")
         With Document.Fields
@@ -337,7 +337,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J72_FirstContractIsSavedWithItsHolidayNormAndHolidayDaysAreCounted()
+    Public Sub FirstContractIsSavedWithItsHolidayNormAndHolidayDaysAreCounted()
         Dim Employee As PersonalUI.PersonalUIO = CType(LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100702"), PersonalUI.PersonalUIO)
         Using Dlg As PersonalUI.frmPersonalContract = Open(New PersonalUI.frmPersonalContract With {.PersonalUIO = Employee,
                 .PersonalContractUIO = LoggedIn.GetObjectUIO("O0101200"), .boolFirstContract = True})
@@ -365,7 +365,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J73_CardPrintTagsCarryTheEmployeesDataAndFamily()
+    Public Sub CardPrintTagsCarryTheEmployeesDataAndFamily()
         Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100701")
         Dim Tags As BCSystem2007.documentTags = Employee.PrintableDocumentTags
         Dim Card As BCSystem2007.documentPlainTags = Tags.PlainTagsItem("PersonalCardCommon")
@@ -379,7 +379,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J74_OrderForAnEmployeeIsSavedWithItsMemberAndListedUnderItsType()
+    Public Sub OrderForAnEmployeeIsSavedWithItsMemberAndListedUnderItsType()
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
         Dim Types As DataTable = Orders.GetBCObjectList("", Orders.GetBCObjectList("").Table.Rows(0)).Table
         Dim TypeNode As New BCViews.BCTreeNode With {.Row = Types.Select("Preview = 'Kvalifikacijos kėlimas'")(0)}
@@ -399,7 +399,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J75_OrderTypeIsAddedToAGroupAndDeleted()
+    Public Sub OrderTypeIsAddedToAGroupAndDeleted()
         Dim Types As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100600")
         Dim View As PersonalUI.frmPersonalOrderType = CType(Types.PrepareBCObjectForDesktop("O0100600"), PersonalUI.frmPersonalOrderType)
         With View.BCObjectUIO
@@ -457,7 +457,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J68_J71_NewEmployeeOnceSavedShowsAllItsTabs()
+    Public Sub NewEmployeeOnceSavedShowsAllItsTabs()
         Dim Card As PersonalUI.frmPersonal = CType(LoggedIn.GetObjectUI("O0100100").PrepareBCObjectForDesktop("O0100100"), PersonalUI.frmPersonal)
         Card.BCObjectUIO.Fields("OType") = "User"
         Card.BCObjectUIO.Fields("DepartmentID") = 1
@@ -471,7 +471,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J71_InsuranceIsAddedWithItsSalaryCodeAndSum()
+    Public Sub InsuranceIsAddedWithItsSalaryCodeAndSum()
         Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100702")
         Using Dlg As PersonalUI.frmPersonalInsurance = Open(New PersonalUI.frmPersonalInsurance With {.BCObjectUIO = Employee})
             Find(Of ComboBox)(Dlg, "cmbSalaryCodes").SelectedItem = "51 Valstybinis socialinis draudimas"
@@ -485,7 +485,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J71_IllnessIsSavedWithItsType()
+    Public Sub IllnessIsSavedWithItsType()
         Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100702")
         Dim Liga As DataRow = LoggedIn.GetObjectUI("O0001626").GetBCObjectList("O0001626").Table.Select("Preview = 'Liga'")(0)
         Using Dlg As PersonalUI.frmPersonalIllness = Open(New PersonalUI.frmPersonalIllness With {.BCObjectUIO = Employee})
@@ -503,7 +503,7 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
-    Public Sub J71_InsuranceAddedOnTheCardIsListedWithItsSocialInsuranceAmount()
+    Public Sub InsuranceAddedOnTheCardIsListedWithItsSocialInsuranceAmount()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
         Dim Card As Control = Open(CType(Staff.PrepareBCObjectForDesktop("O0100100701"), Control))
         AnswerNext(Of PersonalUI.frmPersonalInsurance)(Sub(Dlg)
@@ -522,11 +522,11 @@ Public Class PersonalTests
         Assert.Equal({"2024.01.01"}, Texts(Find(Of ListView)(Card, "lvwExtraCharges")))
     End Sub
 
-    ''' <summary>J74: "Naujas įsakymas" of the employment kind takes an employee with a contract through "Pridėti" (the department,
+    ''' <summary>"Naujas įsakymas" of the employment kind takes an employee with a contract through "Pridėti" (the department,
     ''' then the employee) and is saved with the member and the work data it gives (the contract's, on the worked-time code),
     ''' which her dismissal order then closes.</summary>
     <Fact>
-    Public Sub J74_EmploymentOrderTakesAMemberAddedFromItsDepartmentAndIsSavedAndADismissalClosesIt()
+    Public Sub EmploymentOrderTakesAMemberAddedFromItsDepartmentAndIsSavedAndADismissalClosesIt()
         Dim Employee As BCSystem2007.BCObjectUIO = EmployeeWithContract("Vida", "Vidaitė", "DS-11", #3/3/2025#, 1600)
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100700")
         Dim View As PersonalUI.frmPersonalOrder = Open(NewOrder("Priėmimas į darbą"))
@@ -553,10 +553,10 @@ Public Class PersonalTests
         Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
     End Sub
 
-    ''' <summary>J74: an employment order of two members whose contracts start on different days keeps each member's own start: a
+    ''' <summary>An employment order of two members whose contracts start on different days keeps each member's own start: a
     ''' click back on the first (after the second's later start was shown) shows and saves his, not hers.</summary>
     <Fact>
-    Public Sub J74_EmploymentOrderOfTwoMembersSavesTheFirstFromHisOwnContractStartAfterAClickBackOnHim()
+    Public Sub EmploymentOrderOfTwoMembersSavesTheFirstFromHisOwnContractStartAfterAClickBackOnHim()
         Dim Starts As Date() = {#6/2/2025#, #6/9/2025#}
         Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Mantas", "Mantauskas", "DS-21", Starts(0), 1500),
                                                         EmployeeWithContract("Rūta", "Rūtaitė", "DS-22", Starts(1), 1500)}
@@ -578,10 +578,10 @@ Public Class PersonalTests
         DeleteOrderAndEmployees(Saved.OIDR, Employees)
     End Sub
 
-    ''' <summary>J74: "Parodyti/Spausdinti" on an order of two members, by a Word template picked with the members' table, numbers
+    ''' <summary>"Parodyti/Spausdinti" on an order of two members, by a Word template picked with the members' table, numbers
     ''' the table's rows 1 and 2 under "Eil. Nr.".</summary>
     <Fact>
-    Public Sub J74_OrderPrintedByATemplateNumbersItsMembersRows()
+    Public Sub OrderPrintedByATemplateNumbersItsMembersRows()
         Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Tomas", "Tomaitis", "DS-31", #7/1/2025#, 1500),
                                                         EmployeeWithContract("Eglė", "Eglaitė", "DS-32", #7/1/2025#, 1500)}
         Dim View As PersonalUI.frmPersonalOrder = Open(NewOrder("Priėmimas į darbą"))
@@ -597,10 +597,10 @@ Public Class PersonalTests
         DeleteOrderAndEmployees(View.BCObjectUIO.OIDR, Employees)
     End Sub
 
-    ''' <summary>J74: a business-trip order of two new members keeps each member's leg, with the days typed for him or her,
+    ''' <summary>A business-trip order of two new members keeps each member's leg, with the days typed for him or her,
     ''' after Įrašyti and reopening.</summary>
     <Fact>
-    Public Sub J74_BusinessTripOrderOfTwoNewMembersKeepsEachMembersLegs()
+    Public Sub BusinessTripOrderOfTwoNewMembersKeepsEachMembersLegs()
         Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Jonas", "Jonaitis", "DS-41", #8/1/2025#, 1500),
                                                         EmployeeWithContract("Gintarė", "Gintaraitė", "DS-42", #8/1/2025#, 1500)}
         Dim View As PersonalUI.frmPersonalOrder = NewTripOrder("Komandiruotė į Rygą")
@@ -623,10 +623,10 @@ Public Class PersonalTests
         DeleteOrderAndEmployees(View.BCObjectUIO.OIDR, Employees)
     End Sub
 
-    ''' <summary>J74: a leg's place and country are saved with the order and listed under Gyvenvietė and Šalis when it is
+    ''' <summary>A leg's place and country are saved with the order and listed under Gyvenvietė and Šalis when it is
     ''' opened again; "Naujas laikotarpis" on the saved order shows the new leg's pickers empty, and it is saved with no place.</summary>
     <Fact>
-    Public Sub J74_BusinessTripLegKeepsItsPlaceAndCountryAndANewLegHasNone()
+    Public Sub BusinessTripLegKeepsItsPlaceAndCountryAndANewLegHasNone()
         OnBusinessTrip(Sub(View, Legs)
                            Pick(Legs, "txtSRegion", "O0001619", "Vilnius")
                            Pick(Legs, "txtSCountry", "O0001618", "Lietuva")
@@ -640,11 +640,11 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
-    ''' <summary>J74: a leg's country with a daily allowance norm (Latvija's 50) fills the leg's allowance; days typed for it show
+    ''' <summary>A leg's country with a daily allowance norm (Latvija's 50) fills the leg's allowance; days typed for it show
     ''' in its list row and in the "iš viso" total; the trip table of the order's print gives its country, its end (three days
     ''' from today end the day after tomorrow) and its allowance sum, which {Dienpinigių suma} sums for the order.</summary>
     <Fact>
-    Public Sub J74_BusinessTripLegTakesItsCountrysNormAndTypedDaysAndIsPrintedWithItsEndAndSum()
+    Public Sub BusinessTripLegTakesItsCountrysNormAndTypedDaysAndIsPrintedWithItsEndAndSum()
         Dim Sum As String = 150D.ToString("#0.00")
         Dim Template As DataRow = WordTemplate("O0100700", "Komandiruotės blankas", WordTableFile("{Komandiruotės}<Valstybė> <Iki datos> <Dienpinigių suma> {Dienpinigių suma}"))
         OnBusinessTrip(Sub(View, Legs)
@@ -662,10 +662,10 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
-    ''' <summary>J74: "Naujas laikotarpis" after an allowance was typed for the first leg adds a second leg, selected, with the
+    ''' <summary>"Naujas laikotarpis" after an allowance was typed for the first leg adds a second leg, selected, with the
     ''' allowance box empty.</summary>
     <Fact>
-    Public Sub J74_SecondTripLegIsAddedWithTheAllowanceBoxEmpty()
+    Public Sub SecondTripLegIsAddedWithTheAllowanceBoxEmpty()
         OnBusinessTrip(Sub(View, Legs)
                            Find(Of Control)(Legs, "txtDailyAllowance").Text = "50"
                            Find(Of Button)(Legs, "btnNewRow").PerformClick()
@@ -677,11 +677,11 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
-    ''' <summary>J74: of three legs saved with the order (2, 3 and 4 days), each clicked in the reopened order's list (the second, then the first)
+    ''' <summary>Of three legs saved with the order (2, 3 and 4 days), each clicked in the reopened order's list (the second, then the first)
     ''' keeps its row's dates as listed; the first is deleted with the legs' menu, the next one clicked and given 6 days, and Įrašyti
     ''' pressed: opened again, the order lists the other two legs, the clicked one with 6 days.</summary>
     <Fact>
-    Public Sub J74_SavedTripLegDeletedWithTheLegsMenuIsGoneAndTheOtherStays()
+    Public Sub SavedTripLegDeletedWithTheLegsMenuIsGoneAndTheOtherStays()
         OnBusinessTrip(Sub(View, Legs)
                            Pick(Legs, "txtSCountry", "O0001618", "Latvija")
                            Find(Of Control)(Legs, "txtDays").Text = "2"
@@ -707,11 +707,11 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
-    ''' <summary>J74: on a dismissal, the first member's compensated days emptied turn Save off and refuse the order with no
+    ''' <summary>On a dismissal, the first member's compensated days emptied turn Save off and refuse the order with no
     ''' exception, also when a second member is added (which keeps the first one's data): the first gets the warning; his days
     ''' typed again turn Save back on, and the order is saved with them.</summary>
     <Fact>
-    Public Sub J74_DismissalWithAMembersDaysEmptiedIsRefusedUntilTheyAreTypedAgain()
+    Public Sub DismissalWithAMembersDaysEmptiedIsRefusedUntilTheyAreTypedAgain()
         Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Jurgis", "Jurgaitis", "DS-61", #4/1/2025#, 1500),
                                                         EmployeeWithContract("Gintarė", "Gintaraitė", "DS-62", #4/1/2025#, 1500)}
         Dim Dismissal As PersonalUI.frmPersonalOrder = NewOrder("Atleidimas iš darbo")
@@ -733,9 +733,9 @@ Public Class PersonalTests
         DeleteOrderAndEmployees(Dismissal.BCObjectUIO.OIDR, Employees)
     End Sub
 
-    ''' <summary>J71: the card of an employee born in this century, whose personal code begins with 5, shows him as a man.</summary>
+    ''' <summary>The card of an employee born in this century, whose personal code begins with 5, shows him as a man.</summary>
     <Fact>
-    Public Sub J71_CardOfAManWhosePersonalCodeBeginsWith5ShowsHimAsAMan()
+    Public Sub CardOfAManWhosePersonalCodeBeginsWith5ShowsHimAsAMan()
         Dim Employee As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100")
         With Employee.Fields
             .Item("OType") = "User" : .Item("DepartmentID") = 1 : .Item("Name") = "Matas" : .Item("LastName") = "Matulis" : .Item("UsrPersCode") = "50501010007"
@@ -747,10 +747,10 @@ Public Class PersonalTests
         Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
     End Sub
 
-    ''' <summary>J72: the holidays' contract list of the card of an employee whose main contract is older than his other one
+    ''' <summary>The holidays' contract list of the card of an employee whose main contract is older than his other one
     ''' picks the main contract, not the latest.</summary>
     <Fact>
-    Public Sub J72_CardPicksTheMainContractBeforeALaterOne()
+    Public Sub CardPicksTheMainContractBeforeALaterOne()
         Dim Employee As BCSystem2007.BCObjectUIO = EmployeeWithContract("Lukas", "Lukauskas", "DS-71", #1/2/2024#, 1500)
         Dim Other As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O0101200")
         With Other.Fields
@@ -763,10 +763,10 @@ Public Class PersonalTests
         Assert.Equal(0, Employee.DeleteBCObject(False).ErrCode)
     End Sub
 
-    ''' <summary>J70: a department without an intermediate locking date (Administracija) opens in the intermediate locking dialog
+    ''' <summary>A department without an intermediate locking date (Administracija) opens in the intermediate locking dialog
     ''' with its date unchecked; the department picked and Įrašyti pressed keep it without a date instead of today's.</summary>
     <Fact>
-    Public Sub J70_DepartmentWithoutAnIntermediateLockingDateKeepsNoneWhenSaved()
+    Public Sub DepartmentWithoutAnIntermediateLockingDateKeepsNoneWhenSaved()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")
         Dim View As PersonalUI.frmPersonalBlockUpdating = Open(New PersonalUI.frmPersonalBlockUpdating With {.BCObjectUIO = Staff.GetBCObject("O0100100")})
         Dim Rows As ListView = Find(Of ListView)(View, "lvwRows")
@@ -782,10 +782,10 @@ Public Class PersonalTests
         Assert.True(LoggedIn.Properties("DO0100100_GetFixDates", "1").Row.IsNull("DatePrimary"))
     End Sub
 
-    ''' <summary>J74: on an order's period panel (the day count reckoned from the dates), an end date picked five days after the
+    ''' <summary>On an order's period panel (the day count reckoned from the dates), an end date picked five days after the
     ''' start gives 6 days and tells the order that the period changed.</summary>
     <Fact>
-    Public Sub J74_PeriodsEndDatePickedGivesItsDaysAndTellsTheOrder()
+    Public Sub PeriodsEndDatePickedGivesItsDaysAndTellsTheOrder()
         Dim Period As PersonalUI.ucPeriod = Open(New PersonalUI.ucPeriod)
         Dim Told As Integer = 0
         AddHandler Period.ValueChanged, Sub() Told += 1

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J76-J83: PersonalUI's work-time accounting sheets, time codes, work-time norms, holiday calendar, schedule templates
+''' <summary>PersonalUI's work-time accounting sheets, time codes, work-time norms, holiday calendar, schedule templates
 ''' and day regimes, work schedules, staff positions and the organisation chart's data, through its UIOs and forms.</summary>
 Public Class PersonalTimeTests
     Implements IDisposable
@@ -106,7 +106,7 @@ Public Class PersonalTimeTests
     End Function
 
     <Fact>
-    Public Sub J76_NewSheetIsFilledFromTheTemplateAndHolidaysAndSaved()
+    Public Sub NewSheetIsFilledFromTheTemplateAndHolidaysAndSaved()
         Dim Sheets As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100200")
         Dim View As PersonalUI.frmPersonalTimeTable = CType(Sheets.PrepareBCObjectForDesktop("O0100200"), PersonalUI.frmPersonalTimeTable)
         View.BCObjectUIO.Fields("DepartmentID") = 1
@@ -129,7 +129,7 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
-    Public Sub J77_TimeCodeIsAddedWithItsBaseCodeAndDeleted()
+    Public Sub TimeCodeIsAddedWithItsBaseCodeAndDeleted()
         Dim Codes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100800")
         Dim View As PersonalUI.frmPersonalTimeCode = CType(Codes.PrepareBCObjectForDesktop("O0100800"), PersonalUI.frmPersonalTimeCode)
         View.BCObjectUIO.Fields("OType") = "T"
@@ -155,7 +155,7 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
-    Public Sub J78_NormYearShowsItsMonthNormsAndANewYearFollowsTheLastButStaysUnsavedWithoutTheLicence()
+    Public Sub NormYearShowsItsMonthNormsAndANewYearFollowsTheLastButStaysUnsavedWithoutTheLicence()
         Dim Norms As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100900")
         Dim Group As DataRow = Norms.GetBCObjectList("").Table.Rows(0)
         Assert.Equal("Bendroji norma", Group("Preview"))
@@ -186,7 +186,7 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
-    Public Sub J79_NextYearsHolidaysAndShortDaysAreCreatedAndAnExtraRestDayAdded()
+    Public Sub NextYearsHolidaysAndShortDaysAreCreatedAndAnExtraRestDayAdded()
         Dim Calendar As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100300")
         Dim View As PersonalUI.frmPersonalHolidays = Open(CType(Calendar.PrepareBCObjectForDesktop("O0100300"), PersonalUI.frmPersonalHolidays))
         Assert.Equal("2025", Find(Of Control)(View, "txtHolidaysYear").Text)
@@ -209,7 +209,7 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
-    Public Sub J79_AYearOfTheTreeOpensItsOwnCalendar()
+    Public Sub AYearOfTheTreeOpensItsOwnCalendar()
         Dim Year2024 As DataRow = LoggedIn.GetObjectUI("O0100300").GetBCObjectList("").Table.Select("Preview = '2024'")(0)
         ' The desktop opens a node's object by its OIDR (BCHost's double click, a node dropped on the desktop).
         Dim View As PersonalUI.frmPersonalHolidays = Open(CType(LoggedIn.PutBCObjectToDesktop(CStr(Year2024("OIDR")), True), PersonalUI.frmPersonalHolidays))
@@ -218,7 +218,7 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
-    Public Sub J76_IllnessCertificateFromTheCardMarksItsDaysOnTheMonthsSheet()
+    Public Sub IllnessCertificateFromTheCardMarksItsDaysOnTheMonthsSheet()
         Dim Aldona As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100").GetBCObject("O0100100704")
         Using Dlg As PersonalUI.frmPersonalIllness = Open(New PersonalUI.frmPersonalIllness With {.BCObjectUIO = Aldona})
             Find(Of Control)(Dlg, "txtNumber").Text = "NP-15"
@@ -239,7 +239,7 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
-    Public Sub J80_DayRegimeWithABreakAndAWeekTemplateOfItAreSaved()
+    Public Sub DayRegimeWithABreakAndAWeekTemplateOfItAreSaved()
         Dim Regimes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110200")
         Dim Regime As PersonalUI.frmPersonalScheduleRowType = Open(CType(Regimes.PrepareBCObjectForDesktop("O0110200"), PersonalUI.frmPersonalScheduleRowType))
         Find(Of BCBaseViews.BCTextBoxWithLabel)(Regime, "txtName").TextBox.Text = "Rytinė pamaina"
@@ -286,7 +286,7 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
-    Public Sub J81_DepartmentsScheduleIsFilledFromTemplatesAndSaved()
+    Public Sub DepartmentsScheduleIsFilledFromTemplatesAndSaved()
         Dim Schedules As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110100")
         Dim View As PersonalUI.frmPersonalSchedule = Open(CType(Schedules.PrepareBCObjectForDesktop("O0110100"), PersonalUI.frmPersonalSchedule))
         Find(Of BCViews.txtSelect)(View, "txtDepartment").BCObjectUIO = LoggedIn.GetObjectUIO("O00016041")
@@ -329,7 +329,7 @@ Public Class PersonalTimeTests
     End Function
 
     <Fact>
-    Public Sub J82_DepartmentPositionItsCopiesAndAnAssignedEmployeeAreSaved()
+    Public Sub DepartmentPositionItsCopiesAndAnAssignedEmployeeAreSaved()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0101900")
         Dim Department As New PersonalUI.frmStaffDepartment With {.BCObjectUIO = Staff.GetBCObject("O0101900")}
         Department.BCObjectUIO.Fields("OType") = "Department"
@@ -374,7 +374,7 @@ Public Class PersonalTimeTests
     End Sub
 
     <Fact>
-    Public Sub J83_OrganisationChartDataListsTheStructureWithEmployeesAndItsSettingsMarkWhatIsPrinted()
+    Public Sub OrganisationChartDataListsTheStructureWithEmployeesAndItsSettingsMarkWhatIsPrinted()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0101900")
         Dim Top As DataRow = Staff.GetBCObjectList("").Table.Select("Preview = 'Administracija'")(0)
         Dim View As New PersonalUI.frmStaffNodePreview With {.BCObjectUIO = Staff.GetBCObject(CStr(Top("OIDR"))), .ClickedRow = Top, .DatePreview = Today}
@@ -520,10 +520,10 @@ Public Class PersonalTimeTests
         Assert.Equal({"A", "L", "NS"}, From Row As DataRow In LoggedIn.Properties("DO0101800_GetTimeTableCodes", "None").Table.Rows Select Code = CStr(Row("Code")))
     End Sub
 
-    ''' <summary>J81, J76: of a quarterly work-time accounting (three months), an April schedule and an April sheet, April starting
+    ''' <summary>Of a quarterly work-time accounting (three months), an April schedule and an April sheet, April starting
     ''' the second quarter, count their period from April, not from January.</summary>
     <Fact>
-    Public Sub J81_J76_AccountingPeriodOfTheMonthThatStartsAQuarterBeginsWithThatMonth()
+    Public Sub AccountingPeriodOfTheMonthThatStartsAQuarterBeginsWithThatMonth()
         Dim Schedule As PersonalUI.ScheduleUIO = CType(LoggedIn.GetObjectUI("O0110100").GetBCObject("O0110100"), PersonalUI.ScheduleUIO)
         Schedule.Fields("DateD") = #4/30/2024#
         Dim Sheet As PersonalUI.PersonalTimeTableUIO = CType(LoggedIn.GetObjectUI("O0100200").GetBCObject("O0100200"), PersonalUI.PersonalTimeTableUIO)
@@ -531,10 +531,10 @@ Public Class PersonalTimeTests
         Assert.Equal({4, 4}, {Schedule.GetTotalAccountingBeginningMonth(3), Sheet.GetTotalAccountingBeginningMonth(3)})
     End Sub
 
-    ''' <summary>J79: the holidays created for a year whose Easter is not April's third Sunday (2023: 9 April, not 16 April) have
+    ''' <summary>The holidays created for a year whose Easter is not April's third Sunday (2023: 9 April, not 16 April) have
     ''' Velykos and its second day on Easter Sunday and Monday.</summary>
     <Fact>
-    Public Sub J79_HolidaysOfAYearAreCreatedOnItsEaster()
+    Public Sub HolidaysOfAYearAreCreatedOnItsEaster()
         Dim Calendar As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100300")
         Dim View As PersonalUI.frmPersonalHolidays = Open(CType(Calendar.PrepareBCObjectForDesktop("O0100300"), PersonalUI.frmPersonalHolidays))
         Find(Of Control)(View, "txtHolidaysYear").Text = "2023"
@@ -548,10 +548,10 @@ Public Class PersonalTimeTests
         End Try
     End Sub
 
-    ''' <summary>J80: a break of an evening day regime (16:00 - 0:00) that runs to midnight (23:00 - 0:00) is listed and counted as
+    ''' <summary>A break of an evening day regime (16:00 - 0:00) that runs to midnight (23:00 - 0:00) is listed and counted as
     ''' one hour.</summary>
     <Fact>
-    Public Sub J80_BreakUntilMidnightIsListedAndCountedAsItsHour()
+    Public Sub BreakUntilMidnightIsListedAndCountedAsItsHour()
         Dim Regimes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110200")
         Dim Regime As PersonalUI.frmPersonalScheduleRowType = Open(CType(Regimes.PrepareBCObjectForDesktop("O0110200"), PersonalUI.frmPersonalScheduleRowType))
         Find(Of DateTimePicker)(Regime, "dtpWorkFrom").Value = Today.AddHours(16)
@@ -567,10 +567,10 @@ Public Class PersonalTimeTests
         Assert.Equal("7:00", Find(Of TextBox)(Regime, "txtJobTime").Text)
     End Sub
 
-    ''' <summary>J80: a day of the stored week template given another day regime (a new one of 6 hours) takes that regime's hours
+    ''' <summary>A day of the stored week template given another day regime (a new one of 6 hours) takes that regime's hours
     ''' and is not marked as changed since it was read.</summary>
     <Fact>
-    Public Sub J80_DayOfAStoredTemplateGivenAnotherRegimeTakesItsHours()
+    Public Sub DayOfAStoredTemplateGivenAnotherRegimeTakesItsHours()
         Dim Regimes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110200")
         Dim Regime As PersonalUI.frmPersonalScheduleRowType = Open(CType(Regimes.PrepareBCObjectForDesktop("O0110200"), PersonalUI.frmPersonalScheduleRowType))
         Find(Of BCBaseViews.BCTextBoxWithLabel)(Regime, "txtName").TextBox.Text = "Trumpa diena"
@@ -594,10 +594,10 @@ Public Class PersonalTimeTests
         Assert.Equal("", Column(Rows, "Comment")(0))
     End Sub
 
-    ''' <summary>J82: a position saved with its salary box left empty is stored without a salary; renamed and then cancelled, it
+    ''' <summary>A position saved with its salary box left empty is stored without a salary; renamed and then cancelled, it
     ''' shows its stored name again with Įrašyti off.</summary>
     <Fact>
-    Public Sub J82_PositionWithoutASalaryIsSavedAndCancelLeavesNothingToSave()
+    Public Sub PositionWithoutASalaryIsSavedAndCancelLeavesNothingToSave()
         Dim Staff As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0101900")
         Dim Item As PersonalUI.frmStaffItem = CType(Staff.PrepareBCObjectForDesktop("O0101900"), PersonalUI.frmStaffItem)
         Item.BCObjectUIO.Fields("OType") = "Title"

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J84-J95: RenterUI's clients, premises, tax types, calculation, invoices, meter acts, fines, settings,
+''' <summary>RenterUI's clients, premises, tax types, calculation, invoices, meter acts, fines, settings,
 ''' reference lists and action centre (the program runs in the Lithuanian culture: dates yyyy-MM-dd, decimal comma).</summary>
 Public Class RenterTests
     Implements IDisposable
@@ -158,7 +158,7 @@ Public Class RenterTests
     End Function
 
     <Fact>
-    Public Sub J84_ClientsAreListedFoundAndAGroupsClientsDeleted()
+    Public Sub ClientsAreListedFoundAndAGroupsClientsDeleted()
         BCSystem2007.BCSystem.BCSettings.SaveBCSettings("O1200100", "Preview", "1")
         Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
         Dim Top As DataTable = Clients.GetBCObjectList("").Table
@@ -180,7 +180,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J85_ClientCardAttachesAndDetachesAPremise()
+    Public Sub ClientCardAttachesAndDetachesAPremise()
         Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
         Dim View As Control = Open(CType(Clients.PrepareBCObjectForDesktop("O12001003"), Control))
         Assert.Equal({"Gedimino pr. 5-1"}, Texts(Find(Of ListView)(View, "lvwAreas")))
@@ -205,7 +205,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J85_AFileIsAttachedToAClient()
+    Public Sub AFileIsAttachedToAClient()
         Dim Card As Control = OpenCard("O12001006")
         Dim Files As ListView = Find(Of ListView)(Card, "lvwAttachments")
         ClickList(Files, 0, "OnDoubleClick")
@@ -229,7 +229,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J85_ANewClientMadeOnItsCardIsValidFromToday()
+    Public Sub ANewClientMadeOnItsCardIsValidFromToday()
         Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
         Dim Card As Control = Open(ClickMenu(Clients, Clients.GetBCObjectList("").Table.Select("GroupFlag = 0")(0), "Naujas klientas"))
         Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "O00001002003")
@@ -244,7 +244,7 @@ Public Class RenterTests
     End Function
 
     <Fact>
-    Public Sub J85_AClientsValidToClosesItsPremisesAndTaxesAtThePickedDateAndStaysInItsHistory()
+    Public Sub AClientsValidToClosesItsPremisesAndTaxesAtThePickedDateAndStaysInItsHistory()
         Dim Card As Control = OpenCard("O12001007")
         With Find(Of BCViews.BCDate)(Card, "dtpValidTo").DateTimePicker
             .Checked = True
@@ -300,7 +300,7 @@ Public Class RenterTests
     End Function
 
     <Fact>
-    Public Sub J86_TaxesOfAMonthAreCalculatedReadEditedAndDeleted()
+    Public Sub TaxesOfAMonthAreCalculatedReadEditedAndDeleted()
         Dim View As Control = OpenCalculation(#12/1/2024#)
         Dim List As ListView = Find(Of ListView)(View, "lvwTaxValues")
         Dim Calculation As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUCSimple).BCObjectUIO
@@ -333,7 +333,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J87_InvoiceIsMadeFromAMonthsTaxesListedExportedPrintedAndDeleted()
+    Public Sub InvoiceIsMadeFromAMonthsTaxesListedExportedPrintedAndDeleted()
         Dim View As Control = OpenCalculation(#11/1/2024#)
         Dim Calculation As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUCSimple).BCObjectUIO
         Using Dlg As New RenterUI.frmGenerateInvoices With {.BCObjectUIO = Calculation, .SelectedItems = Find(Of ListView)(View, "lvwTaxValues").Items,
@@ -375,7 +375,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J87_AClientMadeOnItsCardWithAutomaticNumberingIsInvoiced()
+    Public Sub AClientMadeOnItsCardWithAutomaticNumberingIsInvoiced()
         Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
         Dim Card As Control = Open(ClickMenu(Clients, Clients.GetBCObjectList("").Table.Select("GroupFlag = 0")(0), "Naujas klientas"))
         Pick(Find(Of BCViews.txtSelect)(Card, "txtSClient"), "O00001002004")
@@ -416,7 +416,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J88_MeterReadingsOfAMonthAreListedAndTheirActPreviewed()
+    Public Sub MeterReadingsOfAMonthAreListedAndTheirActPreviewed()
         Dim View As Control = OpenCalculation(#10/1/2024#)
         Dim Page As TabPage = Find(Of TabPage)(View, "tbpCounters")
         CType(Page.Parent, TabControl).SelectedTab = Page
@@ -437,7 +437,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J89_FinesOfAnOverdueInvoiceAreChargedListedWithItsPaymentsAndDeleted()
+    Public Sub FinesOfAnOverdueInvoiceAreChargedListedWithItsPaymentsAndDeleted()
         ' The user's fine documents group and fine good (the user's own settings).
         BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FinesDocumentGroup", "O10002003")
         BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FineGood", "O00002002004")
@@ -489,7 +489,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J90_CalculationSettingsAndTaxGroupNamesAreSaved()
+    Public Sub CalculationSettingsAndTaxGroupNamesAreSaved()
         Dim Shown As Control = Nothing
         Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Shown = CType(e.Form, Control)
         AddHandler LoggedIn.AddBCObjectToDesktop, Handler
@@ -514,7 +514,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J91_NewTaxTypeGetsAGoodAndATariff()
+    Public Sub NewTaxTypeGetsAGoodAndATariff()
         ' The user's goods group for the goods of new tax types (read from the user's own settings).
         BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "GoodGroup", "O00002001")
         Dim Taxes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200200")
@@ -543,7 +543,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J92_BuildingGetsAPremiseAndATaxForItsPremisesAndAMonthlyValue()
+    Public Sub BuildingGetsAPremiseAndATaxForItsPremisesAndAMonthlyValue()
         Dim Addresses As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200400")
         Dim Street As DataRow = Addresses.GetBCObjectList("").Table.Select("Preview = 'Gedimino pr.'")(0)
         Dim Params As String = CType(Addresses, DalriVan.IAsyncGetObjectListParameters).GetBCObjectListParemeters(CStr(Street("OIDR")), Street).Params
@@ -586,7 +586,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J93_PremiseGetsAClientAndATaxThatIsCanceled()
+    Public Sub PremiseGetsAClientAndATaxThatIsCanceled()
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O1200600").PrepareBCObjectForDesktop("O12006002"), Control))
         Dim Area As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
         Using Dlg As New RenterUI.frmAddClient With {.BCObjectUIO = Area}
@@ -619,7 +619,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J93_PremiseTaxesAreGroupedInTheTaxGroupsDialog()
+    Public Sub PremiseTaxesAreGroupedInTheTaxGroupsDialog()
         Dim View As Control = OpenCard("O12006001")
         Dim Area As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
         Using Dlg As New RenterUI.frmTaxGroups With {.BCObjectUIO = Area, .DS = Area.Ds, .IsCanUpdate = True}
@@ -638,7 +638,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J93_APersonRegisteredAtAPremiseIsListedWithTheirCode()
+    Public Sub APersonRegisteredAtAPremiseIsListedWithTheirCode()
         Dim Person As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0001402").GetBCObject("O00014022")
         Person.Fields("PersCode") = "38001010000"
         Assert.Equal(0, Person.Save().ErrCode)
@@ -669,7 +669,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J93_AClientIsReplacedFromTheNextMonthAndThePremiseKeepsItsHistory()
+    Public Sub AClientIsReplacedFromTheNextMonthAndThePremiseKeepsItsHistory()
         Dim View As Control = OpenCard("O12006003")
         Dim Area As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
         Using Dlg As New RenterUI.frmAddClientWithClose With {.BCObjectUIO = Area, .OldRow = Area.Ds.Tables("RenterAreaClients").Select("RenterClientID = 6")(0)}
@@ -691,7 +691,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J93_APremisesValidToClosesItsClientAndTaxesAtThePickedDateAndATaxKeepsItsGroup()
+    Public Sub APremisesValidToClosesItsClientAndTaxesAtThePickedDateAndATaxKeepsItsGroup()
         Dim View As Control = OpenCard("O12006006")
         OnDialog = Function(Dlg)
                        If Not TypeOf Dlg Is RenterUI.frmTaxGroups Then Return False
@@ -721,7 +721,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J94_StreetDestinationAndDiscountListsAreKept()
+    Public Sub StreetDestinationAndDiscountListsAreKept()
         Dim Streets As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200500")
         Dim View As Control = Open(ClickMenu(Streets, Nothing, "Nauja gatvė"))
         Find(Of BCBaseViews.BCTextBox)(View, "txtName").Text = "Vokiečių g."
@@ -741,7 +741,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J95_AClientCardsEditIsShownInTheActionCentre()
+    Public Sub AClientCardsEditIsShownInTheActionCentre()
         Dim Clients As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200100")
         Dim Card As Control = Open(CType(Clients.PrepareBCObjectForDesktop("O12001005"), Control))
         Find(Of BCBaseViews.BCTextBox)(Card, "txtNote").Text = "Sutartis pratęsta"
@@ -756,7 +756,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J95_APremisesEditIsShownInTheActionCentreAndInItsHistory()
+    Public Sub APremisesEditIsShownInTheActionCentreAndInItsHistory()
         Dim View As Control = OpenCard("O12006004")
         Find(Of BCBaseViews.BCTextBox)(View, "txtValidToDescription").Text = "Remontas baigtas"
         PressSave(View)
@@ -775,7 +775,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J95_TheActionCentreListsTheInvoicesOfAPeriod()
+    Public Sub TheActionCentreListsTheInvoicesOfAPeriod()
         Dim Centre As Control = Open(ClickMenu(LoggedIn.GetObjectUI("O1200100"), Nothing, "Vieksmų centras"))
         Find(Of ComboBox)(Centre, "cmbSelectType").SelectedIndex = 3
         Find(Of CheckBox)(Centre, "chkFirms").Checked = True
@@ -804,7 +804,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J92_AnAddressTaxWithAnEndDateKeepsItWhenEdited()
+    Public Sub AnAddressTaxWithAnEndDateKeepsItWhenEdited()
         Dim View As Control = OpenCard("O12004001")
         CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("RenterAddressTaxes").Rows(0)("ValidTo") = #8/31/2027#
         PressSave(View)
@@ -823,7 +823,7 @@ Public Class RenterTests
     End Function
 
     <Fact>
-    Public Sub J93_APremiseTaxWithAnEndDateKeepsItWhenEdited()
+    Public Sub APremiseTaxWithAnEndDateKeepsItWhenEdited()
         Dim View As Control = OpenCard("O12006001")
         CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("RenterAreaTaxes").Select("ID = 1")(0)("ValidTo") = #8/31/2027#
         PressSave(View)
@@ -836,7 +836,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J92_AnAddressTaxFromALaterMonthEndingInThatMonthKeepsItsEndWhenItsTariffIsChanged()
+    Public Sub AnAddressTaxFromALaterMonthEndingInThatMonthKeepsItsEndWhenItsTariffIsChanged()
         Dim Start As Date = BCSystem2007.BCFunctions.DateFirstDay(Date.Today.AddYears(1))
         Dim View As Control = OpenCard("O12004002")
         Dim Address As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
@@ -869,7 +869,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J94_ANewDiscountIsMadeFromTheDiscountsMenu()
+    Public Sub ANewDiscountIsMadeFromTheDiscountsMenu()
         Dim Discounts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200300")
         Dim View As Control = Open(ClickMenu(Discounts, Nothing, "Naujas klientas"))
         Assert.IsType(Of RenterUI.frmRenterDiscount)(View)
@@ -877,7 +877,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J89_FinesOfAnInvoiceAreCutToTheMaximumDays()
+    Public Sub FinesOfAnInvoiceAreCutToTheMaximumDays()
         Dim View As Control = OpenCalculation(#8/1/2024#)
         Dim Page As TabPage = Find(Of TabPage)(View, "tbpFines")
         CType(Page.Parent, TabControl).SelectedTab = Page
@@ -898,7 +898,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J91_ATaxTypesMeasureChangedOnItsCardIsSavedWithItsGood()
+    Public Sub ATaxTypesMeasureChangedOnItsCardIsSavedWithItsGood()
         Dim View As Control = OpenCard("O12002004")
         Dim Measure As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSMeasure")
         Pick(Measure, "O00016062")
@@ -911,7 +911,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J85_ACalculationDeletedOnAClientCardCanBeCalculatedAgain()
+    Public Sub ACalculationDeletedOnAClientCardCanBeCalculatedAgain()
         Dim Taxes As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1200200")
         Assert.Equal(0, Taxes.Methods("InsertRenterTaxes", "'2024-06-01','2024-06-30','O12001003','','',0,'sa','O00014011'", True).ErrCode)
         Dim Values As ListView = Find(Of ListView)(OpenCard("O12001003"), "lvwTaxValues")
@@ -925,7 +925,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J85_AClientsPremiseHistoryMarksOnlyTheChangedValue()
+    Public Sub AClientsPremiseHistoryMarksOnlyTheChangedValue()
         Dim Card As Control = OpenCard("O12001003")
         CType(Card, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("RenterAreaClients").Select("ID = 1")(0)("Note") = "Antras aukštas"
         PressSave(Card)
@@ -938,7 +938,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J92_AnAddressTaxsIndividualTariffLeavesItsGeneralTariffToFallBackOn()
+    Public Sub AnAddressTaxsIndividualTariffLeavesItsGeneralTariffToFallBackOn()
         Dim Taxes As ListView = Find(Of ListView)(OpenCard("O12004001"), "lvwTaxes")
         Dim Index As Integer = Array.IndexOf(Texts(Taxes), "Šiukšlių išvežimas")
         Dim General As String = Taxes.Items(Index).SubItems(3).Text
@@ -958,7 +958,7 @@ Public Class RenterTests
     End Sub
 
     <Fact>
-    Public Sub J92_ABuildingMetersReadingsWithDecimalsAreEnteredMonthByMonth()
+    Public Sub ABuildingMetersReadingsWithDecimalsAreEnteredMonthByMonth()
         Dim Start As Date = BCSystem2007.BCFunctions.DateFirstDay(Date.Today)
         Dim View As Control = OpenCard("O12004002")
         Dim Address As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO

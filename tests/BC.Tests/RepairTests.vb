@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J58-J60: RepairUI's repair orders, repair products and repair statuses with price lists.</summary>
+''' <summary>RepairUI's repair orders, repair products and repair statuses with price lists.</summary>
 Public Class RepairTests
 
     ''' <summary>Shows a view or dialog as the desktop or its caller does (dialogs not modal here).</summary>
@@ -48,7 +48,7 @@ Public Class RepairTests
     End Function
 
     <Fact>
-    Public Sub J58_NewRepairOrderOfAClientIsSavedInItsGroup()
+    Public Sub NewRepairOrderOfAClientIsSavedInItsGroup()
         Assert.Equal("O3020100", LoggedIn.GetLayouts()("L30200001").Catalogues(1).ID)
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3020100")
         Dim Group As DataRow = Orders.GetBCObjectList("").Table.Select("Preview = 'Garantiniai remontai'")(0)
@@ -67,7 +67,7 @@ Public Class RepairTests
     End Sub
 
     <Fact>
-    Public Sub J59_RepairProductIsRenamedFoundAndDeleted()
+    Public Sub RepairProductIsRenamedFoundAndDeleted()
         Dim Products As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3020000")
         Dim Group As DataRow = Products.GetBCObjectList("").Table.Rows(0)
         Assert.Equal("Buitinė technika", Group("Preview"))
@@ -83,7 +83,7 @@ Public Class RepairTests
     End Sub
 
     <Fact>
-    Public Sub J60_RepairStatusIsRenamedAndItsPriceListEdited()
+    Public Sub RepairStatusIsRenamedAndItsPriceListEdited()
         Dim References As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3020200")
         Dim Statuses As DataRow = References.GetBCObjectList("O3020200").Table.Rows(0)
         Assert.Equal("Reference", References.GetIconKey(Statuses).Icon)
@@ -115,7 +115,7 @@ Public Class RepairTests
     End Sub
 
     <Fact>
-    Public Sub J60_NewStatusTakesAServiceAndThePricesAddedToItsList()
+    Public Sub NewStatusTakesAServiceAndThePricesAddedToItsList()
         ' The firm the log-in reads (a new good's currency); the references' tree as the side view shows it.
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim References As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3020200")

@@ -4,7 +4,7 @@ Imports DocumentFormat.OpenXml.Packaging
 Imports W = DocumentFormat.OpenXml.Wordprocessing
 
 ''' <summary>
-''' J54-J57 (ReportUI: BCReport O0001900) and J63-J65 (BCReport3UI: BCReport3 O0003000), through the report UIOs, their
+''' ReportUI (BCReport O0001900) and BCReport3UI (BCReport3 O0003000), through the report UIOs, their
 ''' catalogue menus and their forms. Seed (stubs/BCSqlServer/data/ReportUI and BCReport3UI): in each catalogue a
 ''' group with two reports of a firms report type, the first one filtered to firm 1.
 ''' </summary>
@@ -196,7 +196,7 @@ Public Class ReportTests
     ''' report (of the first report type offered), a copy of a report with its columns and filters, a deletion.
     ''' </summary>
     <Fact>
-    Public Sub J54_ReportsAreMadeCopiedAndDeletedInTheCatalogue()
+    Public Sub BCReportsAreMadeCopiedAndDeletedInTheCatalogue()
         Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0001900")
         Assert.Equal({"Bendros ataskaitos"}, Names(Uio.GetBCObjectList("O0601000")))
         AddHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
@@ -231,7 +231,7 @@ Public Class ReportTests
 
     ''' <summary>The report's procedure, given its stored filter (firm 1), fills the rows and the total.</summary>
     <Fact>
-    Public Sub J55_ReportIsFilledThroughItsProcedureWithItsFilter()
+    Public Sub ReportIsFilledThroughItsProcedureWithItsFilter()
         Dim Rows As ListView = Find(Of ListView)(Filled("O00019002"), "lvwRows")
         Assert.Equal({"UAB ""Bandymas""", "Iš viso:"}, Column(Rows, "Name"))
         Assert.Equal({"1", "1"}, Column(Rows, "Cnt"))
@@ -239,13 +239,13 @@ Public Class ReportTests
 
     ''' <summary>Print: the report's pages in its preview tab, saved from the viewer's toolbar as PDF.</summary>
     <Fact>
-    Public Sub J56_ReportIsPreviewedAndSavedAsPdf()
+    Public Sub ReportIsPreviewedAndSavedAsPdf()
         Dim View As Control = Open(Reports("O0001900").PrepareBCObjectForDesktop("O00019002"))
         Dim Viewer As DataDynamics.ActiveReports.Viewer.Viewer = Find(Of DataDynamics.ActiveReports.Viewer.Viewer)(View, "rptViewer")
         Find(Of Button)(View, "btnPrint").PerformClick()
         WaitUntil(Function() Viewer.ReportViewer.Text.Contains("Iš viso:"))
         Assert.Contains("Įmonių sąrašas", Viewer.ReportViewer.Text)
-        SaveAs = IO.Path.Combine(IO.Path.GetTempPath, "J56.pdf")
+        SaveAs = IO.Path.Combine(IO.Path.GetTempPath, "BCReport.pdf")
         IO.File.Delete(SaveAs)
         Viewer.Toolbar.Items.Cast(Of ToolStripItem).First(Function(t) t.Text = "Eksportas į PDF").PerformClick()
         Dim Pdf As String = IO.File.ReadAllText(SaveAs, Text.Encoding.GetEncoding(1252))
@@ -255,7 +255,7 @@ Public Class ReportTests
 
     ''' <summary>"Perkelti į Excel" of the filled rows: a workbook through Excel.</summary>
     <Fact>
-    Public Sub J57_ReportIsExportedToExcel()
+    Public Sub ReportIsExportedToExcel()
         Dim Rows As ListView = Find(Of ListView)(Filled("O00019002"), "lvwRows")
         Dim Book As String = IO.Path.Combine(IO.Path.GetTempPath, "Book1.xlsx")
         IO.File.Delete(Book)
@@ -266,9 +266,9 @@ Public Class ReportTests
 
     ''' <summary>"Perkelti į WORD" of the filled rows into the report's Word template (the firm's tag and the table).</summary>
     <Fact>
-    Public Sub J57_ReportIsExportedToAWordTemplate()
+    Public Sub ReportIsExportedToAWordTemplate()
         Dim View As Control = Filled("O00019002")
-        Dim Template As String = IO.Path.Combine(IO.Path.GetTempPath, "J57.docx")
+        Dim Template As String = IO.Path.Combine(IO.Path.GetTempPath, "BCReportList.docx")
         IO.File.WriteAllBytes(Template, WordFile(Paragraph("{MF pavadinimas}"), Paragraph("{Lentelė}")))
         Find(Of TextBox)(View, "txtWordTemplate").Text = Template
         Dim Document As String = IO.Path.Combine(IO.Path.GetTempPath, "Document1.docx")
@@ -284,7 +284,7 @@ Public Class ReportTests
 
     ''' <summary>A list printed as the views' Print buttons do: the preview window, and its Excel export through OpenXML.</summary>
     <Fact>
-    Public Sub J56_J57_ListIsPrintedAndExportedThroughOpenXml()
+    Public Sub ListIsPrintedAndExportedThroughOpenXml()
         Dim Rows As ListView = Find(Of ListView)(Filled("O00019002"), "lvwRows")
         ReportUI.clsActiveReport.PrintListView(Rows, "Įmonių sąrašas")
         Dim Preview As ReportUI.rptReport = Application.OpenForms.OfType(Of ReportUI.rptReport).Last
@@ -353,7 +353,7 @@ Public Class ReportTests
     ''' report (of the first report type offered), a copy of a report with its columns and filter values, a deletion.
     ''' </summary>
     <Fact>
-    Public Sub J63_ReportsAreMadeCopiedAndDeletedInTheCatalogue()
+    Public Sub BCReport3ReportsAreMadeCopiedAndDeletedInTheCatalogue()
         Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0003000")
         Dim Tree As BCViews.BCTreeView = Catalogue3(Uio, "O3010100")
         AddHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
@@ -389,7 +389,7 @@ Public Class ReportTests
 
     ''' <summary>The additional bookkeeping reports (Settings O0200500): a new report of the type offered there, saved and filled.</summary>
     <Fact>
-    Public Sub J63_AdditionalBookkeepingReportIsMadeFromItsType()
+    Public Sub AdditionalBookkeepingReportIsMadeFromItsType()
         Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0003000")
         Dim Tree As BCViews.BCTreeView = Catalogue3(Uio, "O0200500")
         AddHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
@@ -405,7 +405,7 @@ Public Class ReportTests
 
     ''' <summary>A report filled through its procedure with its filter value (firm 1), grouped by country with sums; a report renamed and saved.</summary>
     <Fact>
-    Public Sub J64_ReportIsFilledGroupedAndSaved()
+    Public Sub ReportIsFilledGroupedAndSaved()
         Dim Rows As ListView = Find(Of ListView)(Filled3("O00030002"), "lvwReport")
         Assert.Equal({"Lietuva", "", "Grupės suma", "Iš viso"}, Column(Rows, "NameCountry"))
         Assert.Equal({"", "UAB ""Bandymas""", "", ""}, Column(Rows, "Name"))
@@ -448,7 +448,7 @@ Public Class ReportTests
     ''' templates; saved with the report, and the fill keeps to the account.
     ''' </summary>
     <Fact>
-    Public Sub J64_SettingsDialogSetsAFilterAndAWordTemplateThatAreSavedAndUsed()
+    Public Sub SettingsDialogSetsAFilterAndAWordTemplateThatAreSavedAndUsed()
         Dim View As Control = NewTurnoverReport("Pinigų apyvarta")
         Dim OIDR As String = CType(View, BCViews.BCBaseUC).BCObjectUIO.OIDR
         Dim Template As BCSystem2007.BCObjectUIO = TurnoverTemplate(OIDR, "Pinigų apyvartos šablonas")
@@ -496,7 +496,7 @@ Public Class ReportTests
     ''' "Export to Word" fills the template with the report's name and its rows as the list shows them.
     ''' </summary>
     <Fact>
-    Public Sub J65_NewReportIsPreviewedAndExportedToItsWordTemplate()
+    Public Sub NewReportIsPreviewedAndExportedToItsWordTemplate()
         Dim OIDR As String = CType(NewTurnoverReport("Apyvarta į Word"), BCViews.BCBaseUC).BCObjectUIO.OIDR
         Dim Template As BCSystem2007.BCObjectUIO = TurnoverTemplate(OIDR, "Apyvartos šablonas")
         Dim View As Control = Filled3(OIDR)
@@ -533,7 +533,7 @@ Public Class ReportTests
     ''' report's Word template (a document template of ExportUIO), its tags and table filled.
     ''' </summary>
     <Fact>
-    Public Sub J65_ReportIsPreviewedSavedAsPdfAndExportedToWord()
+    Public Sub ReportIsPreviewedSavedAsPdfAndExportedToWord()
         Dim View As Control = Filled3("O00030002")
         Dim Tags As BCSystem2007.documentTags = Reports("O0003000").GetBCObject("O00030002").PrintableDocumentTags(False)
         Dim NameTag As String = Tags.plainTags.First(Function(t) t.Key = "O0003000").plainTags.First(Function(t) t.FieldName = "Name").TAG
@@ -552,7 +552,7 @@ Public Class ReportTests
             Find(Of Button)(View, "btnPrint").PerformClick()
             Dim Viewer As DataDynamics.ActiveReports.Viewer.Viewer = Find(Of DataDynamics.ActiveReports.Viewer.Viewer)(Open(Desktop.Last), "ReportViewer")
             Assert.Contains("Grupės suma", Viewer.ReportViewer.Text)
-            SaveAs = IO.Path.Combine(IO.Path.GetTempPath, "J65.pdf")
+            SaveAs = IO.Path.Combine(IO.Path.GetTempPath, "BCReport3.pdf")
             IO.File.Delete(SaveAs)
             Viewer.Toolbar.Items.Cast(Of ToolStripItem).First(Function(t) t.Text = "Į PDF").PerformClick()
             Assert.StartsWith("%PDF", IO.File.ReadAllText(SaveAs, Text.Encoding.GetEncoding(1252)))
@@ -579,9 +579,9 @@ Public Class ReportTests
 
 #End Region
 
-    ''' <summary>J55 of a new report (its "Nr." column off): the fill shows no message and fills the total row.</summary>
+    ''' <summary>Of a new report (its "Nr." column off): the fill shows no message and fills the total row.</summary>
     <Fact>
-    Public Sub J55_NewReportWithoutRowNumbersIsFilledWithItsTotal()
+    Public Sub NewReportWithoutRowNumbersIsFilledWithItsTotal()
         Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0001900")
         Uio.GetBCObjectList("O0601000")
         AddHandler LoggedIn.AddBCObjectToDesktop, AddressOf AddToDesktop
@@ -602,9 +602,9 @@ Public Class ReportTests
         Assert.Equal(CStr(Rows.Items.Count - 1), Column(Rows, "Cnt").Last)
     End Sub
 
-    ''' <summary>J64 of a report whose "Nr." setting is not stored (null): it fills its rows.</summary>
+    ''' <summary>Of a report whose "Nr." setting is not stored (null): it fills its rows.</summary>
     <Fact>
-    Public Sub J64_ReportWithoutARowNumbersSettingIsFilled()
+    Public Sub ReportWithoutARowNumbersSettingIsFilled()
         Dim View As Control = CType(Reports("O0003000").PrepareBCObjectForDesktop("O00030003"), Control)
         CType(View, BCViews.BCBaseUC).BCObjectUIO.Fields("RowNumbers") = DBNull.Value
         Dim Rows As ListView = Find(Of ListView)(Open(View), "lvwReport")

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J53: SalaryUI's salary data objects as the employee card uses them (its UIOs and the extra-charge row view).</summary>
+''' <summary>SalaryUI's salary data objects as the employee card uses them (its UIOs and the extra-charge row view).</summary>
 Public Class SalaryTests
 
     ''' <summary>The extra-charge row view on an employee's salary data, as SalaryPersonalUIO.PersonalExtraCharge fills it.</summary>
@@ -13,7 +13,7 @@ Public Class SalaryTests
     End Function
 
     <Fact>
-    Public Sub J53_NewExtraChargeRowClosesTheOpenOneAndIsSaved()
+    Public Sub NewExtraChargeRowClosesTheOpenOneAndIsSaved()
         Dim Salary As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0400100").GetBCObject("O0400100401")
         Using View As SalaryUI.SalaryPersonalExtraChargeRowView = OpenRowView(Salary)
             CType(View.Controls("txtValue"), BCBaseViews.BCTextBoxWithLabel).TextBox.Text = "1.5"
@@ -30,7 +30,7 @@ Public Class SalaryTests
 
     ''' <summary>Jurgis Jurgaitis (703): PersonalExtraCharge shows the window modally, as the employee card calls it.</summary>
     <Fact>
-    Public Sub J53_ExtraChargeIsSavedThroughTheSalaryWindowForASeededEmployee()
+    Public Sub ExtraChargeIsSavedThroughTheSalaryWindowForASeededEmployee()
         Dim Answer As New Timer With {.Interval = 300, .Enabled = True}
         AddHandler Answer.Tick, Sub()
                                     Dim Dlg = Application.OpenForms.OfType(Of SalaryUI.SalaryPersonalExtraChargeRowView).FirstOrDefault(Function(f) f.Visible)

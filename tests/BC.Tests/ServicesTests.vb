@@ -9,7 +9,7 @@ Public Class ServicesTests
     Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     <Fact>
-    Public Sub J106_ProxiesFetchRatesFromTheStandIn()
+    Public Sub ProxiesFetchRatesFromTheStandIn()
         Dim Fx As New DalriVan.lt.lb.webservicesEURO.FxRates
         Assert.StartsWith("http://127.0.0.1:18080/", Fx.Url)
         Dim Rates As Xml.XmlNode = Fx.getFxRates("LT", #1/5/2025#.ToString("o"))
@@ -22,7 +22,7 @@ Public Class ServicesTests
     <Theory>
     <InlineData("GetCurreniesFromLB_EURO", "2025-01-05", "1", "4.2645")>
     <InlineData("GetCurreniesFromLB", "2014-12-31", "10", "8.0686")>
-    Public Sub J106_RatesViewReadsTheStandInsRates(method As String, day As String, quantity As String, rate As String)
+    Public Sub RatesViewReadsTheStandInsRates(method As String, day As String, quantity As String, rate As String)
         Assert.NotNull(New DalriVan.lt.lb.webservicesEURO.FxRates().getCurrencyList())   ' the stand-in is up: the view's error box would wait
         Dim View As Object = Activator.CreateInstance(Reflection.Assembly.Load("BCCommonUI").GetType("BCCommonUI.CurrencyInternetRatesView"))
         View.GetType().GetProperty("dtpDate", Hidden).GetValue(View).DateTimePicker.Value = Date.Parse(day)
@@ -42,7 +42,7 @@ Public Class ServicesTests
     End Sub
 
     <Fact>
-    Public Sub J107_RegistrationServiceRefuses()
+    Public Sub RegistrationServiceRefuses()
         Dim Service As New DalriVan.lt.prinotia.www.Service
         Assert.StartsWith("http://127.0.0.1:18081/", Service.Url)
         Assert.Equal(0, Service.SyroLixCodes("0001", "1234%").Tables(0).Rows.Count)

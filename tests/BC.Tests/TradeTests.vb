@@ -1,7 +1,7 @@
 Imports Xunit
 Imports System.Windows.Forms
 
-''' <summary>J97-J105: TradeUI's documents catalogue and cards, printing, document groups, properties and discounts.</summary>
+''' <summary>TradeUI's documents catalogue and cards, printing, document groups, properties and discounts.</summary>
 Public Class TradeTests
     Implements IDisposable
 
@@ -165,7 +165,7 @@ Public Class TradeTests
     End Function
 
     <Fact>
-    Public Sub J97_NewPurchaseIsFiledUnderItsDateOpenedAndDeleted()
+    Public Sub NewPurchaseIsFiledUnderItsDateOpenedAndDeleted()
         Dim Purchases As DataRow = Node("Prekyba", "Pirkimai")
         Dim View As Control = DebtShown(Open(ClickMenu(Groups, Purchases, "Naujas dokumentas")))
         Assert.Equal("DocumentPurchaseView", View.GetType.Name)
@@ -192,7 +192,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_SaleTakesGoodsFromThePurchaseWithDiscountAndProperty()
+    Public Sub SaleTakesGoodsFromThePurchaseWithDiscountAndProperty()
         Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
         Assert.Equal("DocumentSaleView", View.GetType.Name)
         Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
@@ -213,7 +213,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_SalePaymentsListTheBankOperationThatPaysIt()
+    Public Sub SalePaymentsListTheBankOperationThatPaysIt()
         ' A bank operation paying 24 of the sale BND PR-0001, made on the operation card: its line names the sale as the debt.
         Dim OperGroups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
         Dim Card As Control = Open(ClickMenu(OperGroups, OperGroups.GetBCObjectList("O02014001").Table.Select("Preview = 'Banko operacijos'")(0), "Nauja operacija"))
@@ -246,7 +246,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_SaleInAGroupWithAFinanceGroupGetsItsBROperationAndPaymentPlan()
+    Public Sub SaleInAGroupWithAFinanceGroupGetsItsBROperationAndPaymentPlan()
         ' A new sale of "Pardavimai" (its finance group "Pardavimų operacijos"), numbered by the group, paid in two weeks.
         Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
         Dim Number As String = Find(Of BCBaseViews.BCTextBox)(View, "txtNumber").Text
@@ -286,7 +286,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_TheGoodsOwnSaleTemplateComesBeforeTheFinanceGroups()
+    Public Sub TheGoodsOwnSaleTemplateComesBeforeTheFinanceGroups()
         ' The service's sale template "Kasos pajamos" (2720/5000), as its card's template dialog saves it (O0000800).
         Dim Template As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0000800").GetBCObject("")
         Template.Fields("GoodID") = 3 : Template.Fields("GoodBRTemplateTypeID") = 1 : Template.Fields("BRTemplateID") = 4
@@ -342,7 +342,7 @@ Public Class TradeTests
     End Function
 
     <Fact>
-    Public Sub J99_SaleLineGetsItsResponsiblePersonAndOpensBuyerContacts()
+    Public Sub SaleLineGetsItsResponsiblePersonAndOpensBuyerContacts()
         Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
         Dim Sale As DataRow = Groups.GetBCObjectList("O1000200", "'','PR-0002','sa'").Table.Rows(0)
         Dim View As Control = Open(CType(Documents.PrepareBCObjectForDesktop(CStr(Sale("OIDR"))), Control))
@@ -396,7 +396,7 @@ Public Class TradeTests
     End Function
 
     <Fact>
-    Public Sub J102_ResourceRestsAndMovementAreShownAndPrinted()
+    Public Sub ResourceRestsAndMovementAreShownAndPrinted()
         Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
         Try
@@ -433,9 +433,9 @@ Public Class TradeTests
         End Try
     End Sub
 
-    ''' <summary>J103 is blocked: without licence 0104 the overdue invoice reminders are no document type of the e-mail centre.</summary>
+    ''' <summary>Is blocked: without licence 0104 the overdue invoice reminders are no document type of the e-mail centre.</summary>
     <Fact>
-    Public Sub J103_OverdueInvoiceRemindersStayBehindTheirLicence()
+    Public Sub OverdueInvoiceRemindersStayBehindTheirLicence()
         Assert.False(LoggedIn.CheckAuthorization("0104", "0000"))
         Dim Center As Control = ClickMenu(Groups, Nothing, "Priminimai apie pradelstas sąskaitas")
         Assert.Equal("O1000200", CallByName(Center, "ExtenderOID", CallType.Get))
@@ -443,7 +443,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J101_CommonGroupIsMadeViewedByFirmAndDeletedAndOfferGroupsNeedTheLicence()
+    Public Sub CommonGroupIsMadeViewedByFirmAndDeletedAndOfferGroupsNeedTheLicence()
         Dim Common As Control = Open(ClickMenu(Groups, Nothing, "Nauja bendra grupė"))
         Find(Of TextBox)(Common, "txtName").Text = "Didmena"
         PressSave(Common)
@@ -473,7 +473,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J101_SaleGroupGetsNumberingSeriesAndPrintTemplateThatItsSaleTakes()
+    Public Sub SaleGroupGetsNumberingSeriesAndPrintTemplateThatItsSaleTakes()
         ' A Word template of the trade documents that prints a document's series and number.
         Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
         Dim NumberTag As String = Documents.GetBCObject("O10001002", "").PrintableDocumentTags(True).PlainTagsItem("O1000100").plainTags.First(Function(t) t.FieldName = "FullNumber").TAG
@@ -536,7 +536,7 @@ Public Class TradeTests
     End Function
 
     <Fact>
-    Public Sub J101_SaleGroupSavesTheVATRegisterAndReturnsPickedOnItsSettingsTab()
+    Public Sub SaleGroupSavesTheVATRegisterAndReturnsPickedOnItsSettingsTab()
         Dim Group As DataRow = Node("Prekyba", "Pardavimai")
         Dim Card As Control = Open(ClickMenu(Groups, Group, "Į darbalaukį"))
         Assert.Equal("frmDocumentGroupSale", Card.GetType.Name)
@@ -560,7 +560,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J104_PropertyIsAddedToItsTypeAndDeleted()
+    Public Sub PropertyIsAddedToItsTypeAndDeleted()
         Dim Props As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000500")
         Dim Types As DataTable = Props.GetBCObjectList("").Table
         Assert.Equal({"Papildoma informacija", "Grynųjų pinigų dokumentas"}, Previews(Types))
@@ -580,7 +580,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J105_FirmDiscountForAGoodIsMadeListedAndDeleted()
+    Public Sub FirmDiscountForAGoodIsMadeListedAndDeleted()
         Dim Discounts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000600")
         Assert.Equal({"Pastovaus kliento nuolaida 5% UAB ""Klientas"""}, Previews(Discounts.GetBCObjectList("").Table))
         Dim Discount As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O1000600")
@@ -620,7 +620,7 @@ Public Class TradeTests
     End Function
 
     <Fact>
-    Public Sub J100_SaleIsPrintedFromThePrintMenuAndGivesItsTemplateTags()
+    Public Sub SaleIsPrintedFromThePrintMenuAndGivesItsTemplateTags()
         Dim Documents As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000100")
         Dim Sale As DataRow = Groups.GetBCObjectList("O1000200", "'','PR-0001','sa'").Table.Rows(0)
         Dim View As Control = Open(CType(Documents.PrepareBCObjectForDesktop(CStr(Sale("OIDR"))), Control))
@@ -639,7 +639,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_SaleWhosePayDateIsUntickedByAClickIsSavedWithoutIt()
+    Public Sub SaleWhosePayDateIsUntickedByAClickIsSavedWithoutIt()
         Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
         Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
         AddLine(View, 3, 2, 50)
@@ -661,7 +661,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_CustomerReturnTakesALineAndIsSavedWithItsReturnSums()
+    Public Sub CustomerReturnTakesALineAndIsSavedWithItsReturnSums()
         ' A group set to returns of the purchase type makes customers' returns; its line is bought back at the sale price.
         Dim View As Control = DebtShown(Open(ClickMenu(Groups, Node("Prekyba", "Pirkėjų grąžinimai"), "Naujas dokumentas")))
         Assert.Equal("DocumentReturnSaleView", View.GetType.Name)
@@ -678,7 +678,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_ReturnToTheSupplierIsSavedAndReadBack()
+    Public Sub ReturnToTheSupplierIsSavedAndReadBack()
         ' A group set to returns of the sale type makes returns to suppliers: goods go back out of the purchase they came with.
         Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Grąžinimai tiekėjams"), "Naujas dokumentas"))
         Assert.Equal("DocumentReturnPurchaseView", View.GetType.Name)
@@ -692,7 +692,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_CustomerReturnsNewGoodsLineIsCalculatedAsItsDialogLoads()
+    Public Sub CustomerReturnsNewGoodsLineIsCalculatedAsItsDialogLoads()
         ' What the goods dialog's Load does for a new line (the dialog holds WPF and can't open here).
         Dim View As Control = DebtShown(Open(ClickMenu(Groups, Node("Prekyba", "Pirkėjų grąžinimai"), "Naujas dokumentas")))
         Dim Document As TradeUI.DocumentsUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO)
@@ -702,7 +702,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_UserWithoutUpdateAfterPaymentSavesAnUnpaidSaleButNotAPaidOne()
+    Public Sub UserWithoutUpdateAfterPaymentSavesAnUnpaidSaleButNotAPaidOne()
         ' Birutė, logged in, may change the sales of "Pardavimai" of any date, but not the paid ones (CDocumentUpdateAfterPayment).
         Dim Main As BCSystem2007.BCMainUI = LoggedIn(), Documents As BCSystem2007.BCObjectUIO = Main.GetObjectUI("O1000100")
         BCSystem2007.BCSystem.BCSettings.UserSettings.Row = Main.Properties("DOMain_GetUserInfo", "'birute'").Row
@@ -768,7 +768,7 @@ Public Class TradeTests
     End Function
 
     <Fact>
-    Public Sub J98_OfferLineIsAddedByPickingTheGoodInTheDialogsTreeWithItsMeasureAndDiscount()
+    Public Sub OfferLineIsAddedByPickingTheGoodInTheDialogsTreeWithItsMeasureAndDiscount()
         ' The card's price (another test of the class may have changed it) per kg, per vnt (half a kg), and less 5 % on the saved line.
         Dim Price As Decimal = LoggedIn.GetObjectUIOtemp("O00002002", False).Fields("Price")
         Dim Shown As String = Nothing
@@ -806,7 +806,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_PurchaseGoodsPickTakesTheMeasureAndLastPurchasePrice()
+    Public Sub PurchaseGoodsPickTakesTheMeasureAndLastPurchasePrice()
         ' What GoodPurchaseView's pick of Kava does (the dialog holds WPF and can't open here): the good's measure, then the
         ' price of its last purchase (PIR-0001) in that measure and the document's currency.
         Dim View As Control = DebtShown(Open(ClickMenu(Groups, Node("Prekyba", "Pirkimai"), "Naujas dokumentas")))
@@ -824,7 +824,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_PurchaseLineIsLockedOnceASaleTakesGoodsFromItAndShowsItsRest()
+    Public Sub PurchaseLineIsLockedOnceASaleTakesGoodsFromItAndShowsItsRest()
         ' What GoodPurchaseView's Load does for a saved stock line (the dialog holds WPF and can't open here): its rest
         ' (GetGoodRestByPurchase) and IsGoodSaled (CheckSales: a failed check or a sale line taking goods from it locks it).
         Dim Purchase As Control = DebtShown(Open(ClickMenu(Groups, Node("Prekyba", "Pirkimai"), "Naujas dokumentas")))
@@ -854,7 +854,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J100_SavedOfferIsShownFromItsPrintMenu()
+    Public Sub SavedOfferIsShownFromItsPrintMenu()
         ' A new offer of 3 kg of Kava at 4 EUR, saved; the print menu's "Pasiūlymas" shows it with its line and sums.
         Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pasiūlymai"), "Naujas dokumentas"))
         Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
@@ -867,9 +867,9 @@ Public Class TradeTests
         Assert.Contains("Iš viso: 14.52 EUR", Text)
     End Sub
 
-    ''' <summary>J97/J98: a new offer, the only card on the program's desktop, with a line from its goods dialog, saved by a click: it stays there under its new number.</summary>
+    ''' <summary>A new offer, the only card on the program's desktop, with a line from its goods dialog, saved by a click: it stays there under its new number.</summary>
     <Fact>
-    Public Sub J98_NewOfferSavedAsTheOnlyCardStaysOnTheDesktop()
+    Public Sub NewOfferSavedAsTheOnlyCardStaysOnTheDesktop()
         Dim Host As Object = BCSystem2007.BCMainUI.BCInterface
         Dim Window As New BCHost.MainWindow(LoggedIn)
         Try
@@ -901,7 +901,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_OrderGoodsDialogsPriceButtonShowsItsMenuWithTheCardsPrice()
+    Public Sub OrderGoodsDialogsPriceButtonShowsItsMenuWithTheCardsPrice()
         Dim Price As Decimal = LoggedIn.GetObjectUIOtemp("O00002002", False).Fields("Price")
         Dim Shown As String = Nothing
         WithGoodsDialog("Užsakymai", Sub(Dlg)
@@ -915,7 +915,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_OfferAndOrderLinesWhoseUnitIsChangedShowAndReadBackInThatUnit()
+    Public Sub OfferAndOrderLinesWhoseUnitIsChangedShowAndReadBackInThatUnit()
         ' An offer keeps its lines as sales, an order as purchases.
         For Each Kind As KeyValuePair(Of String, String) In New Dictionary(Of String, String) From {{"Pasiūlymai", "Sales"}, {"Užsakymai", "Purchases"}}
             Dim View As Control = WithGoodsDialog(Kind.Key, Sub(Dlg)
@@ -934,7 +934,7 @@ Public Class TradeTests
     End Sub
 
     <Fact>
-    Public Sub J98_OrderPriceMenuListsTheClientsContractPriceInTheContractsCurrency()
+    Public Sub OrderPriceMenuListsTheClientsContractPriceInTheContractsCurrency()
         ' A contract's price of Kava for the client, kept as the contract's GoodView writes it: of a price type, with no currency of its own.
         Dim Contract As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100").GetBCObject("O30101003", "")
         Dim Price As DataRow = Contract.Ds.Tables("GoodPrices").Rows.Add
@@ -956,9 +956,9 @@ Public Class TradeTests
         Assert.Contains(Items, Function(Text) Text.StartsWith(String.Format("{0:#0.00##} EUR/kg (Sutartinė kaina)", 9.5D)) AndAlso Text.Contains("Klientas"))
     End Sub
 
-    ''' <summary>J98: a sale of a group that sorts its goods by name lists its lines by name, then comment.</summary>
+    ''' <summary>A sale of a group that sorts its goods by name lists its lines by name, then comment.</summary>
     <Fact>
-    Public Sub J98_SaleOfAGroupSortingItsGoodsByNameListsTheLinesByName()
+    Public Sub SaleOfAGroupSortingItsGoodsByNameListsTheLinesByName()
         Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
         Dim Document As TradeUI.DocumentsUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO)
         Dim Group As DataRow = CType(GetType(TradeUI.DocumentsUIO).GetMethod("DocumentGroup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Document, Nothing), BCSystem2007.BCObjectUIO).Row
@@ -975,9 +975,9 @@ Public Class TradeTests
         End Try
     End Sub
 
-    ''' <summary>J98: the discount and VAT boxes of a sale's footer, left without a click into them, change neither the lines' own discounts nor the VAT.</summary>
+    ''' <summary>The discount and VAT boxes of a sale's footer, left without a click into them, change neither the lines' own discounts nor the VAT.</summary>
     <Fact>
-    Public Sub J98_FooterBoxesLeftWithoutAnEditKeepTheLinesDiscountsAndTheVAT()
+    Public Sub FooterBoxesLeftWithoutAnEditKeepTheLinesDiscountsAndTheVAT()
         Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
         Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
         AddLine(View, 2, 3, 10)("DiscountFactor") = 10
@@ -993,9 +993,9 @@ Public Class TradeTests
         Assert.Equal(Total, Find(Of Label)(View, "lblTotal").Text)
     End Sub
 
-    ''' <summary>J100: a saved sale whose line is deleted on its card gives its print tags, with goods tables that leave the line out.</summary>
+    ''' <summary>A saved sale whose line is deleted on its card gives its print tags, with goods tables that leave the line out.</summary>
     <Fact>
-    Public Sub J100_SaleWithALineDeletedOnItsCardGivesItsGoodsTablesWithoutIt()
+    Public Sub SaleWithALineDeletedOnItsCardGivesItsGoodsTablesWithoutIt()
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O1000100").PrepareBCObjectForDesktop("O10001002"), Control))
         Dim Document As BCSystem2007.BCObjectUIO = CType(View, BCViews.BCBaseUC).BCObjectUIO
         Document.Ds.Tables("Sales").Rows(0).Delete()
@@ -1006,9 +1006,9 @@ Public Class TradeTests
         Next
     End Sub
 
-    ''' <summary>J98: in an order's goods dialog a line's quantity in another unit is kept in the good's base unit too.</summary>
+    ''' <summary>In an order's goods dialog a line's quantity in another unit is kept in the good's base unit too.</summary>
     <Fact>
-    Public Sub J98_OrderLineInAnotherUnitKeepsItsQuantityInTheBaseUnit()
+    Public Sub OrderLineInAnotherUnitKeepsItsQuantityInTheBaseUnit()
         Dim View As Control = WithGoodsDialog("Užsakymai", Sub(Dlg)
                                                                Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))
                                                                Choose(Dlg, "btnMeasure", "mnuMeasure", 1)
@@ -1020,9 +1020,9 @@ Public Class TradeTests
         Assert.Equal({"vnt 4 2"}, From Line As DataRow In Saved.Ds.Tables("Purchases").Rows Select String.Format("{0} {1:0.##} {2:0.##}", Line("MeasureCode"), Line("AmountMeasure"), Line("Amount")))
     End Sub
 
-    ''' <summary>J98: an order's goods dialog can't save a line whose quantity is changed to zero.</summary>
+    ''' <summary>An order's goods dialog can't save a line whose quantity is changed to zero.</summary>
     <Fact>
-    Public Sub J98_OrderGoodsDialogCantSaveALineOfZeroQuantity()
+    Public Sub OrderGoodsDialogCantSaveALineOfZeroQuantity()
         Dim Enabled As String = Nothing
         WithGoodsDialog("Užsakymai", Sub(Dlg)
                                         Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Kava").Table.Rows(0))

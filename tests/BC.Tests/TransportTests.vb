@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>J52: the vehicles catalogue of TransportUI (list, delete; no card).</summary>
+''' <summary>The vehicles catalogue of TransportUI (list, delete; no card).</summary>
 Public Class TransportTests
 
     <Fact>

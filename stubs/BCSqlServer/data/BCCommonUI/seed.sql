@@ -1,12 +1,12 @@
--- Stand-in data (BCSqlServer): BCCommonUI's object headers and a few rows for its jobs (J16-J30, J108).
+-- Stand-in data (BCSqlServer): BCCommonUI's object headers and a few rows for its jobs.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
   ('O0000300', 'Bankai', 'Banks'), ('O0000500', 'Sąskaitos', 'Accounts'), ('O0002000', 'Adresai', 'FirmAddresses'),
   ('O0002100', 'Kontaktai', 'FirmContacts'), ('O0002400', 'Atsakingi vadybininkai', 'FirmServers'),
   ('O0002500', 'Veiklos', 'FirmActivities');
 
--- J16 a group of clients with one client, its address, contact and account; J20 banks.
+-- A group of clients with one client, its address, contact and account; banks.
 INSERT INTO [Firms] ([ID], [ParentID], [GroupFlag], [Name], [Active]) VALUES (2, NULL, 1, 'Klientai', 1);
--- (J21: the e-mail centre sends the client's documents to its e-mail.)
+-- (The e-mail centre sends the client's documents to its e-mail.)
 INSERT INTO [Firms] ([ID], [ParentID], [GroupFlag], [Name], [Code], [VATCode], [Street], [NameRegion], [Tel], [email], [Active])
 VALUES (3, 2, 0, 'UAB "Klientas"', '300000002', 'LT100000000022', 'Laisvės al. 10', 'Kaunas', '+370 37 200 000', 'aktai@klientas.lt', 1);
 INSERT INTO [Banks] ([ID], [Name], [Code], [SWIFT], [Country], [City], [Active]) VALUES
@@ -19,14 +19,14 @@ INSERT INTO [FirmAddresses] ([FirmID], [AddressType], [Region], [PostCode], [Str
 INSERT INTO [FirmContacts] ([FirmID], [Name], [LastName], [PersonalTitleID], [Phone], [Email], [FlagMain]) VALUES
   (3, 'Petras', 'Petraitis', 1, '+370 600 00000', 'petras@klientas.lt', 1);
 
--- J17 the base currency's words and a second currency with a rate.
+-- The base currency's words and a second currency with a rate.
 UPDATE [Currencies] SET [BaseCurrency] = 1, [State] = '', [OneCurr] = 'euras', [TwoCurr] = 'eurai', [TenCurr] = 'eurų',
   [GenderSmall] = 0, [OneSmall] = 'centas', [TwoSmall] = 'centai', [TenSmall] = 'centų' WHERE [Code] = 'EUR';
 INSERT INTO [Currencies] ([ID], [Code], [Name], [State], [OneCurr], [TwoCurr], [TenCurr], [OneSmall], [TwoSmall], [TenSmall])
 VALUES (2, 'USD', 'JAV doleris', 'JAV', 'doleris', 'doleriai', 'dolerių', 'centas', 'centai', 'centų');
 INSERT INTO [DayRate] ([CurrencyID], [DateD], [Rate], [currencyRate]) VALUES (2, date('now') || ' 00:00:00', 0.905, 1.105);
 
--- J18 goods: a group with a good and a service; units.
+-- Goods: a group with a good and a service; units.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0000200', 'Prekės, paslaugos', 'Goods'),
   ('O0000400', 'Matavimo vienetai', 'GoodMeasures'), ('O0000600', 'Kainos', 'GoodPrices'),
   ('O0000700', 'Minimalūs kiekiai', 'GoodMinAmounts'), ('O0001000', 'Pakuotės', 'GoodPacks'),
@@ -59,7 +59,7 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0000500', 'CardNumber', 'Kortelės numeris', 1, 5, 1, 0, NULL, NULL, 50),
   ('O0000500', 'ValidFrom', 'Galioja nuo', 1, 6, 1, 0, NULL, NULL, 0), ('O0000500', 'ValidTo', 'Galioja iki', 1, 7, 1, 0, NULL, NULL, 0);
 
--- J26 the settings rows and the fields the settings grid shows.
+-- The settings rows and the fields the settings grid shows.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001800', 'Administravimas', 'AppSettingsSystem'),
   ('O0001801', 'Sistemos nustatymai', 'AppSettingsSystem'), ('O0001802', 'Prekių nustatymai', 'AppSettingsGoods'),
   ('O0001803', 'Prekybos nustatymai', 'AppSettingsTrade');
@@ -71,7 +71,7 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0001802', 'StructuredCode', 'Struktūrinis prekių kodas', 1, 1, 1, 0, 0),
   ('O0001803', 'SupplierDisplayingLimitation', 'Riboti tiekėjų rodymą', 1, 1, 1, 0, 0);
 
--- J25 reference kinds (object headers, the catalogue's list) and their rows.
+-- Reference kinds (object headers, the catalogue's list) and their rows.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001600', 'Žinynai', 'BC_ReferenceKinds'),
   ('O0001601', 'Destinacijos', 'BRDestinations'), ('O0001611', 'Kainų tipai', 'GoodPriceTypes'),
   ('O0001605', 'Sandėliai', 'Locations'), ('O0001606', 'Matavimo vienetai', 'Measures'),
@@ -89,7 +89,7 @@ INSERT INTO [GoodPackTypes] ([ID], [Code], [Name]) VALUES (1, 'K', 'Kartoninė')
 INSERT INTO [PersonalTitles] ([ID], [ParentID], [GroupFlag], [Code], [Name]) VALUES (1, 0, 0, 'DIR', 'Direktorius'),
   (2, 0, 0, 'BUH', 'Buhalteris');
 INSERT INTO [PersonalDocumentTypes] ([ID], [Code], [Name], [IsRequiredSignature]) VALUES (1, 'INSTR', 'Pareiginė instrukcija', 1);
--- J25 a title's two documents, the first with its end date.
+-- A title's two documents, the first with its end date.
 INSERT INTO [PersonalTitleDocuments] ([ID], [PersonalTitleID], [PersonalDocumentTypeID], [Note], [ValidTo], [DocumentName]) VALUES
   (1, 1, 1, 'Direktoriaus instrukcija', '2030-12-31 00:00:00', 'instrukcija.docx'), (2, 1, 1, 'Įgaliojimų aprašas', NULL, 'igaliojimai.docx');
 INSERT INTO [VATTariffs] ([ID], [Code], [Name], [Value], [DateFrom]) VALUES (1, '21', 'Standartinis tarifas', 21, '2009-09-01 00:00:00');
@@ -103,7 +103,7 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0001632', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100), ('O0001633', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100),
   ('O0001638', 'Name', 'Pavadinimas', 1, 1, 1, 0, NULL, 100);
 
--- J23 persons: a group with a person, an address and an account (the staff rows are PersonalUI's and SalaryUI's).
+-- Persons: a group with a person, an address and an account (the staff rows are PersonalUI's and SalaryUI's).
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001402', 'Asmenys', 'Persons'), ('O0002600', 'Adresai', 'UserAddresses'),
   ('O0001622', 'Adresų tipai', 'FirmAddressTypes');
 INSERT INTO [Persons] ([ID], [ParentID], [GroupFlag], [Name], [LastName]) VALUES (1, 0, 1, 'Klientai', ''),
@@ -124,7 +124,7 @@ INSERT INTO [BC_ObjectStructure] ([OID], [Name], [Caption], [Visible], [SortOrde
   ('O0002600', 'Phone', 'Telefonas', 1, 7, 1, 0, NULL, 50), ('O0002600', 'Fax', 'Faksas', 1, 8, 1, 0, NULL, 50),
   ('O0002600', 'EMail', 'El. paštas', 1, 9, 1, 0, NULL, 100), ('O0002600', 'FlagMain', 'Pagrindinis', 1, 10, 1, 0, NULL, 0);
 
--- J24 a role with one user; the components of BCCommonUI's catalogues and the permissions its views ask for; a folder is the
+-- A role with one user; the components of BCCommonUI's catalogues and the permissions its views ask for; a folder is the
 -- layout's own component (its SCName, which BCSideView checks).
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0001500', 'Saugumas', 'SecUsers'), ('O0000900', 'Komponentai', 'BC_Components');
 INSERT INTO [SecUsers] ([ID], [ParentID], [Name], [UserID]) VALUES (1, 0, 'Buhalteriai', NULL), (2, 1, 'buhalteris', NULL);
@@ -138,7 +138,7 @@ INSERT INTO [BC_Components] ([ID], [ParentID], [ComponentID], [Name], [Type], [I
   (20, 2, 'CPersonal', 'Vartotojai', 1, 'Users', 1), (21, 2, 'CPerson', 'Asmenys', 1, 'Persons', 2),
   (22, 2, 'CSecurity', 'Saugumas', 1, NULL, 3), (23, 2, 'CAdmin', 'Administravimas', 1, NULL, 4);
 
--- J27 two periodic procedures, one failed run.
+-- Two periodic procedures, one failed run.
 INSERT INTO [BC_ScheduledJobs] ([ID], [Name], [Description], [ProcedureName], [IsEnabled], [FirstRunOn], [IsRepeatable], [NextRunOn],
   [LastStartOn], [LastRunOn], [LastRunOK]) VALUES
   (1, 'Skolų perskaičiavimas', 'Perskaičiuoja klientų skolas.', 'BC_RecalculateDebts', 1, '2024-01-01 02:00:00', 1, '2024-01-02 02:00:00', '2024-01-01 02:00:00', '2024-01-01 02:01:00', 1),
@@ -147,7 +147,7 @@ INSERT INTO [BC_ScheduledJobsHistory] ([ScheduledJobID], [ErrorDate], [ErrorNumb
   (2, '2024-01-01 03:00:05', 50000, 12, 'Nepavyko gauti kursų.');
 INSERT INTO [BC_ServiceState] ([ID], [State]) VALUES (1, 1);
 
--- J22 a template group for firms.
+-- A template group for firms.
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O0005000', 'Dokumentai', 'ExportDocuments');
 INSERT INTO [ExportDocuments] ([ID], [ParentID], [GroupFlag], [Name], [TYPE], [FOID]) VALUES (1, 0, 1, 'Sutartys', 'TEMPL', 'O0000100');
 INSERT INTO [GoodPriceTypes] ([ID], [Code], [Name]) VALUES (1, 'SUT', 'Sutartinė kaina');

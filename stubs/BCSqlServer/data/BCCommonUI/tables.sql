@@ -1,6 +1,6 @@
--- Stand-in data (BCSqlServer): BCCommonUI's tables (jobs J16-J30, J108), with the columns its callers read and write.
+-- Stand-in data (BCSqlServer): BCCommonUI's tables, with the columns its callers read and write.
 
--- J16 Firms (O0000100, core table Firms) and their sub-objects.
+-- Firms (O0000100, core table Firms) and their sub-objects.
 ALTER TABLE [Firms] ADD COLUMN [ParentCode] nvarchar(50);
 ALTER TABLE [Firms] ADD COLUMN [EnsCode] nvarchar(50);
 -- Bank accounts (O0000500) of firms and persons: FOIDR is the owner's OIDR.
@@ -24,11 +24,11 @@ CREATE TABLE [FirmInfo] ([ID] INTEGER PRIMARY KEY, [FirmID] int NOT NULL, [Info]
 CREATE TABLE [DocumentDeliveries] ([ID] INTEGER PRIMARY KEY, [OwnerOIDR] nvarchar(20) NOT NULL, [DocumentName] nvarchar(100),
   [DocymentDeliveryTypeName] nvarchar(50), [Email] nvarchar(100), [Country] nvarchar(100), [City] nvarchar(100), [Street] nvarchar(200));
 
--- J20 Banks (O0000300).
+-- Banks (O0000300).
 CREATE TABLE [Banks] ([ID] INTEGER PRIMARY KEY, [Name] nvarchar(200) COLLATE NOCASE, [Code] nvarchar(20), [SWIFT] nvarchar(20),
   [Country] nvarchar(100), [City] nvarchar(100), [Street] nvarchar(200), [Active] int DEFAULT 1);
 
--- J25 References (O00016xx): each kind of reference is an object of its own (ReferenceUIO with that OID) with its own
+-- References (O00016xx): each kind of reference is an object of its own (ReferenceUIO with that OID) with its own
 -- table of ID, ParentID, GroupFlag, Code, Name (+ its own columns). BC_ReferenceKinds lists the kinds under the
 -- References catalogue (DO0001600_GetBCObjectList); Settings may hold ReadOnly / GroupsDisabled.
 CREATE TABLE [BC_ReferenceKinds] ([OID] nvarchar(8) NOT NULL PRIMARY KEY, [Name] nvarchar(100), [Settings] nvarchar(100),
@@ -63,7 +63,7 @@ CREATE TABLE [GoodPackTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0
 CREATE TABLE [FirmAddressTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Code] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
 
--- J17 Currencies (O0002200, core table Currencies): the card's fields and words for sums; day rates (table DayRate, saved
+-- Currencies (O0002200, core table Currencies): the card's fields and words for sums; day rates (table DayRate, saved
 -- by CurrencyView / CurrencyRateView): Rate in LTL times, currencyRate per base currency.
 ALTER TABLE [Currencies] ADD COLUMN [Active] int DEFAULT 1;
 ALTER TABLE [Currencies] ADD COLUMN [BaseCurrency] int DEFAULT 0;
@@ -82,7 +82,7 @@ ALTER TABLE [Currencies] ADD COLUMN [TenSmall] nvarchar(50);
 CREATE TABLE [DayRate] ([ID] INTEGER PRIMARY KEY, [CurrencyID] int NOT NULL REFERENCES [Currencies] ([ID]), [DateD] datetime NOT NULL,
   [Rate] decimal(18,9), [currencyRate] decimal(18,9), UNIQUE ([CurrencyID], [DateD]));
 
--- J18 Goods and services (O0000200) with measures (O0000400), prices (O0000600), minimal amounts (O0000700) and packs
+-- Goods and services (O0000200) with measures (O0000400), prices (O0000600), minimal amounts (O0000700) and packs
 -- (O0001000). Units (Measures), price types and pack categories/types are references.
 CREATE TABLE [Goods] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(50),
   [Name] nvarchar(200) COLLATE NOCASE, [ParentCode] nvarchar(50), [Active] int DEFAULT 1, [MeasureID] int, [CurrencyID] int,
@@ -112,13 +112,13 @@ WITH RECURSIVE up([GoodID], [OwnerID], [Depth]) AS (SELECT [ID], [ID], 0 FROM [G
 SELECT g.[ID] AS [GoodID], t.[GoodBRTemplateTypeID], t.[ID], t.[BRTemplateID], min(up.[Depth]) AS [Depth]
 FROM up JOIN [Goods] g ON g.[ID] = up.[GoodID] JOIN [GoodBRTemplates] t ON t.[GoodID] = up.[OwnerID] GROUP BY g.[ID], t.[GoodBRTemplateTypeID];
 
--- J26 Application settings: objects O0001801 (system), O0001802 (goods), O0001803 (trade) of AdministrationUIO, one row
+-- Application settings: objects O0001801 (system), O0001802 (goods), O0001803 (trade) of AdministrationUIO, one row
 -- each (ApplicationSettings.Settings("O00018021").Item("StructuredCode") etc.; frmAppSetting edits them in a BCGrid).
 CREATE TABLE [AppSettingsSystem] ([ID] INTEGER PRIMARY KEY, [FirmName] nvarchar(200));
 CREATE TABLE [AppSettingsGoods] ([ID] INTEGER PRIMARY KEY, [StructuredCode] bit NOT NULL DEFAULT 0);
 CREATE TABLE [AppSettingsTrade] ([ID] INTEGER PRIMARY KEY, [SupplierDisplayingLimitation] bit NOT NULL DEFAULT 0);
 
--- J23 Users / staff (O0001401, core table Users; staff without a log-in have no LoginName; PersonalUI's tables.sql adds
+-- Users / staff (O0001401, core table Users; staff without a log-in have no LoginName; PersonalUI's tables.sql adds
 -- the tree columns ParentID, GroupFlag, ParentCode, Active, OType, PermanentResidenceIndetification) and persons (O0001402)
 -- with their addresses (O0002600, User02ID = the person's ID). Bank accounts and cards are Accounts rows (FOIDR = the owner).
 ALTER TABLE [Users] ADD COLUMN [CreatedByUser] nvarchar(100);
@@ -137,7 +137,7 @@ ALTER TABLE [Accounts] ADD COLUMN [CardNumber] nvarchar(50);
 ALTER TABLE [Accounts] ADD COLUMN [ValidFrom] datetime;
 ALTER TABLE [Accounts] ADD COLUMN [ValidTo] datetime;
 
--- J24 Security: roles (ParentID 0) and their users (ParentID = the role; UserID = the employee, O0001401), object
+-- Security: roles (ParentID 0) and their users (ParentID = the role; UserID = the employee, O0001401), object
 -- O0001500; the components whose permissions are set (O0000900; Type: 0 component (a folder is one: a layout), 1 object,
 -- 2 command, 3 reports, 4 public). Permissions themselves are the core's BC_Permissions (UserName = a role's or user's name).
 CREATE TABLE [SecUsers] ([ID] INTEGER PRIMARY KEY, [ParentID] int NOT NULL DEFAULT 0, [Name] nvarchar(128) NOT NULL COLLATE NOCASE UNIQUE,
@@ -145,7 +145,7 @@ CREATE TABLE [SecUsers] ([ID] INTEGER PRIMARY KEY, [ParentID] int NOT NULL DEFAU
 CREATE TABLE [BC_Components] ([ID] INTEGER PRIMARY KEY, [ParentID] int NOT NULL DEFAULT 0, [ComponentID] nvarchar(128) COLLATE NOCASE,
   [Name] nvarchar(200), [Type] int NOT NULL DEFAULT 1, [Icon] nvarchar(50), [SortOrder] int);
 
--- J27 Periodic database procedures (PeriodicalActionsView; saved as table BC_ScheduledJobs) and their error history;
+-- Periodic database procedures (PeriodicalActionsView; saved as table BC_ScheduledJobs) and their error history;
 -- the scheduler's on/off state (GetServiceBrokerState). The view reads them through the system settings node O0001801.
 CREATE TABLE [BC_ScheduledJobs] ([ID] INTEGER PRIMARY KEY, [Name] nvarchar(100), [Description] nvarchar(500), [ProcedureName] nvarchar(128),
   [IsEnabled] bit NOT NULL DEFAULT 0, [FirstRunOn] datetime, [IsRepeatable] bit NOT NULL DEFAULT 0, [NextRunOn] datetime,
@@ -154,17 +154,17 @@ CREATE TABLE [BC_ScheduledJobsHistory] ([ID] INTEGER PRIMARY KEY, [ScheduledJobI
   [ErrorNumber] int, [ErrorLine] int, [ErrorMessage] nvarchar(2000));
 CREATE TABLE [BC_ServiceState] ([ID] INTEGER PRIMARY KEY, [State] bit NOT NULL DEFAULT 1);
 
--- J29 Database backups (SQLRunnerUIO lists them under the backups node; BackUpDB writes one).
+-- Database backups (SQLRunnerUIO lists them under the backups node; BackUpDB writes one).
 CREATE TABLE [BC_Backups] ([ID] INTEGER PRIMARY KEY, [FileName] nvarchar(260) NOT NULL, [DateD] datetime, [IsValid] int DEFAULT 1);
 
--- J22 Document templates and documents made from them (O0005000, ExportUIO): groups and items; TYPE is TEMPL/DOC plus
+-- Document templates and documents made from them (O0005000, ExportUIO): groups and items; TYPE is TEMPL/DOC plus
 -- WORD/EXCEL/RTF/WRITER, FOID the object kind they print (FOIDR the object a document was made for), ImageContent the file.
 CREATE TABLE [ExportDocuments] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [ParentCode] nvarchar(50), [Name] nvarchar(200) COLLATE NOCASE, [TYPE] nvarchar(20), [FOID] nvarchar(8), [FOIDR] nvarchar(30),
   [Content] ntext, [ImageContent] varbinary, [CreatedByUser] nvarchar(100), [CreationDate] datetime,
   [UpdatedByUser] nvarchar(100), [UpdateDate] datetime);
 
--- J21 The e-mail sending centre's register of sent documents (UID = the document's key within its extender, e.g. a payer's
+-- The e-mail sending centre's register of sent documents (UID = the document's key within its extender, e.g. a payer's
 -- OIDR) and the clients whose sending is blocked (RenterUI's clients).
 CREATE TABLE [BC_EMailRegistry] ([ID] INTEGER PRIMARY KEY, [UID] nvarchar(100) NOT NULL, [UID_ID] int, [ExtenderOID] nvarchar(8),
   [SentDate] datetime, [UserID] int, [SumA] decimal(18,2), [Param1] nvarchar(100), [Param2] nvarchar(100));

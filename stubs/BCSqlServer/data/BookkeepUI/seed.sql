@@ -9,7 +9,7 @@ INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES
 
 UPDATE [Users] SET [UserPref] = 'SA' WHERE [LoginName] = 'sa';
 
--- J36 classes 2, 4, 5 with their accounts and sub-accounts.
+-- Classes 2, 4, 5 with their accounts and sub-accounts.
 INSERT INTO [BRAProperties] ([ID], [Code], [Name]) VALUES (1, 'CASH', 'Kasa'), (2, 'BANK', 'Bankas'),
   (3, 'BUYERS', 'Pirkėjai'), (4, 'SUPPLIERS', 'Tiekėjai');
 INSERT INTO [BRAccountPlan] ([ID], [ParentID], [GroupFlag], [Account], [Name], [Type], [BRAPropertyID]) VALUES
@@ -21,7 +21,7 @@ INSERT INTO [BRAccountPlan] ([ID], [ParentID], [GroupFlag], [Account], [Name], [
   (9, 2, 1, '44', 'Prekybos skolos', 'K', NULL), (10, 9, 0, '4430', 'Skolos tiekėjams', 'K', 4),
   (11, 3, 1, '50', 'Pardavimo pajamos', 'K', NULL), (12, 11, 0, '5000', 'Pardavimo pajamos', 'K', NULL);
 
--- J38 two template groups; "Pirkėjo apmokėjimas" needs a firm on the credit side.
+-- Two template groups; "Pirkėjo apmokėjimas" needs a firm on the credit side.
 INSERT INTO [BRTemplate] ([ID], [GUID], [ParentID], [GroupFlag], [Name], [Comment], [ParentCode], [NewMode]) VALUES
   (1, 'A0000000-0000-0000-0000-000000000001', 0, 1, 'Banko šablonai', '', '', 0),
   (2, 'A0000000-0000-0000-0000-000000000002', 0, 1, 'Kasos šablonai', '', '', 0),
@@ -33,7 +33,7 @@ INSERT INTO [BRTemplateAcc] ([ID], [GUID], [BRTemplateGUID], [AccountD], [Accoun
 INSERT INTO [BRTemplateAddr] ([BRTemplateAccGUID], [FOID], [FOIDR], [Sign]) VALUES
   ('B0000000-0000-0000-0000-000000000001', 'O0000100', NULL, -1);
 
--- J35 a common group with two operation groups; the bank operations are numbered "B-0001" and use template 3.
+-- A common group with two operation groups; the bank operations are numbered "B-0001" and use template 3.
 INSERT INTO [BROperGroups] ([ID], [ParentID], [GroupFlag], [Name], [OType], [Settings], [FormOID], [Parameters],
   [DefaultTemplateID], [BRTemplateID], [SerijaIndication], [Serija], [ANMask], [ANPrefix], [ANGroupBy], [ANCycle], [ANMinimal],
   [ANTemplate], [ANDateFormat]) VALUES
@@ -41,7 +41,7 @@ INSERT INTO [BROperGroups] ([ID], [ParentID], [GroupFlag], [Name], [OType], [Set
   (2, 1, 0, 'Banko operacijos', 'O0201500', '', 'O0201500', '', 3, 1, 1, 'BNK', 'Prefix_AutoNumber', 'B', 0, 0, 0, '0000', ''),
   (3, 1, 0, 'Kasos operacijos', 'O0201500', '', 'O0201500', '', 4, 0, 0, '', '', '', 0, 0, 0, '', '');
 
--- J31/J32 a sale to the client, its payment to the bank and a cash income.
+-- A sale to the client, its payment to the bank and a cash income.
 INSERT INTO [BROper] ([ID], [GUID], [LockGUID], [BROperGroupID], [FOIDR], [DateD], [Serija], [Number], [AutoNumber], [Comment],
   [VATRegisterIndication], [CreatedByUserName], [CreatedByUserOIDR], [CreationDate]) VALUES
   (1, 'C0000000-0000-0000-0000-000000000001', 'D0000000-0000-0000-0000-000000000001', 2, 'O0201500', '2026-11-12 00:00:00', 'BNK', 'B-0001', 1,
@@ -61,7 +61,7 @@ INSERT INTO [BRProperties] ([BRGUID], [FOIDR], [ShowString], [Sign]) VALUES
   ('E0000000-0000-0000-0000-000000000003', 'O00001003', 'UAB "Klientas"', 1);
 INSERT INTO [BRComments] ([OID], [Name]) VALUES ('O0201500', 'Apmokėjimas už prekes'), ('O0201500', 'Avansas');
 
--- J39 buyers' debts are reconciled in "Pirkėjų skolų suderinimas", numbered "SA-001": the prefix is in the number, so the
+-- Buyers' debts are reconciled in "Pirkėjų skolų suderinimas", numbered "SA-001": the prefix is in the number, so the
 -- group has no series of its own (the card and the printed number put the series before the number).
 INSERT INTO [BROperDebtAdjustmentGroups] ([ID], [ParentID], [GroupFlag], [Name], [Serija], [IsFirms], [ClientGroupOIDR], [ANMask],
   [ANPrefix], [ANGroupBy], [ANCycle], [ANMinimal], [ANTemplate], [ANDateFormat]) VALUES
@@ -71,8 +71,8 @@ INSERT INTO [BROperDebtAdjustmentGroupAccountSettings] ([BROperDebtAdjustmentGro
 INSERT INTO [BROperDebtAdjustments] ([ID], [BROperDebtAdjustmentGroupID], [Date], [Serija], [Number], [AutoNumber], [ClientOIDR]) VALUES
   (1, 1, '2026-10-31 00:00:00', '', 'SA-001', 1, 'O00001003');
 
--- J41 the journals (BCReport3 reports of the bookkeeping, FOID O0200500, opened by their ReportType), one of each kind,
--- with the base class that CommonJournalUIO gives its reports (the journals' catalogue lists by it); J63 the additional
+-- The journals (BCReport3 reports of the bookkeeping, FOID O0200500, opened by their ReportType), one of each kind,
+-- with the base class that CommonJournalUIO gives its reports (the journals' catalogue lists by it); the additional
 -- bookkeeping reports (the same FOID, no base class): one of the report type that their catalogue offers (account
 -- turnovers), with its columns and its account filter.
 INSERT INTO [Reports3] ([ID], [ParentID], [GroupFlag], [GUID], [Name], [FOID], [ReportType], [FontName], [FontSize],
@@ -95,7 +95,7 @@ INSERT INTO [ReportColumns3] ([GUID], [ReportGUID], [Position], [Name], [Caption
 INSERT INTO [ReportFilters3] ([GUID], [ReportGUID], [Name], [ParOrder], [ParameterType], [Caption], [CaptionValue], [Value],
   [HeaderPeriod], [FilterRequired], [ParameterTypeExt], [RelatedOID], [IsCanGroupSelect]) VALUES
   ('C0A80043-0000-4000-8000-000000000001', 'C0A80041-0000-4000-8000-000000000007', 'AccountID', 1, 1, 'Sąskaita', '', '', 0, 0, 0, 'O0200400', 0);
--- J41 a purchase of goods from the same firm (it also supplies), on the suppliers' account, for the purchases journal.
+-- A purchase of goods from the same firm (it also supplies), on the suppliers' account, for the purchases journal.
 INSERT INTO [BRAccountPlan] ([ID], [ParentID], [GroupFlag], [Account], [Name], [Type], [BRAPropertyID]) VALUES
   (13, 1, 1, '20', 'Atsargos', 'D', NULL), (14, 13, 0, '2010', 'Prekės', 'D', NULL);
 INSERT INTO [BROper] ([ID], [GUID], [LockGUID], [BROperGroupID], [FOIDR], [DateD], [Serija], [Number], [AutoNumber], [Comment],

@@ -1,9 +1,9 @@
--- Stand-in data (BCSqlServer): BookkeepUI's tables (jobs J31-J41), with the columns its callers read and write.
+-- Stand-in data (BCSqlServer): BookkeepUI's tables, with the columns its callers read and write.
 
 -- The user's own number prefix (BROperUIO.GetAutoNumber, BCFunctions.GetAutoNumberValue "UserPrefix").
 ALTER TABLE [Users] ADD COLUMN [UserPref] nvarchar(10);
 
--- J35 Operation groups (O0201400): common groups (GroupFlag 1) hold groups, operation groups hold the operations,
+-- Operation groups (O0201400): common groups (GroupFlag 1) hold groups, operation groups hold the operations,
 -- with their form type, series, numbering (AN*), templates and print settings.
 CREATE TABLE [BROperGroups] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Name] nvarchar(100) COLLATE NOCASE, [OType] nvarchar(20), [Settings] nvarchar(50), [FormOID] nvarchar(8),
@@ -12,7 +12,7 @@ CREATE TABLE [BROperGroups] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0,
   [ANMinimal] int DEFAULT 0, [ANTemplate] nvarchar(20), [ANDateFrom] datetime, [ANDateFormat] nvarchar(20),
   [DocumentExportTemplatesGroupOIDR] nvarchar(20), [DocumentExportTemplateOIDR] nvarchar(20), [DocumentExportGroupOIDR] nvarchar(20));
 
--- J31/J32 BR operations (O0201500) and their BR lines with addressees (BRProperties) and currencies (BRCurrency);
+-- BR operations (O0201500) and their BR lines with addressees (BRProperties) and currencies (BRCurrency);
 -- FOIDR is the operation's form (a plain operation: O0201500).
 CREATE TABLE [BROper] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [LockGUID] uniqueidentifier, [BROperGroupID] int,
   [FOIDR] nvarchar(20), [DateD] datetime, [Serija] nvarchar(20), [Number] nvarchar(50) COLLATE NOCASE, [AutoNumber] int,
@@ -31,13 +31,13 @@ CREATE TABLE [BRProperties] ([ID] INTEGER PRIMARY KEY, [BRGUID] uniqueidentifier
   [ShowString] nvarchar(200), [Sign] int);
 CREATE TABLE [BRCurrency] ([ID] INTEGER PRIMARY KEY, [BRGUID] uniqueidentifier, [Sign] int, [FCurrencyCode] nvarchar(3),
   [SumCurr] decimal(18,2), [CurrencyRate] decimal(18,6), [BackCurrencyRate] decimal(18,6));
--- J33 Payment plan of an operation (BROperPaymentPlan).
+-- Payment plan of an operation (BROperPaymentPlan).
 CREATE TABLE [BROperPaymentPlan] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [BROperGUID] uniqueidentifier,
   [DateTo] datetime, [SumA] decimal(18,2));
 -- Comments offered for an operation (frmComments: GetCommentList).
 CREATE TABLE [BRComments] ([ID] INTEGER PRIMARY KEY, [OID] nvarchar(8), [Name] nvarchar(500));
 
--- J36 Chart of accounts (O0200400): classes (ParentID 0), accounts (GroupFlag 1) and sub-accounts; the property an
+-- Chart of accounts (O0200400): classes (ParentID 0), accounts (GroupFlag 1) and sub-accounts; the property an
 -- account has (BRAProperties: cash, bank, buyers ...).
 CREATE TABLE [BRAccountPlan] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 1, [OType] nvarchar(20),
   [Account] nvarchar(20) COLLATE NOCASE, [Name] nvarchar(200) COLLATE NOCASE, [Type] nvarchar(1), [BRAPropertyID] int);
@@ -47,7 +47,7 @@ CREATE TRIGGER [BRAccountPlan_OType] AFTER INSERT ON [BRAccountPlan] WHEN NEW.[O
 BEGIN UPDATE [BRAccountPlan] SET [OType] = CASE WHEN NEW.[GroupFlag] = 0 THEN 'Item' ELSE 'Group' END WHERE [ID] = NEW.[ID]; END;
 CREATE TABLE [BRAProperties] ([ID] INTEGER PRIMARY KEY, [Code] nvarchar(20), [Name] nvarchar(100));
 
--- J38 Operation templates (O0201600): groups and templates; a template's lines (BRTemplateAcc) with the addressees
+-- Operation templates (O0201600): groups and templates; a template's lines (BRTemplateAcc) with the addressees
 -- each line needs (BRTemplateAddr: FOID the kind, FOIDR a fixed addressee, Sign the side).
 CREATE TABLE [BRTemplate] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Name] nvarchar(100) COLLATE NOCASE, [Comment] nvarchar(500), [ParentCode] nvarchar(20), [NewMode] int DEFAULT 0);
@@ -56,7 +56,7 @@ CREATE TABLE [BRTemplateAcc] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier,
 CREATE TABLE [BRTemplateAddr] ([ID] INTEGER PRIMARY KEY, [BRTemplateAccGUID] uniqueidentifier, [FOID] nvarchar(8),
   [FOIDR] nvarchar(20), [Sign] int);
 
--- J39 Debt adjustment groups (O0202500) with the accounts they reconcile (IsDebt 1: owed to us, 0: our debts) and
+-- Debt adjustment groups (O0202500) with the accounts they reconcile (IsDebt 1: owed to us, 0: our debts) and
 -- the acts (O0202600) with the documents found on the act's date.
 CREATE TABLE [BROperDebtAdjustmentGroups] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [Name] nvarchar(100) COLLATE NOCASE, [Serija] nvarchar(20), [IsFirms] bit DEFAULT 1, [ClientGroupOIDR] nvarchar(20),
@@ -71,7 +71,7 @@ CREATE TABLE [BROperDebtAdjustmentDetails] ([ID] INTEGER PRIMARY KEY, [BROperDeb
   [DocumentOIDR] nvarchar(20), [DocumentName] nvarchar(100), [Date] datetime, [CurrencyCodeD] nvarchar(3), [Debt] decimal(18,2),
   [CurrencyCodeC] nvarchar(3), [OwnDebt] decimal(18,2), [DebtBaseCurrency] decimal(18,2), [OwnDebtBaseCurrency] decimal(18,2));
 
--- J41 Journals: the rows of the main journal, of an account's rests and turnover and of the sales and purchases journals
+-- Journals: the rows of the main journal, of an account's rests and turnover and of the sales and purchases journals
 -- pass through these tables, so that the client gets their sums as decimals (MainJournalUIO and AccountTurnOverLedgerUIO
 -- read them with Field(Of Decimal/Byte); SaleAndPaymentsJournalUIO shows an integer's CDec without decimals).
 CREATE TABLE [GeneralLedgerRows] ([Account] nvarchar(20), [AccName] nvarchar(200), [GroupFlag] tinyint, [CurrCode] nvarchar(3),

@@ -1,5 +1,5 @@
 -- Stand-in data (BCSqlServer): ContractUI's object headers, status types (ContractUIO.enumStatuses), two contract types and four contracts
--- (S-003 for the trade documents of J44, S-004 for the texts of J45).
+-- (S-003 for the trade documents, S-004 for the texts).
 INSERT INTO [ObjectsHeaders] ([OID], [OName], [TName]) VALUES ('O3010100', 'Sutartys', 'Contracts'),
   ('O3010201', 'Sutarčių tipai', 'ContractTypes');
 INSERT INTO [ContractStatusTypes] ([ID], [Name]) VALUES (0, 'Galiojanti'), (1, 'Stebima'), (2, 'Stebimas pratęsimas'),

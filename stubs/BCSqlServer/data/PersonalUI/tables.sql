@@ -1,5 +1,5 @@
--- Stand-in data (BCSqlServer): PersonalUI's tables for the staff list, the employee card, employment contracts and orders
--- (jobs J68-J75), with the columns their callers read and write. Flags the code compares with numbers (= 1, > 0) are int.
+-- Stand-in data (BCSqlServer): PersonalUI's tables for the staff list, the employee card, employment contracts and orders,
+-- with the columns their callers read and write. Flags the code compares with numbers (= 1, > 0) are int.
 
 -- Employees are users (O0001401, core [Users]); the employee card (PersonalUIO, O0100100) reads and saves the user's row.
 ALTER TABLE [Users] ADD COLUMN [GroupFlag] int DEFAULT 0;
@@ -51,7 +51,7 @@ ALTER TABLE [Users] ADD COLUMN [Clothes_GlovesSize] nvarchar(10);
 ALTER TABLE [Users] ADD COLUMN [Clothes_CasqueSize] nvarchar(10);
 CREATE TABLE [UserFotos] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE, [Foto] varbinary);
 
--- References the card and contracts pick from: departments (O0001604) with their locking dates (block updating, J70),
+-- References the card and contracts pick from: departments (O0001604) with their locking dates (block updating),
 -- contract types (O0001635), work durations (O0001636), countries (O0001618: the card's citizenship and state of residence; a
 -- business trip leg's country, whose daily allowance norm, where set, fills the leg's allowance).
 -- Items have OType 'T', groups 'Group'. (Municipalities O0001617 are RenterUI's.)
@@ -91,7 +91,7 @@ CREATE TABLE [PersonalInsurance] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NUL
 CREATE TABLE [PersonalNotMainWorkPlace] ([ID] INTEGER PRIMARY KEY, [UserID] int NOT NULL REFERENCES [Users] ([ID]) ON DELETE CASCADE,
   [DateFrom] datetime, [DateTo] datetime);
 
--- Social funds of an employee (O0101800) and the time codes that stop or suspend their accumulation (SF settings, J69).
+-- Social funds of an employee (O0101800) and the time codes that stop or suspend their accumulation (SF settings).
 CREATE TABLE [SocialFundUsers] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [UserID] int REFERENCES [Users] ([ID]) ON DELETE CASCADE,
   [DateFrom] datetime, [StartDate] datetime, [StartSum] decimal(18,2), [Months] int);
 CREATE TABLE [SocialFundUserSums] ([GUID] uniqueidentifier NOT NULL PRIMARY KEY, [SocialFundUserGuid] uniqueidentifier,

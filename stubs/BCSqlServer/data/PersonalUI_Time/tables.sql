@@ -1,5 +1,5 @@
 -- Stand-in data (BCSqlServer): PersonalUI's tables for work-time accounting, time codes, work-time norms, the holiday
--- calendar, schedule templates and day regimes, work schedules and staff positions (jobs J76-J83). Loads after
+-- calendar, schedule templates and day regimes, work schedules and staff positions. Loads after
 -- PersonalUI and extends its time codes, schedule templates and their rows.
 
 -- Time codes (O0100800): each item names its base code (CodeByDefinition: FD worked, DN night, VD overtime, S holiday,

@@ -1,4 +1,4 @@
--- Stand-in data (BCSqlServer): RenterUI's tables (jobs J84-J95), with the columns its callers read and write. Firms (the
+-- Stand-in data (BCSqlServer): RenterUI's tables, with the columns its callers read and write. Firms (the
 -- renters and payers) are the core's; goods (the invoice lines of a tax type) and units are BCCommonUI's. GroupFlag and
 -- the other flags are int: the callers compare them with 1 and 0.
 

@@ -1,4 +1,4 @@
--- Stand-in data (BCSqlServer): TradeUI's tables (jobs J97-J105), with the columns its callers read and write.
+-- Stand-in data (BCSqlServer): TradeUI's tables, with the columns its callers read and write.
 
 -- References of the trade: document types (O0001602, Code = the type the documents are made of), discount types
 -- (O0001610, with their default percent), BR template kinds of a finance group (O0001612).
@@ -9,11 +9,11 @@ CREATE TABLE [DiscountTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0
   [SumTo] decimal(18,2) DEFAULT 0);
 CREATE TABLE [DocumentBRTemplateTypes] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0, [Code] nvarchar(20),
   [Name] nvarchar(100) COLLATE NOCASE, [ParentCode] nvarchar(20));
--- J98 the BR lines a document makes (TAG the kind of line, FGUID the goods line it is made of).
+-- The BR lines a document makes (TAG the kind of line, FGUID the goods line it is made of).
 ALTER TABLE [BR] ADD COLUMN [TAG] nvarchar(20);
 ALTER TABLE [BR] ADD COLUMN [FGUID] uniqueidentifier;
 
--- J101 Document groups (O1000200): common groups (GroupFlag 1, OType GroupGROUP; int: the UIO compares it with 1) hold
+-- Document groups (O1000200): common groups (GroupFlag 1, OType GroupGROUP; int: the UIO compares it with 1) hold
 -- groups; document groups (OType Group) hold the documents of their type, with VAT, numbering (AN*), series, finance group (BROperGroupID), warehouse, print template.
 CREATE TABLE [DocumentGroups] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 0, [GroupFlag] int DEFAULT 0,
   [ParentCode] nvarchar(20), [OType] nvarchar(20), [Name] nvarchar(100) COLLATE NOCASE, [DocumentTypeID] int,
@@ -26,13 +26,13 @@ CREATE TABLE [DocumentGroups] ([ID] INTEGER PRIMARY KEY, [ParentID] int DEFAULT 
 CREATE TABLE [DocumentGroupTemplateSets] ([ID] INTEGER PRIMARY KEY, [TemplateSection] nvarchar(20), [TemplateTag] nvarchar(20),
   [Code] nvarchar(20), [BRTemplateID] int);
 
--- J104 Document properties (O1000500) of a property type (INFO text, PAYCASH cash document, ...) and the groups they belong to.
+-- Document properties (O1000500) of a property type (INFO text, PAYCASH cash document, ...) and the groups they belong to.
 CREATE TABLE [DocumentPropertyTypes] ([ID] INTEGER PRIMARY KEY, [Code] nvarchar(20), [Name] nvarchar(100));
 CREATE TABLE [DocumentProperties] ([ID] INTEGER PRIMARY KEY, [DocumentPropertyTypeID] int NOT NULL, [Name] nvarchar(100) COLLATE NOCASE,
   [FixedValue] nvarchar(1000), [Footer] int DEFAULT 0, [SortOrder] int DEFAULT 0);
 CREATE TABLE [DocumentGroupProperties] ([ID] INTEGER PRIMARY KEY, [DocumentGroupID] int NOT NULL, [DocumentPropertyID] int NOT NULL);
 
--- J97/J98 Trade documents (O1000100): the header, its goods lines (Purchases for orders, purchases and returns of sales;
+-- Trade documents (O1000100): the header, its goods lines (Purchases for orders, purchases and returns of sales;
 -- Sales for offers, sales and returns of purchases; a sale line names the purchase it takes stock from; a Purchases line's
 -- PriceSale is the goods dialog's sale price, the price a return of a sale pays back), the S/N items of sale lines and the
 -- document's property values.
@@ -59,16 +59,16 @@ CREATE TRIGGER [Sales_Comment] AFTER INSERT ON [Sales] WHEN NEW.[Comment] IS NUL
 BEGIN UPDATE [Sales] SET [Comment] = '' WHERE [ID] = NEW.[ID]; END;
 CREATE TABLE [SaleItems] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [SaleGUID] uniqueidentifier, [PurchaseItemID] int,
   [SerialNumber] nvarchar(100));
--- J99 the buyer's contact persons of a sale line (GoodBuyerContactPersonsView; a line's responsible person is Sales.PersonalID).
+-- The buyer's contact persons of a sale line (GoodBuyerContactPersonsView; a line's responsible person is Sales.PersonalID).
 CREATE TABLE [SalePersons] ([ID] INTEGER PRIMARY KEY, [SaleID] int NOT NULL, [FirmContactID] int);
 CREATE TABLE [DocumentPropertyItems] ([ID] INTEGER PRIMARY KEY, [GUID] uniqueidentifier, [DocumentGUID] uniqueidentifier,
   [DocumentPropertyID] int, [Info] nvarchar(1000), [sum] decimal(18,2) DEFAULT 0, [SumCurrency] decimal(18,2) DEFAULT 0);
 
--- J105 Discounts (O1000600): a discount of a type for a firm and/or a good, its percent and the sum range it applies to.
+-- Discounts (O1000600): a discount of a type for a firm and/or a good, its percent and the sum range it applies to.
 CREATE TABLE [Discounts] ([ID] INTEGER PRIMARY KEY, [DiscountTypeID] int NOT NULL, [FirmID] int, [GoodID] int,
   [Percent] decimal(9,4) DEFAULT 0, [SumFrom] decimal(18,2) DEFAULT 0, [SumTo] decimal(18,2) DEFAULT 0, [Scale] decimal(18,6) DEFAULT 1);
 
--- J98 the good card's fields that the goods dialogs read from a picked good: the amount a new line starts with and the
+-- The good card's fields that the goods dialogs read from a picked good: the amount a new line starts with and the
 -- lowest price it may be sold at (none: no limit).
 ALTER TABLE [Goods] ADD COLUMN [StandardSaleAmount] decimal(18,6);
 ALTER TABLE [Goods] ADD COLUMN [MinPrice] decimal(18,6);

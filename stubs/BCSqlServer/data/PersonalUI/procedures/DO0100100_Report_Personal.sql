@@ -1,4 +1,4 @@
--- Stand-in procedure (BCSqlServer): the employee card's printable data (the plain tags of the card template, J73).
+-- Stand-in procedure (BCSqlServer): the employee card's printable data (the plain tags of the card template).
 -- params: @UserID, @UserName
 SELECT u.[PersonalNumber], u.[Name] AS [UsrName], u.[LastName], u.[UsrTitle], d.[Name] AS [Department],
   CASE u.[FamilyStatus] WHEN 1 THEN 'Nevedęs' WHEN 2 THEN 'Vedęs' WHEN 3 THEN 'Išsiskyręs' WHEN 4 THEN 'Našlys' ELSE 'Nežinoma' END AS [FamilyStatus],

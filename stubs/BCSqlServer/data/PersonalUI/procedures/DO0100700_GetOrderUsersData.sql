@@ -1,4 +1,4 @@
--- Stand-in procedure (BCSqlServer): an order's members as its printable template shows them (J74 print).
+-- Stand-in procedure (BCSqlServer): an order's members as its printable template shows them for its print.
 -- params: @OIDR
 SELECT m.[ID], m.[UserID] AS [UserId], u.[Name] AS [UserName], u.[LastName] AS [UserLastName], t.[Name] AS [TitleName],
   d.[Name] AS [DepartmentName], m.[DateFrom], m.[DateTo], m.[Days], c.[MonthTariff] AS [Salary], u.[PersonalNumber],

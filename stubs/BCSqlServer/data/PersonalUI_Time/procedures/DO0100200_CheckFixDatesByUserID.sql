@@ -1,4 +1,4 @@
--- Stand-in procedure (BCSqlServer): the locking date of an employee's department (DateMain, set by block updating, J70) when a
+-- Stand-in procedure (BCSqlServer): the locking date of an employee's department (DateMain, set by block updating) when a
 -- document from @DateD (a short date) falls on or before it; the illness certificate dialog then refuses to save.
 -- params: @UserID, @DateD
 SELECT d.[DateMain] AS [DateFix] FROM [Users] u JOIN [PersonalDepartments] d ON d.[ID] = u.[DepartmentID]

@@ -433,6 +433,7 @@ Public Class BookkeepTests
     ''' <summary>Each journal opened from its catalogue, its period (and account) set as its filter sets them, and filled.</summary>
     <Fact>
     Public Sub JournalsOpenFromTheirCatalogueAndFill()
+        Dim Count As Integer = Messages.Count
         Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("lt-LT")
         Try
@@ -461,7 +462,7 @@ Public Class BookkeepTests
             Assert.Equal({True, True}, {Sales.Contains("P-0001"), Sales.Contains("300,00")})
             Dim Purchases As String() = Fill("Pirkimų ir mokėjimų žurnalas", "2026-11-01_2026-11-30", "")
             Assert.Equal({True, True}, {Purchases.Contains("T-0001"), Purchases.Contains("200,00")})
-            Assert.Empty(Messages)
+            Assert.Empty(Messages.Skip(Count))
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Culture
         End Try

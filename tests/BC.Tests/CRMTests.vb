@@ -182,13 +182,13 @@ Public Class CRMTests
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3000100").PrepareBCObjectForDesktop("O30001001"), Control))
         Find(Of TabControl)(View, "tcContact").SelectedTab = Find(Of TabPage)(View, "tbpContactTasks")
-        ' The task dialog dates (or undates) the final state 'Baigtas' and saves.
+        ' The task dialog dates (or undates) the final state (the last listed: 'Baigtas', or a state another test added after it) and saves.
         Dim Finish = Sub(Dated As Boolean)
                          Answers(GetType(CRMUI.ContactTaskView)) = Sub(Dlg)
                                                                       Find(Of TextBox)(Dlg, "txtDescription").Text = "Pasirašyti sutartį"
                                                                       Dim States As ListView = Find(Of ListView)(Dlg, "lvwSatuses")
                                                                       States.SelectedItems.Clear()
-                                                                      States.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Baigtas").Selected = True
+                                                                      States.Items(States.Items.Count - 1).Selected = True
                                                                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(States, {EventArgs.Empty})
                                                                       ' Its date box ticked, or cleared, by a click (the click's MouseUp tells the view).
                                                                       Dim Picker As DateTimePicker = Find(Of BCViews.BCDate)(Dlg, "dtpStatusDate").DateTimePicker

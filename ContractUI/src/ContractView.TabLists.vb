@@ -562,9 +562,9 @@ Partial Public Class ContractView
         Else
             ' The comparison is inclusive, so payments dated on the plan date itself count toward
             ' that date's fact.
-            Dim DeclarationRows As DataRow() = PaymentFacts.Select(String.Format("DateD <= '{0}'", DateD.ToShortDateString))
-            For Each DeclarationRow As DataRow In DeclarationRows
-                Suma += DeclarationRow("SumA")
+            Dim PaymentFactRows As DataRow() = PaymentFacts.Select(String.Format("DateD <= '{0}'", DateD.ToShortDateString))
+            For Each PaymentFactRow As DataRow In PaymentFactRows
+                Suma += PaymentFactRow("SumA")
             Next
             Return Suma
         End If

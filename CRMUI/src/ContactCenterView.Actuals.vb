@@ -315,8 +315,8 @@ Partial Public Class ContactCenterView
             '-------------------------------------------------
 
             If IsContractAvailable Then
-                Dim BCO2 As BCSystem2007.BCObjectUIO = BCSystem.MainUI.GetObjectUIOtemp("O3010100", True)
-                r = BCO2.Properties("GetContractsList", String.Format("'{0}'", txtSFirm.SelectedOIDR))
+                Dim contractListUIO As BCSystem2007.BCObjectUIO = BCSystem.MainUI.GetObjectUIOtemp("O3010100", True)
+                r = contractListUIO.Properties("GetContractsList", String.Format("'{0}'", txtSFirm.SelectedOIDR))
                 If r.ErrCode Then
                     BCSystem2007.BCMainUI.MessageError(r.ErrDescription)
                     Exit Sub
@@ -335,8 +335,8 @@ Partial Public Class ContactCenterView
             End If
 
             If IsRepaireAvailable Then
-                Dim BCO3 As BCSystem2007.BCObjectUIO = BCSystem.MainUI.GetObjectUIOtemp("O3020100", True)
-                r = BCO3.Properties("GetRepairList", String.Format("'{0}'", txtSFirm.SelectedOIDR))
+                Dim repairListUIO As BCSystem2007.BCObjectUIO = BCSystem.MainUI.GetObjectUIOtemp("O3020100", True)
+                r = repairListUIO.Properties("GetRepairList", String.Format("'{0}'", txtSFirm.SelectedOIDR))
                 If r.ErrCode Then
                     BCSystem2007.BCMainUI.MessageError(r.ErrDescription)
                     Exit Sub

@@ -412,9 +412,9 @@ Partial Public Class ContactCenterView
             Exit Sub
         End If
         mnuNewCantact.Enabled = True
-        For Each R1 As DataRow In Result.Rows
-            item = mnuNewCantact.DropDownItems.Add(R1.Item("Name"))
-            item.Tag = R1
+        For Each ProjectRow As DataRow In Result.Rows
+            item = mnuNewCantact.DropDownItems.Add(ProjectRow.Item("Name"))
+            item.Tag = ProjectRow
             AddHandler item.Click, AddressOf mnuTaskNewContact_Click
         Next
         Result = Nothing

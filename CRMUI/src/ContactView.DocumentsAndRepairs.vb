@@ -237,28 +237,28 @@ Partial Public Class ContactView
     End Sub
     Private Function GetDocumentInfo(ByVal Row As DataRow) As String
         Dim Result = String.Empty
-        Dim Result2 = String.Empty
+        Dim StatusText = String.Empty
         ' Purchase and sale documents show sum and debt. Any other type shows the sum only, and a
         ' completion state is added only for offers and orders.
         If Row.Item("OType").ToString.Contains("PURCHASE") OrElse Row.Item("OType").ToString.Contains("SALE") Then
             Result = String.Format(My.Resources.con_ContactView_DocumentInfo_SALE, Row.Item("DocSum"), Row.Item("DocDebt"))
             ' A pay-by date is added only when debt remains and a date is set.
             If Row.Item("DocDebt") > 0 AndAlso Not Row.IsNull("PayDate") Then
-                Result2 = String.Format(My.Resources.con_ContactView_DocumentInfo_SALE_PayTo, CType(Row.Item("PayDate"), Date).ToDateString("yyyy.MM.dd", "HH:mm:ss"))
+                StatusText = String.Format(My.Resources.con_ContactView_DocumentInfo_SALE_PayTo, CType(Row.Item("PayDate"), Date).ToDateString("yyyy.MM.dd", "HH:mm:ss"))
             End If
         Else
             Result = String.Format(My.Resources.con_ContactView_DocumentInfo_OFFER, Row.Item("DocSum"))
             If Row.Item("OType").ToString.Contains("OFFER") OrElse Row.Item("OType").ToString.Contains("ORDER") Then
                 If CType(Row.Item("Completed"), Boolean) Then
-                    Result2 = My.Resources.con_ContactView_DocumentInfo_OFFER_Completed
+                    StatusText = My.Resources.con_ContactView_DocumentInfo_OFFER_Completed
                 Else
-                    Result2 = My.Resources.con_ContactView_DocumentInfo_OFFER_NotCompleted
+                    StatusText = My.Resources.con_ContactView_DocumentInfo_OFFER_NotCompleted
                 End If
             End If
         End If
         ' The result reads date, main text, then status. When the status is empty, the string ends
         ' in a space.
-        Result = String.Format("{0} {1} {2}", CType(Row.Item("Date"), Date).ToDateString("yyyy.MM.dd", "HH:mm:ss"), Result, Result2)
+        Result = String.Format("{0} {1} {2}", CType(Row.Item("Date"), Date).ToDateString("yyyy.MM.dd", "HH:mm:ss"), Result, StatusText)
         Return Result
     End Function
     Private Sub mnuRepairs_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mnuRepairs.Opening

@@ -460,25 +460,25 @@ Partial Public Class ContactView
         ' Lists only O1000100 documents whose SortOrder is not 1 and that either still have
         ' DocDebt above 0 or are not completed. The header counts all O1000100 rows against this
         ' filtered set.
-        Dim fblData() As DataRow = tblContactDocuments.Select("OIDR LIKE 'O1000100%' and ((SortOrder<>1 AND DocDebt>0) OR (Completed=0 AND SortOrder<>1) ) ")
+        Dim unfinishedDocumentRows() As DataRow = tblContactDocuments.Select("OIDR LIKE 'O1000100%' and ((SortOrder<>1 AND DocDebt>0) OR (Completed=0 AND SortOrder<>1) ) ")
 
-        With lvwActual.Items.Add(String.Format(My.Resources.con_ContactView_DocumentCommonInfo, tblContactDocuments.Select("OIDR LIKE 'O1000100%'").Length, fblData.Length))
+        With lvwActual.Items.Add(String.Format(My.Resources.con_ContactView_DocumentCommonInfo, tblContactDocuments.Select("OIDR LIKE 'O1000100%'").Length, unfinishedDocumentRows.Length))
             .Font = lvwBoldFont
             .BackColor = Color.FromArgb(240, 240, 240)
             .Tag = New LVItemTypeInfo With {.Type = LVItemType.lviDocument, .OID = String.Empty}
         End With
 
         Dim item As ListViewItem
-        Dim rowTask As DataRow
+        Dim rowDocument As DataRow
         Dim sitem As ListViewItem.ListViewSubItem
-        For Each rowTask In fblData
-            item = lvwActual.Items.Add(rowTask("Preview").ToString)
+        For Each rowDocument In unfinishedDocumentRows
+            item = lvwActual.Items.Add(rowDocument("Preview").ToString)
             With item
-                .Tag = New LVItemTypeInfo With {.Type = LVItemType.lviDocument, .OID = "O1000100", .Row = rowTask}
-                .ImageKey = BCMainUI.GetObjectUI("O1000100").GetIconKey(rowTask).Icon
+                .Tag = New LVItemTypeInfo With {.Type = LVItemType.lviDocument, .OID = "O1000100", .Row = rowDocument}
+                .ImageKey = BCMainUI.GetObjectUI("O1000100").GetIconKey(rowDocument).Icon
                 ' add group info in this line
-                If Not rowTask("OIDR") Like "O3020100*" Then
-                    sitem = .SubItems.Add(GetDocumentInfo(rowTask))
+                If Not rowDocument("OIDR") Like "O3020100*" Then
+                    sitem = .SubItems.Add(GetDocumentInfo(rowDocument))
                 End If
                 .ToolTipText = .Text
             End With

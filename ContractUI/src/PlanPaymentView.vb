@@ -58,11 +58,11 @@ Public Class PlanPaymentView
         Dim decSum As Decimal
 
         With Me.BCObjectUIO.Fields
-            decSum = CType(Catalogue.ValueToDecimal(.Item("ContractSum")) + Catalogue.ValueToDecimal(.Item("VATSum")), Decimal)
+            decSum = Catalogue.ValueToDecimal(.Item("ContractSum")) + Catalogue.ValueToDecimal(.Item("VATSum"))
 
         End With
 
-        decSum = decSum - CType(Catalogue.ValueToDecimal(BCObjectUIO.Ds.Tables("ContractPaymentPlans").Compute("SUM(PaymentSum)", "")), Decimal)
+        decSum = decSum - Catalogue.ValueToDecimal(BCObjectUIO.Ds.Tables("ContractPaymentPlans").Compute("SUM(PaymentSum)", ""))
 
         ' A plan that already exceeds contract plus VAT leaves zero room rather than a negative
         ' limit.

@@ -129,7 +129,7 @@ Module mdlBCMainUI
                 SQLCommand.Transaction = BCMainUI.GetTransaction(connectionNumber)
             End If
         End If
-        SQLCommand.CommandTimeout = 9000 'Ticket 13134 - Improve timeout functionality on server side
+        SQLCommand.CommandTimeout = 9000 ' Improve timeout functionality on server side
 
         SQLDataAdapter = New SqlDataAdapter
         SQLDataAdapter.SelectCommand = SQLCommand
@@ -222,7 +222,7 @@ Module mdlBCMainUI
                 .CommandText = CreateCommantdText(Name, Params)
                 .CommandType = CommandType.Text
                 .Connection = mvarMainUI.GetConnectionA()
-                .CommandTimeout = 9000 'Ticket 13134 - Improve timeout functionality on server side
+                .CommandTimeout = 9000 ' Improve timeout functionality on server side
 
             End With
             Dim AsyncState = New BCAsyncState With {.cmd = SQLCommand,
@@ -303,8 +303,8 @@ Module mdlBCMainUI
     Public Delegate Sub dUpdateThreadDS(ByVal Procedure As BCObjectUIO.callbackDelegateDS, ByVal Par As DataSet, ByVal AnyControl As Windows.Forms.Control)
 
     Public Sub UpdateUIAsyncTable(ByVal Procedure As BCObjectUIO.callbackDelegate, ByVal Par As DataTable, ByVal AnyControl As Windows.Forms.Control)
-        ' Ticket 16938 'Sititution when date not show on Location list at Shipments
-        ' Ticket 16948 - possible logout
+        ' Sititution when date not show on Location list at Shipments
+        ' Possible logout
         ' This will still not solve issue whne certain screen closed
         ' database servise Sub QueryCallback will still invoke-execute BO.NewsReplace. controll.Invoke - but control is closed and don't processing calls.
         If AnyControl.InvokeRequired Then
@@ -316,8 +316,8 @@ Module mdlBCMainUI
 
     End Sub
     Public Sub UpdateUIAsyncDS(ByVal Procedure As BCObjectUIO.callbackDelegateDS, ByVal Par As DataSet, ByVal AnyControl As Windows.Forms.Control)
-        ' Ticket 16938 'Sititution when date not show on Location list at Shipments
-        ' Ticket 16948 - possible logout
+        ' Sititution when date not show on Location list at Shipments
+        ' Possible logout
         ' This will still not solve issue whne certain screen closed
         ' database servise Sub QueryCallback will still invoke-execute BO.NewsReplace. controll.Invoke - but control is closed and don't processing calls.
         If AnyControl.InvokeRequired Then
@@ -403,7 +403,7 @@ Module mdlBCMainUI
             .CommandType = CommandType.Text
             .Connection = BCMainUI.GetConnection(True, 0)
             .Transaction = BCMainUI.GetTransaction(0)
-            .CommandTimeout = 9000 'Ticket 13134 - Improve timeout functionality on server side
+            .CommandTimeout = 9000 ' Improve timeout functionality on server side
 
         End With
         SQLDataAdapter.SelectCommand = SQLCommand
@@ -464,7 +464,7 @@ Module mdlBCMainUI
             .CommandType = CommandType.Text
             .Connection = BCMainUI.GetConnection(checkPrimaryDB, 0)
             .Transaction = BCMainUI.GetTransaction(0)
-            .CommandTimeout = 9000 'Ticket 13134 - Improve timeout functionality on server side
+            .CommandTimeout = 9000 ' Improve timeout functionality on server side
 
         End With
 

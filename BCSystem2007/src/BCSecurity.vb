@@ -507,8 +507,8 @@ Public Class BCSettings
 #End Region
 
 
-    Public Function GetBCSettings(ByVal Section As String, ByVal Key As String, Optional ByVal strDefault As String = "", Optional ByVal Scope As IBCSettings.conSaveSettings = 0) As String Implements IBCSettings.GetBCSettings
-        If Scope = 0 Then
+    Public Function GetBCSettings(ByVal Section As String, ByVal Key As String, Optional ByVal strDefault As String = "", Optional ByVal Scope As IBCSettings.conSaveSettings = IBCSettings.conSaveSettings.cbcSaveLocally) As String Implements IBCSettings.GetBCSettings
+        If Scope = IBCSettings.conSaveSettings.cbcSaveLocally Then
             Return GetSetting("SyroLix", Section, Key, strDefault)
         Else
             If colGlobalSettings.Contains(String.Concat(Section, Key)) Then Return colGlobalSettings.Item(String.Concat(Section, Key)).ToString
@@ -529,8 +529,8 @@ Public Class BCSettings
         End If
     End Function
 
-    Public Sub SaveBCSettings(ByVal Section As String, ByVal Key As String, ByVal Settings As String, Optional ByVal Scope As IBCSettings.conSaveSettings = 0) Implements IBCSettings.SaveBCSettings
-        If Scope = 0 Then
+    Public Sub SaveBCSettings(ByVal Section As String, ByVal Key As String, ByVal Settings As String, Optional ByVal Scope As IBCSettings.conSaveSettings = IBCSettings.conSaveSettings.cbcSaveLocally) Implements IBCSettings.SaveBCSettings
+        If Scope = IBCSettings.conSaveSettings.cbcSaveLocally Then
             SaveSetting("SyroLix", Section, Key, Settings)
         Else
             mdlBCMainUI.mvarMainUI.Methods("DO0001800_SaveGlobalSettings", String.Format("'{0}','{1}','{2}'", Replace(Section, "'", "''"), Replace(Key, "'", "''"), Replace(Settings, "'", "''")), True)
@@ -542,8 +542,8 @@ Public Class BCSettings
         End If
     End Sub
 
-    Public Sub DeleteBCSettings(ByVal Section As String, ByVal Key As String, Optional ByVal Scope As IBCSettings.conSaveSettings = 0) Implements IBCSettings.DeleteBCSettings
-        If Scope = 0 Then
+    Public Sub DeleteBCSettings(ByVal Section As String, ByVal Key As String, Optional ByVal Scope As IBCSettings.conSaveSettings = IBCSettings.conSaveSettings.cbcSaveLocally) Implements IBCSettings.DeleteBCSettings
+        If Scope = IBCSettings.conSaveSettings.cbcSaveLocally Then
             DeleteSetting("SyroLix", Section, Key)
         Else
             mdlBCMainUI.mvarMainUI.Methods("DO0001800_DeleteGlobalSettings", String.Format("'{0}','{1}'", Replace(Section, "'", "''"), Replace(Key, "'", "''")), True)
@@ -555,7 +555,7 @@ Public Class BCSettings
     Const conHistory As String = "History"
     Const MaxHistoryCount = 30
 
-    Function GetBCHistory(ByVal Key As String, Optional ByVal Scope As IBCSettings.conSaveSettings = 0) As AutoCompleteStringCollection Implements IBCSettings.GetBCHistory
+    Function GetBCHistory(ByVal Key As String, Optional ByVal Scope As IBCSettings.conSaveSettings = IBCSettings.conSaveSettings.cbcSaveLocally) As AutoCompleteStringCollection Implements IBCSettings.GetBCHistory
         Dim History As String = (GetBCSettings(conHistory, Key, , Scope)).Trim
         Dim ret As New AutoCompleteStringCollection
         Dim Hist() As String
@@ -564,7 +564,7 @@ Public Class BCSettings
         Return ret
     End Function
 
-    Sub SaveBCHistory(ByVal Key As String, ByVal HistoryItem As String, Optional ByVal Scope As IBCSettings.conSaveSettings = 0) Implements IBCSettings.SaveBCHistory
+    Sub SaveBCHistory(ByVal Key As String, ByVal HistoryItem As String, Optional ByVal Scope As IBCSettings.conSaveSettings = IBCSettings.conSaveSettings.cbcSaveLocally) Implements IBCSettings.SaveBCHistory
         If HistoryItem.Trim.Length = 0 Then Return
         Dim hs() As String
         Dim ss As String = GetBCSettings(conHistory, Key, , Scope).Trim

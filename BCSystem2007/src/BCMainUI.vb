@@ -1959,15 +1959,13 @@ Public Class BCMainUI
 
         If handlerInfo Is Nothing Then Exit Sub
 
-        Dim myBCObjectEventArgs As DalriVan.BCObjectEventArgs
-        Dim _myBCObjectEventArgs As New DalriVan.BCObjectEventArgs
+        Dim myBCObjectEventArgs As New DalriVan.BCObjectEventArgs
 
         '// Jei kazkas negerai sukuriamas tusciuu argument's su aplinkybe.
-        With _myBCObjectEventArgs
+        With myBCObjectEventArgs
             .EventGUID = handlerInfo.EventGUID
             .OIDR = OIDR
         End With
-        myBCObjectEventArgs = _myBCObjectEventArgs
         Try
             handlerInfo.EventDelegate.Invoke(Nothing, myBCObjectEventArgs)
         Catch ex As Exception
@@ -1993,8 +1991,7 @@ Public Class BCMainUI
             If Not _IsInicializedNETObject Then
                 '//
                 Dim EventGUID As Guid = BCHandlerAdd(Nothing, EventDelegate, EventName)
-                Dim _EventGUID As String = EventGUID.ToString
-                RaiseEventAddBCObjectToDesktopForLegacyInterface(String.Format("{0}#{1}#{2}", OIDR, EventName, _EventGUID))
+                RaiseEventAddBCObjectToDesktopForLegacyInterface(String.Format("{0}#{1}#{2}", OIDR, EventName, EventGUID.ToString))
                 Return Nothing
             End If
         End If

@@ -646,13 +646,11 @@ Public MustInherit Class BCObjectUIO
     End Function
 
     Public Overridable Function GetBCObjectList(ByVal OIDR As String, ByVal Params As String) As DalriVan.BOResult
-        Dim result As DalriVan.BOResult = mdlBCMainUI.GetDS(String.Format(conGetObjectList, OIDR.Substring(0, 8)), Params, False, Nothing, "", False, 0)
-        Return result
+        Return mdlBCMainUI.GetDS(String.Format(conGetObjectList, OIDR.Substring(0, 8)), Params, False, Nothing, "", False, 0)
     End Function
 
     Public Overridable Function GetBCObjectList(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
-        Dim result As DalriVan.BOResult = mdlBCMainUI.GetDS(String.Format(conGetObjectList, _OID), Params, False, Nothing, "", False, 0)
-        Return result
+        Return mdlBCMainUI.GetDS(String.Format(conGetObjectList, _OID), Params, False, Nothing, "", False, 0)
     End Function
 
     ''' <summary>
@@ -691,8 +689,7 @@ Public MustInherit Class BCObjectUIO
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function getStandardIcons() As DalriVan.BCIcons
-        Dim bciStd As New BCIcons With {.EIcon = "stdOpen", .Icon = "stdClose"}
-        Return bciStd
+        Return New BCIcons With {.EIcon = "stdOpen", .Icon = "stdClose"}
     End Function
 
     Public Overridable Function PrepareBCObjectForDesktop(ByVal BCObjectUIO As BCObjectUIO) As Object

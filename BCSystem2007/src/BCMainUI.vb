@@ -2007,8 +2007,8 @@ Public Class BCMainUI
 
         If ObjectUIO Is Nothing Then Return Nothing
 
-        Dim myBCObjectEventArgs As DalriVan.IBCObjectEvents = ObjectUIO
-        If myBCObjectEventArgs IsNot Nothing Then
+        Dim ObjectEvents As DalriVan.IBCObjectEvents = ObjectUIO
+        If ObjectEvents IsNot Nothing Then
             Select Case EventName
                 Case "BeforeSaveObject"
                     AddHandler ObjectUIO.BeforeSaveObject, AddressOf EventDelegate.Invoke

@@ -201,29 +201,29 @@ Handles mnuToDeskTop.Click
     End Sub
     Public Sub ShowFormCalculateOnDesktop()
         Dim frm As New frmCalculateRent
-        Dim xxx As New RenterTaxTypesUIO
-        With xxx
+        Dim calculateUIO As New RenterTaxTypesUIO
+        With calculateUIO
             .OID = "O1200200"
             ' The suffix gives this form its own OIDR, separate from the Settings form. OType
             ' "Calculate" selects the Calculate icon in GetIconKey.
             .OIDR = Me.OID & "Calculate"
         End With
-        xxx.OType = "Calculate"
-        xxx.Preview = My.Resources.con_mnu_TaxCalculate
-        frm.BCObjectUIO = xxx
+        calculateUIO.OType = "Calculate"
+        calculateUIO.Preview = My.Resources.con_mnu_TaxCalculate
+        frm.BCObjectUIO = calculateUIO
         BCMainUI.RaiseEventAddBCObjectToDesktop(Me, _
                 New BCMainUI.BCDeskTopEventArgs With {.Form = frm})
     End Sub
     Public Sub ShowFormSettingsOnDesktop()
         Dim frm As New frmSettings
-        Dim xxx As New RenterTaxTypesUIO
-        With xxx
+        Dim settingsUIO As New RenterTaxTypesUIO
+        With settingsUIO
             .OID = "O1200200"
             .OIDR = Me.OID & "Settings"
         End With
-        xxx.OType = "Settings"
-        xxx.Preview = My.Resources.con_mnu_Settings
-        frm.BCObjectUIO = xxx
+        settingsUIO.OType = "Settings"
+        settingsUIO.Preview = My.Resources.con_mnu_Settings
+        frm.BCObjectUIO = settingsUIO
         BCMainUI.RaiseEventAddBCObjectToDesktop(Me, _
                 New BCMainUI.BCDeskTopEventArgs With {.Form = frm})
     End Sub

@@ -225,14 +225,14 @@ Public Class frmGenerateInvoices
         TotalAmount = 0
         TotalMounth = 0
         bResult = False
-        Dim referenceSama As Boolean = False
+        Dim hasPreviousRow As Boolean = False
         ' Rows are merged only with their neighbours, so the row order from GetValidClients
         ' decides the invoice lines.
         For Each drVl In ResDs.Tables(0).Rows
             ' With monthly periodicity, every row after the first closes the line before it, so
-            ' each month becomes its own invoice line. referenceSama is False only on the first
+            ' each month becomes its own invoice line. hasPreviousRow is False only on the first
             ' row, where drRef is the same row as drVl.
-            If drRef("PeriodicityByMonth") = 1 AndAlso referenceSama Then
+            If drRef("PeriodicityByMonth") = 1 AndAlso hasPreviousRow Then
                 'tikrinam mėnesį      
                 'vienkartinis mokesčius sumuojame tik konkrečiame mėnesyje
                 bResult = True
@@ -274,7 +274,7 @@ Public Class frmGenerateInvoices
 
             drRef = drVl
 
-            referenceSama = True
+            hasPreviousRow = True
         Next drVl
 
         ' Writes out the last group, which the loop never closes.

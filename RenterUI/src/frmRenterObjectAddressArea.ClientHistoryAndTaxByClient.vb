@@ -18,10 +18,10 @@ Partial Public Class frmRenterObjectAddressArea
         Dim DeletedFont As New Font(lvwHistory.Font, FontStyle.Strikeout Or FontStyle.Bold)
         Dim sub1 As ListViewItem.ListViewSubItem
         With lvwHistory
-            Dim sss As ListViewItem
-            sss = .Items.Add(Row.Item("UserName").ToString)
-            sss.UseItemStyleForSubItems = False
-            With sss.SubItems
+            Dim historyItem As ListViewItem
+            historyItem = .Items.Add(Row.Item("UserName").ToString)
+            historyItem.UseItemStyleForSubItems = False
+            With historyItem.SubItems
                 .Add(GetActionLT(Row.Item("Action")))
                 .Add(Row("ActionDate").ToString)
                 With .Add(Row("ClientName").ToString)
@@ -75,7 +75,7 @@ Partial Public Class frmRenterObjectAddressArea
 
             ' The row is selected only when its ID matches the requested ID. The default of 0
             ' selects nothing unless a row has ID 0.
-            sss.Selected = Row.Item("ID") = ID
+            historyItem.Selected = Row.Item("ID") = ID
             ' This is the item just added, since Add appends to the end.
             Return .Items(.Items.Count - 1)
         End With
@@ -91,10 +91,10 @@ Partial Public Class frmRenterObjectAddressArea
     Private Function FillUpdatedClients(ByVal Row As DataRow, ByVal LatestListViewItem As ListViewItem, Optional ByVal ID As Integer = 0) As ListViewItem
         With lvwHistory
             Dim sub1 As ListViewItem.ListViewSubItem
-            Dim sss As ListViewItem
-            sss = .Items.Add(Row.Item("UserName").ToString)
-            sss.UseItemStyleForSubItems = False
-            With sss.SubItems
+            Dim historyItem As ListViewItem
+            historyItem = .Items.Add(Row.Item("UserName").ToString)
+            historyItem.UseItemStyleForSubItems = False
+            With historyItem.SubItems
                 .Add(GetActionLT(Row.Item("Action")))
                 .Add(Row("ActionDate").ToString)
                 sub1 = .Add(Row("ClientName").ToString)
@@ -169,7 +169,7 @@ Partial Public Class frmRenterObjectAddressArea
                 If LatestListViewItem IsNot Nothing Then SetCurrentFontSettings(LatestListViewItem.SubItems(16).Text, sub1.Text, sub1)
             End With
 
-            sss.Selected = Row.Item("ID") = ID
+            historyItem.Selected = Row.Item("ID") = ID
             Return .Items(.Items.Count - 1)
         End With
     End Function

@@ -213,17 +213,17 @@ Public Class frmTaxGroups
 
 
     Private Sub FillTaxCombo()
-        Dim xjc As DataSet = New DataSet
+        Dim dsTemplates As DataSet = New DataSet
         ' If templates cannot be loaded, the combo stays unbound and a name can still be typed.
         Try
-            xjc = BCObjectUIO.Properties("GetTemplates").Ds
+            dsTemplates = BCObjectUIO.Properties("GetTemplates").Ds
         Catch ex As Exception
             Exit Sub
         End Try
 
 
         With cmbTaxGroup
-            .DataSource = xjc.Tables.Item(0)
+            .DataSource = dsTemplates.Tables.Item(0)
             .DisplayMember = "Text"
             .SelectedIndex = -1
         End With

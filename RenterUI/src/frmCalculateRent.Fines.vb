@@ -426,11 +426,11 @@ Partial Public Class frmCalculateRent
         ' is read only when exactly one non-total row with a DataRow behind it is selected.
         mnuClientOnDeskTop.Enabled = lvwFineDocuments.SelectedItems.Count = 1 AndAlso
             Not lvwFineDocuments.SelectedItems(0).Font.Bold AndAlso lvwFineDocuments.SelectedItems(0).Tag IsNot Nothing
-        mnuInvoiceOnDeskTop.Enabled = CBool(mnuClientOnDeskTop.Enabled _
+        mnuInvoiceOnDeskTop.Enabled = (mnuClientOnDeskTop.Enabled _
             AndAlso (CType(lvwFineDocuments.SelectedItems(0).Tag, DataRow)("DocType") = "INVOICE")) = True
-        mnuFineOnDeskTop.Enabled = CBool(mnuClientOnDeskTop.Enabled _
+        mnuFineOnDeskTop.Enabled = (mnuClientOnDeskTop.Enabled _
             AndAlso (CType(lvwFineDocuments.SelectedItems(0).Tag, DataRow)("DocType") = "FINE")) = True
-        mnuShowPayments.Enabled = CBool(mnuClientOnDeskTop.Enabled AndAlso (CType(lvwFineDocuments.SelectedItems(0).Tag, DataRow)("SumPayment") > 0)) = True
+        mnuShowPayments.Enabled = (mnuClientOnDeskTop.Enabled AndAlso (CType(lvwFineDocuments.SelectedItems(0).Tag, DataRow)("SumPayment") > 0)) = True
         ' Deletion is offered whenever the list has items. The delete handler skips invoice rows
         ' when several rows are selected.
         mnuDeleteFine.Enabled = (lvwFineDocuments.Items.Count > 0)

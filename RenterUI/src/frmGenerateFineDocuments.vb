@@ -88,8 +88,8 @@ Public Class frmGenerateFineDocuments
     Private Sub btnGenerate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
         ' Settings are stored before generation, so they persist even if generation fails.
-        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FinesDocumentGroup", CStr(mvarFinesDocumentGroupOIDR), IBCSettings.conSaveSettings.User)
-        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FineGood", CStr(mvarFineGoodOIDR), IBCSettings.conSaveSettings.User)
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FinesDocumentGroup", mvarFinesDocumentGroupOIDR, IBCSettings.conSaveSettings.User)
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FineGood", mvarFineGoodOIDR, IBCSettings.conSaveSettings.User)
         BCSystem2007.BCSystem.BCSettings.SaveBCSettings("RenterTaxCalculation", "FineGenerateoOneInvoice", chkToOneInvoice.CheckState.ToInt().ToString(), IBCSettings.conSaveSettings.User)
 
 

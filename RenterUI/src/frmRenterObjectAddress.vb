@@ -260,7 +260,7 @@ Public Class frmRenterObjectAddress
 
     Private Sub lvwTaxes_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwTaxes.MouseUp
         mnuNewTax.Enabled = Not boolNew
-        mnuEditTax.Enabled = CBool(lvwTaxes.SelectedItems.Count > 0)
+        mnuEditTax.Enabled = (lvwTaxes.SelectedItems.Count > 0)
         mnuDeleteTax.Enabled = mnuEditTax.Enabled
         mnuToDesktopTax.Enabled = mnuEditTax.Enabled
     End Sub

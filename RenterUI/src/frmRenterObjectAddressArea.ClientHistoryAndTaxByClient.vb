@@ -520,7 +520,7 @@ Partial Public Class frmRenterObjectAddressArea
             If Row.IsNull("GroupName") Then Exit Sub
             ' Key is group name plus client ID, so each group gets one header per client. The
             ' header is added once, by the first tax row of that group.
-            Dim TaxGroupID As String = CType(Row("GroupName"), String) & CType(Row("RenterAreaClientID").ToString, String)
+            Dim TaxGroupID As String = CType(Row("GroupName"), String) & Row("RenterAreaClientID").ToString
             If Not lvwTaxByClient.Items.ContainsKey(TaxGroupID) Then
                 With lvwTaxByClient.Items.Add(TaxGroupID, String.Empty, 0)
                     ' The header's Tag is a tax row, so a DataRow cast on it still succeeds.

@@ -367,9 +367,7 @@ Public Class RenterClientUIO
         ' The dependent sources are built once per instance and reused on later reads.
         If colDependedSources Is Nothing Then colDependedSources = PrepareDependedSources()
 
-        Dim BOResult As BOResult = MyBase.Read(colDependedSources)
-
-        Return BOResult
+        Return MyBase.Read(colDependedSources)
     End Function
 
     Private Function PrepareDependedSources() As Collection

@@ -131,8 +131,7 @@ Public Class RenterDiscountUIO
 #End Region
 
     Public Overrides Function GetBCObjectList(Params As String, Optional DataRow As DataRow = Nothing) As BOResult
-        Dim boRes As BOResult = MyBase.GetBCObjectList(Params, DataRow)
-        Return boRes
+        Return MyBase.GetBCObjectList(Params, DataRow)
     End Function
 
     Public Overrides Function GetIconKey(Row As DataRow) As BCIcons

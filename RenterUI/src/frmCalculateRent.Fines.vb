@@ -109,17 +109,15 @@ Partial Public Class frmCalculateRent
         If txtSClient.SelectedOIDR.Length > 8 Then
             strClientOIDR = txtSClient.SelectedOIDR.Substring(8)
         End If
-        Dim strPF As String
         ' Values are positional, with strings quoted and numbers bare, and the order must match
         ' the arguments of DO1200200_GetDocumentsAndFines. An unchecked To date is sent as
         ' 2999-12-31, so the range has no practical upper end.
-        strPF = String.Format("'{0}','{1}','{2}',{3},'{4}',{5},{6},{7}", _
+        Return String.Format("'{0}','{1}','{2}',{3},'{4}',{5},{6},{7}", _
             New Object() {dtpFineDocumentsFrom.Value.ToUniversalSQLDateString, dtpFineDocumentsTo.Checked.iifBC(dtpFineDocumentsTo.Value.ToUniversalSQLDateString,
                            New Date(2999, 12, 31).ToUniversalSQLDateString),
             (txtSTax.SelectedOIDR.Length > 8).iifBC(txtSTax.SelectedOIDR, String.Empty), _
                           strClientOIDR, strMunicipality, chkWithDebt.Checked.ToInt.ToString, _
                           chkWithFines.Checked.ToInt.ToString, rbFineDocDates.Checked.ToInt.ToString})
-        Return strPF
     End Function
     Protected Sub FillFineDocuments()
         Dim dt As DataTable

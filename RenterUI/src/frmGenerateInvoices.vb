@@ -324,7 +324,6 @@ Public Class frmGenerateInvoices
         Return True
     End Function
     Protected Overridable Function GetValidClients(ByVal ClientOIDR As String) As DataSet
-        Dim resDs As DataSet
         Dim bRes As DalriVan.BOResult
 
         With Me.BCObjectUIO
@@ -341,8 +340,7 @@ Public Class frmGenerateInvoices
                 Me.Close()
                 Exit Function
             End If
-            resDs = bRes.Ds
-            Return resDs
+            Return bRes.Ds
 
         End With
     End Function

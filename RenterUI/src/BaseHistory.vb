@@ -70,13 +70,13 @@ Public Class BaseHistory
    ''' </summary>
    Shared Function GetInstanceType(ByVal TypeID As Integer) As BaseHistory
        Select Case TypeID
-           Case 0
+           Case enumHistoryType.enumAllHistory
                Return New BaseHistory
-           Case 1
+           Case enumHistoryType.enumRenterClient
                Return New HistoryClientParam
-           Case 2
+           Case enumHistoryType.enumRenterArea
                Return New HistoryAreaParam
-           Case 3
+           Case enumHistoryType.enumInvoice
                Return New HistoryInvoiceParam
            Case Else
                Return Nothing

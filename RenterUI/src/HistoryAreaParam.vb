@@ -31,7 +31,7 @@ Public Class HistoryAreaParam
     End Function
 
     Public Sub New()
-        mvarID = 2
+        mvarID = enumHistoryType.enumRenterArea
     End Sub
     Private Function CreateParamString() As String
         ' Both flags stay 2 when ucControl has not yet created the filter control.

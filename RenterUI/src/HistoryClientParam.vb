@@ -23,7 +23,7 @@ Public Class HistoryClientParam
 
     Public Sub New()
         MyBase.new()
-        mvarID = 1
+        mvarID = enumHistoryType.enumRenterClient
     End Sub
 
     Private Function CreateParamString() As String

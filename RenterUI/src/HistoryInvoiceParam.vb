@@ -28,7 +28,7 @@ Public Class HistoryInvoiceParam
     End Function
 
     Public Sub New()
-        mvarID = 3
+        mvarID = enumHistoryType.enumInvoice
     End Sub
 
     Private Function CreateParamString() As String

@@ -398,7 +398,7 @@ Partial Public Class frmRenterClient
     Private Sub mnuAttachmentDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAttachmentDelete.Click
         Dim Row As DataRow = lvwAttachments.SelectedItems.Item(0).Tag
         ' Confirm Delete
-        Dim conNewLine As String = Chr(13) & Chr(10)
+        Dim conNewLine As String = vbCrLf
         If BCMainUI.MessageExclamationQuery(String.Format(My.Resources.Resources.con_Q_Delete, conNewLine, Row.Item("Name")), Windows.Forms.MessageBoxButtons.OKCancel) = System.Windows.Forms.DialogResult.OK Then
             ' Delete only marks the row, and then the whole table is saved. If the save fails, the
             ' row stays marked deleted locally and the list is not refreshed.

@@ -184,13 +184,13 @@ Public Class RepairOrderUIO
         Dim Result As DalriVan.BOResult = MyBase.GetBCObjectList(strParam)
         ' A non-zero error code leaves the tree as it was.
         If Result.ErrCode <> 0 Then Exit Sub
-        Dim obl As Object = sender
+        Dim tree As Object = sender
         If Not TypeOf sender Is BCViews.BCSideView Then
             ' When started from a context menu, the sender is the menu item, and the tree is
             ' reached through the source control's parent.
-            obl = sender.Owner.Sourcecontrol.parent
+            tree = sender.Owner.Sourcecontrol.parent
         End If
-        obl.RefreshNode(Nothing, Result.Ds.Tables(0), F.FindString)
+        tree.RefreshNode(Nothing, Result.Ds.Tables(0), F.FindString)
         End Using
     End Sub
 

@@ -201,10 +201,10 @@ Public Class RepairProductUIO
     ''' If no UIO is given, the caller gets Nothing rather than an empty view.
     ''' </summary>
     Public Overrides Function PrepareBCObjectForDesktop(ByVal BCObjectUIO As BCSystem2007.BCObjectUIO) As Object
-        Dim ReomProduct As New RepairProductView
-        ReomProduct.BCObjectUIO = BCObjectUIO
-        If ReomProduct.BCObjectUIO Is Nothing Then Return Nothing
-        Return ReomProduct
+        Dim productView As New RepairProductView
+        productView.BCObjectUIO = BCObjectUIO
+        If productView.BCObjectUIO Is Nothing Then Return Nothing
+        Return productView
     End Function
 
     Private Sub mnuNewSubGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewSubGroup.Click
@@ -215,15 +215,15 @@ Public Class RepairProductUIO
     ''' ParentID are set before the view is shown.
     ''' </summary>
     Private Sub AddNewItem(ByVal ParentId As Integer, ByVal GroupFlag As Integer, ByVal Preview As String)
-        Dim ReomOrderView As New RepairProductView
+        Dim productView As New RepairProductView
         Dim localRepairProduct As RepairProductUIO = CType(GetBCObject(String.Empty), RepairProductUIO)
-        ReomOrderView.BCObjectUIO = localRepairProduct
+        productView.BCObjectUIO = localRepairProduct
         With localRepairProduct.Fields
             .Item("GroupFlag") = GroupFlag
             .Item("ParentID") = ParentId
         End With
         localRepairProduct.Preview = Preview
-        BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCMainUI.BCDeskTopEventArgs With {.Form = ReomOrderView})
+        BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCMainUI.BCDeskTopEventArgs With {.Form = productView})
     End Sub
 
 

@@ -308,11 +308,11 @@ Imports System.Runtime.InteropServices
         gObj.InterpolationMode = mvarInterpolationMode
 
         Dim penBorder As New Pen(colBorderColor)
-        Dim bgrb As New Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(0, 98), colHighColor, colLowColor)
-        gObj.FillPolygon(bgrb, points)
+        Dim brushBack As New Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(0, 98), colHighColor, colLowColor)
+        gObj.FillPolygon(brushBack, points)
         gObj.DrawPolygon(penBorder, points)
         penBorder.Dispose()
-        bgrb.Dispose()
+        brushBack.Dispose()
 
         Dim penFore As New Pen(colForeColor, mvarPenWidth)
         penFore.StartCap = Drawing2D.LineCap.Round
@@ -374,8 +374,8 @@ Imports System.Runtime.InteropServices
         gObj.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
         Dim penBorder As New Pen(colBorderColor)
-        Dim bgrb As New Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(0, 15), colHighColor, colLowColor)
-        gObj.FillPolygon(bgrb, polyXpoints)
+        Dim brushBack As New Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(0, 15), colHighColor, colLowColor)
+        gObj.FillPolygon(brushBack, polyXpoints)
         gObj.DrawPolygon(penBorder, polyXpoints)
 
 
@@ -388,9 +388,9 @@ Imports System.Runtime.InteropServices
 
         Dim penFore As New Pen(colForeColor)
         gObj.DrawPolygon(penFore, gPath.PathPoints)
-        Dim sbsbsb As New SolidBrush(colForeColor)
-        gObj.FillPolygon(sbsbsb, gPath.PathPoints)
-        sbsbsb.Dispose()
+        Dim brushFore As New SolidBrush(colForeColor)
+        gObj.FillPolygon(brushFore, gPath.PathPoints)
+        brushFore.Dispose()
         penFore.Dispose()
         ' //Cleanup.
         gPath.Dispose()
@@ -615,7 +615,7 @@ Imports System.Runtime.InteropServices
 
     Private Sub PaintVerticalSmoothingArrow(e As System.Windows.Forms.PaintEventArgs, boolDownArrow As Boolean)
         MyBase.OnPaint(e)
-        Dim cut As Integer = 2 'Во сколько раз увеличиваем масштаб рисованных
+        Dim scale As Integer = 2 'Во сколько раз увеличиваем масштаб рисованных
         'Получивши в шаблон
         'Рамка = Me.Bounds
         'Рисуем на битмап
@@ -637,37 +637,37 @@ Imports System.Runtime.InteropServices
 
         'вспомогательный битмап
         With Me.Bounds
-            ' The glyph is drawn at cut times the size and then scaled down. A 20x24 button gives
+            ' The glyph is drawn at scale times the size and then scaled down. A 20x24 button gives
             ' a 40x48 bitmap with the top line at y=12 from x=6 to 28 and the lower line at y=30.
             ' The head of the down arrow then runs from (6,30) to (14,24) and (14,36).
-            Dim bmp As New Bitmap(.Width * cut, .Height * cut)
+            Dim bmp As New Bitmap(.Width * scale, .Height * scale)
             Dim gg As Graphics = Graphics.FromImage(bmp)
-            w = cut
+            w = scale
             h = 3
             gg.InterpolationMode = mvarInterpolationMode
             gg.SmoothingMode = mvarSmoothingMode
-            Dim pn As New Pen(ThisColor, mvarPenWidth * cut)
+            Dim pn As New Pen(ThisColor, mvarPenWidth * scale)
             Dim GP As New Drawing2D.GraphicsPath
             GP.StartFigure()
-            GP.AddLine(New Point(3 * cut, 6 * cut), New Point(bmp.Width - 6 * cut, 6 * cut))
-            GP.AddLine(New Point(bmp.Width - 6 * cut, 6 * cut), New Point(bmp.Width - 6 * cut, bmp.Height - 9 * cut))
-            GP.AddLine(New Point(3 * cut, bmp.Height - 9 * cut), New Point(bmp.Width - 6 * cut, bmp.Height - 9 * cut))
+            GP.AddLine(New Point(3 * scale, 6 * scale), New Point(bmp.Width - 6 * scale, 6 * scale))
+            GP.AddLine(New Point(bmp.Width - 6 * scale, 6 * scale), New Point(bmp.Width - 6 * scale, bmp.Height - 9 * scale))
+            GP.AddLine(New Point(3 * scale, bmp.Height - 9 * scale), New Point(bmp.Width - 6 * scale, bmp.Height - 9 * scale))
             ' Round joins soften the two bends of the U-shaped path. The arrowhead below uses
             ' Miter joins instead.
             pn.LineJoin = Drawing2D.LineJoin.Round
             gg.DrawPath(pn, GP)
             GP.Dispose()
             ' AddLine joins each new line to the end of the previous one in the same figure. So
-            ' the two strokes below form one V that shares the tip at x = 3*cut, and the Miter
+            ' the two strokes below form one V that shares the tip at x = 3*scale, and the Miter
             ' join keeps that tip pointed.
             GP = New Drawing2D.GraphicsPath
             GP.StartFigure()
             If boolDownArrow Then
-                GP.AddLine(New Point(3 * cut, bmp.Height - 9 * cut), New Point(7 * cut, bmp.Height - 12 * cut))
-                GP.AddLine(New Point(3 * cut, bmp.Height - 9 * cut), New Point(7 * cut, bmp.Height - 6 * cut))
+                GP.AddLine(New Point(3 * scale, bmp.Height - 9 * scale), New Point(7 * scale, bmp.Height - 12 * scale))
+                GP.AddLine(New Point(3 * scale, bmp.Height - 9 * scale), New Point(7 * scale, bmp.Height - 6 * scale))
             Else
-                GP.AddLine(New Point(3 * cut, 6 * cut), New Point(7 * cut, 3 * cut))
-                GP.AddLine(New Point(3 * cut, 6 * cut), New Point(7 * cut, 9 * cut))
+                GP.AddLine(New Point(3 * scale, 6 * scale), New Point(7 * scale, 3 * scale))
+                GP.AddLine(New Point(3 * scale, 6 * scale), New Point(7 * scale, 9 * scale))
             End If
             pn.LineJoin = (Drawing2D.LineJoin.Miter)
             gg.DrawPath(pn, GP)

@@ -326,28 +326,28 @@ Imports System.Runtime.InteropServices
 
         ' For 17 pixels, 17/3 = 5.67 rounds to 6 and 17/2 = 8.5 rounds to 8, since CInt rounds
         ' halves to even. This chevron is (6,6),(8,8),(11,6), with its tip at the bottom.
-        Dim appearance1 As Point() = _
+        Dim chevronDown As Point() = _
                                     {New Point(CInt(Me.Width / 3), _
                                                CInt(Me.Height / 3)), New Point(CInt((Me.Width / 2)), _
                                                CInt(Me.Height / 2)), New Point(Me.Width - CInt(Me.Width / 3), _
                                                CInt(Me.Height / 3))}
 
         ' The same chevron moved 3 pixels lower: (6,9),(8,11),(11,9).
-        Dim appearance2 As Point() = _
+        Dim chevronDownLow As Point() = _
                                        {New Point((CInt(Me.Width / 3)), _
                                                CInt(Me.Height / 3) + 3), New Point((CInt(Me.Width / 2)), _
                                                CInt(Me.Height / 2) + 3), New Point(Me.Width - CInt(Me.Width / 3), _
                                                CInt(Me.Height / 3) + 3)}
 
         ' The upward chevron: 17-6 = 11 and 17-8 = 9, giving (6,11),(8,9),(11,11).
-        Dim appearance3 As Point() = _
+        Dim chevronUp As Point() = _
                                                       {New Point((CInt(Me.Width / 3)), _
                                                               (Me.Height - CInt(Me.Height / 3))), New Point((CInt(Me.Width / 2)), _
                                                               (Me.Height - CInt(Me.Height / 2))), New Point(Me.Width - CInt(Me.Width / 3), _
                                                               (Me.Height - CInt(Me.Height / 3)))}
 
         ' The upward chevron moved 3 pixels higher: (6,8),(8,6),(11,8).
-        Dim appearance4 As Point() = _
+        Dim chevronUpHigh As Point() = _
                                                                    {New Point((CInt(Me.Width / 3)), _
                                                                            (Me.Height - CInt(Me.Height / 3) - 3)), New Point((CInt(Me.Width / 2)), _
                                                                            (Me.Height - CInt(Me.Height / 2) - 3)), New Point(Me.Width - CInt(Me.Width / 3), _
@@ -402,11 +402,11 @@ Imports System.Runtime.InteropServices
         ' ArrowDown False, the default, draws the upward pair.
         Using ap As New Pen(Me.MyColor, 1)
             If mvarArrowDown Then
-                g.DrawLines(ap, appearance1)
-                g.DrawLines(ap, appearance2)
+                g.DrawLines(ap, chevronDown)
+                g.DrawLines(ap, chevronDownLow)
             Else
-                g.DrawLines(ap, appearance3)
-                g.DrawLines(ap, appearance4)
+                g.DrawLines(ap, chevronUp)
+                g.DrawLines(ap, chevronUpHigh)
             End If
         End Using
     End Sub
@@ -418,7 +418,7 @@ Imports System.Runtime.InteropServices
 
         ' For 17 pixels, 17/5 = 3.4 gives 3 and 17-3.4 = 13.6 gives 14, so the bar runs from (3,8)
         ' to (14,8).
-        Dim appearance1 As Point() = _
+        Dim barHorizontal As Point() = _
                                    {New Point(CInt((Me.Width / 5)), _
                                               (CInt(Me.Height / 2))), _
                                                New Point(CInt(Me.Width - Me.Width / 5), _
@@ -462,7 +462,7 @@ Imports System.Runtime.InteropServices
             g.DrawEllipse(ep, 0, 0, Me.Width - 1, Me.Height - 1)
         End Using
         Using ap As New Pen(Me.MyColor, 2)
-            g.DrawLines(ap, appearance1)
+            g.DrawLines(ap, barHorizontal)
         End Using
     End Sub
 
@@ -470,13 +470,13 @@ Imports System.Runtime.InteropServices
         Me.Width = 17
         Me.Height = Me.Width
 
-        Dim appearance1 As Point() = _
+        Dim barHorizontal As Point() = _
                                    {New Point(CInt(Me.Width / 5), _
                                               CInt(Me.Height / 2)), _
                                                New Point(CInt(Me.Width - Me.Width / 5), _
                                               (CInt(Me.Height / 2)))}
         ' The vertical bar runs from (8,3) to (8,14), crossing the horizontal bar at (8,8).
-        Dim appearance2 As Point() = _
+        Dim barVertical As Point() = _
                                            {New Point(CInt(Me.Width / 2), _
                                                       CInt(Me.Height / 5)), _
                                            New Point(CInt(Me.Width / 2), _
@@ -521,8 +521,8 @@ Imports System.Runtime.InteropServices
             g.DrawEllipse(ep, 0, 0, Me.Width - 1, Me.Height - 1)
         End Using
         Using ap As New Pen(Me.MyColor, 2)
-            g.DrawLines(ap, appearance1)
-            g.DrawLines(ap, appearance2)
+            g.DrawLines(ap, barHorizontal)
+            g.DrawLines(ap, barVertical)
         End Using
     End Sub
 

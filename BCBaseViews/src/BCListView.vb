@@ -1007,9 +1007,9 @@ Public Class BCListView
                     ' The cells are named after their columns so the loop below can address them
                     ' by SubItems(col.Name).
                     For iSubItem = 1 To Me.Columns.Count - 1
-                        Dim II As ListViewItem.ListViewSubItem = _liTotal.SubItems.Add(String.Empty)
-                        II.Name = Me.Columns(iSubItem).Name
-                        II = Nothing
+                        Dim TotalCell As ListViewItem.ListViewSubItem = _liTotal.SubItems.Add(String.Empty)
+                        TotalCell.Name = Me.Columns(iSubItem).Name
+                        TotalCell = Nothing
                     Next
                     With _liTotal
                         ' LabelTotalColumnIndex must be a valid sub-item index. An index past the
@@ -2358,13 +2358,13 @@ Public Class BCListView
     Public Sub RemoveProgressBar(ByVal ProgressBarName As String)
 
         Dim c As Control
-        Dim Pindex As PbarData
+        Dim Pinfo As PbarData
         For Each c In Me.Controls
             If c.Name = ProgressBarName Then
                 Me.Controls.Remove(c)
-                For Each Pindex In Me.Pbar.Keys
-                    If Pindex.Tag = ProgressBarName Then
-                        Me.Pbar.Remove(Pindex)
+                For Each Pinfo In Me.Pbar.Keys
+                    If Pinfo.Tag = ProgressBarName Then
+                        Me.Pbar.Remove(Pinfo)
                         ' The method returns right after both removals, so neither collection is
                         ' enumerated again after being changed.
                         Exit Sub

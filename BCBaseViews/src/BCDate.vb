@@ -141,7 +141,7 @@ Public Class BCDate
 
     <Category("GALDALIA Properties"), DefaultValue(False), Description("ShowCheckBox")> Public Property ShowCheckBox() As Boolean
         Get
-            Return CType(dtpDate.ShowCheckBox, Boolean)
+            Return dtpDate.ShowCheckBox
         End Get
         Set(ByVal value As Boolean)
             dtpDate.ShowCheckBox = value
@@ -150,7 +150,7 @@ Public Class BCDate
 
     <Category("GALDALIA Properties"), DefaultValue(False), Description("Checked")> Public Property Checked() As Boolean
         Get
-            Return CType(dtpDate.Checked, Boolean)
+            Return dtpDate.Checked
         End Get
         Set(ByVal value As Boolean)
             dtpDate.Checked = value

@@ -2579,8 +2579,7 @@ Public Class BCListView
             Dim tip As Type = obj.GetType
             Dim pi As Reflection.PropertyInfo = tip.GetProperty(PropName)
             If pi Is Nothing Then Return Nothing
-            Dim OV As Object = pi.GetValue(obj, Reflection.BindingFlags.GetProperty, Nothing, Nothing, Nothing)
-            Return OV
+            Return pi.GetValue(obj, Reflection.BindingFlags.GetProperty, Nothing, Nothing, Nothing)
         Catch ex As Exception
             Return Nothing
 

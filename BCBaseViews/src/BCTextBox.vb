@@ -662,7 +662,6 @@ Partial Public Class BCTextBox
         '
         '----------------------------------------------------------------------------
         If _InputType <> enumInputType.ControlTypeNumeric Then Return True
-        Dim RetVal As Boolean = True
 
         ' In check-only mode, boolRangeError is True when the value lies outside
         ' RangeMin..RangeMax and is left untouched. Otherwise the value is forced into the range

@@ -217,8 +217,8 @@ Public Class BCBaseUCSimple
             ' ProcedureAsync runs on the UI thread. (Mono may answer InvokeRequired False there
             ' while the handle is still being made, and its Invoke would run on this thread.)
             If Me.InvokeRequired OrElse Threading.Thread.CurrentThread.IsThreadPoolThread Then
-                Dim _MaA As New delegateFillAsync(AddressOf FillAsync)
-                Me.EndInvoke(Me.BeginInvoke(_MaA))
+                Dim Callback As New delegateFillAsync(AddressOf FillAsync)
+                Me.EndInvoke(Me.BeginInvoke(Callback))
             Else
                 Me.Invoke(Me.BWorker.ProcedureAsync)
             End If
@@ -273,8 +273,8 @@ Public Class BCBaseUCSimple
         ' AnyControl is used only to test which thread this is on. Procedure always runs through
         ' Me.Invoke with Par.
         If AnyControl.InvokeRequired Then
-            Dim _MaA As New dUpdateThread(AddressOf UpdateUIAsync)
-            Me.Invoke(_MaA, Procedure, Par, AnyControl)
+            Dim Callback As New dUpdateThread(AddressOf UpdateUIAsync)
+            Me.Invoke(Callback, Procedure, Par, AnyControl)
         Else
             Me.Invoke(Procedure, Par)
         End If

@@ -51,15 +51,15 @@
         If itemCount < 5 Then itemCount = 5
         ' Room is kept for at least five entries. With 3 entries the height still counts 5.
         MaxHeight = (ListItems.ItemHeigth + 7) * itemCount
-        Dim tslI As ToolStripMenuItem
-        tslI = mnuItems.Items.Add(Name)
-        tslI.ImageKey = ImageKey
-        AddHandler tslI.Click, AddressOf MnuClick
+        Dim newMenuItem As ToolStripMenuItem
+        newMenuItem = mnuItems.Items.Add(Name)
+        newMenuItem.ImageKey = ImageKey
+        AddHandler newMenuItem.Click, AddressOf MnuClick
         Dim v1 As New BCSideViewItem With {.Key = Key}
         ' One BCSideViewItem is shared by the list entry and the menu item, so both carry the same
         ' Key.
         newitem.tag = v1
-        tslI.Tag = v1
+        newMenuItem.Tag = v1
         Return v1
     End Function
     Private Sub SelItem_MouseClick(sender As Object, e As MouseEventArgs) Handles SelItem.MouseClick, MyBase.MouseClick

@@ -310,7 +310,7 @@ Public Class BCBaseUC
       End If
       Control.DataBindings.Add(bn)
 
-      If BindingParse IsNot Nothing Then AddHandler CType(bn, Windows.Forms.Binding).Parse, AddressOf BindingParse.Invoke
+      If BindingParse IsNot Nothing Then AddHandler bn.Parse, AddressOf BindingParse.Invoke
 
     Catch ex As Exception
 

@@ -366,7 +366,7 @@ Public Class BCBaseUCSimple
         For Each itm In mnu.DropDownItems
 
             If TypeOf mnu Is System.Windows.Forms.ToolStripMenuItem Then
-                SetUpFonts_MenuToolStripItem(CType(itm, System.Windows.Forms.ToolStripMenuItem))
+                SetUpFonts_MenuToolStripItem(itm)
             End If
             mnu.Font = System.Drawing.SystemFonts.MessageBoxFont
         Next

@@ -676,7 +676,7 @@ System.ComponentModel.Description("Варианты вобора окружен�
         Dim RowIcons As DalriVan.BCIcons = NIcons
         trvMain.BeginUpdate()
         'заполняем дерево
-        For Each Row As DataRow In CType(resultTable, DataTable).Rows
+        For Each Row As DataRow In resultTable.Rows
             ' Pumps messages once per row so the UI stays responsive during long lists.
             System.Windows.Forms.Application.DoEvents()
             Dim Cancel As Boolean = False

@@ -2021,7 +2021,7 @@ Partial Public Class txtSelect
             With ._SelectedRow.Table.Columns
                 If .Contains("OIDR") Then
                     Me._SelectedOIDR = Me._SelectedRow("OIDR").ToString
-                    Me._SelectedObject = CType(selectedBCObjectUIO, BCSystem2007.BCObjectUIO)
+                    Me._SelectedObject = selectedBCObjectUIO
                     If Me._SelectedObject.OID = Me._BCObjectUIO.OID OrElse Me._MultiObject Then
                         Dim boolAccept As Boolean
                         boolAccept = False

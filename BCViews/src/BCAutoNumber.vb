@@ -267,7 +267,6 @@ Public Class BCAutoNumber
         Dim arrItems(,) As String = New String(1, 3) {{"Date", "UserPrefix", "AutoNumber", "Prefix"}, {My.Resources.conDate, My.Resources.conUserCode, My.Resources.conAutoNumber, My.Resources.conPrefix}}
         Dim arrANMask() As String = Nothing
         Dim collCBItems, collANMask As Collection
-        Dim jcount As Integer
 
         ' Stops txt_TextChanged from writing back to the stored values while the controls are
         ' filled.
@@ -286,8 +285,7 @@ Public Class BCAutoNumber
             cmbCycle.SelectedIndex = CInt(_ANCycle)
         End If
         ' Template length is the digit count, e.g. "000" gives 3.
-        jcount = _ANTemplate.ToString.Length
-        txtANTemplate.Text = jcount.ToString()
+        txtANTemplate.Text = _ANTemplate.ToString.Length.ToString()
         If _ANDateFrom Is DBNull.Value Then
             dtpDateFrom.Checked = False
         Else

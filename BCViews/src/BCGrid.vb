@@ -511,15 +511,12 @@ Public Class BCGrid
         If Text.Length = 0 Then Return Text
         If Column.ColumnName.EndsWith("Rus") = False Then Return Text
 
-        Dim temp As String
         Dim utf8 As New System.Text.UTF8Encoding()
         Dim originalBytes As Byte() = utf8.GetBytes(Text)
         If originalBytes(0) >= 200 Then Return Text
 
         Dim convertedBytes() As Byte = System.Text.Encoding.Convert(System.Text.Encoding.UTF8, System.Text.Encoding.Unicode, originalBytes)
-        temp = System.Text.Encoding.Unicode.GetString(convertedBytes)
-
-        Return temp
+        Return System.Text.Encoding.Unicode.GetString(convertedBytes)
     End Function
     Private Function IsFieldReadOnly(ByVal Row As DataRow) As Boolean
         Try
@@ -973,11 +970,9 @@ Public Class BCGrid
 #End Region
 
     Private Function UTF8toUnicode(ByVal str As String) As String
-        Dim temp As String = String.Empty
         Dim originalBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
         Dim convertedBytes() As Byte = System.Text.Encoding.Convert(System.Text.Encoding.UTF8, System.Text.Encoding.Unicode, originalBytes)
-        temp = System.Text.Encoding.Unicode.GetString(convertedBytes)
-        Return temp
+        Return System.Text.Encoding.Unicode.GetString(convertedBytes)
     End Function
     Public Shared Function ConvertStringToBytes(ByVal input As String) As Byte()
         Dim s As New System.IO.MemoryStream

@@ -1856,9 +1856,7 @@ Partial Public Class txtSelect
                 ' continues. The popup is placed just below the text box and given the same width.
                 Me.frmAutoComplete.Show(CType(Me, System.Windows.Forms.IWin32Window))
                 Me.txtParent.Focus()
-                Dim conPoin1 As New Point
-                conPoin1 = Me.txtParent.PointToScreen(Point.Empty)
-                Me.frmAutoComplete.Location = conPoin1
+                Me.frmAutoComplete.Location = Me.txtParent.PointToScreen(Point.Empty)
                 Me.frmAutoComplete.Top = Me.frmAutoComplete.Top + Me.txtParent.Height
                 Me.frmAutoComplete.Width = Me.txtParent.Width
 

@@ -640,20 +640,16 @@ Option Explicit On
     ''' MethodName is matched case-insensitively, and unknown names return empty.
     ''' </summary>
     Public Function DocumentUIO_Methods(ByVal MethodName As String, ByVal Parameters As String) As String
-        Dim intReturn As Integer
         Dim arrParams() As String
-        Dim Result As Integer
 
         Select Case MethodName.ToUpper
             Case ("ShowGoodPersonalView").ToUpper
-                intReturn = TradeUI.DocumentSaleView.ShowGoodPersonalView(CInt(Val(Parameters)))
-                Return intReturn.ToString
+                Return TradeUI.DocumentSaleView.ShowGoodPersonalView(CInt(Val(Parameters))).ToString
             Case ("ShowGoodBuyerContactPersons").ToUpper
                 ' Parameters is "number#text". Val reads the leading number, so non-numeric text
                 ' gives 0, and without a "#" arrParams(1) throws.
                 arrParams = Parameters.Split("#"c)
-                Result = TradeUI.DocumentSaleView.ShowGoodBuyerContactPersons(CInt(Val(arrParams(0))), arrParams(1))
-                Return Result.ToString
+                Return TradeUI.DocumentSaleView.ShowGoodBuyerContactPersons(CInt(Val(arrParams(0))), arrParams(1)).ToString
         End Select
 
         Return String.Empty

@@ -13,8 +13,8 @@ Option Explicit On
 #Region " BC Instance "
     Public BCSystem As BCSystem2007.BCSystem
     Public WithEvents BCMainUI As BCSystem2007.BCMainUI
-    Dim imlCat As System.Windows.Forms.ImageList
-    Dim imgLst As System.Windows.Forms.ImageList
+    Dim ImageList16 As System.Windows.Forms.ImageList
+    Dim ImageList32 As System.Windows.Forms.ImageList
     Private mvarUserPassword As String = ""
 
 #End Region
@@ -26,24 +26,24 @@ Option Explicit On
     ''' </summary>
     Public Function InicializeBegin() As String
         Dim ErrDescription As String = String.Empty
-        imlCat = New System.Windows.Forms.ImageList
+        ImageList16 = New System.Windows.Forms.ImageList
 
-        imlCat.ImageSize = New System.Drawing.Size(16, 16)
-        imlCat.TransparentColor = System.Drawing.Color.Transparent
-        imlCat.Images.Add("blank", My.Resources.blank)
-        imlCat.Images.Add("stdClose", My.Resources.StdClose16)
-        imlCat.Images.Add("stdOpen", My.Resources.stdOpen16)
-        imlCat.Images.Add("More", My.Resources.More)
-        imlCat.Images.Add("stdIcon", My.Resources.StdIcon16)
-        imlCat.Images.Add("Module", My.Resources.Module16)
-        imlCat.Images.Add("Settings", My.Resources.Settings16)
+        ImageList16.ImageSize = New System.Drawing.Size(16, 16)
+        ImageList16.TransparentColor = System.Drawing.Color.Transparent
+        ImageList16.Images.Add("blank", My.Resources.blank)
+        ImageList16.Images.Add("stdClose", My.Resources.StdClose16)
+        ImageList16.Images.Add("stdOpen", My.Resources.stdOpen16)
+        ImageList16.Images.Add("More", My.Resources.More)
+        ImageList16.Images.Add("stdIcon", My.Resources.StdIcon16)
+        ImageList16.Images.Add("Module", My.Resources.Module16)
+        ImageList16.Images.Add("Settings", My.Resources.Settings16)
 
-        imgLst = New System.Windows.Forms.ImageList
-        imgLst.ImageSize = New System.Drawing.Size(32, 32)
-        imgLst.TransparentColor = System.Drawing.Color.Transparent
-        imgLst.Images.Add("stdClose", My.Resources.stdClose32)
-        imgLst.Images.Add("Module", My.Resources.Module32)
-        imgLst.Images.Add("Settings", My.Resources.Settings32)
+        ImageList32 = New System.Windows.Forms.ImageList
+        ImageList32.ImageSize = New System.Drawing.Size(32, 32)
+        ImageList32.TransparentColor = System.Drawing.Color.Transparent
+        ImageList32.Images.Add("stdClose", My.Resources.stdClose32)
+        ImageList32.Images.Add("Module", My.Resources.Module32)
+        ImageList32.Images.Add("Settings", My.Resources.Settings32)
 
         Try
             BCSystem2007.BCMainUI.IsLegacyBCInterface = True
@@ -53,11 +53,11 @@ Option Explicit On
             ' every Handles BCMainUI handler in this class.
             BCMainUI = BCSystem2007.BCSystem.MainUI
             BCMainUI.Report = New ReportUI.clsActiveReport
-            BCMainUI.ImageList16 = imlCat
-            BCMainUI.ImageList32 = imgLst
+            BCMainUI.ImageList16 = ImageList16
+            BCMainUI.ImageList32 = ImageList32
 
-            BCSystem2007.BCMainUI.IList16 = imlCat
-            BCSystem2007.BCMainUI.IList32 = imgLst
+            BCSystem2007.BCMainUI.IList16 = ImageList16
+            BCSystem2007.BCMainUI.IList32 = ImageList32
 
         Catch ex As Exception
             Return ex.Message
@@ -229,7 +229,7 @@ Option Explicit On
             Return BCSystem2007.BCSystem.BCSettings.ApplicationSettings.Database
         ElseIf Name.Contains("ImageCount") = True Then
             ' This counts the 16-pixel list, which grows with every AddImageToContainer.
-            Return imlCat.Images.Count.ToString
+            Return ImageList16.Images.Count.ToString
         ElseIf Name.Contains("IsWindowsXP") = True Then
             Dim OSVersion As System.Version = System.Environment.OSVersion.Version
             ' Major 5 covers XP and Server 2003. Version 6.0 is Vista and Server 2008, which also
@@ -474,11 +474,11 @@ Option Explicit On
         ' Without a 32-pixel icon, the 16-pixel one fills the large list. The host then receives
         ' Nothing for Image32, because ToBitmap on Nothing is caught below.
         If Image32 Is Nothing Then
-            imgLst.Images.Add(Key, Image16)
+            ImageList32.Images.Add(Key, Image16)
         Else
-            imgLst.Images.Add(Key, Image32)
+            ImageList32.Images.Add(Key, Image32)
         End If
-        imlCat.Images.Add(Key, Image16)
+        ImageList16.Images.Add(Key, Image16)
 
         Dim StdPIC16 As stdole.StdPicture = Nothing
         Dim StdPIC32 As stdole.StdPicture = Nothing

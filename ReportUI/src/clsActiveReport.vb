@@ -201,7 +201,7 @@ Imports DocumentFormat.OpenXml.Spreadsheet
                     'Column width
                     For ii = 1 To .Columns.Count
                         oColumn = .Columns(ii)
-                        dblColumnWidth = (CType(dblColumnWidth + oColumn.Width, Double))
+                        dblColumnWidth = dblColumnWidth + oColumn.Width
                         oColumn = Nothing
                     Next
                     If dblPageWidth < dblColumnWidth Then dblPageWidth = dblColumnWidth
@@ -1355,7 +1355,7 @@ Imports DocumentFormat.OpenXml.Spreadsheet
         Dim iBeforeComma As Integer = iCellNumber Mod _arrColumnLetters.Length
 
         If iAfterComma = 0 Then
-            Return _arrColumnLetters(CInt(iCellNumber))
+            Return _arrColumnLetters(iCellNumber)
         Else
             Return _arrColumnLetters(iAfterComma - 1) & _arrColumnLetters(iBeforeComma)
         End If

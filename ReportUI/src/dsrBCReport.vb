@@ -262,7 +262,7 @@ Public Class dsrBCReport
         Dim FontSize As Byte = rowField.FontSize
         If FontSize < conMinFontSize OrElse FontSize > conMaxFontSize Then FontSize = myReportFontSize
         With txtRow
-            .Width = CSng(Me.PrintWidth)
+            .Width = Me.PrintWidth
             .Height = CSng(SetHeight(FontSize))
             .Font = Catalogue.GetFont(myReportFontName, FontSize, rowField.FontBold, rowField.FontUnderline, rowField.FontItalic)
             .Alignment = rowField.Alignment
@@ -995,7 +995,7 @@ Public Class dsrBCReport
         txtBox = CType(Me.ReportHeader.Controls.Item("lblFirmName"), DataDynamics.ActiveReports.TextBox)
         With txtBox
             .Font = MyReportFont
-            .Width = CSng(Me.PrintWidth)
+            .Width = Me.PrintWidth
             .Height = CSng(RowHeight)
             .Alignment = DataDynamics.ActiveReports.TextAlignment.Left
             .Text = myFirmName
@@ -1009,7 +1009,7 @@ Public Class dsrBCReport
         With Page
             .Name = "txtPageNumber"
             .Font = MyReportFont
-            .Width = CSng(Me.PrintWidth)
+            .Width = Me.PrintWidth
             .Height = CSng(RowHeight)
             ' A PageCount summary that runs over the whole report prints the current page number.
             .SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.All
@@ -1041,7 +1041,7 @@ Public Class dsrBCReport
             .Font = MyReportFont
 
             .Top = 0.0!
-            .Width = CSng(Me.PrintWidth)
+            .Width = Me.PrintWidth
 
             .Height = CSng(RowHeight)
             .Alignment = DataDynamics.ActiveReports.TextAlignment.Left
@@ -1064,7 +1064,7 @@ Public Class dsrBCReport
             Else
                 .Top = CSng(RowHeight)
             End If
-            .Width = CSng(Me.PrintWidth)
+            .Width = Me.PrintWidth
 
             .Height = CSng(RowHeight)
 

@@ -60,9 +60,9 @@ Partial Public Class frmBCReport
         If dtReportSource Is Nothing Then Exit Sub
 
         With BCObjectUIO.Fields
-            boolSignature = CBool(If(.Item("UserSignature") <> 0, True, False))
+            boolSignature = If(.Item("UserSignature") <> 0, True, False)
             boolNumbers = .Item("RowNumbers")
-            boolNumbersG = CBool(If(.Item("RowNumbersByGroups") <> 0, True, False))
+            boolNumbersG = If(.Item("RowNumbersByGroups") <> 0, True, False)
             OnlyGroupingRows = .Item("OnlyGroupingRows")
             ' OnlyTotalRow = 1 skips all detail rows, group rows and group sums. Only the "$_"
             ' grand totals are still accumulated and printed.
@@ -355,10 +355,10 @@ Partial Public Class frmBCReport
                                 cellValue = " "
                                 If boolFirstInRow Then boolFirstInRow = False
                                 If boolFirst Then boolFirst = False
-                                If Not dctNewGroupValues.ContainsKey(CStr(strColName)) Then dctNewGroupValues.Add(CStr(strColName), CStr(0))
+                                If Not dctNewGroupValues.ContainsKey(strColName) Then dctNewGroupValues.Add(strColName, CStr(0))
                                 ' Counts the rows printed in the current group. The count is read
                                 ' when the group closes to decide if it gets a subtotal.
-                                dctNewGroupValues.Item(CStr(strColName)) = CStr(CDbl(dctNewGroupValues.Item(CStr(strColName))) + 1)
+                                dctNewGroupValues.Item(strColName) = CStr(CDbl(dctNewGroupValues.Item(strColName)) + 1)
                             End If
 
                             If cellValue = "" Then cellValue = " "

@@ -358,8 +358,8 @@ Partial Public Class frmBCReport
             For Each LI In lvwColumns.Items
                 With LI
                     If (.Index > 0) And (.Checked) Then
-                        If (iCol = 1) And (CStr(.SubItems("GroupBy").Text) = "Taip") OrElse _
-                        (iCol = 2) And CStr(.SubItems("GroupBy").Text).Length = 0 Then
+                        If (iCol = 1) And (.SubItems("GroupBy").Text = "Taip") OrElse _
+                        (iCol = 2) And .SubItems("GroupBy").Text.Length = 0 Then
                             iPos += 1
                             arrCol = dt.Select("Name = '" & LI.Name & "'")
                             If arrCol.Length = 0 Then
@@ -407,7 +407,7 @@ Partial Public Class frmBCReport
             If mCaption <> .Item("Caption").ToString Then
                 .Item("Caption") = mCaption
             End If
-            If CStr(LI.SubItems("GroupBy").Text) = "Taip" Then
+            If LI.SubItems("GroupBy").Text = "Taip" Then
                 mDec = 1
             Else
                 mDec = 0
@@ -415,7 +415,7 @@ Partial Public Class frmBCReport
             If .Item("GroupBy").ToString.Length = 0 OrElse (.Item("GroupBy") <> mDec) Then
                 .Item("GroupBy") = mDec
             End If
-            If CStr(LI.SubItems("OrderBy").Text) = "Taip" Then
+            If LI.SubItems("OrderBy").Text = "Taip" Then
                 mDec = 1
             Else
                 mDec = 0
@@ -423,7 +423,7 @@ Partial Public Class frmBCReport
             If .Item("OrderBy").ToString.Length = 0 OrElse (.Item("OrderBy") <> mDec) Then
                 .Item("OrderBy") = mDec
             End If
-            If CStr(LI.SubItems("Total").Text) = "Taip" Then
+            If LI.SubItems("Total").Text = "Taip" Then
                 mDec = 1
             Else
                 mDec = 0
@@ -431,7 +431,7 @@ Partial Public Class frmBCReport
             If .Item("Total").ToString.Length = 0 OrElse (.Item("Total") <> mDec) Then
                 .Item("Total") = mDec
             End If
-            If CStr(LI.SubItems("DecimalsAll").Text) = "Taip" Then
+            If LI.SubItems("DecimalsAll").Text = "Taip" Then
                 mDec = 1
             Else
                 mDec = 0
@@ -439,7 +439,7 @@ Partial Public Class frmBCReport
             If .Item("DecimalsAll").ToString.Length = 0 OrElse (.Item("DecimalsAll") <> mDec) Then
                 .Item("DecimalsAll") = mDec
             End If
-            If CStr(LI.SubItems("ZeroNotPreview").Text) = "Taip" Then
+            If LI.SubItems("ZeroNotPreview").Text = "Taip" Then
                 mDec = 1
             Else
                 mDec = 0
@@ -524,7 +524,7 @@ Partial Public Class frmBCReport
                 ' With row numbers off, the width is reset to 1.5 cm.
                 .Item("RowNumberWidth") = 1.5
             End If
-            If CStr(lvwColumns.Items(0).SubItems("GroupBy").Text) = "Taip" Then mDec = 1 Else mDec = 0
+            If lvwColumns.Items(0).SubItems("GroupBy").Text = "Taip" Then mDec = 1 Else mDec = 0
             .Item("RowNumbersByGroups") = mDec
 
             If chkOnlyGroupingRows.Checked Then mDec = 1 Else mDec = 0

@@ -594,9 +594,9 @@ Partial Public Class frmBCReport
             If bDecimals Then
                 LI.SubItems("Decimals").Text = CStr(.UpDownDecimals.Value)
                 If .chkDecimalsAll.Checked Then TextValue = "Taip" Else TextValue = ""
-                LI.SubItems("DecimalsAll").Text = CStr(TextValue)
+                LI.SubItems("DecimalsAll").Text = TextValue
                 If .chkZeroNotPreview.Checked Then TextValue = "Taip" Else TextValue = ""
-                LI.SubItems("ZeroNotPreview").Text = CStr(TextValue)
+                LI.SubItems("ZeroNotPreview").Text = TextValue
             Else
                 ' Columns that cannot have decimals keep their decimals, DecimalsAll and
                 ' ZeroNotPreview settings empty.

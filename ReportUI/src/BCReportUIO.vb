@@ -465,9 +465,7 @@ Public Class BCReportUIO
             colDependedSources = PrepareDependedSources()
         End If
 
-        Dim Result As BOResult = MyBase.Read(colDependedSources)
-
-        Return Result
+        Return MyBase.Read(colDependedSources)
     End Function
 
     Private Function PrepareDependedSources() As Collection

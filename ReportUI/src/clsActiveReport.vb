@@ -942,8 +942,7 @@ Imports DocumentFormat.OpenXml.Spreadsheet
     ''' </summary>
     Private Function CreateBCComServer() As Object
         Try
-            Dim oBCCOM = CreateObject("BCCOMServer.BCCOMObject")
-            Return oBCCOM
+            Return CreateObject("BCCOMServer.BCCOMObject")
         Catch ex As Exception
             BCSystem2007.BCMainUI.MessageError(String.Format(My.Resources.conMessage_CannotCreateBCCOMObject & "{0}{1}", vbNewLine, ex.Message))
             Return Nothing

@@ -165,7 +165,7 @@ Partial Public Class frmBCReport
         Dim WordDoc As Object
         Dim FontSize As Double
         Dim dt As DataTable
-        Dim tmfo As DataTable
+        Dim ReportTags As DataTable
 
         strFileName = txtWordTemplate.Text
 
@@ -203,10 +203,10 @@ Partial Public Class frmBCReport
         On Error GoTo 0
 
 
-        tmfo = GetMyFirmTags(BCObjectUIO)
+        ReportTags = GetMyFirmTags(BCObjectUIO)
 
-        Call FillReportFilterTags(tmfo)
-        Call FillReportCreatorTags(tmfo)
+        Call FillReportFilterTags(ReportTags)
+        Call FillReportCreatorTags(ReportTags)
 
         dt = BCObjectUIO.Ds.Tables("ReportColumns2")
 
@@ -217,7 +217,7 @@ Partial Public Class frmBCReport
             FontSize = CDbl(BCObjectUIO.Fields("RowNumberWidth"))
         End If
 
-        Call FillWordDocumentWithTable(WordApp, WordDoc, tmfo, dt, TableDatas, FontSize)
+        Call FillWordDocumentWithTable(WordApp, WordDoc, ReportTags, dt, TableDatas, FontSize)
 
         With WordApp
             ' Word is shown only after the document has been filled.

@@ -82,10 +82,10 @@ Public Class rptReport
                 Case Else
                     Exit Sub
             End Select
-            Dim ArSvD As New SaveFileDialog
-            ArSvD.FileName = FileNme
-            ArSvD.RestoreDirectory = True
-            If ArSvD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Dim DlgSave As New SaveFileDialog
+            DlgSave.FileName = FileNme
+            DlgSave.RestoreDirectory = True
+            If DlgSave.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 Try 'įjungiam "Embed fonts" jei tai pdf'as (jei nepadėsim true, tai reportuose neatpažins LT raidžių)
                     ' Late-bound call on Object: only the PDF exporter has this property. For
                     ' the other exporters the assignment throws and is ignored.
@@ -96,11 +96,11 @@ Public Class rptReport
                 SetCursorWait()
                 ' Exports the viewer's document, which holds the pages already rendered by
                 ' Run.
-                Exporter.Export(rptViewer.Document, ArSvD.FileName)
+                Exporter.Export(rptViewer.Document, DlgSave.FileName)
                 SetCursorDefault()
             End If
-            ArSvD.Dispose()
-            ArSvD = Nothing
+            DlgSave.Dispose()
+            DlgSave = Nothing
         Catch ex As Exception
             SetCursorDefault()
             BCMainUI.MessageError(ex.Message)

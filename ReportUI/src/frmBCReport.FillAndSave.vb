@@ -495,12 +495,12 @@ Partial Public Class frmBCReport
             ' is never stored.
             If chkCreationDate.Checked Then
                 If chkCreationTime.Checked Then
-                    mDec = 2
+                    mDec = ReportCreationDate.CurrentDate_Time
                 Else
-                    mDec = 1
+                    mDec = ReportCreationDate.CurrentDate
                 End If
             Else
-                mDec = 0
+                mDec = ReportCreationDate.NoDate
             End If
             .Item("CreationDateTime") = mDec
             .Item("TopMargin") = CDbl(txtMarginTop.Text)

@@ -589,10 +589,10 @@ Public Class ucStandardParameters
         ' example, with options A|B|C and A and C checked, Value is "0,2" and the caption is "A /
         ' C".
         Dim arrayIndex() As String = (From Li As ListViewItem In Me.lstSelect.CheckedItems Select Index = Li.Index.ToString).ToArray
-        Dim ValueV As String = CType(Join(arrayIndex, ","), String)
+        Dim ValueV As String = Join(arrayIndex, ",")
 
         arrayIndex = (From Li As ListViewItem In Me.lstSelect.CheckedItems Select Li.Text).ToArray
-        Dim ValueC As String = CType(Join(arrayIndex, " / "), String)
+        Dim ValueC As String = Join(arrayIndex, " / ")
 
         SelectedFilter = CType(lstSelect.Tag, ListViewItem)
         Me.FilterChangeValue(SelectedFilter, ValueC, ValueV)

@@ -153,9 +153,7 @@ Partial Public Class BCReport3UIO
             colDependedSources = PrepareDependedSources()
         End If
 
-        Dim Result As BOResult = MyBase.Read(colDependedSources)
-
-        Return Result
+        Return MyBase.Read(colDependedSources)
     End Function
 
     Private Function PrepareDependedSources() As Collection

@@ -132,8 +132,8 @@ Public Class ucStandardParameters
     Private Sub FilterAddAdditionalValues(ByVal SelectedFilter As ListViewItem, ByVal SelectedValues As Collections.ObjectModel.Collection(Of BCViews.BCTreeNode))
         Dim liItem As ListViewItem
         Dim FilterRow As DataRow = CType(SelectedFilter.Tag, DataRow)
-        For Each Obarent As BCViews.BCTreeNode In SelectedValues
-            Dim Row As DataRow = Obarent.Row
+        For Each ValueNode As BCViews.BCTreeNode In SelectedValues
+            Dim Row As DataRow = ValueNode.Row
             Dim ValueCaption As String = GetValueCaption(Row)
             Dim ValueV As String
             If Row.Table.Columns.Contains("ID") Then

@@ -96,8 +96,7 @@ Public Class PayerUIO
 
     Private colDependedSources As Microsoft.VisualBasic.Collection
     Private Function PrepareDependedSources() As Microsoft.VisualBasic.Collection
-        Dim Col As New Microsoft.VisualBasic.Collection
-        Return Col
+        Return New Microsoft.VisualBasic.Collection
     End Function
 
     ''' <summary>

@@ -130,7 +130,7 @@ Public Class PayerUIO
         Else
             With GetIconKey
                 .EIcon = String.Empty
-                .Icon = "O0500100"
+                .Icon = conObj_TaxPersons
                 Return GetIconKey
             End With
         End If
@@ -140,7 +140,7 @@ Public Class PayerUIO
         Return GetIconKey(Me.Fields)
     End Function
     Private Sub mnuEmailCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEmailCenter.Click
-        BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", "O0500100")
+        BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", conObj_TaxPersons)
     End Sub
 
     Public Sub AddColumns(ByVal ViewName As String, ByVal ListView As Object) Implements DalriVan.IBCCommonExtenderView.AddColumns

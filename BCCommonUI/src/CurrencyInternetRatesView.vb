@@ -406,7 +406,7 @@ Public Class CurrencyInternetRatesView
         ' 1.25 gives Rate 0.8 (rounded to 12 places). Otherwise currencyRate is 3.4528 divided by
         ' Rate, e.g. 1.7264 gives 2 (rounded to 5 places).
         If BCObjectUIO.BCSettings.ApplicationSettings.IsCurrencyRateMustBeDividing Then
-            dec = CDec(1 / CDec(currencyRate)).RoundDecimal(12)
+            dec = (1 / currencyRate).RoundDecimal(12)
         Else
             currencyRate = CDec(3.4528 / CDbl(dec)).RoundDecimal(5)
         End If

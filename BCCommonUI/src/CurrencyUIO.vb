@@ -404,7 +404,7 @@ Public Class CurrencyUIO
         strTempValue = FormatNumber(dSum, 2, TriState.UseDefault, TriState.UseDefault, TriState.False)
         ' Length of the integer part. This assumes FormatNumber leaves exactly two decimals after
         ' a one-character separator, with no group separators.
-        intAmountPos = CInt(Microsoft.VisualBasic.Len(strTempValue) - 3)
+        intAmountPos = Microsoft.VisualBasic.Len(strTempValue) - 3
         Dim intIterator As Integer = 0
         intAmountLen = 0
         Dim strNumberGroup As String
@@ -415,13 +415,13 @@ Public Class CurrencyUIO
         ' 3*intIterator reaches intAmountPos+3.
         Do
             intIterator += 1
-            intAmountLen = CInt(intIterator * 3)
+            intAmountLen = intIterator * 3
             If intAmountLen >= intAmountPos + 3 Then Exit Do
             If intAmountLen > intAmountPos Then
                 intAmountLen = 1
-                intGroupLen = CInt(intAmountPos - (intIterator - 1) * 3)
+                intGroupLen = intAmountPos - (intIterator - 1) * 3
             Else
-                intAmountLen = CInt(intAmountPos - intAmountLen + 1)
+                intAmountLen = intAmountPos - intAmountLen + 1
                 intGroupLen = 3
             End If
             strNumberGroup = Microsoft.VisualBasic.Mid(strTempValue, intAmountLen, intGroupLen)

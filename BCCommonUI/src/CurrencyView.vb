@@ -77,9 +77,9 @@ Public Class CurrencyView
         ' "#0.000000#" gives 6 or 7 decimals: 1.5 shows as "1.500000" and 1.23456789 as
         ' "1.2345679".
         If BCObjectUIO.BCSettings.ApplicationSettings.BaseCurrency = "LTL" Then
-            Return CStr(String.Format("{0:#0.000000#}", Row.Item("Rate")))
+            Return String.Format("{0:#0.000000#}", Row.Item("Rate"))
         Else
-            Return CStr(String.Format("{0:#0.000000#}", Row.Item("currencyRate")))
+            Return String.Format("{0:#0.000000#}", Row.Item("currencyRate"))
         End If
     End Function
 

@@ -555,7 +555,7 @@ Public Class ExportToExcel
 
         For Each row In rowsOverThreshold
             ' Increase the row index of rows after the inserted row by 1.
-            newIndex = Convert.ToUInt32(CType(row.RowIndex.Value + 1, Long))
+            newIndex = Convert.ToUInt32(row.RowIndex.Value + 1)
 
             For Each cell As Cell In row.Elements(Of Cell)()
                 ' repeat for merged cells if needed

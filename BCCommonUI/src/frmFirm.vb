@@ -305,7 +305,7 @@ Public Class frmFirm
                 Dim table As DataTable = .Table
                 If table.Rows(0)(0) > 0 Then
 
-                    If Not CBool(BCObjectUIO.Fields("Name").ToString = BCObjectUIO.Fields("Name", DataRowVersion.Original).ToString) Then
+                    If Not (BCObjectUIO.Fields("Name").ToString = BCObjectUIO.Fields("Name", DataRowVersion.Original).ToString) Then
                         If Not BCObjectUIO.BCSecurity.IsPermission("CFirmsCH") Then
                             ' The original name is written back and the grid is redrawn, so the
                             ' user sees the change undone.
@@ -315,7 +315,7 @@ Public Class frmFirm
                             Exit Function
                         End If
                     End If
-                    If Not CBool(BCObjectUIO.Fields("ParentID").ToString = BCObjectUIO.Fields("ParentID", DataRowVersion.Original).ToString) Then
+                    If Not (BCObjectUIO.Fields("ParentID").ToString = BCObjectUIO.Fields("ParentID", DataRowVersion.Original).ToString) Then
                         If Not BCObjectUIO.BCSecurity.IsPermission("CCatalogueCredits") OrElse Not BCObjectUIO.BCSecurity.IsPermission("CFirmsCH") Then
                             BCObjectUIO.Fields("ParentID") = BCObjectUIO.Fields("ParentID", DataRowVersion.Original)
                             ' The selector is rebuilt from the original parent so it matches the
@@ -689,7 +689,7 @@ Public Class frmFirm
                         ' A failing row is skipped silently and may keep the item with fewer
                         ' sub-items. The other rows still load.
                         Try
-                            lvwItem = lvwList.Items.Add(CType(r("Preview").ToString, String))
+                            lvwItem = lvwList.Items.Add(r("Preview").ToString)
                             If CType(r("OType"), String) = "C" Then
                                 lvwItem.ImageKey = "O0000100"
                             Else
@@ -938,12 +938,12 @@ Public Class frmFirm
                             Dim lvw As ListViewItem
 
                             Try
-                                lvw = lvwList.Items.Add(CType(r("GoodName").ToString, String))
-                                lvw.ImageKey = CType(r("OType").ToString, String)
+                                lvw = lvwList.Items.Add(r("GoodName").ToString)
+                                lvw.ImageKey = r("OType").ToString
 
                                 ' The Tag is the whole row; the goods menu reads both OIDR and
                                 ' DocOIDR from it.
-                                lvw.Tag = CType(r, DataRow)
+                                lvw.Tag = r
 
 
                                 lvw.SubItems.Add(r("Comment"))
@@ -1070,26 +1070,26 @@ Public Class frmFirm
                         Dim lvwItem As ListViewItem
 
                         Try
-                            lvwItem = lvwList.Items.Add(CType(r!Name.ToString, String))
-                            lvwItem.Tag = CType(r, DataRow)
+                            lvwItem = lvwList.Items.Add(r!Name.ToString)
+                            lvwItem.Tag = r
 
-                            lvwItem.SubItems.Add(CType(r!LastName.ToString, String))
+                            lvwItem.SubItems.Add(r!LastName.ToString)
                             If r.IsNull("BirthDate") = True Then
                                 lvwItem.SubItems.Add("")
                             Else
                                 lvwItem.SubItems.Add(CType(r!BirthDate, Date).ToShortDateString)
                             End If
                             If r.IsNull("PersonalTitleID") = True Then
-                                lvwItem.SubItems.Add(CType(r!Role.ToString, String))
+                                lvwItem.SubItems.Add(r!Role.ToString)
 
                             Else
                                 lvwItem.SubItems.Add(r("TitleName").ToString)
 
                             End If
 
-                            lvwItem.SubItems.Add(CType(r!Phone.ToString, String))
-                            lvwItem.SubItems.Add(CType(r!Fax.ToString, String))
-                            lvwItem.SubItems.Add(CType(r!EMail.ToString, String))
+                            lvwItem.SubItems.Add(r!Phone.ToString)
+                            lvwItem.SubItems.Add(r!Fax.ToString)
+                            lvwItem.SubItems.Add(r!EMail.ToString)
                             lvwItem.SubItems.Add(r!Note.ToString)
                             If CBool(r("FlagMain")) Then lvwItem.SubItems.Add("Taip")
 
@@ -1256,8 +1256,8 @@ Public Class frmFirm
                         Dim lvwItem As ListViewItem
 
                         Try
-                            lvwItem = lvwList.Items.Add(CType(r!Name.ToString, String))
-                            lvwItem.Tag = CType(r, DataRow)
+                            lvwItem = lvwList.Items.Add(r!Name.ToString)
+                            lvwItem.Tag = r
 
                         Catch ex As Exception
 
@@ -1296,7 +1296,7 @@ Public Class frmFirm
 
                         Try
                             lvwItem = lvwList.Items.Add(r!Preview.ToString)
-                            lvwItem.Tag = CType(r, DataRow)
+                            lvwItem.Tag = r
 
                         Catch ex As Exception
 
@@ -1358,13 +1358,13 @@ Public Class frmFirm
 
                         Try
                             lvwItem = lvwList.Items.Add(r!Name.ToString)
-                            lvwItem.Tag = CType(r, DataRow)
-                            lvwItem.SubItems.Add(CType(r!Code.ToString, String))
-                            lvwItem.SubItems.Add(CType(r!Region.ToString, String))
-                            lvwItem.SubItems.Add(CType(r!Street.ToString, String))
-                            lvwItem.SubItems.Add(CType(r!Tel.ToString, String))
-                            lvwItem.SubItems.Add(CType(r!Fax.ToString, String))
-                            lvwItem.SubItems.Add(CType(r!EMail.ToString, String))
+                            lvwItem.Tag = r
+                            lvwItem.SubItems.Add(r!Code.ToString)
+                            lvwItem.SubItems.Add(r!Region.ToString)
+                            lvwItem.SubItems.Add(r!Street.ToString)
+                            lvwItem.SubItems.Add(r!Tel.ToString)
+                            lvwItem.SubItems.Add(r!Fax.ToString)
+                            lvwItem.SubItems.Add(r!EMail.ToString)
 
                         Catch ex As Exception
 
@@ -1438,8 +1438,8 @@ Public Class frmFirm
                                 End If
                             End If
 
-                            lvwItem = lvwList.Items.Add(CType(r("Info").ToString, String))
-                            lvwItem.Tag = CType(r, DataRow)
+                            lvwItem = lvwList.Items.Add(r("Info").ToString)
+                            lvwItem.Tag = r
                             If r.IsNull("DateFrom") = True Then
                                 lvwItem.SubItems.Add(String.Empty)
                             Else
@@ -1452,7 +1452,7 @@ Public Class frmFirm
                                 lvwItem.SubItems.Add(CType(r("DateTo").ToShortDateString, String))
                             End If
 
-                            lvwItem.SubItems.Add(CType(r("UserName").ToString, String))
+                            lvwItem.SubItems.Add(r("UserName").ToString)
                             Select Case r("Priority")
                                 Case 2
                                     lvwItem.ForeColor = Drawing.Color.Blue

@@ -50,7 +50,7 @@ Public Class frmFirmPreview
         Else
             ParPreview = String.Format("{0}{1}", ParPreview, CheckBoxToInt(chkCode))
         End If
-        BCSystem.BCSettings.SaveBCSettings(cOID, Key, ParPreview, CType(IBCSettings.conSaveSettings.Sys, DalriVan.IBCSettings.conSaveSettings))
+        BCSystem.BCSettings.SaveBCSettings(cOID, Key, ParPreview, IBCSettings.conSaveSettings.Sys)
         Me.Close()
     End Sub
 

@@ -170,7 +170,7 @@ Public Class frmSecurity
 
     Private Sub txtSelectWorker_BCTreeViewNodeClick(ByVal sender As Object, ByVal e As ViewEventNodeArgs) Handles txtSelectWorker.BCTreeViewNodeClick
         ' Group nodes cannot be chosen as the worker.
-        e.Cancel = CBool(e.Row("OType").ToString = "Group")
+        e.Cancel = (e.Row("OType").ToString = "Group")
     End Sub
 
     Private Sub txtSelectWorker_Changed(ByVal FieldName As String) Handles txtSelectWorker.Changed

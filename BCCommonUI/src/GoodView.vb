@@ -323,7 +323,7 @@ Public Class GoodView
 
         If boolNew Or Not boolGood Then Exit Sub
 
-        Dim viewSarginsPurchasePrice
+        Dim viewPurchasePrice
         Dim rests As DataTable
         Dim LI As ListViewItem
         Dim lvw As BCBaseViews.BCListView = CType(BcGrid.GetListView(KEY_Rests), BCBaseViews.BCListView)
@@ -354,7 +354,7 @@ Public Class GoodView
             ' Without bRefresh only the columns and placeholder are prepared.
             If Not bRefresh Then Exit Sub
 
-            viewSarginsPurchasePrice = BCMainUI.BCSecurity.IsPermission("CTadeViewPurchasePrice")
+            viewPurchasePrice = BCMainUI.BCSecurity.IsPermission("CTadeViewPurchasePrice")
 
             Call SetCursorWait()
             With BCObjectUIO.Properties("GetRests", BCObjectUIO.OIDR)
@@ -410,7 +410,7 @@ Public Class GoodView
                         LI.SubItems.Add(.Item("Measure").ToString)
 
                         ' Purchase prices are blank without the CTadeViewPurchasePrice permission.
-                        If viewSarginsPurchasePrice Then
+                        If viewPurchasePrice Then
                             LI.SubItems.Add(String.Format("{0:#0.00####}", .Item("Price")))
                         Else
                             LI.SubItems.Add(String.Empty)

@@ -937,8 +937,7 @@ Public Class ExportUIO
 
     Private Function CreateBCComServer() As Object
         Try
-            Dim BCCOMServer = CreateObject("BCCOMServer.BCCOMObject")
-            Return BCCOMServer
+            Return CreateObject("BCCOMServer.BCCOMObject")
         Catch ex As Exception
             BCMainUI.MessageError(String.Format(My.Resources.conMessage_CannotCreateBCCOMObject & "{0}{1}", vbNewLine, ex.Message))
             Return Nothing
@@ -1125,8 +1124,7 @@ Public Class ExportUIO
     Private Function prepareImageToText(img As Object) As String
         Dim binImage As Byte() = TryCast(img, Byte())
         ' Bytes become a hex literal; for example, {&H1A, &HFF} gives "0x1AFF".
-        Dim result As String = "0x" & BitConverter.ToString(binImage).Replace("-", "")
-        Return result
+        Return "0x" & BitConverter.ToString(binImage).Replace("-", "")
     End Function
 
 #End Region

@@ -26,14 +26,12 @@ Public Class FirmUIO
     Public Function GetBCObjectListParemeters(Params As String, Optional DataRow As DataRow = Nothing) As DalriVan.BCParameters Implements IAsyncGetObjectListParameters.GetBCObjectListParemeters
         ' Order is quoted Params, an empty find string, then the unquoted preview flags. For
         ' example, Params "abc" with ParPreview "1,0,1" gives 'abc','',1,0,1.
-        Dim Par As New DalriVan.BCParameters With {.Params = String.Format("'{0}','',{1}", Params, ParPreview)}
-        Return Par
+        Return New DalriVan.BCParameters With {.Params = String.Format("'{0}','',{1}", Params, ParPreview)}
     End Function
 
     Public Overrides Function GetBCObjectList(Params As String, Optional ByVal DataRow As DataRow = Nothing) As DalriVan.BOResult
         Dim Par = GetBCObjectListParemeters(Params, DataRow)
-        Dim BOR = MyBase.GetBCObjectList(Par.Params, DataRow)
-        Return BOR
+        Return MyBase.GetBCObjectList(Par.Params, DataRow)
     End Function
 
     Public Overrides Function DeleteBCObject(ByVal Row As System.Data.DataRow, Optional ByVal boolQuery As Boolean = True) As DalriVan.BOResult

@@ -405,8 +405,7 @@ Public Class ReferenceUIO
             Return l_BCIcons
         End If
         If Row("OIDR").ToString.Length = 8 Then
-            Dim l_BCIcons As New BCIcons With {.EIcon = "Reference", .Icon = "Reference"}
-            Return l_BCIcons
+            Return New BCIcons With {.EIcon = "Reference", .Icon = "Reference"}
         ElseIf Row.Table.Columns.Contains("GroupFlag") AndAlso (Row("GroupFlag") = 1 OrElse Row("GroupFlag")) Then
             Return MyBase.GetIconKey(String.Empty)
         Else

@@ -416,8 +416,7 @@ Public Class BROperUIO : Inherits BCObjectUIO : Implements IAsyncGetObjectListPa
 	End Function
 
 	Public Overrides Function GetBCObjectList(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
-        Dim mvarResult As BOResult = MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params, DataRow)
-        Return mvarResult
+        Return MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params, DataRow)
 	End Function
 
 	''' <summary>

@@ -46,8 +46,7 @@ Public Class BRTemplateListView
         Dim level As Integer = Row("OwnCode").ToString.Split("*"c).Length - 2
         ' Codes with fewer than two parts would give a negative depth.
         If level < 0 Then level = 0
-        Dim s As String = Space(5 * level) & Row("Name").ToString
-        Return s
+        Return Space(5 * level) & Row("Name").ToString
     End Function
 
     Public Function ColumnConverter_Factor(ByVal Item As Object, ByVal Row As System.Data.DataRow) As String

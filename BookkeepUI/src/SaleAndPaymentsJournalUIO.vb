@@ -457,8 +457,7 @@ Public Class SaleAndPaymentsJournalUIO
     ''' An empty string means no client was chosen, and that enables the grand totals.
     ''' </summary>
     Private Function paramClient() As String
-        Dim _Value = GetParameter("ClientOIDR").Value
-        Return _Value
+        Return GetParameter("ClientOIDR").Value
     End Function
 
     ''' <summary>

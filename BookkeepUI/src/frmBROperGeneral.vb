@@ -274,8 +274,7 @@ Public Class frmBROperGeneral
         Dim CountOnly As Boolean = True
         Dim Columns() As String = {"AccID", "Foid", "Sign"}
         Dim dtDistinct As DataTable = ds.ToTable(CountOnly, Columns)
-        Dim intCount As Integer = dtDistinct.Select("FOID IS NOT NULL AND AccID=" & BR("BRTemplateAccID").ToString).Length
-        Return intCount
+        Return dtDistinct.Select("FOID IS NOT NULL AND AccID=" & BR("BRTemplateAccID").ToString).Length
     End Function
 
     Private Sub FillRelatedBR()

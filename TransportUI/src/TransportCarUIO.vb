@@ -36,8 +36,7 @@ Public Class TransportCarUIO
         If colDependedSources Is Nothing Then
             colDependedSources = Me.PrepareDependedSources
         End If
-        Dim boResult As DalriVan.BOResult = MyBase.Read(colDependedSources)
-        Return boResult
+        Return MyBase.Read(colDependedSources)
     End Function
     Private Function PrepareDependedSources() As Collection
         Dim col As New Collection

@@ -157,7 +157,7 @@ Public Class ConvertingAccountsView
         ' This runs whether or not the restore succeeded, so later commands go back to the
         ' application's database.
         BCMainUI.Properties(String.Format("Use [{0}];",
-            CStr(BCObjectUIO.BCSettings.ApplicationSettings.Database & "").Replace("]", "]]")),
+            (BCObjectUIO.BCSettings.ApplicationSettings.Database & "").Replace("]", "]]")),
                                  "NATIVE", "", False)
     End Sub
 

@@ -36,16 +36,16 @@ Public Class AccountTurnOverLedgerUIO
             ' Parameters are added only while the table is empty, so values set by the user
             ' survive later reads.
             If tbl.Rows.Count = 0 Then
-                MyBase.AddParameter("HeaderPeriod", 1, 1, My.Resources.conAccountTurnOver_parameterCaption_Period, 1, 0, GetParameter_PeriodForDate(Today, 0), 0, "")
-                MyBase.AddParameter("Account", 2, 1, My.Resources.conAccountPlan_Account, 0, 1, "", 0, "")
-                MyBase.AddParameter("Addressee", 3, 1, My.Resources.conAccountTurnOver_parameterCaption_Adressee, 0, 0, "", 0, "")
-                MyBase.AddParameter("CurrencyMode", 4, 1, My.Resources.conAccountTurnOver_parameterCaption_CurrencyType, 0, 0, "", 0, "")
-                MyBase.AddParameter("CurrencyCode", 5, 1, My.Resources.conAccountTurnOver_parameterCaption_Currency, 0, 0, "", 0, "")
-                MyBase.AddParameter("AddresseeList", 6, 1, My.Resources.conAccountTurnOver_parameterCaption_AddresseePreview, 0, 0, "", 0, "")
-                MyBase.AddParameter("CorrAddresseeList", 7, 1, My.Resources.conAccountTurnOver_parameterCaption_CorrAddresseePreview, 0, 0, "", 0, "")
-                MyBase.AddParameter("TotalByDay", 8, 1, My.Resources.conAccountTurnOver_parameterCaption_SumsByDay, 0, 0, "", 0, "")
-                MyBase.AddParameter("PressByOper", 9, 1, My.Resources.conAccountTurnOver_parameterCaption_SumSameDocument, 0, 0, "", 0, "")
-                MyBase.AddParameter("TotalByOper", 10, 1, My.Resources.conAccountTurnOver_parameterCaption_PreviewCommonDocumentSum, 0, 0, "", 0, "")
+                MyBase.AddParameter("HeaderPeriod", 1, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_Period, 1, 0, GetParameter_PeriodForDate(Today, BCReport3UI.PeriodType.MonthCurrent), 0, "")
+                MyBase.AddParameter("Account", 2, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountPlan_Account, 0, 1, "", 0, "")
+                MyBase.AddParameter("Addressee", 3, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_Adressee, 0, 0, "", 0, "")
+                MyBase.AddParameter("CurrencyMode", 4, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_CurrencyType, 0, 0, "", 0, "")
+                MyBase.AddParameter("CurrencyCode", 5, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_Currency, 0, 0, "", 0, "")
+                MyBase.AddParameter("AddresseeList", 6, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_AddresseePreview, 0, 0, "", 0, "")
+                MyBase.AddParameter("CorrAddresseeList", 7, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_CorrAddresseePreview, 0, 0, "", 0, "")
+                MyBase.AddParameter("TotalByDay", 8, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_SumsByDay, 0, 0, "", 0, "")
+                MyBase.AddParameter("PressByOper", 9, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_SumSameDocument, 0, 0, "", 0, "")
+                MyBase.AddParameter("TotalByOper", 10, BCReport3UIO.enumParameterType.LabelValue, My.Resources.conAccountTurnOver_parameterCaption_PreviewCommonDocumentSum, 0, 0, "", 0, "")
             End If
             Return MyBase.ReportFilters
         End Get
@@ -642,14 +642,14 @@ Public Class AccountTurnOverLedgerUIO
         End With
         blueRow = New DataRowFormatInfo
         With blueRow
-            .StyleType = CType(1, FormatStyle)
+            .StyleType = FormatStyle.FullRowFormat
             .ForeColor = Color.Blue
             .UseSameStyleForAllItems = True
         End With
         If boldRow Is Nothing Then
             boldRow = New DataRowFormatInfo
             With boldRow
-                .StyleType = CType(1, FormatStyle)
+                .StyleType = FormatStyle.FullRowFormat
                 .Font = New Font("Arial", 9, FontStyle.Bold)
                 .ForeColor = Color.Black
                 .UseSameStyleForAllItems = True

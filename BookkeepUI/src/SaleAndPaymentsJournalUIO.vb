@@ -54,7 +54,7 @@ Public Class SaleAndPaymentsJournalUIO
     Sub New()
         styleBlueGrayBackGround = New DataRowFormatInfo With
             {
-            .StyleType = CType(1, FormatStyle),
+            .StyleType = FormatStyle.FullRowFormat,
             .ForeColor = Color.Blue,
             .BackColor = Color.LightGray,
             .UseSameStyleForAllItems = True
@@ -62,7 +62,7 @@ Public Class SaleAndPaymentsJournalUIO
 
         styleBoldGrayBackGround = New DataRowFormatInfo With
             {
-            .StyleType = CType(1, FormatStyle),
+            .StyleType = FormatStyle.FullRowFormat,
             .Font = New Font("Arial", 9, FontStyle.Bold),
             .BackColor = Color.LightGray,
             .UseSameStyleForAllItems = True
@@ -70,28 +70,28 @@ Public Class SaleAndPaymentsJournalUIO
 
         styleGrayBackGround = New DataRowFormatInfo With
             {
-            .StyleType = CType(1, FormatStyle),
+            .StyleType = FormatStyle.FullRowFormat,
             .BackColor = Color.LightGray,
             .UseSameStyleForAllItems = True
         }
 
         styleGray = New DataRowFormatInfo With
             {
-            .StyleType = CType(1, FormatStyle),
+            .StyleType = FormatStyle.FullRowFormat,
             .ForeColor = Color.DarkGray,
             .UseSameStyleForAllItems = True
         }
 
         styleBlue = New DataRowFormatInfo With
             {
-            .StyleType = CType(1, FormatStyle),
+            .StyleType = FormatStyle.FullRowFormat,
             .ForeColor = Color.Blue,
             .UseSameStyleForAllItems = True
         }
 
         styleNone = New DataRowFormatInfo With
             {
-            .StyleType = CType(0, FormatStyle)
+            .StyleType = FormatStyle.None
         }
 
         ' The report name also serves as the preview caption. _reportType holds the class
@@ -118,11 +118,11 @@ Public Class SaleAndPaymentsJournalUIO
             AddParameter(
                 "HeaderPeriod",
                 1,
-                CType(2, BCReport3UIO.enumParameterType),
+                BCReport3UIO.enumParameterType.parPeriod,
                 My.Resources.Journals_parameters_caption_Period,
                 1,
                 0,
-                GetParameter_PeriodForDate(Today, CType(0, PeriodType)),
+                GetParameter_PeriodForDate(Today, BCReport3UI.PeriodType.MonthCurrent),
                 0,
                 ""
             )
@@ -205,7 +205,7 @@ Public Class SaleAndPaymentsJournalUIO
         AddParameter(
             "HeaderPeriod",
             1,
-            CType(1, BCReport3UIO.enumParameterType),
+            BCReport3UIO.enumParameterType.LabelValue,
             My.Resources.Journals_parameters_caption_Period,
             1,
             0,
@@ -226,7 +226,7 @@ Public Class SaleAndPaymentsJournalUIO
         AddParameter(
         "Accounts",
         2,
-        CType(1, BCReport3UIO.enumParameterType),
+        BCReport3UIO.enumParameterType.LabelValue,
         My.Resources.Journals_SalesAndPayments_parameters_caption_Accounts,
         1,
         1,
@@ -245,7 +245,7 @@ Public Class SaleAndPaymentsJournalUIO
         AddParameter(
             "ClientOIDR",
             3,
-            CType(1, BCReport3UIO.enumParameterType),
+            BCReport3UIO.enumParameterType.LabelValue,
             My.Resources.Journals_SalesAndPayments_parameters_caption_Client,
             1,
             0,
@@ -264,7 +264,7 @@ Public Class SaleAndPaymentsJournalUIO
         AddParameter(
            "DetailMode",
            4,
-           CType(1, BCReport3UIO.enumParameterType),
+           BCReport3UIO.enumParameterType.LabelValue,
            My.Resources.Journals_SalesAndPayments_parameters_caption_JornalDetalizationType,
            1,
            0,
@@ -284,7 +284,7 @@ Public Class SaleAndPaymentsJournalUIO
         AddParameter(
            "PaymentMode",
            5,
-           CType(1, BCReport3UIO.enumParameterType),
+           BCReport3UIO.enumParameterType.LabelValue,
            My.Resources.Journals_SalesAndPayments_parameters_caption_OperationFilter,
            1,
            0,
@@ -303,7 +303,7 @@ Public Class SaleAndPaymentsJournalUIO
         AddParameter(
                     "CurrencyMode",
                     6,
-                    CType(1, BCReport3UIO.enumParameterType),
+                    BCReport3UIO.enumParameterType.LabelValue,
                     My.Resources.Journals_SalesAndPayments_parameters_caption_JornalCurrencyType,
                     1,
                     0,

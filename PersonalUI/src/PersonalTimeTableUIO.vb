@@ -230,7 +230,7 @@ Public Class PersonalTimeTableUIO : Inherits BCSystem2007.BCObjectUIO
     End Function
     Private Sub mnuSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSettings.Click
         Dim frm As New frmPersonalTimeTableSettings
-        With CType(frm, frmPersonalTimeTableSettings)
+        With frm
             .BCObjectUIO = GetBCObject(String.Empty)
             With .BCObjectUIO
                 .Preview = My.Resources.con_mnuTimeTableSettings
@@ -238,7 +238,7 @@ Public Class PersonalTimeTableUIO : Inherits BCSystem2007.BCObjectUIO
                 ' fixed OIDR.
                 .Row("OType") = "Settings"
             End With
-            BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = CType(frm, frmPersonalTimeTableSettings), _
+            BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCSystem2007.BCMainUI.BCDeskTopEventArgs With {.Form = frm, _
                                                                                                            .OIDR = "O0100200Settings"})
 
         End With

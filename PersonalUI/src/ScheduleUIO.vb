@@ -173,8 +173,8 @@ Public Class ScheduleUIO
             VariantRow("VariantCode") = tblTemplateVariant("Code").ToString
 
             VariantRow("JobPeriod") = Catalogue.GetPeriodPreview(CInt(tblTemplateVariant("WorkBegin_Hours")), CInt(tblTemplateVariant("WorkBegin_Minutes")), CInt(tblTemplateVariant("WorkEnd_Hours")), CInt(tblTemplateVariant("WorkEnd_Minutes")))
-            VariantRow("JobTime") = CType(Catalogue.GetTimePreview(CInt(tblTemplateVariant("JobTime_DayHours")), CInt(tblTemplateVariant("JobTime_DayMinutes")), CInt(tblTemplateVariant("JobTime_NightHours")), CInt(tblTemplateVariant("JobTime_NightMinutes"))), String)
-            VariantRow("JobTime_Night") = CType(Catalogue.GetTimePreview(0, 0, CInt(tblTemplateVariant("JobTime_NightHours")), CInt(tblTemplateVariant("JobTime_NightMinutes"))), String)
+            VariantRow("JobTime") = Catalogue.GetTimePreview(CInt(tblTemplateVariant("JobTime_DayHours")), CInt(tblTemplateVariant("JobTime_DayMinutes")), CInt(tblTemplateVariant("JobTime_NightHours")), CInt(tblTemplateVariant("JobTime_NightMinutes")))
+            VariantRow("JobTime_Night") = Catalogue.GetTimePreview(0, 0, CInt(tblTemplateVariant("JobTime_NightHours")), CInt(tblTemplateVariant("JobTime_NightMinutes")))
 
             ' Break, extra break, free and rest columns are filled only when the template has a
             ' break start; otherwise they stay DBNull.
@@ -184,8 +184,8 @@ Public Class ScheduleUIO
                 VariantRow("ExternalBreaks") = Catalogue.GetExternalBreaks(tblTemplate, CInt(tblTemplateVariant("ID")))
                 ' Break hours and rest hours are combined into one preview here, in the same way
                 ' as day and night hours in JobTime.
-                VariantRow("BreakTime") = CType(Catalogue.GetTimePreview(CInt(tblTemplateVariant("BreakTime_Hours")), CInt(tblTemplateVariant("BreakTime_Minutes")), CInt(tblTemplateVariant("RestTime_Hours")), CInt(tblTemplateVariant("RestTime_Minutes"))), String)
-                VariantRow("RestTime") = CType(Catalogue.GetTimePreview(0, 0, CInt(tblTemplateVariant("RestTime_Hours")), CInt(tblTemplateVariant("RestTime_Minutes"))), String)
+                VariantRow("BreakTime") = Catalogue.GetTimePreview(CInt(tblTemplateVariant("BreakTime_Hours")), CInt(tblTemplateVariant("BreakTime_Minutes")), CInt(tblTemplateVariant("RestTime_Hours")), CInt(tblTemplateVariant("RestTime_Minutes")))
+                VariantRow("RestTime") = Catalogue.GetTimePreview(0, 0, CInt(tblTemplateVariant("RestTime_Hours")), CInt(tblTemplateVariant("RestTime_Minutes")))
             End If
         Next
 

@@ -87,7 +87,7 @@ Public Class frmPersonalInsurance
   Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
     ' An open-ended period skips the check, and equal dates pass.
-    If CBool(dtpDateTo.Checked) Then
+    If dtpDateTo.Checked Then
       If dtpDateFrom.Value > dtpDateTo.Value Then
         BCMainUI.MessageExclamation("Blogas laikotarpis")
         Exit Sub

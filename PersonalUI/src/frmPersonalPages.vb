@@ -294,7 +294,7 @@ Partial Public Class frmPersonal
                         If CInt(.Item("NotWorkDays")) > 0 Then LI.SubItems("NotWorkDays").Text = .Item("NotWorkDays").ToString
                         LI.SubItems("YearPeriod").Text = .Item("DateFrom_WorkYear").ToShortDateString & " - " & .Item("DateTo_WorkYear").ToShortDateString
                         If CInt(.Item("ExtraHolidays")) > 0 Then LI.SubItems("ExtraHolidays").Text = .Item("ExtraHolidays").ToString
-                        If Not CBool(.IsNull("ExtraHolidaysFixed")) Then LI.SubItems("ExtraHolidaysFixed").Text = .Item("ExtraHolidaysFixed").ToString
+                        If Not .IsNull("ExtraHolidaysFixed") Then LI.SubItems("ExtraHolidaysFixed").Text = .Item("ExtraHolidaysFixed").ToString
                         If CDbl(.Item("UsedHolidaysUntilDateRest")) > 0 Then LI.SubItems("UsedHolidaysUntilDateRest").Text = Round(.Item("UsedHolidaysUntilDateRest"), 3).ToString
                         If CDbl(dtrow("UsedHolidays")) > 0 Then LI.SubItems("UsedHolidaysPastDateRest").Text = Round(.Item("UsedHolidays"), 3).ToString
                         PosWorkYear = CInt(.Item("WorkYearNumber"))

@@ -61,7 +61,7 @@ Public Class frmPersonalTimeTable
 
             ' The sheet stores the month as its last day while dtpDate holds the first. Choosing
             ' March 2024 stores 2024-03-31.
-            Me.BCObjectUIO.Row("DateD") = CType(Me.dtpDate.Value, Date).ToLastDateOfMounth().ToShortDate
+            Me.BCObjectUIO.Row("DateD") = Me.dtpDate.Value.ToLastDateOfMounth().ToShortDate
             ' An OIDR longer than 8 characters carries an ID after its prefix, so a department is
             ' actually selected.
             If Me.txtDepartment.SelectedOIDR.Length > 8 Then
@@ -395,7 +395,7 @@ Public Class frmPersonalTimeTable
     Private Sub txtDepartment_AfterSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDepartment.AfterSelect
 
         BCObjectUIO = BCObjectUIO.GetBCObject("O0100200")
-        BCObjectUIO.Fields("DateD") = CType(Me.dtpDate.Value, Date).ToLastDateOfMounth.ToShortDate
+        BCObjectUIO.Fields("DateD") = Me.dtpDate.Value.ToLastDateOfMounth.ToShortDate
         If Me.txtDepartment.SelectedOIDR.Length > 8 Then
             BCObjectUIO.Fields("DepartmentID") = Me.txtDepartment.SelectedRow("ID")
         End If
@@ -440,7 +440,7 @@ Public Class frmPersonalTimeTable
     ''' </summary>
     Private Sub dtpDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDate.ValueChanged
         If boolChanging Then Exit Sub
-        Me.BCObjectUIO.Fields("DateD") = CType(Me.dtpDate.Value, Date).ToLastDateOfMounth.ToShortDateString
+        Me.BCObjectUIO.Fields("DateD") = Me.dtpDate.Value.ToLastDateOfMounth.ToShortDateString
         Me.lvwTimeTable.Items.Clear()
 
         GetMonthPeriod()
@@ -558,7 +558,7 @@ Public Class frmPersonalTimeTable
 
         If boolNew Then
             BCObjectUIO = BCObjectUIO.GetBCObject("O0100200")
-            Me.BCObjectUIO.Fields("DateD") = CType(Me.dtpDate.Value, Date).ToLastDateOfMounth.ToShortDate
+            Me.BCObjectUIO.Fields("DateD") = Me.dtpDate.Value.ToLastDateOfMounth.ToShortDate
             If Me.txtDepartment.SelectedOIDR.Length > 8 Then
                 Me.BCObjectUIO.Fields("DepartmentID") = Me.txtDepartment.SelectedRow("ID")
             End If
@@ -582,7 +582,7 @@ Public Class frmPersonalTimeTable
         If objBOResult.ErrCode <> 0 Then
             BCMainUI.MessageError(objBOResult.ErrDescription)
         Else
-            Me.BCObjectUIO.Fields("DateD") = CType(Me.dtpDate.Value, Date).ToLastDateOfMounth.ToShortDate
+            Me.BCObjectUIO.Fields("DateD") = Me.dtpDate.Value.ToLastDateOfMounth.ToShortDate
             InitForm()
         End If
 
@@ -612,7 +612,7 @@ Public Class frmPersonalTimeTable
         Me.BCObjectUIO = objBCObjectUIO
 
         GetNextMonth()
-        Me.BCObjectUIO.Row("DateD") = CType(Me.dtpDate.Value, Date).ToLastDateOfMounth.ToShortDate
+        Me.BCObjectUIO.Row("DateD") = Me.dtpDate.Value.ToLastDateOfMounth.ToShortDate
         If Me.txtDepartment.SelectedOIDR.Length > 8 Then
             Me.BCObjectUIO.Row("DepartmentID") = Me.txtDepartment.SelectedRow("ID")
         End If
@@ -634,7 +634,7 @@ Public Class frmPersonalTimeTable
 
         If CheckForTimeTableDate() Then Exit Sub
         objDR = Me.BCObjectUIO.Row()
-        objDR("DateD") = CType(Me.dtpDate.Value, Date).ToLastDateOfMounth.ToShortDate
+        objDR("DateD") = Me.dtpDate.Value.ToLastDateOfMounth.ToShortDate
         objDR("DepartmentID") = Me.txtDepartment.SelectedRow("ID")
         objDR = Nothing
 
@@ -754,7 +754,7 @@ Public Class frmPersonalTimeTable
                 If .IsNull("ID") Then
                     .Item("GroupFlag") = 0
                     .Item("LockGUID") = Guid.NewGuid
-                    .Item("DateD") = CType(Me.dtpDate.Value, Date).ToLastDateOfMounth.ToShortDate
+                    .Item("DateD") = Me.dtpDate.Value.ToLastDateOfMounth.ToShortDate
 
                     If Me.txtDepartment.SelectedRow IsNot Nothing Then
                         .Item("DepartmentID") = Me.txtDepartment.SelectedRow("ID")

@@ -41,7 +41,7 @@ Public Class frmPersonalTimeTableEditPeriod
 
         arrMemberRows = BCObjectUIO.Ds.Tables("PersonalTimeTableRows").Select("GUID = '" & RowGUID.ToString & "'", Nothing, DataViewRowState.CurrentRows)
         If arrMemberRows.Length > 0 Then
-            txtTimeCode.BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0100800" & CType(arrMemberRows(0), DataRow)("PersonalTimeCodeID").ToString, False)
+            txtTimeCode.BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0100800" & arrMemberRows(0)("PersonalTimeCodeID").ToString, False)
         Else : txtTimeCode.BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0100800", False)
         End If
 
@@ -64,7 +64,7 @@ Public Class frmPersonalTimeTableEditPeriod
         If Not txtTimeCode.SelectedRow Is Nothing Then
             ' When ByHours is 0 the code does not count time, so hours and minutes stay disabled
             ' at 0.
-            If CType(txtTimeCode.SelectedRow, DataRow)("ByHours") = 0 Then
+            If txtTimeCode.SelectedRow("ByHours") = 0 Then
                 Exit Sub
             Else
                 txtHours.Enabled = True
@@ -81,7 +81,7 @@ Public Class frmPersonalTimeTableEditPeriod
             ElseIf arrMemberRows.Length = 0 Then
                 Exit Sub
             Else
-                With CType(arrMemberRows(0), DataRow)
+                With arrMemberRows(0)
                     If Not .IsNull("Hours") Then
                         txtHours.Text = .Item("Hours")
                     End If
@@ -121,7 +121,7 @@ Public Class frmPersonalTimeTableEditPeriod
 
     Private Sub txtTimeCode_BCTreeViewNodeClick(ByVal sender As System.Object, ByVal e As BCViews.ViewEventNodeArgs) Handles txtTimeCode.BCTreeViewNodeClick
         ' Rows with a non-zero GroupFlag cannot be chosen as a time code.
-        e.Cancel = CType(e.Row, DataRow)("GroupFlag") <> 0
+        e.Cancel = e.Row("GroupFlag") <> 0
     End Sub
 
     Private Sub optAdd_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAdd.CheckedChanged, optChange.CheckedChanged, optDelete.CheckedChanged

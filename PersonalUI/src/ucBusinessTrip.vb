@@ -93,7 +93,7 @@ Public Class ucBusinessTrip
     Private Sub PrepareControls()
         Dim CurrentDate As DateTime = _OrderDateValidFrom
         Dim ind As Integer = Me.lvwDetails.Items.IndexOf(Me.lvwDetails.SelectedItems(0))
-        Dim Days As Integer = DirectCast(Me.lvwDetails.SelectedItems(0).Tag, Object).Item("Days")
+        Dim Days As Integer = Me.lvwDetails.SelectedItems(0).Tag.Item("Days")
         Me.dtpDateTo.DateTimePicker.Value = Me.dtpDateFrom.DateTimePicker.Value.AddDays(Days - 1)
 
     End Sub

@@ -12,7 +12,7 @@ Public Class OrderCategoryExtention_WORK_CONTRACT
     ''' <summary>
     ''' This is read once per instance. The default "0" leaves staffing off unless the setting is 1.
     ''' </summary>
-    Private IsStaffUsed As Boolean = BCSystem.BCSettings.GetBCSettings("O0100100", "IsStaffUsed", "0", 1) = 1
+    Private IsStaffUsed As Boolean = BCSystem.BCSettings.GetBCSettings("O0100100", "IsStaffUsed", "0", DalriVan.IBCSettings.conSaveSettings.cbcSaveGlobally) = 1
 
     Dim _BCObjectUIO As BCObjectUIO
     Private OrderMember_SalaryPersonalNormRow As DataRow

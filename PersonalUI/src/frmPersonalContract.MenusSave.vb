@@ -329,7 +329,7 @@ Partial Public Class frmPersonalContract
 
         ' The hiring order is created only for a newly inserted contract and only when the
         ' AutoOrderEmploy setting equals 1. A missing setting defaults to "0", which means off.
-        If bInsertMode AndAlso CDbl(BCSystem2007.BCSystem.BCSettings.GetBCSettings("O0100100", "AutoOrderEmploy", "0", 1)) = 1 Then
+        If bInsertMode AndAlso CDbl(BCSystem2007.BCSystem.BCSettings.GetBCSettings("O0100100", "AutoOrderEmploy", "0", DalriVan.IBCSettings.conSaveSettings.cbcSaveGlobally)) = 1 Then
             If Not CreateOrderEmploy() Then
                 BCSystem2007.BCMainUI.RollbackTransaction(0)
                 Exit Sub

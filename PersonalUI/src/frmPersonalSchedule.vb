@@ -131,7 +131,7 @@ Public Class frmPersonalSchedule
             If boolNew Then Exit Sub
 
             intScheduleForMonthCount = 0
-            Integer.TryParse(BCSystem.BCSettings.GetBCSettings("O0100100", "WorkTimeCheck_MonthCount", "0", CType(1, DalriVan.IBCSettings.conSaveSettings)), intScheduleForMonthCount)
+            Integer.TryParse(BCSystem.BCSettings.GetBCSettings("O0100100", "WorkTimeCheck_MonthCount", "0", DalriVan.IBCSettings.conSaveSettings.cbcSaveGlobally), intScheduleForMonthCount)
             If intScheduleForMonthCount = 0 Then Exit Sub
 
             If intScheduleForMonthCount > 1 Then
@@ -1211,7 +1211,7 @@ Public Class frmPersonalSchedule
         Dim TemplateObjectOIDR As String
 
         Export = CType(BCMainUI.GetObjectUIOtemp("O0005000", False), IExportUIO)
-        TemplateObjectOIDR = BCSystem.BCSettings.GetBCSettings("O0100100", "PersonalScheduleTemplate", String.Empty, CType(1, DalriVan.IBCSettings.conSaveSettings))
+        TemplateObjectOIDR = BCSystem.BCSettings.GetBCSettings("O0100100", "PersonalScheduleTemplate", String.Empty, DalriVan.IBCSettings.conSaveSettings.cbcSaveGlobally)
         ' A setting shorter than 9 characters counts as not set, and the user picks a template. If
         ' the result is still shorter, printing stops.
         If TemplateObjectOIDR.Length < 9 Then TemplateObjectOIDR = Export.TemplateSelect("O0110100", String.Empty, String.Empty, False)

@@ -41,15 +41,13 @@ Public Class PersonalStaffUserUIO
         ' The collection is built once per instance and reused by later reads, so sources
         ' added to it persist.
         If colDependedSources Is Nothing Then colDependedSources = PrepareDependedSources()
-        Dim bizBS As DalriVan.BOResult = MyBase.Read(colDependedSources)
-        Return bizBS
+        Return MyBase.Read(colDependedSources)
     End Function
 #End Region
 
     ''Called from Read() operation to allow other methods first add depended sources (e.g BR())
     Private Function PrepareDependedSources() As Collection
-        Dim colSources As Collection = New Collection
-        Return colSources
+        Return New Collection
     End Function
 
 End Class

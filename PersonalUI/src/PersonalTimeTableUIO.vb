@@ -30,8 +30,7 @@ Public Class PersonalTimeTableUIO : Inherits BCSystem2007.BCObjectUIO
     Dim mvarSec As BCSystem2007.BCSecurity.BCPermission 'Csecurity for given root 
 
     Public Overrides Function GetBCObjectList(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BOResult
-        Dim Result As BOResult = MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params)
-        Return Result
+        Return MyBase.GetBCObjectList(GetBCObjectListParemeters(Params, DataRow).Params)
     End Function
 
     Public Function GetBCObjectListParemeters(ByVal Params As String, Optional ByVal DataRow As System.Data.DataRow = Nothing) As DalriVan.BCParameters Implements IAsyncGetObjectListParameters.GetBCObjectListParemeters

@@ -40,8 +40,7 @@ Public Class SocialFundsUIO
         If boolWithoutDependedSources Then Return MyBase.Read()
         ' The source collection is built once and reused on later reads.
         If colDependedSources Is Nothing Then colDependedSources = Me.PrepareDependedSources()
-        Dim res As DalriVan.BOResult = MyBase.Read(colDependedSources)
-        Return res
+        Return MyBase.Read(colDependedSources)
     End Function
 
     Private Function PrepareDependedSources() As Collection

@@ -242,13 +242,13 @@ Public Class PersonalOrderUIO
 
     Public Overrides Function PrepareBCObjectForDesktop(ByVal BCObjectUIO As BCSystem2007.BCObjectUIO) As Object
 
-        Dim FMY As New frmPersonalOrder
-        FMY.BCObjectUIO = BCObjectUIO
+        Dim form As New frmPersonalOrder
+        form.BCObjectUIO = BCObjectUIO
         ' Returns Nothing when the object could not be read, so callers get no form.
-        If FMY.BCObjectUIO Is Nothing Then
+        If form.BCObjectUIO Is Nothing Then
             Return Nothing
         Else
-            Return FMY
+            Return form
         End If
     End Function
 

@@ -385,9 +385,9 @@ Public Class ScheduleUIO
 
     Private Sub AddPlaneTags()
 
-        Dim boComployeeTags As New Collection(Of BCSystem2007.documentTag)
+        Dim scheduleTags As New Collection(Of BCSystem2007.documentTag)
 
-        With boComployeeTags
+        With scheduleTags
             .Add(New BCSystem2007.documentTag With {.Description = "Grafiko metai", .FieldName = "DateD", .Format = "yyyy"})
             .Add(New BCSystem2007.documentTag With {.Description = "Grafiko mėnuo", .FieldName = "DateD", .Format = "MMMMMMMMMMMM"})
             .Add(New BCSystem2007.documentTag With {.Description = "Grafiko mėnuo skaičiais", .FieldName = "DateD", .Format = "MM"})
@@ -397,7 +397,7 @@ Public Class ScheduleUIO
 
         End With
         ' Every header tag reads Row as it is when the tags are added.
-        _PrintableDocumentTags.AddPlainTags(New BCSystem2007.documentPlainTags With {.Key = "PersonalScheduleCommon", .Description = "Darbo grafiko informacija", .plainTags = boComployeeTags, .plainTagsRow = Row})
+        _PrintableDocumentTags.AddPlainTags(New BCSystem2007.documentPlainTags With {.Key = "PersonalScheduleCommon", .Description = "Darbo grafiko informacija", .plainTags = scheduleTags, .plainTagsRow = Row})
 
 
     End Sub

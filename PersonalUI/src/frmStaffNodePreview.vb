@@ -44,12 +44,12 @@ Public Class frmStaffNodePreview
 
         btnFill.Enabled = False
         lvwStaff.Items.Clear()
-        Dim I1 As DalriVan.BOResult
-        I1 = BCObjectUIO.Properties("GetStaffNodePreview", CreateParameters)
+        Dim StaffResult As DalriVan.BOResult
+        StaffResult = BCObjectUIO.Properties("GetStaffNodePreview", CreateParameters)
         ' Cursor and button are restored before leaving; otherwise the button would stay disabled.
-        If I1.ErrCode <> 0 Then BCSystem2007.BCMainUI.MessageExclamation(I1.ErrDescription) : Cursor.Current = Cursors.Default : btnFill.Enabled = True : Exit Sub
-        rT = I1.Table
-        I1 = Nothing
+        If StaffResult.ErrCode <> 0 Then BCSystem2007.BCMainUI.MessageExclamation(StaffResult.ErrDescription) : Cursor.Current = Cursors.Default : btnFill.Enabled = True : Exit Sub
+        rT = StaffResult.Table
+        StaffResult = Nothing
 
         Dim r As DataRow
         For Each r In rT.Rows

@@ -293,27 +293,27 @@ Public Class frmPersonalCertificates
     End Sub
 
     Private Sub SetSelectedObjectMenuSecurity(ByVal Lvw As ListView)
-        Dim Tpp As BCSecurity.BCPermission
+        Dim ListSec As BCSecurity.BCPermission
         ' The permission is picked by the list's Name string. Renaming a list in the designer
         ' falls into Case Else and leaves the menu without permission checks.
         Select Case Lvw.Name
             Case "lvwWorkSafetyBook"
-                Tpp = SecSafety
+                ListSec = SecSafety
             Case "lvwMedicalCertificates"
-                Tpp = SecMedical
+                ListSec = SecMedical
             Case "lvwQualificationCertificates"
-                Tpp = SecQualification
+                ListSec = SecQualification
             Case "lvwTrainings"
-                Tpp = SecTraining
+                ListSec = SecTraining
             Case Else
                 Exit Sub
         End Select
 
         ' Add depends only on permission. Edit and Delete also keep the single-selection condition
         ' set in Opening.
-        mnuAdd.Enabled = Tpp.InsertPermission
-        mnuEdit.Enabled = mnuEdit.Enabled AndAlso Tpp.UpdatePermission
-        mnuDelete.Enabled = mnuDelete.Enabled AndAlso Tpp.DeletePermission
+        mnuAdd.Enabled = ListSec.InsertPermission
+        mnuEdit.Enabled = mnuEdit.Enabled AndAlso ListSec.UpdatePermission
+        mnuDelete.Enabled = mnuDelete.Enabled AndAlso ListSec.DeletePermission
     End Sub
 #End Region
 

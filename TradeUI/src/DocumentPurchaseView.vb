@@ -175,7 +175,7 @@ Friend Class DocumentPurchaseView
         If Me.boolNew = False AndAlso mOIDR.Length = 0 Then
             Dim documentObjectUIO As BCSystem2007.BCObjectUIO
 
-            documentObjectUIO = CType(Me.BCObjectUIO, BCSystem2007.BCObjectUIO)
+            documentObjectUIO = Me.BCObjectUIO
             boResult = documentObjectUIO.Properties("GetDocDebt", _
                                             String.Format("'{0}','{1}'", _
                                                           documentObjectUIO.OIDR, _

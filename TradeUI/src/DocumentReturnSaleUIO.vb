@@ -133,9 +133,9 @@ Public Class DocumentReturnSaleUIO
 				SumReturnTotal = Sum(CType(p1("SumaReturn"), Decimal)), _
 				SumWithVATTotal = Sum(CType(p1("SumAWithVAT"), Decimal)), _
 				SumABaseCurrency = Sum(CType(p1("SumAReturnBaseCurrency"), Decimal)) _
-				Select VatFactor, VATFlag, Sum = RoundDecimal(CType(SumReturnTotal, Decimal), 2), _
-				SumWithVAT = RoundDecimal(CType(SumWithVATTotal, Decimal), 2), _
-				SumABaseCurrency = CType(SumABaseCurrency, Decimal)).ToArray()
+				Select VatFactor, VATFlag, Sum = RoundDecimal(SumReturnTotal, 2), _
+				SumWithVAT = RoundDecimal(SumWithVATTotal, 2), _
+				SumABaseCurrency).ToArray()
 
 
 		For Each r In ts

@@ -136,14 +136,14 @@ Partial Public Class DocumentsUIO
 
             Dim decRecalculatedRate As Decimal = Row.Item("CurrencyRate")
             ' getTotalSum(False) returns the cached VAT table when it already has rows.
-            Dim difSumBaseCurrency As Decimal = CDec(getTotalSum(False) * decRecalculatedRate).RoundDecimal(2) - getTotalSumInBaseCurrency(False)
+            Dim difSumBaseCurrency As Decimal = (getTotalSum(False) * decRecalculatedRate).RoundDecimal(2) - getTotalSumInBaseCurrency(False)
 
             If difSumBaseCurrency = 0 Then Exit Sub
 
             Dim tblRows As DataRow() = Table.Select
             ' For example, a difference of 0.05 over 3 lines gives 0.02 each and a deviation of
             ' -0.01. The first line then takes 0.01, and the sum comes back to 0.05.
-            Dim spreadSumByRows As Decimal = CDec(difSumBaseCurrency / tblRows.Length).RoundDecimal(2)
+            Dim spreadSumByRows As Decimal = (difSumBaseCurrency / tblRows.Length).RoundDecimal(2)
             Dim deviation As Decimal = difSumBaseCurrency - (spreadSumByRows * tblRows.Length)
             Dim increment As Decimal = 0
 
@@ -206,7 +206,7 @@ Partial Public Class DocumentsUIO
             Function(r1) r1.Item("VATFactor"),
             Function(r1) r1
            ).Select(
-            Function(g) New With {.VatFactor = g.Key, .SumABaseCurrency = CDec(g.Sum(Function(r1) CDec(r1.Item("SumABaseCurrency"))))}
+            Function(g) New With {.VatFactor = g.Key, .SumABaseCurrency = g.Sum(Function(r1) CDec(r1.Item("SumABaseCurrency")))}
            ).ToArray
 
         For Each vatRow In totalVATsGrouped
@@ -295,9 +295,9 @@ Partial Public Class DocumentsUIO
                 Function(g) New With {
                         .VatFactor = g.Key.VatFactor,
                         .VATFlag = g.Key.VATFlag,
-                        .Sum = CDec(g.Sum(Function(r1) CDec(r1.Item("SumA")))),
-                        .SumABaseCurrency = CDec(g.Sum(Function(r1) CDec(r1.Item("SumABaseCurrency")))),
-                        .SumWithVAT = CDec(g.Sum(Function(r1) CDec(r1.Item("SumAWithVAT"))))}
+                        .Sum = g.Sum(Function(r1) CDec(r1.Item("SumA"))),
+                        .SumABaseCurrency = g.Sum(Function(r1) CDec(r1.Item("SumABaseCurrency"))),
+                        .SumWithVAT = g.Sum(Function(r1) CDec(r1.Item("SumAWithVAT")))}
             ).ToArray
 
         Dim newRow As DataRow
@@ -354,7 +354,7 @@ Partial Public Class DocumentsUIO
         If decSumWithoutDiscount = 0 Then Exit Function
         decSumWithDiscount = GetDocumentMainTable.Select.Sum(Function(row) CType(row("Suma"), Decimal))
         ' For example, 200 without discount and 180 with it gives 10.0000.
-        getTotalDiscountPercent = CDec((decSumWithoutDiscount - decSumWithDiscount) * 100 / decSumWithoutDiscount).RoundDecimal(4)
+        getTotalDiscountPercent = ((decSumWithoutDiscount - decSumWithDiscount) * 100 / decSumWithoutDiscount).RoundDecimal(4)
     End Function
 
     Public Overridable Function getTotalSumWithoutDiscount() As Decimal

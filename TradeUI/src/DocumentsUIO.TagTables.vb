@@ -125,10 +125,10 @@ Partial Public Class DocumentsUIO
         Dim distinctGoods = (From rowGood As DataRow In tblGoods.Rows _
                             Group By goodId = CStr(rowGood("GoodID")) & CStr(rowGood("Comment")) & CStr(rowGood("Price")) Into grpRows = Group _
                             Select ID = grpRows.First.Item("ID"), GoodID = goodId, _
-                            AmountMeasure = CDec(grpRows.Sum(Function(row) CDec(row("AmountMeasure")))), _
-                            Sum = CDec(grpRows.Sum(Function(row) CDec(row("Suma")))), _
-                            SumAWithVAT = CDec(grpRows.Sum(Function(row) CDec(row("SumaWithVAT")))), _
-                            SumABaseCurrency = CDec(grpRows.Sum(Function(row) CDec(row("SumABaseCurrency"))))).ToArray
+                            AmountMeasure = grpRows.Sum(Function(row) CDec(row("AmountMeasure"))), _
+                            Sum = grpRows.Sum(Function(row) CDec(row("Suma"))), _
+                            SumAWithVAT = grpRows.Sum(Function(row) CDec(row("SumaWithVAT"))), _
+                            SumABaseCurrency = grpRows.Sum(Function(row) CDec(row("SumABaseCurrency")))).ToArray
 
         'If goods with dublicate exists then
         'prepapre quantities of it (sum).

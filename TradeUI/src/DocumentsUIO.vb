@@ -130,13 +130,13 @@ Partial Public Class DocumentsUIO
 
     Public Overrides Function Methods(ByVal PropertyName As String) As DalriVan.BOResult
         ' The comparison ignores case. Any other name returns Nothing.
-        If PropertyName.ToUpper = "TradeDocumentInicialization".ToUpper Then 'MD-11905
+        If PropertyName.ToUpper = "TradeDocumentInicialization".ToUpper Then
             Return TradeDocumentInicialization()
         End If
     End Function
 
     Private Sub mnuNewDocument_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewDocument.Click
-        Dim currentDocument As BCObjectUIO = BCMainUI.GetObjectUIO(mvarClickedDataRow("OIDR")) 'MD-12697
+        Dim currentDocument As BCObjectUIO = BCMainUI.GetObjectUIO(mvarClickedDataRow("OIDR"))
         Dim obj As Object = BCMainUI.GetObjectUIOtemp("O1000100", False).PrepareBCObjectForDesktop(String.Empty, GetDocumentType(currentDocument.Row("DocumentTypeCode"), currentDocument.Row("RestoringSign")))
         ' The group is set before initialization so the new document starts in the clicked
         ' document's group.
@@ -154,7 +154,6 @@ Partial Public Class DocumentsUIO
 
         BCMainUI.RaiseEventAddBCObjectToDesktop(Me, New BCMainUI.BCDeskTopEventArgs With {.Form = obj})
     End Sub
-    'MD-11905
     Private Function GetDocumentType(ByVal OType As String, ByVal RestoringSign As Integer) As Object
         ' RestoringSign 1 keeps the type unchanged. Any other value gives the reverse type: "SALE"
         ' becomes "R_PURCHASE", and every other code, not only purchases, becomes "R_SALE".
@@ -228,7 +227,7 @@ Partial Public Class DocumentsUIO
             .Item("GUID") = Guid.NewGuid
             .Item("DocumentGUID") = Fields("GUID")
             .Item("AmountFlag") = 0
-            .Item("AmountMeasure") = 1  '//CRM-688.02-59220
+            .Item("AmountMeasure") = 1
             .Item("Amount") = 1
             .Item("Price") = 0
             .Item("MeasureCode") = String.Empty
@@ -248,7 +247,7 @@ Partial Public Class DocumentsUIO
             End If
         End With
     End Function
-    'MD-32240 Prideta funkcija AddDocumentItem() Detaliu irasymas bet kuria forma
+    'Prideta funkcija AddDocumentItem() Detaliu irasymas bet kuria forma
 
 
     Public Overridable Function AddDocumentItem(ByVal table As DataTable) As DataRow
@@ -260,7 +259,7 @@ Partial Public Class DocumentsUIO
             .Item("GUID") = Guid.NewGuid
             .Item("DocumentGUID") = Fields("GUID")
             .Item("AmountFlag") = 0
-            .Item("AmountMeasure") = 1  '//CRM-688.02-59220
+            .Item("AmountMeasure") = 1
             .Item("Amount") = 1
             .Item("Price") = 0
             .Item("MeasureCode") = String.Empty
@@ -304,7 +303,6 @@ Partial Public Class DocumentsUIO
         Dim BCObjectUIO As DocumentsUIO
         Dim ExistingDocument As DocumentsUIO
 
-        'BOUIT-5150
         If s.Length > 3 AndAlso s(3).Length > 8 Then
 
             ' A non-empty field 1 is appended to "O1000200" to form the target group OIDR.
@@ -344,7 +342,6 @@ Partial Public Class DocumentsUIO
         Return GetTradeFormByOType(BCObjectUIO, OType)
     End Function
 
-    'BOUIT-2316
     Public Overridable Function CreateNewDocument(ByVal ExistingDocumentOIDR As String, _
         ByVal TargetGroupOIDR As String) As DalriVan.BOResultCommon Implements ITradeDocument.CreateNewDocument
 
@@ -480,7 +477,7 @@ Partial Public Class DocumentsUIO
         Dim BCProperty As DocumentsUIO = INewDocument
 
 
-        'BOUIT-5374 Imtas is klaidingos vietos 20090925
+        'Imtas is klaidingos vietos 20090925
 
         If TargetGroupUIO Is Nothing Then
             TargetGroupUIO = ExistingDocumentUIO.DocumentGroup()
@@ -498,15 +495,12 @@ Partial Public Class DocumentsUIO
             BCProperty.Row("DocumentGroupID") = TargetGroupUIO.Row("ID")
         End If
 
-        'BOUIT-5642
         If BCProperty.Row.IsNull("AddresseeOIDR") Then
             BCProperty.Row("AddresseeOIDR") = ExistingDocumentUIO.Row("AddresseeOIDR")
         End If
 
-        'BOUIT-2532
         BCProperty.Row("Info") = ExistingDocumentUIO.Row("Info")
         BCProperty.Row("CurrencyID") = ExistingDocumentUIO.Row("CurrencyID")
-        'BOUIT-5409
         BCProperty.Row("CurrencyRate") = ExistingDocumentUIO.Row("CurrencyRate")
         BCProperty.Row("CurrencyRateEUR") = ExistingDocumentUIO.Row("CurrencyRateEUR")
         ' This runs after all the copies, so initialization starts from the copied group,

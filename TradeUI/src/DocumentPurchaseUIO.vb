@@ -177,8 +177,7 @@ Public Class DocumentPurchaseUIO
 #End Region
 #Region "Methods Virtual"
     Public Overrides Function Validate() As BOResultCommon
-        Dim result As BOResultCommon = CheckIsPayed()
-        Return result
+        Return CheckIsPayed()
     End Function
     Protected Function CheckIsPayed() As BOResultCommon
         Dim result1, result As BOResultCommon

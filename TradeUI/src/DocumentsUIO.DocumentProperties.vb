@@ -33,9 +33,7 @@ Partial Public Class DocumentsUIO
         ' when the group has a BROperGroupID.
         If BROper Is Nothing Then Return Nothing
         ' FOID works as a prefix, so every property whose FOIDR starts with it matches.
-        Dim rr() As DataRow = CType(BROper, BCSystem2007.BCObjectUIO).Ds.Tables("BRProperties").Select(String.Format("FOIDR like '{0}%'", FOID))
-
-        Return rr
+        Return CType(BROper, BCSystem2007.BCObjectUIO).Ds.Tables("BRProperties").Select(String.Format("FOIDR like '{0}%'", FOID))
     End Function
 
     Public Function CheckContractSum() As BOResultCommon Implements ITradeDocument.CheckContractSum
@@ -281,8 +279,7 @@ Partial Public Class DocumentsUIO
                 tblDocumentProperties = rdr.Table
             End If
             If tblDocumentProperties Is Nothing Then Exit Property
-            Dim res As DataRow = (From row As DataRow In tblDocumentProperties.Rows Where row("PropertyName") = PropertyName).FirstOrDefault
-            Return res
+            Return (From row As DataRow In tblDocumentProperties.Rows Where row("PropertyName") = PropertyName).FirstOrDefault
         End Get
     End Property
 

@@ -298,9 +298,7 @@ Partial Public Class DocumentsUIO
 
     Private Function prepareVATs() As DataRow()
         'get row for each VAT ordered DESC
-        Dim ta As DataTable = getTotaVATs(False)
-        Dim rows As DataRow() = ta.Select(String.Empty, "VATFactor desc")
-        Return rows
+        Return getTotaVATs(False).Select(String.Empty, "VATFactor desc")
     End Function
     Private Function prepateAllSums() As DataRow()
         Dim newRow As DataRow

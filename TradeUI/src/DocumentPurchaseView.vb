@@ -84,7 +84,7 @@ Friend Class DocumentPurchaseView
         boResult = CType(Me.BCObjectUIO, DocumentsUIO).CheckContractSum
 
         ' ErrCode 4 is shown as a warning. Any other non-zero code is shown as an error.
-        If boResult.ErrCode = 4 Then
+        If boResult.ErrCode = DalriVan.BOResultErrCode.Warning Then
             BCMainUI.MessageExclamation(boResult.ErrDescription)
         ElseIf boResult.ErrCode <> 0 Then
             BCMainUI.MessageError(boResult.ErrDescription)

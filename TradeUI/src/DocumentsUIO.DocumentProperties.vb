@@ -57,7 +57,7 @@ Partial Public Class DocumentsUIO
         ' "200.00" with ErrCode 4. Equal sums pass.
         Dim dDif As Decimal = rdr.Row("TradeCommonSum") - rdr.Row("ContractTotalSum")
         If dDif > 0 Then
-            Return New BOResultCommon With {.ErrCode = 4, .ErrDescription = String.Format("Sutarties Nr. {0} vertė viršyta {1:#0.00} {2}!", rdr.Row("ContractName"), dDif, rdr.Row("CurrencyName"))}
+            Return New BOResultCommon With {.ErrCode = BOResultErrCode.Warning, .ErrDescription = String.Format("Sutarties Nr. {0} vertė viršyta {1:#0.00} {2}!", rdr.Row("ContractName"), dDif, rdr.Row("CurrencyName"))}
         End If
 
         Return New BOResultCommon With {.ErrCode = 0}

@@ -356,14 +356,14 @@ Friend Class frmDocumentOffer
         If txtDiscountPercent.Text <> txtDiscountPercent.Tag Then RecalculateDiscount()
     End Sub
     Protected Sub RecalculateDiscount()
-        Dim IADiscount As Decimal = CType(txtDiscountPercent.Text, Decimal)
+        Dim DiscountPercent As Decimal = CType(txtDiscountPercent.Text, Decimal)
         Dim DocumentDetailRow As DataRow
 
         For Each DocumentDetailRow In _
             _DocumentUIO.GetDocumentMainTable.Select(String.Empty, String.Empty, DataViewRowState.CurrentRows)
             ' Every current line gets the same percent, replacing its own discount. The row then
             ' goes through CalculateAdditionalValueForRow before the list is rebuilt.
-            DocumentDetailRow.Item("DiscountFactor") = IADiscount
+            DocumentDetailRow.Item("DiscountFactor") = DiscountPercent
             _DocumentUIO.CalculateAdditionalValueForRow(DocumentDetailRow)
         Next
         RefreshGoods()

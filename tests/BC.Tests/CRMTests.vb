@@ -182,19 +182,23 @@ Public Class CRMTests
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3000100").PrepareBCObjectForDesktop("O30001001"), Control))
         Find(Of TabControl)(View, "tcContact").SelectedTab = Find(Of TabPage)(View, "tbpContactTasks")
-        ' The task dialog dates (or undates) the final state (the last listed: 'Baigtas', or a state another test added after it) and saves.
+        ' The task dialog dates the undated states up to the final one (the last listed: 'Baigtas', or a state another test added
+        ' after it; a state is dated only after the one before it), or undates the final one, and saves.
         Dim Finish = Sub(Dated As Boolean)
                          Answers(GetType(CRMUI.ContactTaskView)) = Sub(Dlg)
                                                                       Find(Of TextBox)(Dlg, "txtDescription").Text = "Pasirašyti sutartį"
                                                                       Dim States As ListView = Find(Of ListView)(Dlg, "lvwSatuses")
-                                                                      States.SelectedItems.Clear()
-                                                                      States.Items(States.Items.Count - 1).Selected = True
-                                                                      GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(States, {EventArgs.Empty})
-                                                                      ' Its date box ticked, or cleared, by a click (the click's MouseUp tells the view).
-                                                                      Dim Picker As DateTimePicker = Find(Of BCViews.BCDate)(Dlg, "dtpStatusDate").DateTimePicker
-                                                                      GetType(Control).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Picker, {EventArgs.Empty})
-                                                                      Picker.Checked = Dated
-                                                                      GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Picker, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                                                                      Dim Last As ListViewItem = States.Items(States.Items.Count - 1)
+                                                                      For Each State As ListViewItem In If(Dated, States.Items.Cast(Of ListViewItem).Where(Function(i) i.SubItems("Date").Text.Length = 0).ToArray, {Last})
+                                                                          States.SelectedItems.Clear()
+                                                                          State.Selected = True
+                                                                          GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(States, {EventArgs.Empty})
+                                                                          ' Its date box ticked, or cleared, by a click (the click's MouseUp tells the view).
+                                                                          Dim Picker As DateTimePicker = Find(Of BCViews.BCDate)(Dlg, "dtpStatusDate").DateTimePicker
+                                                                          GetType(Control).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Picker, {EventArgs.Empty})
+                                                                          Picker.Checked = Dated
+                                                                          GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Picker, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                                                                      Next
                                                                       Find(Of Button)(Dlg, "btnSave").PerformClick()
                                                                   End Sub
                      End Sub

@@ -99,7 +99,8 @@ Public Class ContractTests
     <Fact>
     Public Sub ContractsAreListedByTypeFoundAndDeleted()
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
-        Dim TypeGroup As DataRow = Contracts.GetBCObjectList("").Table.Select("Preview = 'Paslaugų sutartis'")(0)
+        ' The seed's type 'Paslaugų sutartis' (type 2), by its key: another test renames it.
+        Dim TypeGroup As DataRow = Contracts.GetBCObjectList("").Table.Select("OIDR = 'O30102012'")(0)
         Assert.Equal("O3010100", Contracts.GetIconKey(Contracts.GetBCObjectList(CStr(TypeGroup("ID")), TypeGroup).Table.Rows(0)).Icon)
         Dim Contract As DataRow = Contracts.GetBCObjectList(CStr(TypeGroup("ID")), TypeGroup).Table.Select("Preview LIKE 'S-002%'")(0)
         Assert.Equal(Contract("OIDR"), Contracts.GetBCObjectList("'','','','nuoma'").Table.Rows(0)("OIDR"))
@@ -166,7 +167,8 @@ Public Class ContractTests
     Public Sub PlanPaymentOfANewContractIsSavedWithIt()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         Dim Contracts As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010100")
-        Dim TypeGroup As DataRow = Contracts.GetBCObjectList("").Table.Select("Preview = 'Paslaugų sutartis'")(0)
+        ' The seed's type 'Paslaugų sutartis' (type 2), by its key: another test renames it.
+        Dim TypeGroup As DataRow = Contracts.GetBCObjectList("").Table.Select("OIDR = 'O30102012'")(0)
         Dim View As Control = Open(Desktop(Sub() Contracts.GetMenu(New BCViews.BCTreeNode With {.Row = TypeGroup}, New ToolStrip().Items).OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Nauja sutartis").PerformClick()))
         Find(Of BCBaseViews.BCTextBoxWithLabel)(View, "txtNumber").TextBox.Text = "S-010"
         Find(Of Control)(View, "txtContractObject").Text = "Tinklo priežiūra"
@@ -265,6 +267,9 @@ Public Class ContractTests
 
     <Fact>
     Public Sub ContractContentListsItsTextsDates()
+        ' No view exists yet when the text is saved: WinForms' context is set first, as making a view sets it, so that no work the
+        ' save starts is left to xunit's context, which waits for it after the test (and hung here after another test's views).
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
         ' A text of the contract (a document made for it), saved with its creation and update dates.
         Dim Text As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0005000").GetBCObject(String.Empty)

@@ -428,7 +428,7 @@ Partial Public Class frmCalculateRent
             AndAlso (CType(lvwFineDocuments.SelectedItems(0).Tag, DataRow)("DocType") = "INVOICE")) = True
         mnuFineOnDeskTop.Enabled = (mnuClientOnDeskTop.Enabled _
             AndAlso (CType(lvwFineDocuments.SelectedItems(0).Tag, DataRow)("DocType") = "FINE")) = True
-        mnuShowPayments.Enabled = (mnuClientOnDeskTop.Enabled AndAlso (CType(lvwFineDocuments.SelectedItems(0).Tag, DataRow)("SumPayment") > 0)) = True
+        mnuShowPayments.Enabled = mnuClientOnDeskTop.Enabled AndAlso (CType(lvwFineDocuments.SelectedItems(0).Tag, DataRow)("SumPayment") > 0)
         ' Deletion is offered whenever the list has items. The delete handler skips invoice rows
         ' when several rows are selected.
         mnuDeleteFine.Enabled = (lvwFineDocuments.Items.Count > 0)

@@ -90,6 +90,9 @@ Public Class DTContainer
         FormIDGUID = Guid.NewGuid.ToString
         IDesktopForm = TryCast(BCForm, IDesktopForm)
         If IDesktopForm IsNot Nothing Then
+            ' A form that RefreshObject adds again still has the handlers of its first add.
+            RemoveHandler IDesktopForm.BWorkerStart, AddressOf BWorkerStart
+            RemoveHandler IDesktopForm.BWorkerComplete, AddressOf BWorkerComplete
             AddHandler IDesktopForm.BWorkerStart, AddressOf BWorkerStart
             AddHandler IDesktopForm.BWorkerComplete, AddressOf BWorkerComplete
         End If

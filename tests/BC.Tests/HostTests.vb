@@ -446,4 +446,19 @@ Public Class HostTests
         End Using
     End Sub
 
+    ''' <summary>A bank card's "Naujas" puts the card back on the desktop under its new key; the card's next load shows
+    ''' one busy indicator and closes it.</summary>
+    <Fact>
+    Public Sub CardReopenedUnderANewKeyClosesTheBusyIndicatorOfItsNextLoad()
+        Using Window As BCHost.MainWindow = Desktop()
+            DoubleClick(Window, Node(Catalogue(Window, "L00001011", "Bankai"), "AB SEB bankas"))
+            Dim Card As Control = DesktopView(Window)
+            Find(Of Button)(Card, "btnNew").PerformClick()
+            Assert.Same(Card, DesktopView(Window))
+            Card.GetType.GetMethod("RunWorkerAsync", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Card, {New BCViews.BCBaseUC.delegateFillAsync(Sub() Application.DoEvents()), Nothing, False})
+            WaitUntil(Function() Window.DTContainer.Enabled)
+            Assert.Empty(Application.OpenForms.OfType(Of BCViews.frmBusyIndicator))
+        End Using
+    End Sub
+
 End Class

@@ -545,7 +545,8 @@ Public Class DTContainer
         _BusyIndicatoThread.SetApartmentState(Threading.ApartmentState.STA)
         _BusyIndicatoThread.Start()
         System.Windows.Forms.Application.DoEvents()
-        While _BusyIndicatoThread.ThreadState <> Threading.ThreadState.Running
+        ' A completion handled by DoEvents may have cleared the field, or the thread may have ended already.
+        While _BusyIndicatoThread IsNot Nothing AndAlso _BusyIndicatoThread.IsAlive AndAlso _BusyIndicatoThread.ThreadState <> Threading.ThreadState.Running
             System.Windows.Forms.Application.DoEvents()
         End While
     End Sub

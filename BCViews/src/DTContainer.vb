@@ -529,7 +529,8 @@ Public Class DTContainer
 
     ''' <summary>
     ''' The indicator dialog runs on its own STA thread because ShowDialog blocks and Windows Forms
-    ''' needs STA. The loop keeps this UI thread pumping until that thread reports Running.
+    ''' needs STA. The loop keeps this UI thread pumping until that thread has made the indicator, so that
+    ''' StopBusyIndicator finds it to close even when the job ends before it is shown.
     ''' Under Mono it is shown on this UI thread instead (see below).
     ''' </summary>
     Public Sub StartBusyIndicator()
@@ -546,7 +547,7 @@ Public Class DTContainer
         _BusyIndicatoThread.Start()
         System.Windows.Forms.Application.DoEvents()
         ' A completion handled by DoEvents may have cleared the field, or the thread may have ended already.
-        While _BusyIndicatoThread IsNot Nothing AndAlso _BusyIndicatoThread.IsAlive AndAlso _BusyIndicatoThread.ThreadState <> Threading.ThreadState.Running
+        While _BusyIndicatoThread IsNot Nothing AndAlso _BusyIndicatoThread.IsAlive AndAlso Indicator Is Nothing
             System.Windows.Forms.Application.DoEvents()
         End While
     End Sub
@@ -569,8 +570,10 @@ Public Class DTContainer
     Private _BusyIndicatoThread As Threading.Thread
     Private Indicator As frmBusyIndicator
     Private Sub ShowBCSplashScreen()
-        Indicator = New frmBusyIndicator
-        Indicator.ShowDialog()
+        ' Shown through a local: StopBusyIndicator may clear the field before ShowDialog.
+        Dim Dialog As New frmBusyIndicator
+        Indicator = Dialog
+        Dialog.ShowDialog()
     End Sub
 #End Region
 

@@ -23,8 +23,8 @@ Public Class frmPersonalTimeTableEditPeriod
             Else
                 .Value = TableMonthDate.ToFirstDateOfMounth.ToShortDate
             End If
-            ' When the whole month is locked, the range is the last day only. From then never
-            ' precedes To, so Save stays disabled.
+            ' When the whole month is locked, the range is the last day only. The caller offers no
+            ' period editing then (mnuEditPeriod needs LockingDate before the month's last day).
             If .Value > TableMonthDate.ToLastDateOfMounth.ToShortDate Then
                 .Value = TableMonthDate.ToLastDateOfMounth.ToShortDate
             End If
@@ -99,9 +99,9 @@ Public Class frmPersonalTimeTableEditPeriod
             Exit Sub
         End If
 
-        ' Save needs From earlier than To. When the time fields are enabled, at least one must be
-        ' above zero: 0 h 30 min passes, 0 h 0 min does not.
-        btnSave.Enabled = dtpDateFrom.Value < dtpDateTo.Value AndAlso _
+        ' Save needs From no later than To, so one day is a period too. When the time fields are
+        ' enabled, at least one must be above zero: 0 h 30 min passes, 0 h 0 min does not.
+        btnSave.Enabled = dtpDateFrom.Value <= dtpDateTo.Value AndAlso _
             (Not txtHours.Enabled OrElse _
             txtHours.IsValid AndAlso txtMinutes.IsValid AndAlso (CInt(txtHours.Text) > 0 OrElse CInt(txtMinutes.Text) > 0))
     End Sub

@@ -420,6 +420,21 @@ Public Class PersonalTimeTests
         Assert.Single(Sheets.Properties("GetTimeTableDatesAndDepartments", "None").Table.Select("DepartmentID = 1 AND DateD = '" & #1/31/2024#.ToShortDateString & "'"))
     End Sub
 
+    ''' <summary>Of January's sheet locked up to the 30th, the period of its one open day, the 31st, is changed to another code.</summary>
+    <Fact>
+    Public Sub PeriodOfTheOneDayLeftOpenIsChanged()
+        Dim View As PersonalUI.frmPersonalTimeTable = Open(CType(LoggedIn.GetObjectUI("O0100200").PrepareBCObjectForDesktop("O01002001"), PersonalUI.frmPersonalTimeTable))
+        Dim January As PersonalUI.PersonalTimeTableUIO = CType(View.BCObjectUIO, PersonalUI.PersonalTimeTableUIO)
+        Dim Member As DataRow = January.Ds.Tables("PersonalTimeTableMembers").Rows(0)
+        Using Dlg As PersonalUI.frmPersonalTimeTableEditPeriod = Open(New PersonalUI.frmPersonalTimeTableEditPeriod With {.BCObjectUIO = January, .TableMonthDate = #1/31/2024#,
+                .LockingDate = #1/30/2024#, .dtTimeCodes = January.GetTimeCodesTable, .TimeTableMemberGUID = CType(Member("GUID"), Guid), .RowGUID = Guid.Empty})
+            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtTimeCode"), "O01008002")
+            Find(Of Button)(Dlg, "btnSave").PerformClick()
+            Assert.True(Dlg.boolOK)
+        End Using
+        Assert.Equal({"2"}, From Row In January.Ds.Tables("PersonalTimeTableRows").Select("TimeTableMemberGUID = '" & Member("GUID").ToString & "' AND DateD = '" & #1/31/2024#.ToShortDateString & "'") Select Code = Row("PersonalTimeCodeID").ToString)
+    End Sub
+
     <Fact>
     Public Sub MonthsScheduleIsNotMadeTwiceAndADaysRegimeIsChangedOnTheStoredSchedule()
         Dim Schedules As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0110100")

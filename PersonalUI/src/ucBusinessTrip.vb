@@ -165,16 +165,17 @@ Public Class ucBusinessTrip
         ' Setting dtpDateTo below raises its ValueChanged again. That handler returns early while
         ' boolChanging is True, which stops the loop.
         If boolChanging Then Return
-        If Not Me.chkCalculateDateTo.Checked Then Return
+        ' With the automatic period off, the end date stays as typed, but the edit is still a change.
+        If Me.chkCalculateDateTo.Checked Then
+            boolChanging = True
+            If Me.txtDays.NumericValue > 0 Then
+                Me.dtpDateTo.Value = Me.dtpDateFrom.DateTimePicker.Value.AddDays(txtDays.NumericValue - 1)
+            Else
+                Me.dtpDateTo.Value = Me.dtpDateFrom.Value
+            End If
 
-        boolChanging = True
-        If Me.txtDays.NumericValue > 0 Then
-            Me.dtpDateTo.Value = Me.dtpDateFrom.DateTimePicker.Value.AddDays(txtDays.NumericValue - 1)
-        Else
-            Me.dtpDateTo.Value = Me.dtpDateFrom.Value
+            boolChanging = False
         End If
-
-        boolChanging = False
 
         ' The list is disabled while txtDays is invalid (outside 1 to 9999), so the user cannot
         ' switch rows with a bad day count.

@@ -677,6 +677,19 @@ Public Class PersonalTests
                        End Sub)
     End Sub
 
+    ''' <summary>With "Laikotarpio automatinis apskaičiavimas" off, the days and allowance typed for a leg are saved with the
+    ''' order.</summary>
+    <Fact>
+    Public Sub TripLegTypedWithTheAutomaticPeriodOffIsSaved()
+        OnBusinessTrip(Sub(View, Legs)
+                           Find(Of CheckBox)(Legs, "chkCalculateDateTo").Checked = False
+                           Find(Of Control)(Legs, "txtDays").Text = "4"
+                           Find(Of Control)(Legs, "txtDailyAllowance").Text = "30"
+                           Find(Of Button)(View, "btnSave").PerformClick()
+                           Assert.Equal({"4 " & 30D.ToString("#0.00")}, From Leg As ListViewItem In ReopenedLegs(View).Items Select Leg.SubItems(2).Text & " " & Leg.SubItems(5).Text)
+                       End Sub)
+    End Sub
+
     ''' <summary>Of three legs saved with the order (2, 3 and 4 days), each clicked in the reopened order's list (the second, then the first)
     ''' keeps its row's dates as listed; the first is deleted with the legs' menu, the next one clicked and given 6 days, and Įrašyti
     ''' pressed: opened again, the order lists the other two legs, the clicked one with 6 days.</summary>

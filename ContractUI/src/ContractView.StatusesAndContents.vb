@@ -384,15 +384,14 @@ Partial Public Class ContractView
                 .SubItems.Add(dr!FirmName)
                 .SubItems.Add(dr!DocumentSum)
                 .SubItems.Add(dr!DocumentDebt)
-                ' For a sale-type contract an OFFER adds its net amount, and an ORDER always adds
-                ' its full sum. For example, DocumentSum 121 with VAT 21 adds 100 for an OFFER but
-                ' 121 for an ORDER, and VAT 21 in both cases. An OFFER on any other contract type
-                ' is not counted.
+                ' For a sale-type contract an OFFER, and an ORDER always, adds its net amount.
+                ' For example, DocumentSum 121 with VAT 21 adds 100, and VAT 21. An OFFER on any
+                ' other contract type is not counted.
                 If boolIsSaleTypeContract AndAlso (dr!OType.ToString = "OFFER") Then
                     decTradeOfferSum += dr!DocumentSum - Catalogue.ValueToDecimal(dr!DocumentVAT)
                     decTradeOfferVATSum += Catalogue.ValueToDecimal(dr!DocumentVAT)
                 ElseIf dr!OType.ToString = "ORDER" Then
-                    decTradeOfferSum += dr!DocumentSum
+                    decTradeOfferSum += dr!DocumentSum - Catalogue.ValueToDecimal(dr!DocumentVAT)
                     decTradeOfferVATSum += Catalogue.ValueToDecimal(dr!DocumentVAT)
                 End If
 

@@ -65,7 +65,7 @@ Partial Public Class frmContract
                     decSum += rowDoc("DocumentSum") - ValueToDecimal(rowDoc("DocumentVAT"))
                     decVATSum += ValueToDecimal(rowDoc("DocumentVAT"))
                 ElseIf rowDoc("OType").ToString = "ORDER" Then
-                    decSum += rowDoc("DocumentSum")
+                    decSum += rowDoc("DocumentSum") - ValueToDecimal(rowDoc("DocumentVAT"))
                     decVATSum += ValueToDecimal(rowDoc("DocumentVAT"))
                 End If
 

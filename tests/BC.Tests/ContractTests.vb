@@ -206,6 +206,26 @@ Public Class ContractTests
         Assert.Single(LoggedIn.GetObjectUI("O3010100").Properties("GetContractDocumentDetails", "'O30101004'").Table.Rows)
     End Sub
 
+    ''' <summary>An order made from the contract adds its sum less VAT to the offers' sum, with its VAT beside it.</summary>
+    <Fact>
+    Public Sub OrderOfTheContractAddsItsSumLessVATToTheOffersSum()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101001"), Control))
+        PickRow = LoggedIn.GetObjectUIOtemp("O10002004", False).Row
+        Dim Order As BCViews.BCBaseUC = CType(Open(Desktop(Sub() Click(Find(Of ListView)(View, "lvwDocuments"), "mnuTradeDocNew"))), BCViews.BCBaseUC)
+        ' 2 h of the service Konsultacija at 50: 100 and 21 VAT.
+        Dim Line As DataRow = CType(Order.BCObjectUIO, TradeUI.DocumentsUIO).AddDocumentItem()
+        For Each Field As KeyValuePair(Of String, Object) In New Dictionary(Of String, Object) From {{"GoodID", 3}, {"Amount", 2}, {"AmountMeasure", 2}, {"AmountFlag", 0}, {"Price", 50}, {"LocationID", 1}}
+            Line(Field.Key) = Field.Value
+        Next
+        CType(Order.BCObjectUIO, TradeUI.DocumentsUIO).ReCalculateAdditionalValues()
+        Find(Of Button)(Order, "btnSave").Enabled = True
+        Find(Of Button)(Order, "btnSave").PerformClick()
+        View.FindForm.Dispose()
+        View = Open(CType(LoggedIn.GetObjectUI("O3010100").PrepareBCObjectForDesktop("O30101001"), Control))
+        Assert.Equal({String.Format("{0:#0.00}", 100D), String.Format("{0:#0.00}", 21D)}, {Find(Of Control)(View, "txtOfferSum").Text, Find(Of Control)(View, "txtOfferVATSum").Text})
+    End Sub
+
     <Fact>
     Public Sub SalesOfTheContractAreSummedInItsActualInfo()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = LoggedIn.Properties("BC_A_GetAuthorizedFirm").Row

@@ -69,7 +69,7 @@ Partial Public Class frmContract
                 If drow("SortOrder") = 0 Then
                     itm.ImageKey = drow("DocumentTypeCode").ToString()
                     .Add(String.Format("{0:#0.00}", drow("DocumentDebt")))
-                    .Add(drow("PayDate"))
+                    .Add(String.Format("{0:d}", drow("PayDate")))
                     .Add(String.Format("{0:#0.00}", drow("SumA")))
                     ' This shows the total built up by earlier rows, before the payment rows that
                     ' follow this document are added, so the row order of the result decides the

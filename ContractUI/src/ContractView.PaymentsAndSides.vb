@@ -22,7 +22,10 @@ Partial Public Class ContractView
         dFactPaymentSum = 0
         ' A new contract has no payments yet, so no rows and no total lines are shown.
         If Not boolNew Then
-            For Each drPayFact In GetPaymentFactTable.Select
+            ' When the query fails, the error has already been shown and the list stays empty.
+            Dim PaymentFacts As DataTable = GetPaymentFactTable()
+            If PaymentFacts Is Nothing Then Exit Sub
+            For Each drPayFact In PaymentFacts.Select
                 lItem = lvwPaymentFact.Items.Add(drPayFact("DocNumber").ToString)
                 With lItem.SubItems
                     .Add(CDate(drPayFact("DateD")).ToShortDateString)

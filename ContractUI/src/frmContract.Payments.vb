@@ -314,6 +314,8 @@ Partial Public Class frmContract
         ' A new contract has no stored payments to query, so only the empty columns are set up.
         If Not boolNew Then
             Dim dt As DataTable = GetPaymentFactTable()
+            ' When the query fails, the error has already been shown and the list stays empty.
+            If dt Is Nothing Then Exit Sub
             Dim itm As ListViewItem
             Dim drow As DataRow
 

@@ -281,7 +281,7 @@ Public Class frmReport3Settings
         Dim drFilter As DataRow
         If dtFilters.Select("ISNULL(FilterRequired,0)=1").Length > 0 Then
             For Each drFilter In dtFilters.Select("ISNULL(FilterRequired,0)=1")
-                EnableFilling = BCObjectUIO.Ds.Tables("ReportFilters3").Select(String.Format("Name = '{0}'", drFilter("Name"))).Length > 0
+                EnableFilling = BCObjectUIO.Ds.Tables("ReportFilterValues3").Select(String.Format("ReportFilterGUID='{0}' and len(isnull(value,''))>0", drFilter("GUID").ToString)).Length > 0
                 If Not EnableFilling Then Exit For
             Next
         End If

@@ -416,6 +416,21 @@ Public Class ReportTests
         Assert.Equal("Visos įmonės (sąrašas)", Reports("O0003000").GetBCObject("O00030003").Fields("Name"))
     End Sub
 
+    ''' <summary>A report whose required filter (its firm) has no value: the settings dialog closed unset leaves Fill and Print off.</summary>
+    <Fact>
+    Public Sub SettingsClosedWithARequiredFilterUnsetLeaveTheFillOff()
+        Dim View As Control = Open(Reports("O0003000").PrepareBCObjectForDesktop("O00030003"))
+        CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("ReportFilters3").Rows(0)("FilterRequired") = 1
+        Steps.Enqueue(Function(Frm)
+                          If TypeOf Frm IsNot BCReport3UI.frmReport3Settings Then Return False
+                          Frm.BeginInvoke(New Action(AddressOf Frm.Close))
+                          Return True
+                      End Function)
+        Find(Of Button)(View, "btnFilter").PerformClick()
+        Assert.Empty(Steps)
+        Assert.False(Find(Of Button)(View, "btnFill").Enabled)
+    End Sub
+
     ''' <summary>A new report of the additional bookkeeping reports (Settings O0200500) from their menu, of the type offered there (account turnovers), named and saved.</summary>
     Private Shared Function NewTurnoverReport(ByVal Name As String) As Control
         Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0003000")

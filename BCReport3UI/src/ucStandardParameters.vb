@@ -285,7 +285,7 @@ Public Class ucStandardParameters
         If SelectedFilterValue.Value Is Nothing OrElse SelectedFilterValue.Value.Length = 0 Then
             ' An empty period value starts as "<period kind>_<from>_<to>", using the same range
             ' that GetCaptionValue passes to GetPeriod.
-            SelectedFilterValue.Value = String.Concat(enumPeriod.Today, "_", CStr(#1/1/1900#), "_", CStr(#12/31/2999#))
+            SelectedFilterValue.Value = String.Concat(CInt(enumPeriod.Today), "_", CStr(#1/1/1900#), "_", CStr(#12/31/2999#))
         End If
 
         Dim frmPeriod As New frmBCReportPeriod

@@ -431,6 +431,37 @@ Public Class ReportTests
         Assert.False(Find(Of Button)(View, "btnFill").Enabled)
     End Sub
 
+    ''' <summary>A period filter with no value yet, opened in the settings dialog: its period dialog opens on today, and OK sets it.</summary>
+    <Fact>
+    Public Sub UnsetPeriodFilterIsSetThroughItsDialog()
+        Dim View As Control = Open(Reports("O0003000").PrepareBCObjectForDesktop("O00030003"))
+        Dim Filters As DataTable = CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("ReportFilters3")
+        Dim Period As DataRow = Filters.Rows.Add()
+        Period.ItemArray = Filters.Rows(0).ItemArray
+        Period("GUID") = Guid.NewGuid : Period("Name") = "Period" : Period("ParOrder") = 2 : Period("ParameterType") = 2 : Period("Caption") = "Laikotarpis"
+        Steps.Enqueue(Function(Frm)
+                          If TypeOf Frm IsNot BCReport3UI.frmReport3Settings Then Return False
+                          Dim List As ListView = Find(Of ListView)(Frm, "lvwFilters")
+                          List.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Laikotarpis").Selected = True
+                          Frm.BeginInvoke(New Action(Sub() Raise(List, "OnDoubleClick", EventArgs.Empty)))
+                          Return True
+                      End Function)
+        Steps.Enqueue(Function(Frm)
+                          If TypeOf Frm IsNot BCReport3UI.frmBCReportPeriod Then Return False
+                          Find(Of Button)(Frm, "btnSave").PerformClick()
+                          Return True
+                      End Function)
+        Steps.Enqueue(Function(Frm)
+                          If TypeOf Frm IsNot BCReport3UI.frmReport3Settings Then Return False
+                          Find(Of Button)(Frm, "btnSave").PerformClick()
+                          Return True
+                      End Function)
+        Find(Of Button)(View, "btnFilter").PerformClick()
+        Assert.Empty(Steps)
+        Dim Values As DataRow() = CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds.Tables("ReportFilterValues3").Select(String.Format("ReportFilterGUID='{0}'", Period("GUID")))
+        Assert.Equal("0", Values.Single()("Value"))
+    End Sub
+
     ''' <summary>A new report of the additional bookkeeping reports (Settings O0200500) from their menu, of the type offered there (account turnovers), named and saved.</summary>
     Private Shared Function NewTurnoverReport(ByVal Name As String) As Control
         Dim Uio As BCSystem2007.BCObjectUIO = Reports("O0003000")

@@ -159,7 +159,9 @@ Public Class RepairOrderUIO
         If mvarClickedDataRow Is Nothing Then
         End If
         Dim intCurInd As Integer = 0
-        ' Find is inserted at the top of the menu that is passed in.
+        ' A node with a row opens on the desktop; the root has none. Find follows, both at the
+        ' top of the menu that is passed in.
+        If mvarClickedDataRow IsNot Nothing Then mnuMain.Insert(intCurInd, Me.mnuToDeskTop) : intCurInd += 1
         mnuMain.Insert(intCurInd, Me.mnuFind) : intCurInd += 1
         Return mnuMain
     End Function

@@ -134,8 +134,8 @@ Public Class RepairProductUIO
     End Sub
 
     ''' <summary>
-    ''' This stores the clicked node and row for the click handlers. Find goes in at index 0, so it
-    ''' heads the menu passed in.
+    ''' This stores the clicked node and row for the click handlers. The desktop item (for a node
+    ''' with a row) and Find go in from index 0, so they head the menu passed in.
     ''' </summary>
     Public Overrides Function GetMenu(ByVal BCTreeViewNode As Object, ByVal mnuMain As System.Windows.Forms.ToolStripItemCollection) As System.Windows.Forms.ToolStripItemCollection
         CreateMenuItems()
@@ -145,6 +145,11 @@ Public Class RepairProductUIO
 
         Dim localIndex As Integer
         localIndex = 0
+        ' A node with a row opens on the desktop; the root has none.
+        If Not mvarClickedDataRow Is Nothing Then
+            mnuMain.Insert(localIndex, mnuToDeskTop)
+            localIndex = localIndex + 1
+        End If
         mnuMain.Insert(localIndex, mnuFind)
         localIndex = localIndex + 1
 

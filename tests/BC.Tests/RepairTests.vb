@@ -166,6 +166,25 @@ Public Class RepairTests
         Tree.FindForm.Dispose() : View.FindForm.Dispose()
     End Sub
 
+    ''' <summary>"Į darbalaukį" in the menu of an order's and of a product's node opens that record.</summary>
+    <Fact>
+    Public Sub OrderAndProductOpenOnTheDesktopFromTheirNodesMenu()
+        Dim Sources As BCSystem2007.BCObjectUIO() = {LoggedIn.GetObjectUI("O3020100"), LoggedIn.GetObjectUI("O3020000")}
+        Dim Rows As DataRow() = {Sources(0).GetBCObjectList("", Sources(0).GetBCObjectList("").Table.Rows(0)).Table.Select("Preview LIKE 'R-0001%'")(0), Sources(1).FindObject("Skalbimo").Table.Rows(0)}
+        Dim Tree As BCViews.BCTreeView = Open(New BCViews.BCTreeView)
+        Dim Opened As New List(Of String)
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened.Add(CType(e.Form, BCViews.BCBaseUC).BCObjectUIO.OIDR)
+        AddHandler LoggedIn.AddBCObjectToDesktop, Handler
+        For i As Integer = 0 To 1
+            Dim Menu As New ContextMenuStrip
+            Sources(i).GetMenu(Tree.AddBCNode(Rows(i), Tree.AddBCNode("B", " ", True)), Menu.Items)
+            Menu.Items.Cast(Of ToolStripItem).First(Function(Item) Item.Text = "Į darbalaukį").PerformClick()
+        Next
+        RemoveHandler LoggedIn.AddBCObjectToDesktop, Handler
+        Assert.Equal(Rows.Select(Function(Row) CStr(Row("OIDR"))), Opened)
+        Tree.FindForm.Dispose()
+    End Sub
+
     <Fact>
     Public Sub NewOrderTakesOnlyALongClientOIDRAndTheTreeMarksGroupsAndOrders()
         Dim Orders As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3020100")

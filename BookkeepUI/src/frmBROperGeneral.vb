@@ -878,9 +878,9 @@ Public Class frmBROperGeneral
                 ' Each copy falls in the next month, on the chosen day or that month's last day.
                 Dim _month As Date = _Date.AddMonths(count - 1)
                 Try
-                    CType(BCObjectUIO, BROperUIO).CreateNewBR(CType(_brRecord("AccountD"), String), CType(_brRecord("AccountC"), String), _monthSum, New Date(_month.Year, _month.Month, Math.Min(_Day, Date.DaysInMonth(_month.Year, _month.Month))), _comment)
+                    Dim _newRecord As DataRow = CType(BCObjectUIO, BROperUIO).CreateNewBR(CType(_brRecord("AccountD"), String), CType(_brRecord("AccountC"), String), _monthSum, New Date(_month.Year, _month.Month, Math.Min(_Day, Date.DaysInMonth(_month.Year, _month.Month))), _comment)
                     If Not _dr Is Nothing AndAlso _dr.Length > 0 Then
-                        CType(BCObjectUIO, BROperUIO).BROperBRRecord.PropertyAdd(_brRecord, CStr(_dr(0)("FOIDR")), CStr(_dr(0)("ShowString")), CShort(_dr(0)("Sign")))
+                        CType(BCObjectUIO, BROperUIO).BROperBRRecord.PropertyAdd(_newRecord, CStr(_dr(0)("FOIDR")), CStr(_dr(0)("ShowString")), CShort(_dr(0)("Sign")))
                     End If
                 Catch ex As Exception
                     ' A failed copy is reported and the loop goes on. Its sum is still added to

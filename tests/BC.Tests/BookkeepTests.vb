@@ -769,6 +769,21 @@ Public Class BookkeepTests
                      From Row As DataRow In BR.Rows.Cast(Of DataRow).Skip(BR.Rows.Count - 2) Select CDate(Row("DateD")))
     End Sub
 
+    ''' <summary>A line with an addressee copied to the next month gives the copy that addressee too; the line keeps its own.</summary>
+    <Fact>
+    Public Sub LineCopiedToTheNextMonthTakesItsAddressee()
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0201500").PrepareBCObjectForDesktop("O02015003", "O0201500"), Control))
+        Dim Lines As ListView = Find(Of ListView)(View, "lvwBRRecord")
+        Lines.Items(0).Selected = True
+        Answer(Of BookkeepUI.frmCopyBR)(Sub(Dlg)
+                                            Find(Of NumericUpDown)(Dlg, "udMonths").Value = 2
+                                            Find(Of Button)(Dlg, "btnSave").PerformClick()
+                                        End Sub)
+        Lines.ContextMenuStrip.Items("mnuRecordCopy").PerformClick()
+        Dim Ds As DataSet = CType(View, BCViews.BCBaseUC).BCObjectUIO.Ds
+        Assert.Equal({1, 1}, From Row As DataRow In Ds.Tables("BR").Rows Select Ds.Tables("BRProperties").Select(String.Format("BRGUID = '{0}' AND FOIDR = 'O00001003' AND Sign = 1", Row("GUID"))).Length)
+    End Sub
+
     ''' <summary>Once the card is reread (the numbering parts refilled, none selected), the parts' up arrow moves nothing.</summary>
     <Fact>
     Public Sub NumberingPartsUpArrowAfterCancelMovesNothing()

@@ -491,9 +491,8 @@ Public Class frmBRGroup
         ' This keeps Fields("FormOID") equal to mFormOID, because FillTemplateList reads the
         ' field.
         BCObjectUIO.Fields.Item("FormOID") = mFormOID
-        ' Only a switch into or out of "O1000100" changes how the tree is built, so only then are
-        ' the selectors and the tree reloaded.
-        If mFormOID = "O1000100" OrElse str = "O1000100" Then FillTemplates()
+        ' The selectors and the tree are reloaded, so they show the reset choices.
+        FillTemplates()
 
         ValidateInput()
     End Sub

@@ -292,6 +292,21 @@ Public Class BookkeepTests
                      Saved.Fields("Serija"), Saved.Fields("DefaultTemplateID").ToString, Saved.Fields("FormOID")})
     End Sub
 
+    ''' <summary>A new group's main template, picked in the tree, is cleared from the selector and the tree as well when the group's type changes.</summary>
+    <Fact>
+    Public Sub NewGroupsTypeChangeClearsTheShownMainTemplate()
+        Dim Groups As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400")
+        Dim View As Control = Open(ClickMenu(Groups, Groups.GetBCObjectList("").Table.Rows(0), "Nauja operacijų grupė"))
+        Dim Tree As TreeView = Find(Of TreeView)(View, "trwTemplates")
+        Tree.SelectedNode = Tree.Nodes.Find("4K", True)(0)
+        Tree.ContextMenuStrip.Items("mnuMakeMainTemplate").PerformClick()
+        Assert.Equal("O02016004", Find(Of BCViews.txtSelect)(View, "txtMainTemplate").SelectedOIDR)
+        Dim Types As ComboBox = Find(Of ComboBox)(View, "cmbFormTypes")
+        Types.SelectedIndex = 1 : Types.SelectedIndex = 0
+        Assert.Equal(String.Empty, Find(Of BCViews.txtSelect)(View, "txtMainTemplate").SelectedOIDR)
+        Assert.Equal(Drawing.Color.Black, Tree.Nodes.Find("4K", True)(0).ForeColor)
+    End Sub
+
     ''' <summary>The sales' finance group, opened by a double-click, shows each of its three template kinds with its template.</summary>
     <Fact>
     Public Sub GroupWithThreeTemplateKindsOpensWithTheirSections()

@@ -465,7 +465,7 @@ Public Class EmailCenterView
         strUpdateT = String.Format("N'{0}',{1},'{2}','{3}',{4},{5:#0.00},{6},{7}",
                                    Row("UID").ToString.Replace("'", "''"),
                                    Row("UID_ID").ToString,
-                                   CurentViewExtender.ExtenderOID,
+                                   ViewExtender.ExtenderOID,
                                    SentDate.ToUniversalSQLDateString(""),
                                    BCSystem2007.BCMainUI.BCSettings.UserSettings.Row("ID"),
                                    CDec(Row("SumA")).ToSQLString,
@@ -906,9 +906,9 @@ Public Class EmailCenterView
 
     Private Sub FillEmailTextSettings()
         ' Subject and body are stored per document type under the extender OID. If the per-type
-        ' value is empty, the shared keys are used instead.
-        Me.txtSubject.Text = BCSystem2007.BCSystem.BCSettings.GetBCSettings("EMailSettings", ViewExtender.ExtenderOID & "EMailSubjectKey", String.Empty, DalriVan.IBCSettings.conSaveSettings.Locally)
-        Me.txtBody.Text = BCSystem2007.BCSystem.BCSettings.GetBCSettings("EMailSettings", ViewExtender.ExtenderOID & "EMailBodyKey", String.Empty, DalriVan.IBCSettings.conSaveSettings.Locally)
+        ' value is empty, or no type is chosen, the shared keys are used instead.
+        Me.txtSubject.Text = BCSystem2007.BCSystem.BCSettings.GetBCSettings("EMailSettings", ViewExtender?.ExtenderOID & "EMailSubjectKey", String.Empty, DalriVan.IBCSettings.conSaveSettings.Locally)
+        Me.txtBody.Text = BCSystem2007.BCSystem.BCSettings.GetBCSettings("EMailSettings", ViewExtender?.ExtenderOID & "EMailBodyKey", String.Empty, DalriVan.IBCSettings.conSaveSettings.Locally)
 
         If txtSubject.Text.Length = 0 Then
             txtSubject.Text = BCSystem2007.BCSystem.BCSettings.GetBCSettings("EMailSettings", "EMailSubjectKey", String.Empty, DalriVan.IBCSettings.conSaveSettings.Locally)
@@ -949,10 +949,10 @@ Public Class EmailCenterView
 
     Private Sub btnSaveSettingsEmailText_Click(sender As System.Object, e As System.EventArgs) Handles btnSaveSettingsEmailText.Click
         btnSaveSettingsEmailText.Enabled = False
-        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("EMailSettings", ViewExtender.ExtenderOID & "EMailSubjectKey", Me.txtSubject.Text, DalriVan.IBCSettings.conSaveSettings.Locally)
-        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("EMailSettings", ViewExtender.ExtenderOID & "EMailBodyKey", Me.txtBody.Text, DalriVan.IBCSettings.conSaveSettings.Locally)
-        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("EMailSettings", ViewExtender.ExtenderOID & "EMailAttachmentTemplateKey", Me.txtSTamplate.SelectedOIDR, DalriVan.IBCSettings.conSaveSettings.Locally)
-        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("EMailSettings", ViewExtender.ExtenderOID & "EMailSendAttachmentAsPDFKe", Me.chkExportToPDF.CheckState.ToInt.ToString, DalriVan.IBCSettings.conSaveSettings.Locally)
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("EMailSettings", ViewExtender?.ExtenderOID & "EMailSubjectKey", Me.txtSubject.Text, DalriVan.IBCSettings.conSaveSettings.Locally)
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("EMailSettings", ViewExtender?.ExtenderOID & "EMailBodyKey", Me.txtBody.Text, DalriVan.IBCSettings.conSaveSettings.Locally)
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("EMailSettings", ViewExtender?.ExtenderOID & "EMailAttachmentTemplateKey", Me.txtSTamplate.SelectedOIDR, DalriVan.IBCSettings.conSaveSettings.Locally)
+        BCSystem2007.BCSystem.BCSettings.SaveBCSettings("EMailSettings", ViewExtender?.ExtenderOID & "EMailSendAttachmentAsPDFKe", Me.chkExportToPDF.CheckState.ToInt.ToString, DalriVan.IBCSettings.conSaveSettings.Locally)
     End Sub
 
     Private Sub txtSTamplate_BCTreeViewBeforeRefresh(sender As Object, e As BCViews.ViewEventRefreshArgs) Handles txtSTamplate.BCTreeViewBeforeRefresh

@@ -692,6 +692,43 @@ Public Class CommonTests
         Assert.Contains("SA-001", From i As ListViewItem In Documents.Items Select CStr(CType(i.Tag, DataRow)("Number")))
     End Sub
 
+    ''' <summary>The centre opened from the payment notices, the acts' type then chosen in its combo: an act sent is registered under the acts' type.</summary>
+    <Fact>
+    Public Sub EMailCentreRegistersAnActUnderTheDocumentTypeChosenInItsCombo()
+        BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
+        ' An act of November, which the October acts' test leaves out.
+        Ready.Properties("INSERT INTO [BROperDebtAdjustments] ([ID], [BROperDebtAdjustmentGroupID], [Date], [Serija], [Number], [AutoNumber], [ClientOIDR]) VALUES (2, 1, '2026-11-30 00:00:00', '', 'SA-002', 2, 'O00001003')", "NATIVE")
+        Dim Opened As Control = Nothing
+        Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
+        AddHandler MainUI.AddBCObjectToDesktop, Handler
+        DalriVan.BCCommonViews.PutViewToDeskTop("O0002700", "O0002700", "O0500100")
+        RemoveHandler MainUI.AddBCObjectToDesktop, Handler
+        Dim View As Control = Open(Opened)
+        Dim Find = Function(Name As String) View.Controls.Find(Name, True)(0)
+        With CType(Find("cmbDocumentType"), ComboBox)
+            .SelectedItem = .Items.Cast(Of DalriVan.BCCommonViewExtender).First(Function(x) x.ExtenderOID = "O0202500")
+        End With
+        Find("txtServerName").Text = "127.0.0.1" : Find("txtServerPort").Text = SmtpPort : Find("txtSenderEMail").Text = "info@bandymas.lt"
+        CType(Find("optBasic"), RadioButton).Checked = True : Find("txtUserName").Text = "info" : Find("txtUserPassword").Text = "bandymas"
+        With CType(Find("Period"), BCBaseViews.BCPeriod)
+            .DateFrom = #11/1/2026# : .DateTo = #11/30/2026#
+        End With
+        Find("txtSubject").Text = "Skolu suderinimo aktas" : Find("txtBody").Text = "Siunciame skolu suderinimo akta."
+        CType(Find("chkGenerateSubject"), CheckBox).Checked = False : CType(Find("chkGenerateBody"), CheckBox).Checked = False
+        Dim Documents As ListView = CType(Find("lvwDocuments"), ListView)
+        CType(Find("btnFillDocumentList"), Button).PerformClick()
+        WaitFor(Function() Documents.Items.Count > 0)
+        Dim Act As ListViewItem = Documents.Items(0)
+        CType(Find("btnSendByEMail"), Button).PerformClick()
+        WaitFor(Function() Act.ImageKey = "CheckedDocument")
+        Assert.Empty(Messages)
+        Assert.Equal("CheckedDocument", Act.ImageKey)
+        ' The register keeps it under the acts' type, the type that lists it as sent.
+        Assert.Equal("O0202500", Ready.Properties("SELECT [ExtenderOID] FROM [BC_EMailRegistry] WHERE [UID] = 'O02026002'", "NATIVE").Row("ExtenderOID"))
+        ' The acts' filter, which their type keeps for the next centre, leaves the view before the view is disposed (the desktop disposes none).
+        Find("gbCommonFilter").Controls.Remove(Find("gbCommonFilter").Controls.OfType(Of BookkeepUI.EmailFilter_View).First)
+    End Sub
+
     <Fact>
     Public Sub FirmsAreFoundByNameAndADuplicateCodeIsNotSaved()
         Dim Firms As BCSystem2007.BCObjectUIO = Ready.GetObjectUI("O0000100")

@@ -64,7 +64,7 @@ Module mdlBCMainUI
     ''' </summary>
     ''' <param name="SP_Name">Name of Stored procedure to be executed</param>
     ''' <param name="Parameters">Parameters to be passed on procedure in following format:
-    '''       [blank] - procedure not pass any parameter
+    '''       [NONE] - procedure not pass any parameter ([blank] passes one empty string N'')
     '''       [Simple parameter, for example 'abc' or 123 or Null] - parameters are not name-valued (usually in case of only one parameter)
     '''       [List of parameters, for example @pID=123, @pName='abc'] - all parameters are name-valued pairs
     ''' </param>

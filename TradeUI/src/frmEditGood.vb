@@ -519,6 +519,8 @@ Public Class frmEditGood
 
         For Each mnuItem In mnuDiscounts.Items
             DiscountRow = mnuItem.Tag
+            ' The manual item carries no discount row.
+            If DiscountRow Is Nothing Then Continue For
 
             Minimum = CDbl(DiscountRow.Item("SumFrom"))
             Maximum = CDbl(DiscountRow.Item("SumTO"))
@@ -537,7 +539,7 @@ Public Class frmEditGood
 
                 ' SUM rows match on the line sum and AMOUNT rows on the quantity, both inclusive.
                 ' The highest matching percent wins, and its menu index is the one checked.
-                Select Case UCase(DiscountRow.Item("Code"))
+                Select Case UCase(DiscountRow.Item("Code").ToString)
                     Case "SUM"
                         Checked = CDbl(txtSum.Text)
                         If Checked >= Minimum AndAlso Checked <= Maximum Then

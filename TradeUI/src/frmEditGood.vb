@@ -560,6 +560,7 @@ Public Class frmEditGood
                         End If
                     Case Else
                         If mnuItemFinal < DiscountRow.Item("Percent") Then
+                            mnuItemFinal = DiscountRow.Item("Percent")
                             CheckedMenu = MenuIndex
                         End If
                         mnuItem.Enabled = True
@@ -568,6 +569,7 @@ Public Class frmEditGood
                 mnuItem.Enabled = DiscountRow.IsNull("Code")
             End If
 
+            MenuIndex += 1
         Next
         ' The first item is always checked. CheckedMenu stays 0 when nothing matched, so in that
         ' case only the first item is checked.

@@ -1034,4 +1034,39 @@ Public Class TradeTests
         Assert.Equal("True False", Enabled)
     End Sub
 
+    ''' <summary>The checked marks of the goods dialog's discount menu for Konsultacija, given its own discounts (type, percent, SumTo).</summary>
+    Private Function DiscountsMarked(ByVal ParamArray Discounts As Integer()()) As String
+        Dim Marked As String = Nothing
+        Dim List As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O1000600")
+        Try
+            For Each Values As Integer() In Discounts
+                Dim Discount As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUIO("O1000600")
+                Discount.Row("GoodID") = 3 : Discount.Row("DiscountTypeID") = Values(0) : Discount.Row("Percent") = Values(1) : Discount.Row("SumTo") = Values(2)
+                Assert.Equal(0, Discount.Save().ErrCode)
+            Next
+            WithGoodsDialog("Užsakymai", Sub(Dlg)
+                                            Pick(Find(Of BCViews.txtSelect)(Dlg, "txtSGood"), LoggedIn.GetObjectUI("O0000200").FindObject("Konsultacija").Table.Rows(0))
+                                            Marked = String.Join(" ", From Item As ToolStripMenuItem In DialogMenu(Dlg, "mnuDiscounts").Items Select CStr(Item.Checked))
+                                            Dlg.Close()
+                                        End Sub)
+        Finally
+            For Each Row As DataRow In List.GetBCObjectList("").Table.Select("Preview LIKE '%Konsultacija'")
+                Assert.Equal(0, List.DeleteBCObject(Row, False).ErrCode)
+            Next
+        End Try
+        Return Marked
+    End Function
+
+    ''' <summary>Beside its manual item, the goods dialog's discount menu checks the good's own discount that fits the line, after the client's: one with a sum range (SumTo 1000) or a plain one.</summary>
+    <Theory, InlineData(1000), InlineData(0)>
+    Public Sub GoodsDialogChecksTheGoodsDiscountThatFitsTheLine(ByVal SumTo As Integer)
+        Assert.Equal("True False True", DiscountsMarked({1, 3, SumTo}))
+    End Sub
+
+    ''' <summary>Of two discounts of the good that fit the line, a plain one and one with a sum range, the higher is checked.</summary>
+    <Fact>
+    Public Sub GoodsDialogChecksTheHigherOfTheGoodsDiscounts()
+        Assert.Equal("True True False False", DiscountsMarked({2, 10, 0}, {2, 5, 1000}))
+    End Sub
+
 End Class

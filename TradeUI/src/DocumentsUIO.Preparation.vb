@@ -233,7 +233,9 @@ Partial Public Class DocumentsUIO
         ' Goods templates and group templates must be added before the ID list below is built from
         ' the template table.
         PrepareDocumentTemplatesForSave = Me.GetGoodsTemplates
+        If PrepareDocumentTemplatesForSave.ErrCode <> 0 Then Return PrepareDocumentTemplatesForSave
         PrepareDocumentTemplatesForSave = Me.GetGroupBRTemplates
+        If PrepareDocumentTemplatesForSave.ErrCode <> 0 Then Return PrepareDocumentTemplatesForSave
 
         Dim strDocumentTemplateIDs As New System.Text.StringBuilder
         strDocumentTemplateIDs.Append("'")

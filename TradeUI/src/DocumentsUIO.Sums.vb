@@ -168,7 +168,7 @@ Partial Public Class DocumentsUIO
 
                         ' The new rate turns the line's native discounted sum into its base amount
                         ' shifted by increment.
-                        tableRow.Item("CurrencyRate") = ((RecalculatePricesForDocumentCurrencyHarmony_GetSumWitoutDiscountBaseCurrency(tableRow) - increment) / decSumWitoutDiscountBaseCurrency)
+                        tableRow.Item("CurrencyRate") = ((RecalculatePricesForDocumentCurrencyHarmony_GetSumWitoutDiscountBaseCurrency(tableRow) + increment) / decSumWitoutDiscountBaseCurrency)
 
                         ' Once nothing is left to spread, the remaining lines keep the header
                         ' rate.

@@ -1069,4 +1069,18 @@ Public Class TradeTests
         Assert.Equal("True True False False", DiscountsMarked({2, 10, 0}, {2, 5, 1000}))
     End Sub
 
+    ''' <summary>A sale in another currency whose lines' base sums fall 0.01 short of its total times the rate (3 × 1.02 at 0.7: 2.13, not 2.14) has its lines brought up to it.</summary>
+    <Fact>
+    Public Sub ForeignCurrencySalesLinesAreBroughtToItsTotalTimesTheRate()
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+        Dim Document As TradeUI.DocumentsUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO)
+        Document.Row("CurrencyRate") = 0.7D
+        For Line As Integer = 1 To 3
+            AddLine(View, 3, 1, 1.02D)
+        Next
+        LinesEdited(View)
+        Document.RecalculatePricesForDocumentCurrencyHarmony(Document.Ds.Tables("Sales"))
+        Assert.Equal(2.14D, Document.getTotalSumInBaseCurrency(False))
+    End Sub
+
 End Class

@@ -696,8 +696,8 @@ Public Class CommonTests
     <Fact>
     Public Sub EMailCentreRegistersAnActUnderTheDocumentTypeChosenInItsCombo()
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.MyCompanyInfo = Ready.Properties("BC_A_GetAuthorizedFirm").Row
-        ' An act of November, which the October acts' test leaves out.
-        Ready.Properties("INSERT INTO [BROperDebtAdjustments] ([ID], [BROperDebtAdjustmentGroupID], [Date], [Serija], [Number], [AutoNumber], [ClientOIDR]) VALUES (2, 1, '2026-11-30 00:00:00', '', 'SA-002', 2, 'O00001003')", "NATIVE")
+        ' An act of November, which the October acts' test leaves out (its ID the next free one: the database is shared with the other classes).
+        Ready.Properties("INSERT INTO [BROperDebtAdjustments] ([BROperDebtAdjustmentGroupID], [Date], [Serija], [Number], [AutoNumber], [ClientOIDR]) VALUES (1, '2026-11-30 00:00:00', '', 'SA-111', 111, 'O00001003')", "NATIVE")
         Dim Opened As Control = Nothing
         Dim Handler As BCSystem2007.BCMainUI.AddBCObjectToDesktopEventHandler = Sub(s, e) Opened = CType(e.Form, Control)
         AddHandler MainUI.AddBCObjectToDesktop, Handler
@@ -718,13 +718,13 @@ Public Class CommonTests
         Dim Documents As ListView = CType(Find("lvwDocuments"), ListView)
         CType(Find("btnFillDocumentList"), Button).PerformClick()
         WaitFor(Function() Documents.Items.Count > 0)
-        Dim Act As ListViewItem = Documents.Items(0)
+        Dim Act As ListViewItem = Documents.Items.Cast(Of ListViewItem).First(Function(i) CType(i.Tag, DataRow)("Number").ToString = "SA-111")
         CType(Find("btnSendByEMail"), Button).PerformClick()
         WaitFor(Function() Act.ImageKey = "CheckedDocument")
         Assert.Empty(Messages)
         Assert.Equal("CheckedDocument", Act.ImageKey)
         ' The register keeps it under the acts' type, the type that lists it as sent.
-        Assert.Equal("O0202500", Ready.Properties("SELECT [ExtenderOID] FROM [BC_EMailRegistry] WHERE [UID] = 'O02026002'", "NATIVE").Row("ExtenderOID"))
+        Assert.Equal("O0202500", Ready.Properties("SELECT [ExtenderOID] FROM [BC_EMailRegistry] WHERE [UID] = '" & CStr(CType(Act.Tag, DataRow)("UID")) & "'", "NATIVE").Row("ExtenderOID"))
         ' The acts' filter, which their type keeps for the next centre, leaves the view before the view is disposed (the desktop disposes none).
         Find("gbCommonFilter").Controls.Remove(Find("gbCommonFilter").Controls.OfType(Of BookkeepUI.EmailFilter_View).First)
     End Sub

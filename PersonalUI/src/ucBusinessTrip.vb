@@ -289,9 +289,9 @@ Public Class ucBusinessTrip
     Private Sub RefreshTotalDays()
         Dim TotalDaysCount As Integer = 0
         ' Compute returns DBNull when there are no rows, and that cannot be assigned to an
-        ' Integer. This sums Days over every current row of the copy.
-        If Me.TableClone.Select.Length > 0 Then
-            TotalDaysCount = Me.TableClone.Compute("Sum(Days)", String.Empty)
+        ' Integer. The copy holds every member's periods, so this sums only the shown member's, as listed.
+        If Me.TableClone.Select("PersonalOrderMemberID=" & Me._ParentRow("ID")).Length > 0 Then
+            TotalDaysCount = Me.TableClone.Compute("Sum(Days)", "PersonalOrderMemberID=" & Me._ParentRow("ID"))
         End If
         Me.lblDaysTotal.Text = TotalDaysCount.ToString
     End Sub

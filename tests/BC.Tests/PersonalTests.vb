@@ -598,7 +598,7 @@ Public Class PersonalTests
     End Sub
 
     ''' <summary>A business-trip order of two new members keeps each member's leg, with the days typed for him or her,
-    ''' after Įrašyti and reopening.</summary>
+    ''' after Įrašyti and reopening; the first member clicked back shows only his own days in the "iš viso" total.</summary>
     <Fact>
     Public Sub BusinessTripOrderOfTwoNewMembersKeepsEachMembersLegs()
         Dim Employees As BCSystem2007.BCObjectUIO() = {EmployeeWithContract("Jonas", "Jonaitis", "DS-41", #8/1/2025#, 1500),
@@ -614,6 +614,7 @@ Public Class PersonalTests
             Days.DataBindings(0).WriteValue()
         Next
         Members.Items(0).Selected = True
+        Assert.Equal("2", Find(Of Label)(Find(Of Control)(View, "lvwDetails").Parent, "lblDaysTotal").Text)
         Find(Of Button)(View, "btnSave").PerformClick()
         Dim Saved As DataSet = LoggedIn.GetObjectUI("O0100700").GetBCObject(View.BCObjectUIO.OIDR).Ds
         For i As Integer = 0 To 1

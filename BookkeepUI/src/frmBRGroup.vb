@@ -381,7 +381,7 @@ Public Class frmBRGroup
         If e.Button <> Windows.Forms.MouseButtons.Left Then
             ' "Make main template" is offered only for a real template node, and never for type
             ' "O1000100", whose tree comes from the parameters.
-            mnuMakeMainTemplate.Enabled = CInt(DirectCast(sender, TreeView).SelectedNode.Tag) > 0 AndAlso mFormOID <> "O1000100"
+            mnuMakeMainTemplate.Enabled = DirectCast(sender, TreeView).SelectedNode IsNot Nothing AndAlso CInt(DirectCast(sender, TreeView).SelectedNode.Tag) > 0 AndAlso mFormOID <> "O1000100"
         End If
     End Sub
 

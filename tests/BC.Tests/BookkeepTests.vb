@@ -307,6 +307,16 @@ Public Class BookkeepTests
         Assert.Equal(Drawing.Color.Black, Tree.Nodes.Find("4K", True)(0).ForeColor)
     End Sub
 
+    ''' <summary>A right-click on the template tree's empty area, with no node selected, leaves "make main template" disabled.</summary>
+    <Fact>
+    Public Sub RightClickOnEmptyTemplateTreeDisablesMakeMainTemplate()
+        Dim View As Control = Open(CType(LoggedIn.GetObjectUI("O0201400").PrepareBCObjectForDesktop("O02014003"), Control))
+        Dim Tree As TreeView = Find(Of TreeView)(View, "trwTemplates")
+        Tree.SelectedNode = Nothing
+        GetType(TreeView).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, {New MouseEventArgs(MouseButtons.Right, 1, 2, Tree.ClientSize.Height - 2, 0)})
+        Assert.False(Tree.ContextMenuStrip.Items("mnuMakeMainTemplate").Enabled)
+    End Sub
+
     ''' <summary>The sales' finance group, opened by a double-click, shows each of its three template kinds with its template.</summary>
     <Fact>
     Public Sub GroupWithThreeTemplateKindsOpensWithTheirSections()

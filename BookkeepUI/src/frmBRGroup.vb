@@ -573,16 +573,19 @@ Public Class frmBRGroup
         With Me.BCObjectUIO
             ' An OIDR of 8 characters or fewer carries no object ID, so the selector falls back to
             ' "O0005000".
+            Me.txtSTemplatesGroup.ClearForRebinding()
             If .Fields("DocumentExportTemplatesGroupOIDR").ToString.Length > 8 Then
                 Me.txtSTemplatesGroup.BCObjectUIO = BCMainUI.GetObjectUIO(.Fields("DocumentExportTemplatesGroupOIDR").ToString, True)
             End If
             If Me.txtSTemplatesGroup.BCObjectUIO Is Nothing Then Me.txtSTemplatesGroup.BCObjectUIO = BCMainUI.GetObjectUIO("O0005000", True)
+            Me.txtSTemplate.ClearForRebinding()
             If .Fields("DocumentExportTemplateOIDR").ToString.Length > 8 Then
                 Me.txtSTemplate.BCObjectUIO = BCMainUI.GetObjectUIO(.Fields("DocumentExportTemplateOIDR").ToString, True)
             End If
             If Me.txtSTemplate.BCObjectUIO Is Nothing Then Me.txtSTemplate.BCObjectUIO = BCMainUI.GetObjectUIO("O0005000", True)
             ' This limits the template choice to the selected templates group.
             Me.txtSTemplate.HierarchyStartOIDR = .Fields("DocumentExportTemplatesGroupOIDR").ToString
+            Me.txtSDocumentsGroup.ClearForRebinding()
             If .Fields("DocumentExportGroupOIDR").ToString.Length > 8 Then
                 Me.txtSDocumentsGroup.BCObjectUIO = BCMainUI.GetObjectUIO(.Fields("DocumentExportGroupOIDR").ToString, True)
             End If

@@ -317,6 +317,18 @@ Public Class BookkeepTests
         Assert.False(Tree.ContextMenuStrip.Items("mnuMakeMainTemplate").Enabled)
     End Sub
 
+    ''' <summary>New, pressed on a group with a printing templates group, shows the new group's empty printing selectors.</summary>
+    <Fact>
+    Public Sub NewGroupAfterOneWithPrintingTemplatesShowsNone()
+        Dim View As BCViews.BCBaseUC = CType(LoggedIn.GetObjectUI("O0201400").PrepareBCObjectForDesktop("O02014003"), BCViews.BCBaseUC)
+        View.BCObjectUIO.Fields("DocumentExportTemplatesGroupOIDR") = "O00050001"
+        Open(View)
+        Dim Printing As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSTemplatesGroup")
+        Assert.Equal("O00050001", Printing.SelectedOIDR)
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Assert.Equal(String.Empty, Printing.SelectedOIDR)
+    End Sub
+
     ''' <summary>The sales' finance group, opened by a double-click, shows each of its three template kinds with its template.</summary>
     <Fact>
     Public Sub GroupWithThreeTemplateKindsOpensWithTheirSections()

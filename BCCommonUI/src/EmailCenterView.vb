@@ -245,6 +245,7 @@ Public Class EmailCenterView
     Protected Sub FillEMailDocuments(ByVal table As DataTable)
         Try
             Invoke(callbackDelegateTable, lvwDocuments, table)
+            _DS = Nothing
             ' An empty table name is replaced with "MainTable". The name is how sending and
             ' validation tell rows of this table from other rows in the list.
             _EmailinRowsTableName = table.TableName

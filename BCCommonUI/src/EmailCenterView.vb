@@ -15,7 +15,7 @@ Public Class EmailCenterView
     ''' </summary>
     Public Property ExtenderOID As String = String.Empty
 
-    Private ViewFilters As DalriVan.BCCommonView.ViewEmailSendingFilters = New DalriVan.BCCommonView.ViewEmailSendingFilters With {.Period = bcPeriod}
+    Private ViewFilters As DalriVan.BCCommonView.ViewEmailSendingFilters = New DalriVan.BCCommonView.ViewEmailSendingFilters
     Private CurrentBCCommonExtenderView As DalriVan.IBCCommonExtenderView
     Private ViewExtender As DalriVan.BCCommonViewExtender
     Private Const conFilterStandardHeight As Integer = 88
@@ -23,6 +23,7 @@ Public Class EmailCenterView
 
     Sub New()
         InitializeComponent()
+        ViewFilters.Period = bcPeriod
     End Sub
 
     Private Sub EmailCenterView_Load(sender As Object, e As System.EventArgs) Handles Me.Load

@@ -204,7 +204,7 @@ Public Class SWriterControl
 
         Try
             ReDim args(0)
-            args(0) = MakePropertyValueN("FilterName", "Microsoft Word 2003 XML")
+            args(0) = MakePropertyValueN("FilterName", "MS Word 2007 XML")
 
 
             filename = ExportUIO.GetFileUniqueName("docx", "tmp", False)

@@ -130,7 +130,7 @@ ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
         Try
             ' The XML is inserted into a new blank workbook, not into an existing one.
             Me.LoadWorkbook(String.Empty)
-            Me.Workbook.Range().InsertXML(XML)
+            Me.Workbook.ActiveSheet.Cells(1, 1).Value(Microsoft.Office.Interop.Excel.XlRangeValueDataType.xlRangeValueXMLSpreadsheet) = XML
         Catch ex As Exception
             MessageError(String.Format("Klaida!{0}{0}{1}", vbCrLf, If(ex.InnerException, ex).ToString))
         End Try

@@ -30,6 +30,10 @@ Namespace Microsoft.Office.Interop.Excel
     Public Enum XlLineStyle
         xlContinuous = 1
     End Enum
+    Public Enum XlRangeValueDataType
+        xlRangeValueDefault = 10
+        xlRangeValueXMLSpreadsheet = 11
+    End Enum
 
     <ComVisible(True), ProgId("Excel.Application")>
     Public Class Application
@@ -184,10 +188,6 @@ Namespace Microsoft.Office.Interop.Excel
                 Return If(FullName.EndsWith(".xlsm", StringComparison.OrdinalIgnoreCase), XlFileFormat.xlOpenXMLWorkbookMacroEnabled, XlFileFormat.xlOpenXMLWorkbook)
             End Get
         End Property
-        ''' <summary>The program asks the workbook itself for the range to put XML into: A1 of the active sheet.</summary>
-        Public Function Range() As Range
-            Return Active.Cells(1, 1)
-        End Function
         Public Sub Activate()
         End Sub
         Public Sub Save()
@@ -363,12 +363,16 @@ Namespace Microsoft.Office.Interop.Excel
                 Return C1
             End Get
         End Property
-        ''' <summary>Read from the first cell; written to every cell.</summary>
-        Public Property Value As Object
+        ''' <summary>Read from the first cell; written to every cell, or as an XML Spreadsheet from the first cell on.</summary>
+        Public Property Value(Optional RangeValueDataType As Object = Nothing) As Object
             Get
                 Return Sheet.GetValue(R1, C1)
             End Get
             Set(value As Object)
+                If Num(RangeValueDataType, XlRangeValueDataType.xlRangeValueDefault) = XlRangeValueDataType.xlRangeValueXMLSpreadsheet Then
+                    InsertXML(value)
+                    Return
+                End If
                 For r = R1 To R2
                     For c = C1 To C2
                         Sheet.SetValue(r, c, value)
@@ -401,7 +405,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         ''' <summary>The cell data of an XML Spreadsheet (Excel 2003 XML) goes into the sheet from this cell on.</summary>
-        Public Sub InsertXML(XML As Object)
+        Private Sub InsertXML(XML As Object)
             Dim named = Function(e As XElement, name As String) e.Elements().Where(Function(x) x.Name.LocalName = name)
             Dim attribute = Function(e As XElement, name As String) e.Attributes().FirstOrDefault(Function(a) a.Name.LocalName = name)
             Dim index = Function(e As XElement, last As Integer) If(attribute(e, "Index") Is Nothing, last + 1, CInt(attribute(e, "Index").Value))

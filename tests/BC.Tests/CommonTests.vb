@@ -637,6 +637,24 @@ Public Class CommonTests
         CType(Editor, BCViews.BCBaseUC).QueryRemove()
     End Sub
 
+    ''' <summary>An Excel template kept only as an XML Spreadsheet in Content opens in the editor with its cells.</summary>
+    <Fact>
+    Public Sub ExcelTemplateKeptAsXmlOpensWithItsCellsInTheEditor()
+        Dim Export As BCCommonUI.ExportUIO = Ready.GetObjectUI("O0005000")
+        Dim Template As BCSystem2007.BCObjectUIO = Export.GetBCObject(String.Empty)
+        With Template.Row
+            .Item("FOID") = "O3010100" : .Item("TYPE") = BCCommonUI.ExportUIO.conTypeExcelTemplate : .Item("Name") = "Sąskaitų XML"
+            .Item("Content") = "<Workbook xmlns=""urn:schemas-microsoft-com:office:spreadsheet"" xmlns:ss=""urn:schemas-microsoft-com:office:spreadsheet""><Worksheet ss:Name=""Lapas1""><Table>" &
+                "<Row><Cell><Data ss:Type=""String"">SA-7</Data></Cell><Cell><Data ss:Type=""Number"">12.5</Data></Cell></Row></Table></Worksheet></Workbook>"
+        End With
+        Assert.Equal(0, Template.Save().ErrCode)
+        Dim Editor As Control = Open(CType(Export.PrepareBCObjectForDesktop(Export.GetBCObject(Template.OIDR)), Control))
+        Assert.Empty(Messages)
+        Dim Sheet = Find(Of BCCommonUI.WinExcelControl)(Editor, "WinExcelControl").Workbook.ActiveSheet
+        Assert.Equal({"SA-7", 12.5}, {Sheet.Cells(1, 1).Value, Sheet.Cells(1, 2).Value})
+        CType(Editor, BCViews.BCBaseUC).QueryRemove()
+    End Sub
+
     ''' <summary>The SMTP receiver that tests/run starts (Debian's python3-aiosmtpd): it keeps each message it gets in a maildir.</summary>
     Private Const SmtpPort As String = "18025", MailFolder As String = "/tmp/bc-mail/new"
 

@@ -374,7 +374,7 @@ Partial Public Class DocumentsUIO
         ' list is still fetched and its result returned.
         If Me.BROperGroup.Fields("Parameters").ToString.Length > 0 Then
             strGroupBrs = Me.BROperGroup.Fields("Parameters").ToString.Split("#")
-            nBRPart = (UBound(strGroupBrs) + 1) / 2
+            nBRPart = (UBound(strGroupBrs) + 1) \ 2
         End If
 
         Dim FilteredView As DataView

@@ -305,6 +305,28 @@ Public Class TradeTests
         End Try
     End Sub
 
+    ''' <summary>A finance group whose template pairs end with a "#" (7 parts) still gives a sale the operation of its three pairs.</summary>
+    <Fact>
+    Public Sub SaleTakesTheFinanceGroupsTemplatePairsEndingWithASeparator()
+        Dim Finance As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201400").GetBCObject("O0201400" & LoggedIn.GetObjectUIO(CStr(Node("Prekyba", "Pardavimai")("OIDR"))).Row("BROperGroupID").ToString)
+        Dim Pairs As String = CStr(Finance.Fields("Parameters"))
+        Finance.Fields("Parameters") = Pairs & "#"
+        Assert.Equal(0, Finance.Save().ErrCode)
+        Try
+            Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+            Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+            AddLine(View, 3, 1, 40)
+            LinesEdited(View)
+            PressSave(View)
+            Dim Oper As BCSystem2007.BCObjectUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO).BROper
+            Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500").GetBCObject(Oper.OIDR)
+            Assert.Equal({"2410 5000 40", "2410 4492 8.4"}, From Row As DataRow In Saved.Ds.Tables("BR").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1} {2:0.##}", Row("AccountD"), Row("AccountC"), Row("SumA")))
+        Finally
+            Finance.Fields("Parameters") = Pairs
+            Assert.Equal(0, Finance.Save().ErrCode)
+        End Try
+    End Sub
+
     Private Shared Sub WaitForMessage(ByVal Count As Integer)
         Dim Until As Date = Now.AddSeconds(5)
         While Messages.Count = Count AndAlso Now < Until

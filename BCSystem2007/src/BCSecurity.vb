@@ -442,10 +442,11 @@ Public Class BCSecurity
         Dim ret As New BOResult
         Dim blnContainment As Boolean = False
 
+        ' The server checks a given old password; without one (an administrator's reset) it is not asked for.
         If OldPsw.Length = 0 Then
-            OldPsw = "Null"
+            OldPsw = String.Empty
         Else
-            OldPsw = String.Format("'{0}'", OldPsw)
+            OldPsw = String.Format("OLD_PASSWORD=N'{0}'", Replace(OldPsw, "'", "''"))
         End If
         If NewPsw.Length = 0 Then
             NewPsw = "''"
@@ -461,12 +462,12 @@ Public Class BCSecurity
             End If
         End With
         If blnContainment Then
-            With GetDSE(String.Format("ALTER USER [{0}] WITH PASSWORD=N{1} ", Replace(UserName, "]", "]]"), NewPsw), False, Nothing, "", False, 0)
+            With GetDSE(String.Format("ALTER USER [{0}] WITH PASSWORD=N{1} {2}", Replace(UserName, "]", "]]"), NewPsw, OldPsw), False, Nothing, "", False, 0)
                 ret.ErrCode = .ErrCode
                 ret.ErrDescription = .ErrDescription
             End With
         Else
-            With GetDSE(String.Format("ALTER LOGIN [{0}] WITH PASSWORD=N{1} ", Replace(UserName, "]", "]]"), NewPsw), False, Nothing, "", False, 0)
+            With GetDSE(String.Format("ALTER LOGIN [{0}] WITH PASSWORD=N{1} {2}", Replace(UserName, "]", "]]"), NewPsw, OldPsw), False, Nothing, "", False, 0)
                 ret.ErrCode = .ErrCode
                 ret.ErrDescription = .ErrDescription
             End With

@@ -473,7 +473,7 @@ Public Class DTContainer
     Private Sub mnuChangePasword_Click(sender As System.Object, e As System.EventArgs) Handles mnuChangePasword.Click
         Dim f As New Password
         With f
-            .DialogMode = Password.enumPasswordDialogMode.enumModeOtherUserPassword
+            .DialogMode = Password.enumPasswordDialogMode.enumModeOwnPassword
             .UserName = BCSystem2007.BCSystem.BCSettings.UserSettings.Name
             .BCSecurity = BCSystem2007.BCSystem.BCSecurity
             .ShowDialog()

@@ -146,6 +146,25 @@ Public Class HostTests
         BCSystem2007.BCSystem.BCSettings.ApplicationSettings.CultureName = Culture
     End Sub
 
+    ''' <summary>The desktop's "change password" asks the old password; with a wrong one the server refuses, the user is told.</summary>
+    <Fact>
+    Public Sub OwnPasswordIsNotChangedWithAWrongOldPassword()
+        Using Window As BCHost.MainWindow = Desktop()
+            Dim Asked As Boolean
+            OnDialog = Function(Dlg)
+                           If TypeOf Dlg IsNot BCViews.Password Then Return False
+                           Asked = Find(Of TextBox)(Dlg, "txtOldPassword").Enabled
+                           Find(Of TextBox)(Dlg, "txtOldPassword").Text = "neteisingas"
+                           Find(Of TextBox)(Dlg, "txtNewPassword").Text = "bc"
+                           Dlg.BeginInvoke(Sub() Find(Of Button)(Dlg, "btnSave").PerformClick())
+                           Return True
+                       End Function
+            Part(Of ToolStripMenuItem)(Window.DTContainer, "mnuChangePasword").PerformClick()
+            Assert.True(Asked)
+            Assert.Contains("Cannot alter the login 'sa'", String.Join(" ", Messages))
+        End Using
+    End Sub
+
     ''' <summary>"close all but this" on the second of four tabs, then "close all".</summary>
     <Fact>
     Public Sub CloseAllButThisAndCloseAllCloseTheOtherTabs()

@@ -356,7 +356,7 @@ Partial Public Class Session
         Database = name
     End Sub
 
-    ''' <summary>ALTER LOGIN|USER [name] WITH PASSWORD=N'...': changes the stand-in's password until it stops, or a user's log-in's.</summary>
+    ''' <summary>ALTER LOGIN|USER [name] WITH PASSWORD=N'...' [OLD_PASSWORD=N'...', refused unless the current one]: changes the stand-in's password until it stops, or a user's log-in's.</summary>
     Private Sub AlterLogin(words As List(Of String))
         Dim name = Unbracket(words(2)), i = words.FindIndex(Function(x) x.Equals("PASSWORD", StringComparison.OrdinalIgnoreCase))
         Dim own = name.Equals(Program.Settings("User"), StringComparison.OrdinalIgnoreCase)
@@ -367,6 +367,10 @@ Partial Public Class Session
             Throw New SqlError(102, 15, "Incorrect syntax near 'PASSWORD'.")
         End If
         Dim password = CStr(Literal(words.Skip(i + 2).Take(1).ToList(), Nothing))
+        Dim j = words.FindIndex(Function(x) x.Equals("OLD_PASSWORD", StringComparison.OrdinalIgnoreCase))
+        If j >= 0 AndAlso j + 2 < words.Count AndAlso Not Object.Equals(Literal(words.Skip(j + 2).Take(1).ToList(), Nothing), If(own, Program.Settings("Password"), Engine.LoginPassword(Conn, name))) Then
+            Throw New SqlError(15151, 16, String.Format("Cannot alter the login '{0}', because it does not exist or you do not have permission.", name))
+        End If
         If own Then Program.Settings("Password") = password : Return
         Using cmd = Conn.CreateCommand()
             cmd.CommandText = "UPDATE [BC_Logins] SET [Password] = @p WHERE [Name] = @n"

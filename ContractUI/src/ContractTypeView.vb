@@ -36,6 +36,7 @@ Public Class ContractTypeView
             'Default templates
             txtSTemplate.BCObjectUIO = BCObjectUIO.BCMainUI.GetObjectUIOtemp("O0005000" & .Item("TemplateID").ToString, False)
             'Documents print templates group
+            txtSTemplatesGroup.ClearForRebinding()
             If .Item("DocumentExportTemplatesGroupOIDR").ToString.Length > 8 Then
                 txtSTemplatesGroup.BCObjectUIO = BCMainUI.GetObjectUIO(.Item("DocumentExportTemplatesGroupOIDR").ToString, True)
             End If
@@ -48,6 +49,7 @@ Public Class ContractTypeView
             txtSTemplate.HierarchyStartOIDR = .Item("DocumentExportTemplatesGroupOIDR").ToString
 
             'Documents print group
+            txtSDocumentsGroup.ClearForRebinding()
             If .Item("DocumentExportGroupOIDR").ToString.Length > 8 Then
                 txtSDocumentsGroup.BCObjectUIO = BCMainUI.GetObjectUIO(.Item("DocumentExportGroupOIDR").ToString, True)
             End If

@@ -285,6 +285,20 @@ Public Class ContractTests
         Assert.Equal("Pardavimo sutartys", Types.GetBCObject(CStr(Item("OIDR"))).Row("ParentCode"))
     End Sub
 
+    ''' <summary>New, pressed on a type with a printing templates group, shows the new type's empty printing selector.</summary>
+    <Fact>
+    Public Sub NewTypeAfterOneWithPrintingTemplatesShowsNone()
+        Dim Types As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O3010201")
+        Dim Group As DataRow = Types.GetBCObjectList("").Table.Select("Preview = 'Pardavimo sutartys'")(0)
+        Dim View As BCViews.BCBaseUC = CType(Types.PrepareBCObjectForDesktop(CStr(Types.GetBCObjectList(CStr(Group("OIDR")), Group).Table.Rows(0)("OIDR"))), BCViews.BCBaseUC)
+        View.BCObjectUIO.Fields("DocumentExportTemplatesGroupOIDR") = "O00050001"
+        Open(View)
+        Dim Printing As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSTemplatesGroup")
+        Assert.Equal("O00050001", Printing.SelectedOIDR)
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Assert.Equal(String.Empty, Printing.SelectedOIDR)
+    End Sub
+
     <Fact>
     Public Sub ContractContentListsItsTextsDates()
         ' No view exists yet when the text is saved: WinForms' context is set first, as making a view sets it, so that no work the

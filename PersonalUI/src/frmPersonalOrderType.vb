@@ -65,6 +65,7 @@ Public Class frmPersonalOrderType
                 cmbOrderCategories.Enabled = (boolNew OrElse NotUsedInOrders())
 
                 ' A stored OIDR of 8 characters or fewer is treated as unset.
+                txtSTemplatesGroup.ClearForRebinding()
                 If .Fields.Item("DocumentExportTemplatesGroupOIDR").ToString.Length > 8 Then
                     txtSTemplatesGroup.BCObjectUIO = BCMainUI.GetObjectUIO(.Fields.Item("DocumentExportTemplatesGroupOIDR").ToString, True)
                 End If
@@ -72,6 +73,7 @@ Public Class frmPersonalOrderType
                 ' The same applies to the template and documents-group pickers.
                 If txtSTemplatesGroup.BCObjectUIO Is Nothing Then txtSTemplatesGroup.BCObjectUIO = BCMainUI.GetObjectUIO("O0005000", True)
 
+                txtSTemplate.ClearForRebinding()
                 If .Fields.Item("DocumentExportTemplateOIDR").ToString.Length > 8 Then
                     txtSTemplate.BCObjectUIO = BCMainUI.GetObjectUIO(.Fields.Item("DocumentExportTemplateOIDR").ToString, True)
                 End If
@@ -79,6 +81,7 @@ Public Class frmPersonalOrderType
                 ' The template tree starts at the stored group, even when that value is empty.
                 txtSTemplate.HierarchyStartOIDR = .Fields.Item("DocumentExportTemplatesGroupOIDR").ToString
 
+                txtSDocumentsGroup.ClearForRebinding()
                 If .Fields.Item("DocumentExportGroupOIDR").ToString.Length > 8 Then
                     txtSDocumentsGroup.BCObjectUIO = BCMainUI.GetObjectUIO(.Fields.Item("DocumentExportGroupOIDR").ToString, True)
                 End If

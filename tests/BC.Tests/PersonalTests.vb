@@ -419,6 +419,18 @@ Public Class PersonalTests
         Assert.Empty(Types.GetBCObjectList("", Types.GetBCObjectList("").Table.Rows(0)).Table.Select("Preview = 'Nuobauda'"))
     End Sub
 
+    ''' <summary>New, pressed on an order type with a printing templates group, shows the new type's empty printing selector.</summary>
+    <Fact>
+    Public Sub NewOrderTypeAfterOneWithPrintingTemplatesShowsNone()
+        Dim View As BCViews.BCBaseUC = CType(LoggedIn.GetObjectUI("O0100600").PrepareBCObjectForDesktop("O01006002"), BCViews.BCBaseUC)
+        View.BCObjectUIO.Fields("DocumentExportTemplatesGroupOIDR") = "O00050001"
+        Open(View)
+        Dim Printing As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSTemplatesGroup")
+        Assert.Equal("O00050001", Printing.SelectedOIDR)
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Assert.Equal(String.Empty, Printing.SelectedOIDR)
+    End Sub
+
     <Fact>
     Public Sub PreviewSettingsGroupTheStaffAndHideThoseDismissedOutsideTheDates()
         Dim Catalogue As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0100100")

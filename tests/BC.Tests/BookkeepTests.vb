@@ -322,11 +322,7 @@ Public Class BookkeepTests
     Public Sub NewGroupAfterOneWithPrintingTemplatesShowsNone()
         Dim View As BCViews.BCBaseUC = CType(LoggedIn.GetObjectUI("O0201400").PrepareBCObjectForDesktop("O02014003"), BCViews.BCBaseUC)
         View.BCObjectUIO.Fields("DocumentExportTemplatesGroupOIDR") = "O00050001"
-        Open(View)
-        Dim Printing As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSTemplatesGroup")
-        Assert.Equal("O00050001", Printing.SelectedOIDR)
-        Find(Of Button)(View, "btnNew").PerformClick()
-        Assert.Equal(String.Empty, Printing.SelectedOIDR)
+        NewEmptiesThePrintingTemplatesGroup(Open(View))
     End Sub
 
     ''' <summary>The sales' finance group, opened by a double-click, shows each of its three template kinds with its template.</summary>

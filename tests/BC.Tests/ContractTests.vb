@@ -292,11 +292,7 @@ Public Class ContractTests
         Dim Group As DataRow = Types.GetBCObjectList("").Table.Select("Preview = 'Pardavimo sutartys'")(0)
         Dim View As BCViews.BCBaseUC = CType(Types.PrepareBCObjectForDesktop(CStr(Types.GetBCObjectList(CStr(Group("OIDR")), Group).Table.Rows(0)("OIDR"))), BCViews.BCBaseUC)
         View.BCObjectUIO.Fields("DocumentExportTemplatesGroupOIDR") = "O00050001"
-        Open(View)
-        Dim Printing As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSTemplatesGroup")
-        Assert.Equal("O00050001", Printing.SelectedOIDR)
-        Find(Of Button)(View, "btnNew").PerformClick()
-        Assert.Equal(String.Empty, Printing.SelectedOIDR)
+        NewEmptiesThePrintingTemplatesGroup(Open(View))
     End Sub
 
     <Fact>

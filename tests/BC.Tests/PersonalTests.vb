@@ -424,11 +424,7 @@ Public Class PersonalTests
     Public Sub NewOrderTypeAfterOneWithPrintingTemplatesShowsNone()
         Dim View As BCViews.BCBaseUC = CType(LoggedIn.GetObjectUI("O0100600").PrepareBCObjectForDesktop("O01006002"), BCViews.BCBaseUC)
         View.BCObjectUIO.Fields("DocumentExportTemplatesGroupOIDR") = "O00050001"
-        Open(View)
-        Dim Printing As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSTemplatesGroup")
-        Assert.Equal("O00050001", Printing.SelectedOIDR)
-        Find(Of Button)(View, "btnNew").PerformClick()
-        Assert.Equal(String.Empty, Printing.SelectedOIDR)
+        NewEmptiesThePrintingTemplatesGroup(Open(View))
     End Sub
 
     <Fact>

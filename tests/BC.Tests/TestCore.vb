@@ -62,6 +62,14 @@ Friend Module TestCore
         Return CType(Parent.Controls.Find(Name, True)(0), T)
     End Function
 
+    ''' <summary>New, pressed on a type card shown with the printing templates group O00050001, empties that selector.</summary>
+    Friend Sub NewEmptiesThePrintingTemplatesGroup(ByVal View As Control)
+        Dim Printing As BCViews.txtSelect = Find(Of BCViews.txtSelect)(View, "txtSTemplatesGroup")
+        Xunit.Assert.Equal("O00050001", Printing.SelectedOIDR)
+        Find(Of Button)(View, "btnNew").PerformClick()
+        Xunit.Assert.Equal(String.Empty, Printing.SelectedOIDR)
+    End Sub
+
     ''' <summary>The first node with the given text in a tree.</summary>
     Friend Function NodeByText(ByVal Nodes As TreeNodeCollection, ByVal Text As String) As TreeNode
         For Each Node As TreeNode In Nodes

@@ -292,14 +292,7 @@ Public Class TradeTests
         Template.Fields("GoodID") = 3 : Template.Fields("GoodBRTemplateTypeID") = 1 : Template.Fields("BRTemplateID") = 4
         Assert.Equal(0, Template.Save(Nothing).ErrCode)
         Try
-            Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
-            Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
-            AddLine(View, 3, 1, 40)
-            LinesEdited(View)
-            PressSave(View)
-            Dim Oper As BCSystem2007.BCObjectUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO).BROper
-            Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500").GetBCObject(Oper.OIDR)
-            Assert.Equal({"2720 5000 40", "2410 4492 8.4"}, From Row As DataRow In Saved.Ds.Tables("BR").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1} {2:0.##}", Row("AccountD"), Row("AccountC"), Row("SumA")))
+            Assert.Equal({"2720 5000 40", "2410 4492 8.4"}, OperationOfANewSaleOfTheService())
         Finally
             Template.DeleteBCObject(False)
         End Try
@@ -313,19 +306,24 @@ Public Class TradeTests
         Finance.Fields("Parameters") = Pairs & "#"
         Assert.Equal(0, Finance.Save().ErrCode)
         Try
-            Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
-            Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
-            AddLine(View, 3, 1, 40)
-            LinesEdited(View)
-            PressSave(View)
-            Dim Oper As BCSystem2007.BCObjectUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO).BROper
-            Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500").GetBCObject(Oper.OIDR)
-            Assert.Equal({"2410 5000 40", "2410 4492 8.4"}, From Row As DataRow In Saved.Ds.Tables("BR").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1} {2:0.##}", Row("AccountD"), Row("AccountC"), Row("SumA")))
+            Assert.Equal({"2410 5000 40", "2410 4492 8.4"}, OperationOfANewSaleOfTheService())
         Finally
             Finance.Fields("Parameters") = Pairs
             Assert.Equal(0, Finance.Save().ErrCode)
         End Try
     End Sub
+
+    ''' <summary>The operation lines ("debit credit sum") of a new sale of one service at 40, saved from its window.</summary>
+    Private Shared Function OperationOfANewSaleOfTheService() As IEnumerable(Of String)
+        Dim View As Control = Open(ClickMenu(Groups, Node("Prekyba", "Pardavimai"), "Naujas dokumentas"))
+        Pick(Find(Of BCViews.txtSelect)(View, "txtAddressee"), LoggedIn.GetObjectUI("O0000100").FindObject("Klientas").Table.Rows(0))
+        AddLine(View, 3, 1, 40)
+        LinesEdited(View)
+        PressSave(View)
+        Dim Oper As BCSystem2007.BCObjectUIO = CType(CType(View, BCViews.BCBaseUC).BCObjectUIO, TradeUI.DocumentsUIO).BROper
+        Dim Saved As BCSystem2007.BCObjectUIO = LoggedIn.GetObjectUI("O0201500").GetBCObject(Oper.OIDR)
+        Return From Row As DataRow In Saved.Ds.Tables("BR").Rows Select String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1} {2:0.##}", Row("AccountD"), Row("AccountC"), Row("SumA"))
+    End Function
 
     Private Shared Sub WaitForMessage(ByVal Count As Integer)
         Dim Until As Date = Now.AddSeconds(5)
